@@ -1,0 +1,26 @@
+using DevExpress.ExpressApp;
+using DevExpress.Skins;
+using DevExpress.UserSkins;
+using System;
+using System.Windows.Forms;
+
+namespace SyveZa.BatchFlow4.Interface
+{
+    static class Program
+    {
+        /// <summary>
+        /// The main entry point for the application.
+        /// </summary>
+        [STAThread]
+        static void Main()
+        {
+            // Pins framework defaults to 20.1 behaviour before any XAF object reads them.
+            DevExpress.ExpressApp.FrameworkSettings.DefaultSettingsCompatibilityMode
+                = FrameworkSettingsCompatibilityMode.v20_1;
+            DevExpress.UserSkins.BonusSkins.Register();
+            // Custom skins are found through the assembly containing this type.
+            System.Reflection.Assembly skinsAssembly = typeof(DevExpress.UserSkins.BatchFlowSkin).Assembly;
+            DevExpress.Skins.SkinManager.Default.RegisterAssembly(skinsAssembly);
+        }
+    }
+}

@@ -1,0 +1,54 @@
+Partial Class ctrlDataList
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnAssign As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents btnAssignOther As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnAssignMe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents btnApprove As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDecline As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnPayed As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnArchive As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ctxList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ctxBtnProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctxBtnRefresh As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ctxBtnApprove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctxBtnDecline As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctxBtnPayed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctxBtnArchive As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctxBtnDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bs As System.Windows.Forms.BindingSource
+    Friend WithEvents lblTest As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btnAttain As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSortcolumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _DocumentTimer As System.Windows.Forms.Timer
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FiterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FilterF3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendTilToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AfvisToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendTilToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FilterCTRLFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnRelate As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnStartFlow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents imgMark As System.Windows.Forms.ImageList
+    Friend WithEvents btnMarks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnMarkNone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnMarkRed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnMarkYollow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnMarkGreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImgListFlow As System.Windows.Forms.ImageList
+    Friend WithEvents btnCancelFlow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents OcrSearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnCancelRelations As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SepRelation2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SepRelation1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaveColumnWidthToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+End Class

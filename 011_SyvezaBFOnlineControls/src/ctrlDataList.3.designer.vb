@@ -1,0 +1,50 @@
+Partial Class ctrlDataList
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents btnNotes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnImageList As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnReassign As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ListPanel As System.Windows.Forms.Panel
+    Friend WithEvents StartFlowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportErpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Print As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton_Print As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton_Save As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton_Mail As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents BtnFilter As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents BtnClearFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnFilterMarkBlank As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnFilterMarkRed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnFilterMarkYellow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnFilterMarkGreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button_Dummy As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel_Search As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btn_Clear As System.Windows.Forms.Button
+    Private WithEvents DataGridView_Search As System.Windows.Forms.DataGridView
+    Friend WithEvents Label_OCRSearch As System.Windows.Forms.Label
+    Friend WithEvents TextBox_QuickSearch As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_OCRSearch As System.Windows.Forms.TextBox
+    Friend WithEvents Label_QuickSearch As System.Windows.Forms.Label
+    Friend WithEvents Label_Limit As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_Limit As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents CheckBox_AdvancedSearch As System.Windows.Forms.CheckBox
+    Friend WithEvents btn_Search As System.Windows.Forms.Button
+    Friend WithEvents docList As Syveza.BFOnline.Controls.DocumentList.DocListControl
+    Friend WithEvents btnStartPaymentFlow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRetryPayment As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnApproveAndPay As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnMoveDocuments As ToolStripButton
+    Friend WithEvents btnApproveInNovemberFirst As ToolStripButton
+    Friend WithEvents btnExcel As ToolStripSplitButton
+    Friend WithEvents SaveAsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents btnFlowToUser As ToolStripButton
+    Friend WithEvents ToolStripButton_Merge As ToolStripButton
+    Friend WithEvents btnMatch As ToolStripButton
+    Friend WithEvents btnRequisitionView As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,50 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmMergeDocuments
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.ctrlMerge = New Syveza.BFOnline.Controls.ctrlMergeDocuments()
+        Me.SuspendLayout()
+        '
+        'ctrlMerge
+        '
+        Me.ctrlMerge.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctrlMerge.Location = New System.Drawing.Point(0, 0)
+        Me.ctrlMerge.Name = "ctrlMerge"
+        Me.ctrlMerge.Size = New System.Drawing.Size(932, 466)
+        Me.ctrlMerge.TabIndex = 0
+        '
+        'frmMergeDocuments
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(932, 466)
+        Me.Controls.Add(Me.ctrlMerge)
+        Me.MinimizeBox = False
+        Me.Name = "frmMergeDocuments"
+        Me.ShowIcon = False
+        Me.Text = "frmMergeDocuments"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ctrlMerge As ctrlMergeDocuments
+End Class

@@ -1,0 +1,31 @@
+Imports Syveza
+
+Public Class ctrlPop3Servers
+    Private bs As New BindingSource
+
+    Public Sub Initialize()
+        bs.DataSource = SharedSession.Session.POP3Servers.Items
+        dg.DataSource = bs
+        ' The bound items must expose an id property, or Columns returns Nothing and this line
+        ' throws.
+        dg.Columns("id").Visible = False
+    End Sub
+
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        Save()
+    End Sub
+
+    Private Sub Save()
+        SharedSession.Session.POP3Servers.SaveAll()
+    End Sub
+
+    Private Sub dg_DefaultValuesNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles dg.DefaultValuesNeeded
+        ' Each new row gets a fresh Guid so added servers have an id before saving.
+        e.Row.Cells("id").Value = Guid.NewGuid
+    End Sub
+
+    Private Sub btnReload_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnReload.Click
+        SharedSession.Session.POP3Servers.ClearCache()
+        Initialize()
+    End Sub
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Controls and layout are defined in the designer partial class.
+''' </summary>
+Public Class frmFields
+
+End Class

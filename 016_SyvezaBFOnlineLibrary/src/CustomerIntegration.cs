@@ -1,0 +1,22 @@
+using Syveza.BFOnline.Library.Enums;
+
+namespace Syveza.BFOnline.Library
+{
+    /// <summary>
+    /// Integration setting built from the int pair in TokenData integrations.
+    /// </summary>
+    public class CustomerIntegration
+    {
+		public CustomerIntegration(int integrationTypeInt, int integrationDocumentTypeInt)
+        {
+            // Casts do not check range; unknown numbers become unnamed enum values.
+            IntegrationTypeConversion integrationTypeResult = (IntegrationTypeConversion)integrationTypeInt;
+            IntegrationDocumentType integrationDocumentTypeResult = (IntegrationDocumentType)integrationDocumentTypeInt;
+            IntegrationType = integrationTypeResult;
+            IntegrationDocumentType = integrationDocumentTypeResult;
+        }
+
+        public IntegrationTypeConversion IntegrationType { get; set; }
+        public IntegrationDocumentType IntegrationDocumentType { get; set; }
+    }
+}
