@@ -1,0 +1,45 @@
+using System;
+using System.Linq;
+using Syveza.BFOnline.Library;
+using Syveza.BFOnline.Library.DTO;
+using Xunit;
+
+namespace Syveza.BFOnline.Library.Tests
+{
+    public class LibraryTests
+    {
+        [Fact]
+        public void RememberMeValuesSurviveEncryptionAndNeedTheSameKey()
+        {
+            string cipher = AesOperation.EncryptString("user@example.com", "s3cret pass");
+            Assert.NotEqual("s3cret pass", cipher);
+            Assert.Equal("s3cret pass", AesOperation.DecryptString("user@example.com", cipher));
+            Assert.Equal("", AesOperation.EncryptString("key", ""));
+            Assert.ThrowsAny<System.Security.Cryptography.CryptographicException>(() => AesOperation.DecryptString("other key", cipher));
+        }
+
+        [Fact]
+        public void AuditListsOnlyChangedPropertiesWithTheObjectId()
+        {
+            var id = Guid.NewGuid();
+            var before = new UserGroup { Id = id, Name = "Finance", Description = "old" };
+            var after = new UserGroup { Id = id, Name = "Finance", Description = "new" };
+
+            var diff = before.GetDifferences(after);
+
+            var change = Assert.Single(diff);
+            Assert.Equal("Description", change.Prop);
+            Assert.Equal("old", change.ValA);
+            Assert.Equal("new", change.ValB);
+            Assert.Equal(id, change.objectId);
+        }
+
+        [Fact]
+        public void AuditTreatsEmptyStringsAndEmptyGuidsAsNoValue()
+        {
+            var before = new UserGroup { Id = Guid.Empty, Name = "" };
+            var after = new UserGroup { Id = Guid.Empty, Name = null };
+            Assert.Empty(before.GetDifferences(after));
+        }
+    }
+}
