@@ -1,0 +1,60 @@
+// Stand-in for SQL Server's dialect: the program sends T-SQL text (p_execute @SQL,
+// p_GetListByQuery @Query, list profile SQL). This rewrites the T-SQL forms those callers use into
+// SQLite's before the text runs.
+using System.Text;
+using System.Text.RegularExpressions;
+
+namespace BFOnlineServer;
+
+static class TSql
+{
+    const RegexOptions I = RegexOptions.IgnoreCase | RegexOptions.Singleline;
+
+    public static string ToSqlite(string sql)
+    {
+        if (string.IsNullOrWhiteSpace(sql)) return sql;
+        // STUFF((SELECT ', ' + X FROM ... FOR XML PATH(''), TYPE).value('.', 'VARCHAR(MAX)'), 1, 2, '')
+        sql = Regex.Replace(sql,
+            @"STUFF\s*\(\s*\(\s*SELECT\s+('[^']*')\s*\+\s*(.+?)\s+FROM\s+(.+?)\s+FOR\s+XML\s+PATH\s*\(\s*''\s*\)\s*(?:,\s*TYPE\s*\)\s*\.value\s*\(\s*'[^']*'\s*,\s*'[^']*'\s*\)|\))\s*,\s*1\s*,\s*\d+\s*,\s*''\s*\)",
+            m => $"(SELECT group_concat({m.Groups[2].Value}, {m.Groups[1].Value}) FROM (SELECT {m.Groups[2].Value} FROM {m.Groups[3].Value}))", I);
+        sql = Regex.Replace(sql, @"\bOFFSET\s+(\d+)\s+ROWS?\s+FETCH\s+(?:NEXT|FIRST)\s+(\d+)\s+ROWS?\s+ONLY", "LIMIT $2 OFFSET $1", I);
+        sql = Regex.Replace(sql, @"\bWITH\s*\(\s*NOLOCK\s*\)", "", I);
+        sql = Regex.Replace(sql, @"\b(?:dbo)\.", "", I);
+        sql = Regex.Replace(sql, @"(?<![\w'])N'", "'", I);
+        sql = Regex.Replace(sql, @"\bTRUNCATE\s+TABLE\b", "DELETE FROM", I);
+        // bit compared with 'True'/'False'
+        sql = Regex.Replace(sql, @"(=|<>|!=)\s*'(true|false)'", m => m.Groups[1].Value + (m.Groups[2].Value.Equals("true", StringComparison.OrdinalIgnoreCase) ? " 1" : " 0"), I);
+        return MoveTop(sql);
+    }
+
+    /// <summary>"SELECT TOP n ..." becomes "SELECT ... LIMIT n" at the end of that SELECT's scope.</summary>
+    static string MoveTop(string sql)
+    {
+        var rx = new Regex(@"\bSELECT\s+(DISTINCT\s+)?TOP\s*\(?\s*(\d+)\s*\)?(\s+PERCENT)?\s", I);
+        for (var m = rx.Match(sql); m.Success; m = rx.Match(sql))
+        {
+            int end = ScopeEnd(sql, m.Index + m.Length);
+            var limit = m.Groups[3].Success ? "" : " LIMIT " + m.Groups[2].Value + " ";
+            sql = sql.Substring(0, m.Index) + "SELECT " + m.Groups[1].Value + sql.Substring(m.Index + m.Length, end - m.Index - m.Length).TrimEnd()
+                  + limit + sql.Substring(end);
+        }
+        return sql;
+    }
+
+    /// <summary>The index of the ")" closing the enclosing parenthesis, or of ";", or the end.</summary>
+    static int ScopeEnd(string sql, int from)
+    {
+        int depth = 0;
+        bool inString = false;
+        for (int i = from; i < sql.Length; i++)
+        {
+            char c = sql[i];
+            if (c == '\'') inString = !inString;
+            if (inString) continue;
+            if (c == '(') depth++;
+            else if (c == ')') { if (depth == 0) return i; depth--; }
+            else if (c == ';' && depth == 0) return i;
+        }
+        return sql.Length;
+    }
+}
