@@ -23,14 +23,16 @@ var builder = WebApplication.CreateBuilder(args);
 var urls = builder.Configuration["urls"] ?? Environment.GetEnvironmentVariable("BFONLINE_URLS") ?? "http://127.0.0.1:5080";
 builder.WebHost.UseUrls(urls);
 builder.Logging.SetMinimumLevel(LogLevel.Warning);
-var dataDir = builder.Configuration["data"] ?? Environment.GetEnvironmentVariable("BFONLINE_DATA")
-              ?? Path.Combine(Path.GetTempPath(), "bfonline-" + Guid.NewGuid().ToString("N"));
+var keptDir = builder.Configuration["data"] ?? Environment.GetEnvironmentVariable("BFONLINE_DATA");
+var dataDir = keptDir ?? Path.Combine(Path.GetTempPath(), "bfonline-" + Guid.NewGuid().ToString("N"));
 var store = new Store(Path.Combine(AppContext.BaseDirectory, "Data"), dataDir);
 var sessions = new ConcurrentDictionary<string, Session>();
 bool verbose = Environment.GetEnvironmentVariable("BFONLINE_LOG") == "1";
 var json = new JsonSerializerOptions { PropertyNamingPolicy = null };
 var app = builder.Build();
 Console.WriteLine($"BFOnline stand-in listening on {urls}, data in {dataDir}");
+// A temporary data folder goes when the server stops; a folder the setting names is kept.
+if (keptDir == null) app.Lifetime.ApplicationStopped.Register(() => { try { Directory.Delete(dataDir, true); } catch (IOException) { } });
 
 app.Map("{**path}", async (HttpContext ctx) =>
 {
@@ -41,6 +43,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
     try
     {
         body = await ReadParameters(ctx, values);
+        values["ServerUrl"] = $"{ctx.Request.Scheme}://{ctx.Request.Host}";
         var session = FindSession(ctx);
         if (verbose) Console.WriteLine($"{method} {path}");
         if (session != null)

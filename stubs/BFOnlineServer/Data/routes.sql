@@ -1,7 +1,7 @@
 -- Stand-in for the BFOnline REST routes under /api, as 016 WebApiClientClass calls them.
 -- "-- route METHOD Template KIND DB", then the SQL (SQLite). {Name} in the template, query-string,
 -- form and top-level JSON body fields become @Name; the whole body is @body; the bearer token gives
--- @CurrentUserId (global user), @CurrentLogin and @CurrentSerial.
+-- @CurrentUserId (global user), @CurrentLogin and @CurrentSerial; @ServerUrl is this server's own address.
 -- KIND: list (JSON array of the last result's rows), object (its first row, or null), scalar (its
 --   first cell), strings (its first column as strings), ok (200 "true"), check (200 when the first
 --   cell is true, else 404: the client reads these from the status alone), dataset (DataSet XML).
@@ -21,7 +21,7 @@ SELECT coalesce((SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @key),
 SELECT coalesce((SELECT KeyValue FROM ServerConfiguration WHERE KeyName = 'UpdateUrl'), '');
 -- route GET Customer/{serial}/GetDatabases list anon
 SELECT CvrNumber AS CustomerCvr, EAN AS CustomerEan, CASE DbType WHEN 1 THEN 'CONTRACTARCHIVE' ELSE 'INVOICE' END AS strDbType, Id AS CustomerId,
-       '' AS Icon, 1 AS [UseApi:bit], '' AS ApiUrl, Name AS CustomerName, DisplayName AS Description, Serial AS SerialNumber, DisplayName, '' AS MobileHostName
+       '' AS Icon, 1 AS [UseApi:bit], @ServerUrl AS ApiUrl, Name AS CustomerName, DisplayName AS Description, Serial AS SerialNumber, DisplayName, '' AS MobileHostName
   FROM Customers WHERE Serial = @serial;
 -- route GET Customer/{serial}/GetDatabase object anon
 SELECT '' AS ServerUrl, 0 AS ServerPort, DisplayName, Serial, Name AS CustomerName FROM Customers WHERE Serial = @serial;
@@ -78,7 +78,7 @@ SELECT 0 AS [Active:bit], 0 AS [Unlimited:bit], '[]' AS [companyDeputies:json];
 -- ============================================================ the company list
 -- Unpaid companies carry the payment info; the program asks for it per company as well.
 -- route GET User/GetCompanies list server
-SELECT c.Id, c.Number, c.Name, c.Serial, c.Active, c.DisplayName, c.CvrNumber, '' AS MobileHostName, '' AS WebApiUrl, c.EAN,
+SELECT c.Id, c.Number, c.Name, c.Serial, c.Active, c.DisplayName, c.CvrNumber, '' AS MobileHostName, @ServerUrl AS WebApiUrl, c.EAN,
        uc.IsFavorite AS isFavorite, uc.QuickAccess, c.DbType
   FROM Customers c JOIN UserCompanies uc ON uc.CustomerId = c.Id WHERE uc.UserId = @CurrentUserId ORDER BY c.Name, c.DisplayName;
 -- route GET User/{userId}/GetCompanies list server
