@@ -68,7 +68,7 @@ namespace SyveZa.Controls.PDF
                 GdPicture14.GdPictureImaging gd = new GdPicture14.GdPictureImaging();
                 // Output paths below are built by string concatenation, so the folder must end
                 // with a separator.
-                if (outputFolder.EndsWith("\\") == false) { outputFolder += "\\"; }
+                if (outputFolder.EndsWith(Path.DirectorySeparatorChar.ToString()) == false) { outputFolder += Path.DirectorySeparatorChar; }
                 int img = gd.CreateGdPictureImageFromFile(tifFile);
 
                 if (gd.TiffIsMultiPage(img) == true)
@@ -123,7 +123,7 @@ namespace SyveZa.Controls.PDF
             {
 
                 GdPicture14.GdPictureImaging gd = new GdPicture14.GdPictureImaging();
-                if(outputFolder.EndsWith("\\")==false) { outputFolder += "\\"; }
+                if(outputFolder.EndsWith(Path.DirectorySeparatorChar.ToString())==false) { outputFolder += Path.DirectorySeparatorChar; }
                 int img = gd.CreateGdPictureImageFromFile(tifFile);
 
                 if (gd.TiffIsMultiPage(img) == true)
@@ -234,8 +234,8 @@ namespace SyveZa.Controls.PDF
                     }
                 }
 
-                if (workingFolder.EndsWith("\\") == false) { workingFolder += "\\"; }
-                if (outputFolder.EndsWith("\\") == false) { outputFolder += "\\"; }
+                if (workingFolder.EndsWith(Path.DirectorySeparatorChar.ToString()) == false) { workingFolder += Path.DirectorySeparatorChar; }
+                if (outputFolder.EndsWith(Path.DirectorySeparatorChar.ToString()) == false) { outputFolder += Path.DirectorySeparatorChar; }
 
 
                 string PDFFile = workingFolder + Guid.NewGuid().ToString() + ".pdf";
