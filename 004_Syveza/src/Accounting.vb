@@ -39,7 +39,7 @@ Public Class Accounting
     Params.Add(New QueryParameter("@dimension", DbType.String, dimension))
     If value Then
       _session.Invoices.ExecuteSp("p_Acounting_MustAccount_Set", Params)
-      SharedSession.Session.ApiClient.CreateAudit(BFOnline.Library.DTO.AdminLogInfo.EventTypes.INSERT, BFOnline.Library.DTO.AdminLogInfo.ActionTypes.User, Nothing, dimension, $"Accounting: {userId}", Nothing, Nothing)
+      SharedSession.Session.ApiClient.CreateAudit(BFOnline.Library.DTO.AdminLogInfo.EventTypes.Create, BFOnline.Library.DTO.AdminLogInfo.ActionTypes.User, Nothing, dimension, $"Accounting: {userId}", Nothing, Nothing)
     Else
       _session.Invoices.ExecuteSp("p_Acounting_MustAccount_Del", Params)
       SharedSession.Session.ApiClient.CreateAudit(BFOnline.Library.DTO.AdminLogInfo.EventTypes.DELETE, BFOnline.Library.DTO.AdminLogInfo.ActionTypes.User, dimension, Nothing, $"Accounting: {userId}", Nothing, Nothing)

@@ -137,7 +137,7 @@ Public Class AccountingTemplates
                 ' nothing, the cache stays empty until ClearCache resets it, and later calls do
                 ' not retry.
                 _Items = New List(Of Entities.AccountingTemplate)
-                ds = _session.Invoices.ExecuteSp("p_templates_get", Nothing)
+                ds = _session.Invoices.ExecuteSp("p_templates_get", CType(Nothing, SqlClient.SqlParameter()))
                 _ds = ds
 
                 If ds Is Nothing Then Exit Sub

@@ -145,11 +145,11 @@ Public Class CompanyCache
         End Try
     End Function
 
-    Public Sub New(ByRef ses As Syveza.BFOnline.Session)
+    Public Sub New(ByRef ses As Syveza.Session)
         _session = ses
     End Sub
 
     Private _IsCacheAccessAble As Boolean = False
     Private _CacheFolder As String = String.Empty
-    Private _session As Syveza.BFOnline.Session
+    Private _session As Syveza.Session
 End Class

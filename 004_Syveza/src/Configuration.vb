@@ -615,11 +615,11 @@ Public Class Configuration
         End Try
     End Sub
     Public Function GetConfigurationUserEditable() As DataSet
-        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_GetconfigurationUserEditable", Nothing)
+        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_GetconfigurationUserEditable", CType(Nothing, SqlClient.SqlParameter()))
         Return ds
     End Function
     Public Function GetConfiguration() As DataSet
-        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_Getconfiguration", Nothing)
+        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_Getconfiguration", CType(Nothing, SqlClient.SqlParameter()))
         Return ds
     End Function
 

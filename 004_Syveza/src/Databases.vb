@@ -117,7 +117,7 @@ Public Class DocumentLinks
 
             _Items = New List(Of Entities.DocumentLink)
 
-            Dim result As DataSet = _session.Invoices.ExecuteSp("p_DocumentLinks_Get", Nothing)
+            Dim result As DataSet = _session.Invoices.ExecuteSp("p_DocumentLinks_Get", CType(Nothing, SqlClient.SqlParameter()))
             If (result Is Nothing) Then Exit Sub
             If (result.Tables.Count = 0) Then Exit Sub
 

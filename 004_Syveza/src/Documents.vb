@@ -287,7 +287,7 @@ Public Class Documents
     ''' </summary>
     Public Function GetDocumentsInFlow() As List(Of Entities.Document)
         Dim out As New List(Of Entities.Document)
-        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_BoardFlow_GetDocumentsInFlow", Nothing)
+        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_BoardFlow_GetDocumentsInFlow", CType(Nothing, SqlClient.SqlParameter()))
         If Not ds Is Nothing Then
             For Each r As DataRow In ds.Tables(0).Rows
                 out.Add(New Entities.Document(r("Id"), _session))

@@ -41,7 +41,7 @@ Public Class FileExtensions
             ' Loading
             ' ---------------------------------------------------------------------------------------
             _Extensions.Clear()
-            Dim DS As DataSet = _session.Invoices.ExecuteSp("p_GetFileExtensions", Nothing)
+            Dim DS As DataSet = _session.Invoices.ExecuteSp("p_GetFileExtensions", CType(Nothing, SqlClient.SqlParameter()))
             For Each ROW As DataRow In DS.Tables(0).Rows
                 ' The extension is also the key. A duplicate throws, which ends the load with the
                 ' entries added so far.

@@ -33,7 +33,7 @@ Public Class Flow
         Dim r As Boolean
         ' Validation, status, history and notes all go through SharedSession.Session here, not
         ' through this instance's _session.
-        Dim msgs As String() = SharedSession.Session.Validation.Validate(document, ValidationContext.Exporting, "   • {0}", False)
+        Dim msgs As String() = SharedSession.Session.Validation.Validate(document, ValidationContext.Export, "   • {0}", False)
         If msgs.Length > 0 Then
             ' Validate puts the verdict first, as "True" or "False", and the messages after
             ' it. Convert.ToBoolean throws on any other first element.
@@ -352,7 +352,7 @@ Public Class Flow
                 For Each dr As DataRow In data.Tables(0).Rows
                     Dim u As New StepFlowProfileUser
                     u.FlowIndex = dr("flowindex")
-                    Dim user As User = _session.Users.GetByLoginOld(dr("UserLogin").ToString)
+                    Dim user As Entities.User = _session.Users.GetByLoginOld(dr("UserLogin").ToString)
                     ' Logins that no longer resolve to a user are dropped silently, while
                     ' disabled users are kept.
                     If Not user Is Nothing Then
@@ -383,7 +383,7 @@ Public Class Flow
                 For Each dr As DataRow In data.Tables(0).Rows
                     Dim u As New StepFlowProfileUser
                     u.FlowIndex = dr("flowindex")
-                    Dim user As User = _session.Users.GetByLoginOld(dr("UserLogin").ToString)
+                    Dim user As Entities.User = _session.Users.GetByLoginOld(dr("UserLogin").ToString)
                     If Not user Is Nothing Then
                         u.User = user
                         ' Only enabled users are returned; disabled and unknown logins are
@@ -777,7 +777,7 @@ Public Class Flow
             ' Every status accepted here first closes a still-open flow as FlowCancelled,
             ' whatever status the document is being given. The item status is written after
             ' that.
-            Case FlowStatus.ExportReady, FlowStatus.Archived, FlowStatus.CustomerExported, FlowStatus.FlowCancelled, FlowStatus.FlowNoAction
+            Case FlowStatus.ExportReady, FlowStatus.Archived, FlowStatus.Exported, FlowStatus.FlowCancelled, FlowStatus.NotInFlow
                 Dim flowId As Guid = GetFlowIdByItemId(DocumentId)
                 If Not flowId.Equals(Guid.Empty) Then CloseFlow(flowId, FlowStatus.FlowCancelled)
 

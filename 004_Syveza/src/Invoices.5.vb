@@ -156,7 +156,7 @@ Partial Public Class Invoices
     End Sub
 
     Public Function GetTables() As DataSet
-        Return ExecuteSp("p_GetTables", Nothing)
+        Return ExecuteSp("p_GetTables", CType(Nothing, SqlClient.SqlParameter()))
     End Function
 
     Public Function GetColumnDefinitions(ByVal Tablename As String) As DataSet
@@ -466,7 +466,7 @@ Partial Public Class Invoices
     End Function
 
     Public Function GetAllSplitInvoices() As DataSet
-        Return ExecuteSp("p_GetAllSplitInvoices", Nothing)
+        Return ExecuteSp("p_GetAllSplitInvoices", CType(Nothing, SqlClient.SqlParameter()))
     End Function
 
     ' Update payment date for an item

@@ -5,7 +5,6 @@ Imports System.Text
 Imports Syveza.Invoices.Helper
 Imports System.Windows.Forms
 Imports System.IO
-Imports Syveza.BFOnline.iPlugIn
 Imports BatchFlow = Syveza.BatchFlow4
 Imports Syveza.BatchFlow4.Logging
 
@@ -178,13 +177,13 @@ Partial Public Class Invoices
                                                                                               DocId.ToString(), _
                                                                                               fileTypeOnly)
 
-                                                    Select Case _session.Documents.Targets.Ftp.Type
-                                                        Case BFOnline.Library.FTPEngineType.MyComputerNetwork
+                                                    Select Case _session.Documents.FTPEngine
+                                                        Case FTPEngineType.MyComputerNetwork
                                                             Dim targetFile As String = String.Format("{0}/{1}", targetPath, newFilename)
                                                             _session.FTPService.TransferFile(
                                                                 FileName, targetFile,
                                                                 Libraries.FTPService.TransferMode.Move)
-                                                        Case BFOnline.Library.FTPEngineType.EnterpriseDT
+                                                        Case FTPEngineType.EnterpriseDT
                                                             ' The FTP target does not include toFolder; only the
                                                             ' network engine honours it.
                                                             Dim targetFile As String = String.Format("/{0}", newFilename)
@@ -229,13 +228,13 @@ Partial Public Class Invoices
                                                                                               DocId.ToString(), _
                                                                                               fileTypeOnly)
 
-                                                    Select Case _session.Documents.Targets.Ftp.Type
-                                                        Case BFOnline.Library.FTPEngineType.MyComputerNetwork
+                                                    Select Case _session.Documents.FTPEngine
+                                                        Case FTPEngineType.MyComputerNetwork
                                                             Dim targetFile As String = String.Format("{0}/{1}", targetPath, newFilename)
                                                             _session.FTPService.TransferFile(
                                                                 FileName, targetFile,
                                                                 Libraries.FTPService.TransferMode.Move)
-                                                        Case BFOnline.Library.FTPEngineType.EnterpriseDT
+                                                        Case FTPEngineType.EnterpriseDT
 
                                                             ' The FTP target is "/" plus the new name and does
                                                             ' not use targetPath; only the network engine places
@@ -463,7 +462,7 @@ Partial Public Class Invoices
                                                 ' string, so a brace in its path makes String.Format
                                                 ' throw and the call return Guid.Empty.
                                                 Dim sourcePath As String = String.Format(
-                                                    _session.CacheFolder() & "\{0}", fileName)
+                                                    _session.Invoices.CacheFolder & "\{0}", fileName)
 
                                                 _session.FTPService.TransferFile(
                                                     sourcePath, targetPath,
@@ -636,7 +635,7 @@ Partial Public Class Invoices
 
         Dim _lstResult As New List(Of Entities.Document)
         Try
-            Dim _dsFiles As DataSet = ExecuteSp("p_FilesToOCR", Nothing)
+            Dim _dsFiles As DataSet = ExecuteSp("p_FilesToOCR", CType(Nothing, SqlClient.SqlParameter()))
             If Not _dsFiles Is Nothing Then
                 ' This assumes the dataset has at least one table. If it has none, the error is
                 ' reported and rethrown with the original as inner exception.

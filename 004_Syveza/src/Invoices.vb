@@ -54,7 +54,7 @@ Partial Public Class Invoices
                         ' is shown instead.
                         Try
                             ' The stored procedure runs once per formatted template value.
-                            For Each rT As DataRow In ExecuteSp("p_Templates_Get", Nothing).Tables(0).Rows
+                            For Each rT As DataRow In ExecuteSp("p_Templates_Get", CType(Nothing, SqlClient.SqlParameter())).Tables(0).Rows
                                 If New Guid(rT("Id").ToString).Equals(TemplateId) Then
                                     Return rT("Name").ToString
                                 End If

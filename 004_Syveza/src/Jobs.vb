@@ -106,7 +106,7 @@ Public Class Jobs
         ' Loads only once. ClearCache sets the list to Nothing to force a reload.
         If _Jobs Is Nothing Then
             _Jobs = New List(Of Entities.Job)
-            Dim ds As DataSet = _session.Invoices.ExecuteSp("p_Jobs_Get", Nothing)
+            Dim ds As DataSet = _session.Invoices.ExecuteSp("p_Jobs_Get", CType(Nothing, SqlClient.SqlParameter()))
             ' With no dataset the cache stays as an empty list and is not retried until
             ' ClearCache.
             If ds Is Nothing Then

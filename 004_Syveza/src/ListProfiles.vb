@@ -53,7 +53,7 @@ Public Class ListProfiles
 
     Private Sub loadProfiles()
         _Profiles = New List(Of Syveza.Entities.ListProfile)
-        Dim DBResult = _session.Invoices.ExecuteSp("p_ListProfiles_get", Nothing)
+        Dim DBResult = _session.Invoices.ExecuteSp("p_ListProfiles_get", CType(Nothing, SqlClient.SqlParameter()))
         ' When the procedure returns nothing, the cache stays an empty list, so lookups return
         ' Nothing until ClearCache is called.
         If DBResult Is Nothing Then Exit Sub

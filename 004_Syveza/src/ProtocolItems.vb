@@ -84,7 +84,7 @@ Public Class ProtocolItems
             ' ---------------------------------------------------------------------------
             _Items = New List(Of ProtocolItem)
             ' ---------------------------------------------------------------------------
-            Dim ds = _session.Invoices.ExecuteSp("p_ProtocolItems_Get", Nothing)
+            Dim ds = _session.Invoices.ExecuteSp("p_ProtocolItems_Get", CType(Nothing, SqlClient.SqlParameter()))
             ' A Nothing dataset leaves the cache empty.
             If Not ds Is Nothing Then
                 For Each row As DataRow In ds.Tables(0).Rows

@@ -142,7 +142,7 @@ Public Class Reports
         End If
 
         ' ---------------------------------------------------------------------------
-        Dim DS As DataSet = _session.Invoices.ExecuteSp("p_Reports_Get", Nothing)
+        Dim DS As DataSet = _session.Invoices.ExecuteSp("p_Reports_Get", CType(Nothing, SqlClient.SqlParameter()))
         ' A Nothing dataset leaves an empty list, which is not reloaded until ClearCache.
         If DS Is Nothing Then Exit Sub
 

@@ -62,6 +62,7 @@ Public Class Session
     Public ReadOnly Logging As Logger
     Public ReadOnly ApiClient As WebApiClientClass
     Public ReadOnly UserSettings As Entities.UserSettings
+    Public ReadOnly FTPService As Libraries.FTPService
     Public MissingInvoiceInfo As MissingPaymentInfo = Nothing
     Public UseApiCalls As Boolean = False
     ''' <summary>
@@ -128,6 +129,7 @@ Public Class Session
         Logging = New Logger(Me)
         ApiClient = New WebApiClientClass()
         UserSettings = New Entities.UserSettings(Me)
+        FTPService = New Libraries.FTPService(Me)
     End Sub
 End Class
 

@@ -135,7 +135,7 @@ Public Class SpLists
             ' The cache is an empty list, not Nothing, before the query runs. If the query fails,
             ' no reload happens until ClearCache is called.
             _Items = New List(Of SpList)
-            Dim ds = _session.Invoices.ExecuteSp("p_SpLists_Get", Nothing)
+            Dim ds = _session.Invoices.ExecuteSp("p_SpLists_Get", CType(Nothing, SqlClient.SqlParameter()))
             ' A Nothing result leaves an empty cache.
             If ds Is Nothing Then Exit Sub
             ' Only the first result table is read.

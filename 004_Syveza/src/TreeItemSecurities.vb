@@ -51,7 +51,7 @@ Public Class TreeItemSecurities
 
         LoadPersonSecurityFolders()
 
-        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_TreeItemSecurity_Get", Nothing)
+        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_TreeItemSecurity_Get", CType(Nothing, SqlClient.SqlParameter()))
         ' An empty result leaves _List empty but still marked as loaded.
         If ds.Tables.Count = 0 Then Exit Sub
         If ds.Tables(0).Rows.Count = 0 Then Exit Sub

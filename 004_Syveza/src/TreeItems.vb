@@ -200,7 +200,7 @@ Public Class TreeItems
         If Not _Items Is Nothing Then Exit Sub
 
         _Items = New List(Of Entities.TreeItem)
-        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_TreeItems_Get", Nothing)
+        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_TreeItems_Get", CType(Nothing, SqlClient.SqlParameter()))
         If ds Is Nothing Then Exit Sub
 
         For Each dr As DataRow In ds.Tables(0).Rows

@@ -133,7 +133,7 @@ Public Class Users
             ClearCache()
 
             _Items = New List(Of User)
-            Dim ds As DataSet = _session.Invoices.ExecuteSp("p_users_get8", Nothing)
+            Dim ds As DataSet = _session.Invoices.ExecuteSp("p_users_get8", CType(Nothing, SqlClient.SqlParameter()))
             If ds.Tables.Count = 0 Then
                 Exit Sub
             End If
@@ -434,7 +434,7 @@ Public Class Users
             Params.Add(New Syveza.Entities.QueryParameter("@SplitId", DbType.Guid, Split_Id))
 
             _session.Invoices.ExecuteSp("p_deleteSplitRelation", Params)
-            SharedSession.Session.ApiClient.CreateAudit(DTO.AdminLogInfo.EventTypes.Object_Delete, DTO.AdminLogInfo.ActionTypes.User_Action, Split_Id, Nothing, "Split", Nothing, Nothing)
+            SharedSession.Session.ApiClient.CreateAudit(DTO.AdminLogInfo.EventTypes.Delete, DTO.AdminLogInfo.ActionTypes.User, Split_Id, Nothing, "Split", Nothing, Nothing)
 
         Catch ex As Exception
             _session.Exceptions.Report("Syveza.Users.deleteSplitRelation(" & Split_Id.ToString & ";  ):" & ex.Message, ex)
@@ -451,7 +451,7 @@ Public Class Users
             Params.Add(New Syveza.Entities.QueryParameter("@split_Id", DbType.Guid, Split_ID))
 
             _session.Invoices.ExecuteSp("p_createSplitRelation", Params)
-            SharedSession.Session.ApiClient.CreateAudit(DTO.AdminLogInfo.EventTypes.Object_Create, DTO.AdminLogInfo.ActionTypes.User_Action, Nothing, SplitId, String.Format("Split: {0}", userId), Nothing, Nothing)
+            SharedSession.Session.ApiClient.CreateAudit(DTO.AdminLogInfo.EventTypes.Create, DTO.AdminLogInfo.ActionTypes.User, Nothing, SplitId, String.Format("Split: {0}", userId), Nothing, Nothing)
         Catch ex As Exception
             _session.Exceptions.Report("Syveza.Users.createSplitRelation(" & userId.ToString & ";  ):" & ex.Message, ex)
         End Try

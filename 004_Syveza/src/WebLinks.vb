@@ -105,7 +105,7 @@ Public Class WebLinks
         Dim ds As DataSet
 
         _Items.Clear()
-        ds = _session.Invoices.ExecuteSp("p_WebLinks_Get", Nothing)
+        ds = _session.Invoices.ExecuteSp("p_WebLinks_Get", CType(Nothing, SqlClient.SqlParameter()))
 
         ' A Nothing result leaves the cache empty, so the next access queries again.
         If ds Is Nothing Then Exit Sub

@@ -1,5 +1,4 @@
 Imports Syveza.BFOnline.Interface
-Imports Syveza.BFOnline.iPlugIn
 Imports System.Text
 
 Namespace Entities
@@ -12,14 +11,14 @@ Public Class Database
         _session = ses
     End Sub
 
-    Public Function ChangePassword(Serialnumber As String, Username As String, NewPassword() As Byte, OldPassword() As Byte) As Boolean
+    Public Function ChangePassword(Serialnumber As String, Username As String, NewPassword() As Byte, OldPassword() As Byte) As Boolean Implements IBFOnlineProxyObject.ChangePassword
         Return _session.Performance.MeasureSQL(Function()
                                                    Dim P As IBFOnlineProxyObject = DirectCast(Activator.GetObject(GetType(IBFOnlineProxyObject), _session.Databases.ConnectionString), IBFOnlineProxyObject)
                                                    Return P.ChangePassword(Serialnumber, Username, OldPassword, NewPassword)
                                                End Function, "Changepassword (d75f80b452ceb34181ba5450b2e7abde)")
     End Function
 
-    Public Function ChangeUserPassword(Serialnumber As String, ChangeByUserLogin As String, ChangeByUserPassword As String, UserLogin As String, NewPassword() As Byte) As Boolean
+    Public Function ChangeUserPassword(Serialnumber As String, ChangeByUserLogin As String, ChangeByUserPassword As String, UserLogin As String, NewPassword() As Byte) As Boolean Implements IBFOnlineProxyObject.ChangeUserPassword
         Try
             Return _session.Performance.MeasureSQL(Function()
                                                        Dim P As IBFOnlineProxyObject = DirectCast(Activator.GetObject(GetType(IBFOnlineProxyObject), _session.Databases.ConnectionString), IBFOnlineProxyObject)
@@ -30,7 +29,7 @@ Public Class Database
         End Try
     End Function
 
-    Public Function Ping() As Boolean
+    Public Function Ping() As Boolean Implements IBFOnlineProxyObject.Ping
         Try
             If _session.Databases.ApiUrl.Length > 0 Then
                 Return _session.ApiClient.ping(_session.Databases.ApiUrl)
@@ -45,7 +44,7 @@ Public Class Database
         End Try
     End Function
 
-    Public Function ClientVersion() As Integer
+    Public Function ClientVersion() As Integer Implements IBFOnlineProxyObject.ClientVersion
         Try
             Return _session.Performance.MeasureSQL(Function()
                                                        Dim P As IBFOnlineProxyObject = DirectCast(Activator.GetObject(GetType(IBFOnlineProxyObject), _session.Databases.ConnectionString), IBFOnlineProxyObject)
@@ -163,7 +162,7 @@ Public Class Database
         End Try
     End Function
 
-    Public Function UserLogin(Serialnumber As String, username As String, password As String) As Boolean
+    Public Function UserLogin(Serialnumber As String, username As String, password As String) As Boolean Implements IBFOnlineProxyObject.UserLogin
         Try
             password = _session.Crypto.MD5(password)
             Return _session.Performance.MeasureSQL(Function()
@@ -213,7 +212,7 @@ Public Class Database
         End Try
     End Function
 
-    Public Function UserLogin3(Serialnumber As String, username As String, password As String) As String
+    Public Function UserLogin3(Serialnumber As String, username As String, password As String) As String Implements IBFOnlineProxyObject.UserLogin3
         Try
             Dim passwordEncrypted = EncryptString(password)
             Dim P As IBFOnlineProxyObject = DirectCast(Activator.GetObject(GetType(IBFOnlineProxyObject), _session.Databases.ConnectionString), IBFOnlineProxyObject)
@@ -228,7 +227,7 @@ Public Class Database
         End Try
     End Function
 
-    Public Function UserLogin2(Serialnumber As String, username As String, password As String) As String
+    Public Function UserLogin2(Serialnumber As String, username As String, password As String) As String Implements IBFOnlineProxyObject.UserLogin2
         Try
             password = _session.Crypto.MD5(password)
             Return _session.Performance.MeasureSQL(Function()

@@ -22,7 +22,7 @@ Namespace Entities
 
         '-------------------- END; Counter for update of unfinished-versions -----------------'
 
-        Public Sub New(ByVal row As DataRow, ByRef ses As Syveza.BFOnline.Session)
+        Public Sub New(ByVal row As DataRow, ByRef ses As Syveza.Session)
             ' If any column is missing or a cast fails, the fields after it keep their defaults.
             ' The error is reported, not thrown.
             Try
@@ -72,7 +72,7 @@ Namespace Entities
         ''' <summary>
         ''' Permissions are looked up per tree item id and feature key.
         ''' </summary>
-        Public ReadOnly Property Permissions(ByVal FeatureKey As String) As Syveza.BFOnline.Permission
+        Public ReadOnly Property Permissions(ByVal FeatureKey As String) As Syveza.Entities.Permission
             Get
                 Return _session.AccessControl.Permissions.GetPermission(_id, FeatureKey)
             End Get
@@ -93,7 +93,7 @@ Namespace Entities
         Private _Query As String = String.Empty
         Private _CountQuery As String = String.Empty
         Private _sortOrder As Integer = 0
-        Private _session As Syveza.BFOnline.Session
+        Private _session As Syveza.Session
 
 
         <ComponentModel.Category("Database"), ComponentModel.Description("T-SQL statement resulting in a rowcount")>
@@ -198,12 +198,12 @@ Namespace Entities
 
                 ' The date filter is read only with a current user and "treeitem_rowcount" set to
                 ' "1". Otherwise it stays at today.
-                If Not Syveza.BFOnline.SharedSession.Session.Users.CurrentUser Is Nothing And _session.Configuration.GetKeyValue("treeitem_rowcount") = "1" Then
-                    DateDelimiter = Syveza.BFOnline.SharedSession.Session.Configuration.DateDelimiterString
-                    invDate = Syveza.BFOnline.SharedSession.Session.MinInvoiceDate
+                If Not Syveza.SharedSession.Session.Users.CurrentUser Is Nothing And _session.Configuration.GetKeyValue("treeitem_rowcount") = "1" Then
+                    DateDelimiter = Syveza.SharedSession.Session.Configuration.DateDelimiterString
+                    invDate = Syveza.SharedSession.Session.MinInvoiceDate
                     ' "0" marks an unset delimiter. When one is set and enabled it replaces
                     ' MinInvoiceDate and is parsed by CDate with the current culture.
-                    If Not DateDelimiter = "0" And Syveza.BFOnline.SharedSession.Session.Configuration.UseDateDelimiter = True Then
+                    If Not DateDelimiter = "0" And Syveza.SharedSession.Session.Configuration.UseDateDelimiter = True Then
                         invDate = CDate(DateDelimiter)
                     End If
                 End If
@@ -220,23 +220,23 @@ Namespace Entities
                                     ' The date is written as yyyy-MM-dd, so the SQL text does not
                                     ' depend on the client culture.
                                     Dim CountQueryWithFilter As String = CountQuery & " and items.created >= '" & invDate.ToString("yyyy-MM-dd") & "'"
-                                    If Not Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo Is Nothing Then
+                                    If Not Syveza.SharedSession.Session.MissingInvoiceInfo Is Nothing Then
 
                                         ' The document-id filter is added only when the list is
                                         ' non-empty and either the payment date is reached or only
                                         ' missing-payment invoices are shown.
-                                        If Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo.InvoiceStringList.Length > 0 AndAlso (Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo.PaymentDateReached Or Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo.ShowOnlyMissingPaymentInvoices = True) Then
-                                            CountQueryWithFilter &= " and items.DocId in ( " & Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo.InvoiceStringList & ")"
+                                        If Syveza.SharedSession.Session.MissingInvoiceInfo.InvoiceStringList.Length > 0 AndAlso (Syveza.SharedSession.Session.MissingInvoiceInfo.PaymentDateReached Or Syveza.SharedSession.Session.MissingInvoiceInfo.ShowOnlyMissingPaymentInvoices = True) Then
+                                            CountQueryWithFilter &= " and items.DocId in ( " & Syveza.SharedSession.Session.MissingInvoiceInfo.InvoiceStringList & ")"
                                         End If
 
                                     End If
                                     RowCount = _session.Invoices.GetListViewRowCount(_session.Invoices.ParseValues(CountQueryWithFilter))
                                 Else
                                     Dim CountQueryWithFilter As String = CountQuery & " WHERE items.created >= '" & invDate.ToString("yyyy-MM-dd") & "'"
-                                    If Not Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo Is Nothing Then
+                                    If Not Syveza.SharedSession.Session.MissingInvoiceInfo Is Nothing Then
 
-                                        If Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo.InvoiceStringList.Length > 0 AndAlso (Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo.PaymentDateReached Or Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo.ShowOnlyMissingPaymentInvoices = True) Then
-                                            CountQueryWithFilter &= " and items.DocId in ( " & Syveza.BFOnline.SharedSession.Session.MissingInvoiceInfo.InvoiceStringList & ")"
+                                        If Syveza.SharedSession.Session.MissingInvoiceInfo.InvoiceStringList.Length > 0 AndAlso (Syveza.SharedSession.Session.MissingInvoiceInfo.PaymentDateReached Or Syveza.SharedSession.Session.MissingInvoiceInfo.ShowOnlyMissingPaymentInvoices = True) Then
+                                            CountQueryWithFilter &= " and items.DocId in ( " & Syveza.SharedSession.Session.MissingInvoiceInfo.InvoiceStringList & ")"
                                         End If
 
                                     End If
@@ -318,7 +318,7 @@ Namespace Entities
 
         Public Event onUserChanged()
 
-        Public Sub New(ByRef ses As Syveza.BFOnline.Session)
+        Public Sub New(ByRef ses As Syveza.Session)
             _session = ses
         End Sub
 
@@ -385,7 +385,7 @@ Namespace Entities
         Private Sub LoadUsers()
             ' Cleared first so a reload does not duplicate entries.
             _Users.Clear()
-            For Each rw As DataRow In _session.Invoices.ExecuteSp("p_users_get", Nothing).Tables(0).Rows
+            For Each rw As DataRow In _session.Invoices.ExecuteSp("p_users_get", CType(Nothing, SqlClient.SqlParameter())).Tables(0).Rows
             Next
         End Sub
 
@@ -399,7 +399,7 @@ Namespace Entities
         Private _Users As New List(Of User)
 
         Private _CurrentUser As User = Nothing
-        Private _session As Syveza.BFOnline.Session
+        Private _session As Syveza.Session
     End Class
 #End Region
 

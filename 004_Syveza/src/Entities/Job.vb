@@ -25,7 +25,7 @@ Public Class Job
                 Try
                     If itm.Enabled = True Then
                         Select Case itm.TaskType
-                            Case TaskType.SendReportAsEmail
+                            Case TaskType.EmailReport
                                 Dim tsk As New Tasks.EmailReport(_session)
                                 Try
                                     tsk.Load(itm.TaskId)

@@ -276,7 +276,7 @@ Namespace Entities
         Throw New ArgumentException("Group does not exist")
       Else
         group.AddMember(Id)
-        SharedSession.Session.ApiClient.CreateAudit(AdminLogInfo.EventTypes.AddToGroup, AdminLogInfo.ActionTypes.AddNewValue, _
+        SharedSession.Session.ApiClient.CreateAudit(AdminLogInfo.EventTypes.Create, AdminLogInfo.ActionTypes.Group, _
                                      Nothing, Name, String.Format("User: {0}", DisplayName), "Group", Nothing)
       End If
     End Sub
@@ -288,7 +288,7 @@ Namespace Entities
         group.RemoveMember(Id)
         ' The group name is passed as the old value and Nothing as the new one, the reverse of
         ' JoinGroup.
-        SharedSession.Session.ApiClient.CreateAudit(AdminLogInfo.EventTypes.RemoveFromGroup, AdminLogInfo.ActionTypes.AddNewValue, _
+        SharedSession.Session.ApiClient.CreateAudit(AdminLogInfo.EventTypes.Delete, AdminLogInfo.ActionTypes.Group, _
                                       Name, Nothing, String.Format("User: {0}", DisplayName), "Group", Nothing)
       End If
     End Sub
