@@ -127,9 +127,9 @@ Public Class EditColumnProperties
 	''' </summary>
 	Private Function SaveColumnProperty(ByVal properties As List(Of EditColumnProperty)) As Boolean
 		Dim helper As New EditColumnHelper()
-		Dim data = New List(Of Invoice.Helper.Entities.EditColumnProperty)
+		Dim data = New List(Of Entities.EditColumnProperty)
 		For Each prop In properties
-			Dim ecp = New Invoice.Helper.Entities.EditColumnProperty() With {
+			Dim ecp = New Entities.EditColumnProperty() With {
 				.ColumnName = prop.ColumnName,
 				.DisplayIndex = prop.DisplayIndex,
 				.ObjectID = prop.ObjectID,

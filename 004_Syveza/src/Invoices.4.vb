@@ -95,6 +95,37 @@ Partial Public Class Invoices
 		Return _session.Invoices.SaveItemRow(Row)
 	End Function
 
+	''' <summary>
+	''' Writes a changed item row through p_SaveItemRow: each parameter of that procedure is filled
+	''' from the row column of the same name. Nothing is written unless RowChanged is set; the flag
+	''' is cleared after a save. Listeners apply their typed values before the save and are told
+	''' after it.
+	''' </summary>
+	Public Function SaveItemRow(ByVal Row As DataRow) As Boolean
+		If Row Is Nothing OrElse Not RowChanged Then Return False
+		Try
+			IsSavingData = True
+			RaiseEvent onApplyTypedRowChanges()
+			RaiseEvent onBeforeRowSaved()
+			Dim Params As New List(Of SqlParameter)
+			For Each P As ProcParameter In GetProcParameters("p_SaveItemRow")
+				If Row.Table.Columns.Contains(P.ColumnName) Then
+					Params.Add(New SqlParameter() With {.ParameterName = P.ParameterName, .DbType = P.DataType, .Value = Row(P.ColumnName)})
+				End If
+			Next
+			ExecuteSp("p_SaveItemRow", Params.ToArray)
+			RowChanged = False
+			RaiseEvent onAfterSave()
+			RaiseEvent onAfterSaveItemRow()
+			Return True
+		Catch ex As Exception
+			_session.Exceptions.Report("Invoices.SaveItemRow():" & ex.Message, ex)
+			Return False
+		Finally
+			IsSavingData = False
+		End Try
+	End Function
+
 	Public Property CurrentRow() As DataRow
 		Get
 			Return _CurrentRow

@@ -38,6 +38,34 @@ Partial Public Class Invoices
         End Try
     End Function
 
+    ''' <summary>
+    ''' The database with this serial number among those GetDatabases lists for it, or Nothing.
+    ''' </summary>
+    Public Function GetDatabase(ByVal Serialnumber As String) As ServerDatabase
+        Dim databases As List(Of ServerDatabase) = GetDatabases(Serialnumber)
+        If databases Is Nothing Then Return Nothing
+        Return databases.FirstOrDefault(Function(db) db.Serialnumber = Serialnumber)
+    End Function
+
+    ''' <summary>
+    ''' The databases of a server, read from its server database over Remoting (p_getDatabases).
+    ''' </summary>
+    Private Function GetDatabasesRemoting(ByVal Serialnumber As String) As List(Of ServerDatabase)
+        Dim CP(0) As SqlParameter
+        CP(0) = New SqlParameter()
+        CP(0).DbType = DbType.String
+        CP(0).ParameterName = "@Serialnumber"
+        CP(0).Value = Serialnumber
+        Dim result As New List(Of ServerDatabase)
+        Dim DS As DataSet = New Entities.Database(_session).ExecuteSpServer("p_getDatabases", CP)
+        If DS IsNot Nothing AndAlso DS.Tables.Count > 0 Then
+            For Each DR As DataRow In DS.Tables(0).Rows
+                result.Add(New ServerDatabase(DR("SerialNumber").ToString, DR("DisplayName").ToString, DR("Description").ToString, DR("CustomerName").ToString, DR("Icon").ToString, DR("DbType").ToString, _session))
+            Next
+        End If
+        Return result
+    End Function
+
     Public Function GetDatabases(ByVal Serialnumber As String, ByVal dbType As Integer) As List(Of ServerDatabase)
         Dim databases As List(Of ServerDatabase) = New List(Of ServerDatabase)
         For Each db As ServerDatabase In GetDatabases(Serialnumber)
@@ -157,6 +185,25 @@ Partial Public Class Invoices
 
     Public Function GetTables() As DataSet
         Return ExecuteSp("p_GetTables", CType(Nothing, SqlClient.SqlParameter()))
+    End Function
+
+    ''' <summary>
+    ''' The parameters of a stored procedure (p_GetProcParameters), kept per name until the cache
+    ''' is cleared.
+    ''' </summary>
+    Public Function GetProcParameters(ByVal SpName As String) As List(Of ProcParameter)
+        If _ProcParameters.Contains(SpName) Then Return CType(_ProcParameters(SpName), List(Of ProcParameter))
+        Dim params As SqlParameter() = New SqlParameter(0) {}
+        params(0) = New SqlParameter
+        params(0).DbType = DbType.String
+        params(0).ParameterName = "@SpName"
+        params(0).Value = SpName
+        Dim result As New List(Of ProcParameter)
+        For Each r As DataRow In ExecuteSp("p_GetProcParameters", params).Tables(0).Rows
+            result.Add(New ProcParameter(r("PARAMETER_NAME").ToString, r("DATA_TYPE").ToString))
+        Next
+        _ProcParameters.Add(result, SpName)
+        Return result
     End Function
 
     Public Function GetColumnDefinitions(ByVal Tablename As String) As DataSet

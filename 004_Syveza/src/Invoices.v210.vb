@@ -109,6 +109,22 @@ Partial Public Class Invoices
     End Function
 
     ''' <summary>
+    ''' Records a file that ImportNewFiles is about to move into the archive: the document row
+    ''' (p_AddNewDocument, or p_AddNewDocumentAsAttachment when no item is to be created) gets
+    ''' the archive name "DocumentId.extension". No OIO work order is read from the file, so the
+    ''' result is Nothing.
+    ''' </summary>
+    Public Function TransferNewFile(ByVal path As String, ByVal documentId As Guid, ByVal createItem As Boolean) As Entities.OIOInvoice
+        Dim arParams As New List(Of Entities.QueryParameter)
+        arParams.Add(New Entities.QueryParameter("@Id", DbType.Guid, documentId))
+        arParams.Add(New Entities.QueryParameter("@Filename", DbType.String, documentId.ToString() & IO.Path.GetExtension(path)))
+        arParams.Add(New Entities.QueryParameter("@OrgFilename", DbType.String, IO.Path.GetFileName(path)))
+        arParams.Add(New Entities.QueryParameter("@Uploader", DbType.String, _session.Users.CurrentUser.Id.ToString()))
+        Dim result As New Entities.DataResult(If(createItem, "p_AddNewDocument", "p_AddNewDocumentAsAttachment"), arParams, Entities.QueryDestination.Local, _session)
+        Return Nothing
+    End Function
+
+    ''' <summary>
     ''' Moves files from Folder to ERROR_FTP
     ''' </summary>
     ''' <param name="Files"></param>
@@ -789,6 +805,38 @@ Partial Public Class Invoices
     Public Sub DocumentTypeChanged(ByVal id As Integer)
         DebugMessage("EVENT - DocumentTypeChanged", id.ToString)
         RaiseEvent onDocumentTypeChanged(id)
+    End Sub
+
+    ''' <summary>
+    ''' The document type of the current row, from the API.
+    ''' </summary>
+    Public Function GetDocumentType() As BFOnline.Library.DTO.DocumentType
+        Return _session.ApiClient.GetDocumentTypes(CInt(CurrentRow("DocumentType")))
+    End Function
+
+    Public Sub CustomListProfileChanged(ByRef profile As DTO.CustomList.Profile)
+        RaiseEvent onCustomListProfileChanged(profile)
+    End Sub
+
+    Public Sub ShowCustomListTemplateList()
+        RaiseEvent onShowCustomListTemplateList()
+    End Sub
+
+    Public Sub ShowCustomListTemplateAdd()
+        RaiseEvent onShowCustomListTemplateAdd()
+    End Sub
+
+    Public Sub ChangeCustomListProfile()
+        RaiseEvent onChangeCustomListProfile()
+    End Sub
+
+    ''' <summary>
+    ''' Marks the item as exported to the ERP system (p_SetERPExportFlag).
+    ''' </summary>
+    Public Sub SetERPExportFlag(ByVal ItemId As Guid)
+        Dim params As New List(Of Entities.QueryParameter)
+        params.Add(New Entities.QueryParameter("@ItemId", DbType.Guid, ItemId))
+        ExecuteSp("p_SetERPExportFlag", params)
     End Sub
 
     Public Sub FireColumnValueChanged()
