@@ -184,7 +184,7 @@ Public Class Flow
         End Get
     End Property
 
-    Public Function GetStepFlowProfiles(LoadOption As Enumerations.CollectionLoadOption) As List(Of StepflowProfile)
+    Public Function GetStepFlowProfiles(Optional LoadOption As Enumerations.CollectionLoadOption = Enumerations.CollectionLoadOption.UseCache) As List(Of StepflowProfile)
 
         If LoadOption = Enumerations.CollectionLoadOption.ForceReload Or _StepFlowProfiles Is Nothing Then
             LoadStepFlowProfiles()

@@ -9,7 +9,7 @@ using Syveza;
 using Syveza.BFOnline.Library;
 using Syveza.BFOnline.Library.DTO.CustomList;
 using Syveza.Entities;
-using Syveza.Enumerations;
+using static Syveza.Enumerations;
 
 namespace BFOnline.AccountingTemplate.Library
 {
@@ -213,7 +213,7 @@ namespace BFOnline.AccountingTemplate.Library
                     if (kv.Value.Key.Length > 0)
                     {
                         kv.Value.Key.Append(".");
-                        _session.Flow.AddHistoryEvent(ItemId, HistoryEvent.Modified, kv.Value.Key.ToString());
+                        _session.Flow.AddHistoryEvent(ItemId, HistoryEvent.FieldChanged, kv.Value.Key.ToString());
                     }
                 }
                 return true;
@@ -241,7 +241,7 @@ namespace BFOnline.AccountingTemplate.Library
                 string oldFlowProfileName = "";
                 string newFlowProfileName = "";
 
-                foreach (StepflowProfile stepProfile in _session.Flow.GetStepFlowProfiles(CollectionLoadOption.Cached))
+                foreach (StepflowProfile stepProfile in _session.Flow.GetStepFlowProfiles(CollectionLoadOption.UseCache))
                 {
                     if (stepProfile.Id.Equals(oldFlowProfileId))
                     {
@@ -260,7 +260,7 @@ namespace BFOnline.AccountingTemplate.Library
                 {
                     if (field.ColumnName == "FlowProfileId")
                     {
-                        _session.Flow.AddHistoryEvent(itemId, HistoryEvent.FlowProfileChanged, 
+                        _session.Flow.AddHistoryEvent(itemId, HistoryEvent.FieldChanged, 
                             string.Format(CultureInfo.CurrentCulture, "{0}: \"{1}\" → \"{2}\".", 
                                 _session.Translate.GetColumnText(field.ColumnTranslatorProfile, field.ColumnName, field.Label), oldFlowProfileName, newFlowProfileName));
                         break;
@@ -306,7 +306,7 @@ namespace BFOnline.AccountingTemplate.Library
         /// </summary>
         public void ExecuteTemplate(Guid ItemId, Guid templateId, bool startFlow, bool doValidation)
         {
-            this.LoadItems(CollectionLoadOption.Refresh);
+            this.LoadItems(CollectionLoadOption.ForceReload);
             
             Syveza.Entities.AccountingTemplate curTemplate = Item(templateId);
 
@@ -342,7 +342,7 @@ namespace BFOnline.AccountingTemplate.Library
                                 {
                                     string invalidFields_string = string.Join("\r\n", invalidFields.Select(f => string.Format("   • {0}", f)));
                                     validationPass = false;
-                                    _session.Flow.AddHistoryEvent(ItemId, HistoryEvent.Error, invalidFields_string);
+                                    _session.Flow.AddHistoryEvent(ItemId, HistoryEvent.System, invalidFields_string);
                                 }
                             }
 
@@ -362,7 +362,7 @@ namespace BFOnline.AccountingTemplate.Library
                 }
                 else
                 {
-                    _session.Flow.AddHistoryEvent(ItemId, HistoryEvent.Error, _session.Translate.GetText("TEMPLATE_USE_NOT_READY_FLOW"));
+                    _session.Flow.AddHistoryEvent(ItemId, HistoryEvent.System, _session.Translate.GetText("TEMPLATE_USE_NOT_READY_FLOW"));
                 }
             }
             // Marks the row as unchanged, because the changes above were written straight to the
@@ -485,7 +485,7 @@ namespace BFOnline.AccountingTemplate.Library
         public List<Syveza.Entities.AccountingTemplate> GetTemplatesByVendor(string vendorNo, bool onlyLineCopy)
         {
             List<Syveza.Entities.AccountingTemplate> retval = new List<Syveza.Entities.AccountingTemplate>();
-            foreach (Syveza.Entities.AccountingTemplate item in this.GetAccountingTemplates(CollectionLoadOption.Refresh))
+            foreach (Syveza.Entities.AccountingTemplate item in this.GetAccountingTemplates(CollectionLoadOption.ForceReload))
             {
                 if (ValidateListTemplate(item, vendorNo, onlyLineCopy))
                 {
@@ -607,9 +607,9 @@ namespace BFOnline.AccountingTemplate.Library
         }
 
 
-        public List<Syveza.Entities.AccountingTemplate> GetAccountingTemplates(CollectionLoadOption LoadOption)
+        public List<Syveza.Entities.AccountingTemplate> GetAccountingTemplates(CollectionLoadOption LoadOption = CollectionLoadOption.UseCache)
         {
-            if (LoadOption == CollectionLoadOption.Refresh || _items == null)
+            if (LoadOption == CollectionLoadOption.ForceReload || _items == null)
                 LoadItems(LoadOption);
 
             return _items;
@@ -617,7 +617,7 @@ namespace BFOnline.AccountingTemplate.Library
 
         public void LoadItems()
         {
-            LoadItems(CollectionLoadOption.Cached);
+            LoadItems(CollectionLoadOption.UseCache);
         }
 
         public void LoadItems(CollectionLoadOption LoadOption)
@@ -627,7 +627,7 @@ namespace BFOnline.AccountingTemplate.Library
                 // An existing cache is kept unless a refresh is requested. On a refresh it is
                 // replaced with an empty list before reading, so a failed read leaves the cache
                 // empty.
-                if (_items == null || LoadOption == CollectionLoadOption.Refresh)
+                if (_items == null || LoadOption == CollectionLoadOption.ForceReload)
                 {
                     _items = new List<Syveza.Entities.AccountingTemplate>();
 

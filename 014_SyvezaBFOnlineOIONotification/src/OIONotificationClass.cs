@@ -4,7 +4,6 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
 using Syveza.Entities;
-using BFOnline.Creditor;
 using Syveza.BFOnline.Library.DTO;
 using System.Runtime.InteropServices;
 
@@ -170,7 +169,7 @@ namespace Syveza.BFOnline.OIONotification
             // so all later checks use the supplier of the invoice that was current when this
             // object was built.
             _session = session;
-            _credLib = new Creditors(session);
+            _credLib = new Creditors(ref session);
             try
             {
                 // Any failure here, such as a missing column or no current row, leaves _creditor
@@ -438,7 +437,7 @@ namespace Syveza.BFOnline.OIONotification
             // The result of the creditor mark is ignored. The history event is always written and
             // the method always returns true.
             mailSend_Creditor_Mark();
-            _session.Flow.AddHistoryEvent(_session.Invoices.CurrentRowId, HistoryEvent.Notification_Mail_Overgang,
+            _session.Flow.AddHistoryEvent(_session.Invoices.CurrentRowId, HistoryEvent.System,
                 SharedSession.Session.Translate.GetText("OIONOTIFY_MAILSEND"), _session.Users.CurrentUser.UserLogin);
             return true;
         }

@@ -34,5 +34,10 @@ End Enum
 Public Enum QueryDestination As Integer
     Local = 0
     Server = 1
+    ' Names other parts use: the customer database (008 templates, 019 creditors) and the server
+    ' database (011 global users).
+    AppData = Local
+    SQLServer = Local
+    DataSet = Server
 End Enum
 End Namespace
