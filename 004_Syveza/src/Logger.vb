@@ -48,11 +48,14 @@ Public Class Logger
                 Return _doLog
             Else
                 ' Only the exact string "1" enables logging. Once _doLog is True nothing here sets
-                ' it back.
+                ' it back. While the key is read, a failing read reports through this logger and
+                ' must not read the key again.
+                _doLogSet = True
                 If _session.Configuration.GetKeyValue("ClientLogging_Nlog") = "1" Then
                     _doLog = True
                     setLogFile()
                 End If
+                _doLogSet = _doLog
                 Return _doLog
             End If
         End Get

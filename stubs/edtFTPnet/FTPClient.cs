@@ -43,7 +43,7 @@ namespace EnterpriseDT.Net.Ftp
         private Client _ftp;
 
         public string RemoteHost { get; set; }
-        /// <summary>Seconds to wait for the server.</summary>
+        /// <summary>Milliseconds to wait for the server.</summary>
         public int Timeout { get; set; }
         public FTPConnectMode ConnectMode { get; set; } = FTPConnectMode.PASV;
         public FTPTransferType TransferType { get; set; }
@@ -58,7 +58,7 @@ namespace EnterpriseDT.Net.Ftp
             if (colon > 0 && int.TryParse(host.Substring(colon + 1), out var p)) { port = p; host = host.Substring(0, colon); }
             _ftp = new Client(host) { Port = port };
             if (Timeout > 0)
-                _ftp.Config.ConnectTimeout = _ftp.Config.ReadTimeout = _ftp.Config.DataConnectionConnectTimeout = _ftp.Config.DataConnectionReadTimeout = Timeout * 1000;
+                _ftp.Config.ConnectTimeout = _ftp.Config.ReadTimeout = _ftp.Config.DataConnectionConnectTimeout = _ftp.Config.DataConnectionReadTimeout = Timeout;
             try { _ftp.Connect(); }
             catch (Exception ex) { throw new FTPException(ex.Message, ex); }
         }

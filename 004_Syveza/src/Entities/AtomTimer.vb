@@ -5,12 +5,15 @@ Namespace Entities
   ''' </summary>
   Public Class AtomTimer
 
-    <Runtime.InteropServices.DllImport("Kernel32.dll")>
+    ' The performance counter through Stopwatch, which reads it on Windows and has it elsewhere too.
     Private Shared Function QueryPerformanceCounter(ByRef lpPerformanceCount As Long) As Boolean
+      lpPerformanceCount = Stopwatch.GetTimestamp()
+      Return True
     End Function
 
-    <Runtime.InteropServices.DllImport("Kernel32.dll")>
     Private Shared Function QueryPerformanceFrequency(ByRef lpFrequency As Long) As Boolean
+      lpFrequency = Stopwatch.Frequency
+      Return Stopwatch.IsHighResolution
     End Function
 
     Private _session As Session

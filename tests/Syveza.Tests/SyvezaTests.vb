@@ -1,0 +1,140 @@
+Imports System.Data.SqlClient
+Imports System.Globalization
+Imports System.IO
+Imports Syveza.BFOnline.Library.Enums
+
+Public Class SyvezaTests
+    Private ReadOnly Api As FakeApi = FakeApi.Instance
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+        Api.FailWith = 0
+        Api.Answers.Clear()
+    End Sub
+
+    <Fact>
+    Public Sub ExecuteSpSendsTheSqlParametersAsTheExecuteDbRequest()
+        Dim s = FakeApi.SignIn()
+        Dim id = Guid.NewGuid
+        Api.Answers("p_Test_Get") = FakeApi.Table({"Name"}, {"Alpha"})
+
+        Dim ds = s.Invoices.ExecuteSp("p_Test_Get", {New SqlParameter("@Id", SqlDbType.UniqueIdentifier) With {.Value = id},
+                                                   New SqlParameter("@Name", SqlDbType.NVarChar) With {.Value = "x"}})
+
+        Dim req = Api.LastCall("p_Test_Get")
+        Assert.Equal("p_Test_Get", req("SpName").ToString)
+        Assert.Equal("@Id", req("Parameters")(0)("parameterName").ToString)
+        Assert.Equal(CInt(SqlDbType.UniqueIdentifier), CInt(req("Parameters")(0)("sqlDbType")))
+        Assert.Equal(id.ToString, req("Parameters")(0)("Value").ToString)
+        Assert.Equal("x", req("Parameters")(1)("Value").ToString)
+        Assert.Equal("Alpha", ds.Tables(0).Rows(0)("Name"))
+    End Sub
+
+    <Fact>
+    Public Sub ExecuteSpGivesAnEmptyDataSetWhenTheServerFails()
+        Dim s = FakeApi.SignIn()
+        Api.FailWith = Net.HttpStatusCode.InternalServerError
+        Assert.Equal(0, s.Invoices.ExecuteSp("p_Test_Get", CType(Nothing, SqlParameter())).Tables.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ValidateReturnsTheVerdictThenOneFormattedLinePerMessage()
+        Dim s = FakeApi.SignIn()
+        Api.Answers("p_DocumentDataValidationV2") = FakeApi.Table({"Message", "Result"}, {"NO_AMOUNT", "false"}, {"NO_DATE", "false"})
+
+        Dim r = s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, "- {0}", True)
+
+        Assert.Equal({"false", "- " & s.Translate.GetText("NO_AMOUNT"), "- " & s.Translate.GetText("NO_DATE")}, r)
+        Assert.Equal("2", Api.LastCall("p_DocumentDataValidationV2")("Parameters")(2)("Value").ToString)
+    End Sub
+
+    <Fact>
+    Public Sub ValidateRunsOnlyForContextsInTheSettingAndRejectsBadInput()
+        Dim s = FakeApi.SignIn()
+        Api.Answers("p_Getconfiguration") = FakeApi.Table({"keyname", "keyvalue"}, {"DOCUMENT_VALIDATION", "6"})
+        Api.Answers("p_DocumentDataValidationV2") = FakeApi.Table({"Message"}, {"NO_AMOUNT"})
+        s.Configuration.ClearCache()
+
+        Assert.Empty(s.Validation.Validate(Guid.NewGuid, ValidationContext.Approve, "{0}", False))
+        Assert.Equal("false", s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, "{0}", False)(0))
+        Assert.Throws(Of ArgumentOutOfRangeException)(Function() s.Validation.Validate(Guid.NewGuid, CType(3, ValidationContext), "{0}", True))
+        Assert.Throws(Of ArgumentNullException)(Function() s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, Nothing, True))
+        Api.Answers("p_DocumentDataValidationV2").Tables.Add("Second")
+        Assert.Throws(Of InvalidOperationException)(Function() s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, "{0}", True))
+        s.Configuration.ClearCache()
+    End Sub
+
+    <Fact>
+    Public Sub FormatShowsFieldValuesByColumnType()
+        Dim s = SharedSession.Session
+        Dim format = Function(type As String, value As Object) As String
+                         Dim field As Entities.InvoiceField = Nothing
+                         If type IsNot Nothing Then
+                             field = New Entities.InvoiceField(s)
+                             GetType(Entities.InvoiceField).GetField("_ColumnType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(field, type)
+                         End If
+                         Return GetType(Invoices).GetMethod("Format", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.Invoices, {field, value})
+                     End Function
+
+        Assert.Equal("1,234.50", format("MONEY", "1234.5"))
+        Assert.Equal("03/01/2024", format("DATE", New Date(2024, 3, 1, 13, 0, 0)))
+        Assert.Equal(s.Translate.GetText("YES"), format("BIT", "True"))
+        Assert.Equal(s.Translate.GetText("NO"), format("BIT", False))
+        Assert.Equal("1", format("BIT", "1"))
+        Assert.Equal("abc", format("MONEY", "abc"))
+        Assert.Equal("", format("CBOFLOW", Guid.Empty.ToString))
+        Assert.Equal("", format("DATE", DBNull.Value))
+        Dim ex = Assert.Throws(Of Reflection.TargetInvocationException)(Function() format(Nothing, "x"))
+        Assert.IsType(Of ArgumentNullException)(ex.InnerException)
+    End Sub
+
+    <Fact>
+    Public Sub CryptoHashesAndEncryptsPasswords()
+        Dim c As New Crypto()
+        Assert.Equal("ce1473cf80c6b3fda8e3dfc006adc315", c.MD5("abc"))
+        Dim secret = "pässword 1"
+        Dim cipher = c.EncryptString(secret)
+        Assert.NotEqual(secret, cipher)
+        Assert.Equal(secret, c.DecryptString(cipher))
+        Assert.Throws(Of FormatException)(Function() c.DecryptString("not base64!"))
+    End Sub
+
+    <Fact>
+    Public Sub RememberMeValuesAreStoredProtectedAndReadBack()
+        Dim s = SharedSession.Session
+        Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Directory.CreateDirectory(folder)
+        s.Documents.LocalUserAppDataPath = folder
+
+        Assert.False(s.Configuration.GetRememberMeInfo().Active)
+        s.Configuration.SaveRememberMeInfo(New BFOnline.Library.DTO.RememberMeInfo With {.Active = True, .UserName = "anna", .Password = "s3cret"})
+        Assert.DoesNotContain("s3cret", File.ReadAllText(Path.Combine(folder, "rememberMe.txt")))
+        Dim info = s.Configuration.GetRememberMeInfo()
+        Assert.True(info.Active)
+        Assert.Equal("anna", info.UserName)
+        Assert.Equal("s3cret", info.Password)
+
+        File.WriteAllLines(Path.Combine(folder, "rememberMe.txt"), {"maybe", "anna", "plain"})
+        info = s.Configuration.GetRememberMeInfo()
+        Assert.False(info.Active)
+        Assert.Equal("plain", info.Password)
+    End Sub
+
+    <Fact>
+    Public Sub GetConnectionStringReadsTheApiUrlFromBfonlineserverTxt()
+        Dim s = SharedSession.Session
+        Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Directory.CreateDirectory(folder)
+        s.Documents.LocalUserAppDataPath = folder
+        s.Configuration.DefaultApiUrl = "http://default.example/"
+        Dim file = Path.Combine(folder, "bfonlineserver.txt")
+
+        IO.File.WriteAllLines(file, {"http://127.0.0.1:5000/API", "1"})
+        Assert.Equal("http://127.0.0.1:5000/api", s.Configuration.GetConnectionString())
+        Assert.True(s.Databases.MasterApiAllways)
+        Assert.Equal("http://127.0.0.1:5000/api", IO.File.ReadAllLines(file)(3))
+
+        IO.File.WriteAllLines(file, {"tcp://host", "host", "not a port"})
+        Assert.Equal("http://default.example/", s.Configuration.GetConnectionString())
+    End Sub
+End Class
