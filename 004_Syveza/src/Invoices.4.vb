@@ -445,7 +445,7 @@ Partial Public Class Invoices
     End Function
 
 
-    Public Function ExecuteSp(ByVal spName As String, Optional ByVal Parms() As SqlParameter = Nothing) As DataSet
+    Public Function ExecuteSp(ByVal spName As String, ByVal ParamArray Parms() As SqlParameter) As DataSet
         Try
             DebugMessage("Invoices.ExecuteSp", spName)
 
