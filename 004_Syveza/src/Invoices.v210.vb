@@ -5,7 +5,6 @@ Imports System.Text
 Imports Syveza.Invoices.Helper
 Imports System.Windows.Forms
 Imports System.IO
-Imports Syveza.BFOnline.iPlugIn
 Imports BatchFlow = Syveza.BatchFlow4
 Imports Syveza.BatchFlow4.Logging
 
@@ -110,6 +109,22 @@ Partial Public Class Invoices
     End Function
 
     ''' <summary>
+    ''' Records a file that ImportNewFiles is about to move into the archive: the document row
+    ''' (p_AddNewDocument, or p_AddNewDocumentAsAttachment when no item is to be created) gets
+    ''' the archive name "DocumentId.extension". No OIO work order is read from the file, so the
+    ''' result is Nothing.
+    ''' </summary>
+    Public Function TransferNewFile(ByVal path As String, ByVal documentId As Guid, ByVal createItem As Boolean) As Entities.OIOInvoice
+        Dim arParams As New List(Of Entities.QueryParameter)
+        arParams.Add(New Entities.QueryParameter("@Id", DbType.Guid, documentId))
+        arParams.Add(New Entities.QueryParameter("@Filename", DbType.String, documentId.ToString() & IO.Path.GetExtension(path)))
+        arParams.Add(New Entities.QueryParameter("@OrgFilename", DbType.String, IO.Path.GetFileName(path)))
+        arParams.Add(New Entities.QueryParameter("@Uploader", DbType.String, _session.Users.CurrentUser.Id.ToString()))
+        Dim result As New Entities.DataResult(If(createItem, "p_AddNewDocument", "p_AddNewDocumentAsAttachment"), arParams, Entities.QueryDestination.Local, _session)
+        Return Nothing
+    End Function
+
+    ''' <summary>
     ''' Moves files from Folder to ERROR_FTP
     ''' </summary>
     ''' <param name="Files"></param>
@@ -178,13 +193,13 @@ Partial Public Class Invoices
                                                                                               DocId.ToString(), _
                                                                                               fileTypeOnly)
 
-                                                    Select Case _session.Documents.Targets.Ftp.Type
-                                                        Case BFOnline.Library.FTPEngineType.MyComputerNetwork
+                                                    Select Case _session.Documents.FTPEngine
+                                                        Case FTPEngineType.MyComputerNetwork
                                                             Dim targetFile As String = String.Format("{0}/{1}", targetPath, newFilename)
                                                             _session.FTPService.TransferFile(
                                                                 FileName, targetFile,
                                                                 Libraries.FTPService.TransferMode.Move)
-                                                        Case BFOnline.Library.FTPEngineType.EnterpriseDT
+                                                        Case FTPEngineType.EnterpriseDT
                                                             ' The FTP target does not include toFolder; only the
                                                             ' network engine honours it.
                                                             Dim targetFile As String = String.Format("/{0}", newFilename)
@@ -229,13 +244,13 @@ Partial Public Class Invoices
                                                                                               DocId.ToString(), _
                                                                                               fileTypeOnly)
 
-                                                    Select Case _session.Documents.Targets.Ftp.Type
-                                                        Case BFOnline.Library.FTPEngineType.MyComputerNetwork
+                                                    Select Case _session.Documents.FTPEngine
+                                                        Case FTPEngineType.MyComputerNetwork
                                                             Dim targetFile As String = String.Format("{0}/{1}", targetPath, newFilename)
                                                             _session.FTPService.TransferFile(
                                                                 FileName, targetFile,
                                                                 Libraries.FTPService.TransferMode.Move)
-                                                        Case BFOnline.Library.FTPEngineType.EnterpriseDT
+                                                        Case FTPEngineType.EnterpriseDT
 
                                                             ' The FTP target is "/" plus the new name and does
                                                             ' not use targetPath; only the network engine places
@@ -463,7 +478,7 @@ Partial Public Class Invoices
                                                 ' string, so a brace in its path makes String.Format
                                                 ' throw and the call return Guid.Empty.
                                                 Dim sourcePath As String = String.Format(
-                                                    _session.CacheFolder() & "\{0}", fileName)
+                                                    _session.Invoices.CacheFolder & "\{0}", fileName)
 
                                                 _session.FTPService.TransferFile(
                                                     sourcePath, targetPath,
@@ -636,7 +651,7 @@ Partial Public Class Invoices
 
         Dim _lstResult As New List(Of Entities.Document)
         Try
-            Dim _dsFiles As DataSet = ExecuteSp("p_FilesToOCR", Nothing)
+            Dim _dsFiles As DataSet = ExecuteSp("p_FilesToOCR", CType(Nothing, SqlClient.SqlParameter()))
             If Not _dsFiles Is Nothing Then
                 ' This assumes the dataset has at least one table. If it has none, the error is
                 ' reported and rethrown with the original as inner exception.
@@ -790,6 +805,38 @@ Partial Public Class Invoices
     Public Sub DocumentTypeChanged(ByVal id As Integer)
         DebugMessage("EVENT - DocumentTypeChanged", id.ToString)
         RaiseEvent onDocumentTypeChanged(id)
+    End Sub
+
+    ''' <summary>
+    ''' The document type of the current row, from the API.
+    ''' </summary>
+    Public Function GetDocumentType() As BFOnline.Library.DTO.DocumentType
+        Return _session.ApiClient.GetDocumentTypes(CInt(CurrentRow("DocumentType")))
+    End Function
+
+    Public Sub CustomListProfileChanged(ByRef profile As DTO.CustomList.Profile)
+        RaiseEvent onCustomListProfileChanged(profile)
+    End Sub
+
+    Public Sub ShowCustomListTemplateList()
+        RaiseEvent onShowCustomListTemplateList()
+    End Sub
+
+    Public Sub ShowCustomListTemplateAdd()
+        RaiseEvent onShowCustomListTemplateAdd()
+    End Sub
+
+    Public Sub ChangeCustomListProfile()
+        RaiseEvent onChangeCustomListProfile()
+    End Sub
+
+    ''' <summary>
+    ''' Marks the item as exported to the ERP system (p_SetERPExportFlag).
+    ''' </summary>
+    Public Sub SetERPExportFlag(ByVal ItemId As Guid)
+        Dim params As New List(Of Entities.QueryParameter)
+        params.Add(New Entities.QueryParameter("@ItemId", DbType.Guid, ItemId))
+        ExecuteSp("p_SetERPExportFlag", params)
     End Sub
 
     Public Sub FireColumnValueChanged()
