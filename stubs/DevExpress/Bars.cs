@@ -53,7 +53,6 @@ namespace DevExpress.XtraBars.Navigation
     public enum HeaderElementAlignment { Default, Left, Right }
     public enum ScrollBarMode { Default, Auto, AutoHide, Fluent, Hidden, Touch }
     public enum ShowFilterControl { Never, Always, Auto }
-    public enum AccordionControlMinimizeMode { Default, True, False }
 
     public class HeaderElementInfo
     {
@@ -80,7 +79,7 @@ namespace DevExpress.XtraBars.Navigation
         public AccordionElementAppearance Item { get; } = new AccordionElementAppearance();
         public AccordionElementAppearance Group { get; } = new AccordionElementAppearance();
     }
-    public class AccordionOptionsMinimizing { public AccordionControlMinimizeMode AllowMinimizeMode { get; set; } }
+    public class AccordionOptionsMinimizing { public DefaultBoolean AllowMinimizeMode { get; set; } }
     public class AccordionElementImageOptions { public SvgImage SvgImage { get; set; } public Size SvgImageSize { get; set; } public Image Image { get; set; } }
 
     public class AccordionControlElementCollection : Collection<AccordionControlElement>
@@ -185,6 +184,7 @@ namespace DevExpress.XtraBars.Navigation
         public int ItemHeight { get { return itemHeight; } set { itemHeight = Math.Max(16, value); Rebuild(); } }
         public ScrollBarMode ScrollBarMode { get; set; }
         public ShowFilterControl ShowFilterControl { get; set; }
+        public AccordionElementImageOptions ImageOptions { get; } = new AccordionElementImageOptions();
         public Control FilterControl { get; set; }
         public AccordionOptionsMinimizing OptionsMinimizing { get; } = new AccordionOptionsMinimizing();
         public bool AllowItemSelection { get; set; }
@@ -627,6 +627,22 @@ namespace DevExpress.XtraTab
         public XtraTabPage Page { get; }
     }
     public delegate void TabPageChangedEventHandler(object sender, TabPageChangedEventArgs e);
+    public class XtraTabPageCollection : IEnumerable<XtraTabPage>
+    {
+        readonly TabControl.TabPageCollection pages;
+        internal XtraTabPageCollection(TabControl.TabPageCollection pages) { this.pages = pages; }
+        public XtraTabPage this[int index] => (XtraTabPage)pages[index];
+        public int Count => pages.Count;
+        public void Add(XtraTabPage page) { pages.Add(page); }
+        public XtraTabPage Add(string text) { var p = new XtraTabPage { Text = text }; pages.Add(p); return p; }
+        public void AddRange(XtraTabPage[] pages) { foreach (var p in pages) this.pages.Add(p); }
+        public void Remove(XtraTabPage page) { pages.Remove(page); }
+        public void Clear() { pages.Clear(); }
+        public int IndexOf(XtraTabPage page) => pages.IndexOf(page);
+        public bool Contains(XtraTabPage page) => pages.Contains(page);
+        public IEnumerator<XtraTabPage> GetEnumerator() => pages.Cast<XtraTabPage>().GetEnumerator();
+        IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
+    }
     public class XtraTabControl : TabControl, ISupportInitialize
     {
         XtraTabPage last;
@@ -634,7 +650,7 @@ namespace DevExpress.XtraTab
         public XtraTabControl() { SelectedIndexChanged += (s, e) => { var now = SelectedTabPage; SelectedPageChanged?.Invoke(this, new TabPageChangedEventArgs(last, now)); last = now; }; }
         public XtraTabPage SelectedTabPage { get { return SelectedTab as XtraTabPage; } set { SelectedTab = value; } }
         public int SelectedTabPageIndex { get { return SelectedIndex; } set { SelectedIndex = value; } }
-        public new TabPageCollection TabPages => base.TabPages;
+        public new XtraTabPageCollection TabPages => new XtraTabPageCollection(base.TabPages);
         public event TabPageChangedEventHandler SelectedPageChanged;
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public AppearanceObject Appearance { get; } = new AppearanceObject();

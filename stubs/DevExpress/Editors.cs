@@ -29,7 +29,8 @@ namespace DevExpress.XtraEditors
     public enum TileItemImageScaleMode { Default, NoScale, Stretch, ZoomInside, ZoomOutside, Squeeze }
     public enum TileControlImageToTextAlignment { None, Left, Top, Right, Bottom }
     public enum WaitAnimationOptions { Default, Panel, Indicator }
-    public enum GridLookUpSearchMode { None, AutoComplete, AutoFilter, AutoSuggest, AutoSearch }
+    public enum GridLookUpSearchMode { None, AutoComplete, AutoFilter, AutoSuggest, AutoSearch, StartsWithIgnoreCase }
+    public class TimeSpanChartRangeControlClient : Component, ISupportInitialize { public void BeginInit() { } public void EndInit() { } }
     public enum ShowDropDown { Never, SingleClick, DoubleClick }
 
     /// <summary>Helpers shared by the stand-in controls.</summary>
@@ -133,7 +134,7 @@ namespace DevExpress.XtraEditors
         public object ImageList { get { return imageList; } set { imageList = value; Changed?.Invoke(); } }
         public object Images { get { return imageList; } set { ImageList = value; } }
         public int PressedImageIndex { get; set; } = -1;
-        public bool AllowGlyphSkinning { get; set; }
+        public DefaultBoolean AllowGlyphSkinning { get; set; }
         public ImageLocation Location { get; set; }
         public ImageAlignToText ImageToTextAlignment { get; set; }
         public int ImageToTextIndent { get; set; }
@@ -223,6 +224,8 @@ namespace DevExpress.XtraEditors
         public bool AutoWidthInLayoutControl { get; set; }
         public bool AllowGlyphSkinning { get; set; }
         public bool AllowHtmlDraw { get; set; }
+        public DefaultBoolean AllowHtmlTextInToolTip { get; set; }
+        public ToolTipAnchor ToolTipAnchor { get; set; }
         public string ToolTip { get; set; }
         public ToolTipController ToolTipController { get; set; }
         public ImageLocation ImageLocation { get { return ImageOptions.Location; } set { ImageOptions.Location = value; } }
@@ -243,6 +246,7 @@ namespace DevExpress.XtraEditors
         public SvgImageBox() { SetStyle(ControlStyles.SupportsTransparentBackColor, true); }
         public SvgImage SvgImage { get { return svgImage; } set { svgImage = value; Invalidate(); } }
         public SvgImageSizeMode SizeMode { get; set; }
+        public DefaultBoolean ShowToolTips { get; set; }
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -339,6 +343,7 @@ namespace DevExpress.XtraEditors
                 if (e.Cancel) { ShowValue(editValue); return; }
                 OldEditValue = editValue;
                 editValue = e.NewValue;
+                IsModified = true;
                 if (!syncing) ShowValue(editValue);
                 OnEditValueChanged();
             }
@@ -393,19 +398,20 @@ namespace DevExpress.XtraEditors
 
     public class TextEdit : BaseEdit
     {
-        protected TextBox Box => (TextBox)inner;
+        bool showing;
+        protected TextBox Box => inner as TextBox;
         public TextEdit()
         {
-            Box.TextChanged += (s, e) => { if (!showing) SetValueFromInner(Box.Text); };
+            if (Box != null) Box.TextChanged += (s, e) => { if (!showing) SetValueFromInner(Box.Text); };
         }
         protected override void OnPropertiesChanged() { ApplyProperties(); }
-        bool showing;
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemTextEdit();
         protected override Control CreateInner() => new TextBox();
         public new RepositoryItemTextEdit Properties => (RepositoryItemTextEdit)base.Properties;
         protected virtual void ApplyProperties()
         {
             var p = Properties;
+            if (Box == null) return;
             Box.UseSystemPasswordChar = p.UseSystemPasswordChar;
             if (p.PasswordChar != '\0') Box.PasswordChar = p.PasswordChar;
             Box.ReadOnly = p.ReadOnly || p.TextEditStyle == TextEditStyles.DisableTextEditor || p.TextEditStyle == TextEditStyles.HideTextEditor;
@@ -417,18 +423,27 @@ namespace DevExpress.XtraEditors
         }
         protected override void ShowValue(object value)
         {
+            if (Box == null) return;
             showing = true;
             try { Box.Text = Properties.DisplayFormat.GetDisplayText(value); }
             finally { showing = false; }
         }
-        public override string Text { get { return Box.Text; } set { Box.Text = value; } }
-        public int SelectionStart { get { return Box.SelectionStart; } set { Box.SelectionStart = value; } }
-        public int SelectionLength { get { return Box.SelectionLength; } set { Box.SelectionLength = value; } }
-        public string SelectedText { get { return Box.SelectedText; } set { Box.SelectedText = value; } }
-        public override void SelectAll() { Box.SelectAll(); }
-        public void DeselectAll() { Box.SelectionLength = 0; }
-        public bool Multiline { get { return Box.Multiline; } set { Box.Multiline = value; } }
-        public override void SendKey(object message, KeyPressEventArgs e) { if (!char.IsControl(e.KeyChar)) { Box.Text = e.KeyChar.ToString(); Box.SelectionStart = 1; } }
+        public override string Text { get { return inner.Text; } set { inner.Text = value; } }
+        public int SelectionStart
+        {
+            get { return Box?.SelectionStart ?? (inner as ComboBox)?.SelectionStart ?? 0; }
+            set { if (Box != null) Box.SelectionStart = value; else if (inner is ComboBox c && c.DropDownStyle != ComboBoxStyle.DropDownList) c.SelectionStart = value; }
+        }
+        public int SelectionLength
+        {
+            get { return Box?.SelectionLength ?? (inner as ComboBox)?.SelectionLength ?? 0; }
+            set { if (Box != null) Box.SelectionLength = value; else if (inner is ComboBox c && c.DropDownStyle != ComboBoxStyle.DropDownList) c.SelectionLength = value; }
+        }
+        public string SelectedText { get { return Box?.SelectedText ?? ""; } set { if (Box != null) Box.SelectedText = value; } }
+        public override void SelectAll() { if (Box != null) Box.SelectAll(); else if (inner is ComboBox c && c.DropDownStyle != ComboBoxStyle.DropDownList) c.SelectAll(); }
+        public void DeselectAll() { SelectionLength = 0; }
+        public bool Multiline { get { return Box?.Multiline ?? false; } set { if (Box != null) Box.Multiline = value; } }
+        public override void SendKey(object message, KeyPressEventArgs e) { if (Box != null && !char.IsControl(e.KeyChar)) { Box.Text = e.KeyChar.ToString(); Box.SelectionStart = 1; } }
     }
 
     public class MemoEdit : TextEdit
@@ -457,6 +472,8 @@ namespace DevExpress.XtraEditors
             foreach (EditorButton b in Properties.Buttons)
             {
                 if (!b.Visible) continue;
+                // A drop-down editor's hosted control has its own drop button.
+                if (this is PopupBaseEdit && !(inner is TextBox) && (b.Kind == ButtonPredefines.Combo || b.Kind == ButtonPredefines.DropDown)) continue;
                 var eb = b;
                 var btn = new Button { Width = b.Width > 0 ? b.Width : 22, Height = 18, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, Enabled = b.Enabled, TabStop = false, Tag = b };
                 btn.FlatAppearance.BorderSize = 0;
@@ -479,8 +496,12 @@ namespace DevExpress.XtraEditors
     }
 
     /// <summary>An editor with a drop-down part.</summary>
-    public class PopupBaseEdit : ButtonEdit
+    public class PopupBaseEdit : ButtonEdit, Utils.Win.IPopupControl
     {
+        Popup.PopupBaseForm popupForm;
+        protected virtual Popup.PopupBaseForm CreatePopupForm() => new Popup.PopupBaseForm();
+        /// <summary>The drop-down part is the hosted ComboBox's own list; this object only carries the sizes callers set.</summary>
+        public Control PopupWindow => popupForm ?? (popupForm = CreatePopupForm());
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemPopupBase();
         public new RepositoryItemPopupBase Properties => (RepositoryItemPopupBase)base.Properties;
         public bool IsPopupOpen { get; protected set; }
@@ -489,7 +510,7 @@ namespace DevExpress.XtraEditors
         public event CloseUpEventHandler CloseUp { add { Properties.CloseUp += value; } remove { Properties.CloseUp -= value; } }
         public event ClosedEventHandler Closed { add { Properties.Closed += value; } remove { Properties.Closed -= value; } }
         public event CancelEventHandler QueryCloseUp { add { Properties.QueryCloseUp += value; } remove { Properties.QueryCloseUp -= value; } }
-        public object GetPopupEditForm() => null;
+
     }
 
     /// <summary>
@@ -579,9 +600,6 @@ namespace DevExpress.XtraEditors
         public object GetSelectedDataRow() { int i = Combo.SelectedIndex; return i >= 0 && i < rows.Count ? rows[i] : null; }
         public object GetDataSourceRowByKeyValue(object key) => rows.FirstOrDefault(r => DX.SameValue(ValueOf(r), key));
         public object GetColumnValue(string fieldName) => DX.GetValue(GetSelectedDataRow(), fieldName);
-        public int SelectionStart { get { return Combo.SelectionStart; } set { if (Combo.DropDownStyle != ComboBoxStyle.DropDownList) Combo.SelectionStart = value; } }
-        public int SelectionLength { get { return Combo.SelectionLength; } set { if (Combo.DropDownStyle != ComboBoxStyle.DropDownList) Combo.SelectionLength = value; } }
-        public new void SelectAll() { if (Combo.DropDownStyle != ComboBoxStyle.DropDownList) Combo.SelectAll(); }
         public void RefreshEditValue() { Fill(); }
         protected override void OnShowPopup() { Combo.DroppedDown = true; }
         protected override void OnClosePopup() { Combo.DroppedDown = false; }
@@ -590,12 +608,15 @@ namespace DevExpress.XtraEditors
 
     public class LookUpEdit : LookUpEditBase
     {
+        protected override Popup.PopupBaseForm CreatePopupForm() => new Popup.PopupLookUpEditForm();
+        public Popup.PopupLookUpEditForm GetPopupEditForm() => (Popup.PopupLookUpEditForm)PopupWindow;
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemLookUpEdit();
         public new RepositoryItemLookUpEdit Properties => (RepositoryItemLookUpEdit)base.Properties;
     }
 
     public class GridLookUpEditBase : LookUpEditBase
     {
+        protected override Popup.PopupBaseForm CreatePopupForm() => new Popup.PopupGridLookUpEditForm();
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemGridLookUpEditBase();
         public new RepositoryItemGridLookUpEditBase Properties => (RepositoryItemGridLookUpEditBase)base.Properties;
     }
@@ -730,6 +751,7 @@ namespace DevExpress.XtraEditors
             finally { showing = false; }
         }
         public bool Checked { get { return Box.Checked; } set { EditValue = value; } }
+        public bool AutoSizeInLayoutControl { get; set; }
         public CheckState CheckState { get { return Box.CheckState; } set { EditValue = value == CheckState.Checked; } }
         public override string Text { get { return Box.Text; } set { Box.Text = value; Properties.Caption = value; } }
     }
@@ -1044,4 +1066,14 @@ namespace DevExpress.XtraEditors.TableLayout
         public List<TableRowDefinition> Rows { get; } = new List<TableRowDefinition>();
         public List<TemplatedItemElement> Elements { get; } = new List<TemplatedItemElement>();
     }
+}
+
+namespace DevExpress.XtraEditors.Popup
+{
+    public class PopupBaseForm : Control
+    {
+        public Control CloseButton { get; } = new Control { Height = 16 };
+    }
+    public class PopupLookUpEditForm : PopupBaseForm { public int SelectedIndex { get; set; } }
+    public class PopupGridLookUpEditForm : PopupBaseForm { }
 }

@@ -59,6 +59,8 @@ namespace DevExpress.XtraGrid
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public bool UseEmbeddedNavigator { get; set; }
         public bool ShowOnlyPredefinedDetails { get; set; }
+        public ControlNavigator EmbeddedNavigator { get; } = new ControlNavigator();
+        public event KeyEventHandler ProcessGridKey;
         public ToolTipController ToolTipController { get; set; }
         public GridLevelTree LevelTree { get; } = new GridLevelTree();
         public object MenuManager { get; set; }
@@ -86,10 +88,13 @@ namespace DevExpress.XtraGrid
         }
         protected override bool ProcessDataGridViewKey(KeyEventArgs e)
         {
+            ProcessGridKey?.Invoke(this, e);
+            if (e.Handled) return true;
             if (mainView is GridView v && v.HandleGridKey(e.KeyData)) return true;
             return base.ProcessDataGridViewKey(e);
         }
     }
+    public class ControlNavigator { public AppearanceObject Appearance { get; } = new AppearanceObject(); public bool ShowToolTips { get; set; } }
     public class GridLevelTree { public List<GridLevelNode> Nodes { get; } = new List<GridLevelNode>(); }
     public class GridLevelNode { public string RelationName { get; set; } public BaseView LevelTemplate { get; set; } }
 }
@@ -148,6 +153,7 @@ namespace DevExpress.XtraGrid.Columns
         public bool AllowIncrementalSearch { get; set; } = true;
         public DefaultBoolean AllowFilter { get; set; }
         public bool ImmediateUpdateRowPosition { get; set; }
+        public DefaultBoolean Printable { get; set; }
     }
     public class OptionsColumnFilter { public bool AllowFilter { get; set; } = true; public bool AllowAutoFilter { get; set; } = true; public DefaultBoolean AllowFilterModeChanging { get; set; } }
 
@@ -194,10 +200,12 @@ namespace DevExpress.XtraGrid.Columns
         public ColumnView View => view;
         public bool ReadOnly => OptionsColumn.ReadOnly || !OptionsColumn.AllowEdit;
         public FixedStyle Fixed { get; set; }
+        public ShowButtonModeEnum ShowButtonMode { get; set; }
         public void BestFit() { dgv?.DataGridView?.AutoResizeColumn(dgv.Index); }
         public override string ToString() => Caption;
     }
     public enum FixedStyle { None, Left, Right }
+    public enum ShowButtonModeEnum { Default, ShowAlways, ShowForFocusedRow, ShowForFocusedCell, ShowOnlyInEditor }
 
     public class GridColumnCollection : Collection<GridColumn>
     {

@@ -139,6 +139,7 @@ namespace DevExpress.XtraGrid.Views.Base
         public RowObjectCustomDrawEventArgs(Graphics g, Rectangle bounds, AppearanceObject appearance, int rowHandle) : base(g, bounds, appearance) { RowHandle = rowHandle; }
         public int RowHandle { get; }
         public object Info { get; set; }
+        public Utils.Drawing.ObjectPainter Painter { get; } = new Utils.Drawing.ObjectPainter();
     }
     public delegate void RowObjectCustomDrawEventHandler(object sender, RowObjectCustomDrawEventArgs e);
     public class RowCellCustomDrawEventArgs : CustomDrawEventArgs
@@ -232,7 +233,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool AllowZoomDetail { get; set; }
         public bool EnableDetailToolTip { get; set; }
         public bool EnableMasterViewMode { get; set; }
-        public DefaultBoolean ShowDetailTabs { get; set; }
+        public bool ShowDetailTabs { get; set; } = true;
         public bool SmartDetailExpand { get; set; }
     }
     public class GridOptionsFilter { public bool AllowColumnMRUFilterList { get; set; } = true; public bool AllowFilterEditor { get; set; } = true; }
@@ -386,6 +387,14 @@ namespace DevExpress.XtraGrid.Views.Grid
         public string FindFilterText { get; private set; } = "";
         public Form CustomizationForm => null;
         public int GroupCount => 0;
+        public string PaintStyleName { get; set; }
+        public int GetParentRowHandle(int rowHandle) => GridControl.InvalidRowHandle;
+        public int GetChildRowHandle(int rowHandle, int childIndex) => GridControl.InvalidRowHandle;
+        public int GetChildRowCount(int rowHandle) => 0;
+        public object GetGroupRowValue(int rowHandle) => null;
+        public object GetGroupRowValue(int rowHandle, GridColumn column) => null;
+        public string GetGroupRowDisplayText(int rowHandle) => "";
+        public event EventHandler ColumnChanged;
         public int TopRowIndex { get { return GridControl?.FirstDisplayedScrollingRowIndex ?? 0; } set { if (GridControl != null && value >= 0 && value < GridControl.RowCount) GridControl.FirstDisplayedScrollingRowIndex = value; } }
 
         public event FocusedRowChangedEventHandler FocusedRowChanged;
@@ -514,7 +523,7 @@ namespace DevExpress.XtraGrid.Views.Grid
                     if (c.AppearanceCell.Font != null) c.dgv.DefaultCellStyle.Font = c.AppearanceCell.Font;
                     if (c.AppearanceCell.TextOptions.HAlignment == HorzAlignment.Far) c.dgv.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
                     else if (c.AppearanceCell.TextOptions.HAlignment == HorzAlignment.Center) c.dgv.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
-                    else if (type != null && (type == typeof(decimal) || type == typeof(double) || type == typeof(int) || type == typeof(float) || type == typeof(long))) c.dgv.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
+                    else if (type != null && !(c.ColumnEdit is RepositoryItemLookUpEditBase) && (type == typeof(decimal) || type == typeof(double) || type == typeof(int) || type == typeof(float) || type == typeof(long))) c.dgv.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
                 }
                 int order = 0;
                 foreach (var c in Columns.Where(c => c.Visible).OrderBy(c => c.VisibleIndex < 0 ? int.MaxValue : c.VisibleIndex).ThenBy(c => Columns.IndexOf(c)))
@@ -760,6 +769,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             }
             pendingNew = null;
             row.EndEdit();
+            ResetRows();
             int handle = list.IndexOf(row);
             RowUpdated?.Invoke(this, new RowObjectEventArgs(handle, row));
         }
@@ -778,7 +788,19 @@ namespace DevExpress.XtraGrid.Views.Grid
         public void CancelUpdateCurrentRow()
         {
             HideEditor();
-            if (pendingNew != null) { var p = pendingNew; pendingNew = null; p.CancelEdit(); lastRow = FocusedRowHandle; }
+            if (pendingNew != null) { var p = pendingNew; pendingNew = null; p.CancelEdit(); ResetRows(); lastRow = FocusedRowHandle; }
+        }
+        /// <summary>Binds the grid to the list again, keeping the focused row (Mono's grid can keep a stale row after a pending row is ended).</summary>
+        void ResetRows()
+        {
+            var g = GridControl;
+            if (g == null || list == null || g.Rows.Count == list.Count) return;
+            int row = g.CurrentCell?.RowIndex ?? -1;
+            int lr = lastRow;
+            ((DataGridView)g).DataSource = null;
+            ((DataGridView)g).DataSource = list;
+            if (row >= 0 && row < g.Rows.Count) FocusedRowHandle = HandleOf(row);
+            lastRow = lr;
         }
         public void DeleteRow(int rowHandle)
         {
@@ -790,6 +812,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (e.Cancel) return;
             CloseEditor();
             if (row is DataRowView drv) drv.Delete(); else list.Remove(row);
+            ResetRows();
             RowDeleted?.Invoke(this, new Data.RowDeletedEventArgs(rowHandle, row));
         }
         public void DeleteSelectedRows() { foreach (var h in GetSelectedRows().OrderByDescending(h => h)) DeleteRow(h); }
@@ -1074,7 +1097,15 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         internal GridDataRowInfo(GridView view, int rowHandle) { this.view = view; RowHandle = rowHandle; }
         public GridCellInfoCollection Cells => new GridCellInfoCollection(view, RowHandle);
     }
-    public class GridGroupRowInfo : GridRowInfo { public string GroupText { get; set; } }
+    public class GridGroupRowInfo : GridRowInfo
+    {
+        public string GroupText { get; set; }
+        public Rectangle ButtonBounds { get; set; }
+        public Rectangle DataBounds { get; set; }
+        public bool GroupExpanded { get; set; }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public AppearanceObject AppearanceGroupButton { get; } = new AppearanceObject();
+    }
     public class GridCellInfoCollection
     {
         readonly GridView view; readonly int row;
@@ -1087,6 +1118,7 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         internal GridRowInfoCollection(GridView view) { this.view = view; }
         public GridRowInfo FindRow(int rowHandle) => view != null && view.IsValidRowHandle(rowHandle) ? new GridDataRowInfo(view, rowHandle) : null;
         public GridRowInfo GetInfoByHandle(int rowHandle) => FindRow(rowHandle);
+        public int GetLastVisibleRowIndex() => view == null ? -1 : view.RowCount - 1;
     }
     public class GridViewInfo
     {
@@ -1094,6 +1126,13 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public GridViewInfo(GridView view) { this.view = view; RowsInfo = new GridRowInfoCollection(view); }
         public GridRowInfoCollection RowsInfo { get; }
         public GridColumnInfoCollection ColumnsInfo => new GridColumnInfoCollection();
+        /// <summary>The height the view's rows need (header plus rows), at most the given bounds' height.</summary>
+        public int CalcRealViewHeight(Rectangle bounds, bool onlyVisible)
+        {
+            var g = view?.GridControl;
+            int rowH = g?.RowTemplate.Height ?? 22;
+            return Math.Min(bounds.Height, (g?.ColumnHeadersHeight ?? 22) + rowH * Math.Max(1, view?.RowCount ?? 1));
+        }
     }
     public class GridColumnInfoArgs { public Rectangle Bounds { get; set; } public Columns.GridColumn Column { get; set; } }
     public class GridColumnInfoCollection { public GridColumnInfoArgs this[Columns.GridColumn column] => new GridColumnInfoArgs { Column = column }; }
@@ -1101,7 +1140,12 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
 
 namespace DevExpress.XtraGrid.Views.Grid.Drawing
 {
-    public class GridElementsPainter { }
+    public class GroupRowPainter { public void DrawGroupRowBackground(object info) { } }
+    public class GridElementsPainter
+    {
+        public GroupRowPainter GroupRow { get; } = new GroupRowPainter();
+        public Utils.Drawing.ObjectPainter OpenCloseButton { get; } = new Utils.Drawing.ObjectPainter();
+    }
     public class GridSkinElementsPainter : GridElementsPainter { }
 }
 namespace DevExpress.XtraGrid.Skins { internal class NamespaceHolder { } }

@@ -39,7 +39,6 @@ namespace DevExpress.XtraLayout
     public enum SizeConstraintsType { Default, SupportHorzAlignment, Custom }
     public enum TextAlignModeItem { UseParentOptions, AutoSize, CustomSize }
     public enum SimpleLabelAutoSizeMode { None, Horizontal, Vertical, Height }
-    public enum TextLocation { Default, Left, Top, Right, Bottom }
     public enum SizingType { Default, Custom }
 
     public class OptionsTableLayoutItem { public int RowIndex { get; set; } public int ColumnIndex { get; set; } public int RowSpan { get; set; } = 1; public int ColumnSpan { get; set; } = 1; }
@@ -70,6 +69,7 @@ namespace DevExpress.XtraLayout
         public AppearanceObject AppearanceItemText { get; } = new AppearanceObject();
     }
     public class ItemImageOptions { public int ImageIndex { get; set; } = -1; public int PressedImageIndex { get; set; } = -1; public object Images { get; set; } public Image Image { get; set; } public DevExpress.Utils.Svg.SvgImage SvgImage { get; set; } public System.Windows.Forms.Padding Padding { get; set; } }
+    public class CaptionImageOptions { public int ImageIndex { get; set; } = -1; public Image Image { get; set; } public DevExpress.Utils.Svg.SvgImage SvgImage { get; set; } public Utils.Padding Padding { get; set; } }
     public class BackgroundImageOptions { public DevExpress.Utils.Svg.SvgImage SvgImage { get; set; } public Image Image { get; set; } public bool Visible { get; set; } }
     public class OptionsCustomizationForm { public Rectangle DesignTimeCustomizationFormPositionAndSize { get; set; } public bool ShowLayoutTreeView { get; set; } = true; }
     public class OptionsFocus { public bool EnableAutoTabOrder { get; set; } = true; public bool AllowFocusGroups { get; set; } = true; }
@@ -106,7 +106,10 @@ namespace DevExpress.XtraLayout
         public SizeConstraintsType SizeConstraintsType { get; set; }
         public bool TextVisible { get; set; } = true;
         public Size TextSize { get; set; }
-        public TextLocation TextLocation { get; set; }
+        public Locations TextLocation { get; set; }
+        public bool Enabled { get; set; } = true;
+        public event EventHandler Shown;
+        internal void RaiseShown() { Shown?.Invoke(this, EventArgs.Empty); }
         public TextAlignModeItem TextAlignMode { get; set; }
         public int TextToControlDistance { get; set; } = 5;
         public AppearanceObject AppearanceItemCaption { get; } = new AppearanceObject();
@@ -128,7 +131,7 @@ namespace DevExpress.XtraLayout
             get { return visibility; }
             set { visibility = value; ApplyVisibility(); Owner?.Invalidate(); }
         }
-        internal bool Shown => visibility != LayoutVisibility.Never && (Parent == null || Parent.Shown);
+        internal bool IsShown => visibility != LayoutVisibility.Never && (Parent == null || Parent.IsShown);
         internal virtual void ApplyVisibility() { }
         internal void Snapshot() { design = new Rectangle(Location, Size); now = design; snapped = true; }
         public void BeginInit() { }
@@ -150,7 +153,7 @@ namespace DevExpress.XtraLayout
         public VertAlignment ContentVertAlignment { get; set; }
         public Size ControlMaxSize { get; set; }
         public Size ControlMinSize { get; set; }
-        internal override void ApplyVisibility() { if (control != null && (Owner == null || Owner.initialized)) control.Visible = Shown; }
+        internal override void ApplyVisibility() { if (control != null && (Owner == null || Owner.initialized)) control.Visible = IsShown; }
     }
     public class EmptySpaceItem : BaseLayoutItem { public EmptySpaceItem() { TextVisible = false; } }
     public class SimpleLabelItem : BaseLayoutItem
@@ -184,7 +187,7 @@ namespace DevExpress.XtraLayout
         public OptionsTableLayoutGroup OptionsTableLayoutGroup { get; } = new OptionsTableLayoutGroup();
         public AppearanceObject AppearanceGroup { get; } = new AppearanceObject();
         public BackgroundImageOptions BackgroundImageOptions { get; } = new BackgroundImageOptions();
-        public ItemImageOptions CaptionImageOptions { get; } = new ItemImageOptions();
+        public CaptionImageOptions CaptionImageOptions { get; } = new CaptionImageOptions();
         public bool ExpandButtonVisible { get; set; }
         public bool Expanded { get; set; } = true;
         public LayoutControlItem AddItem(string text, Control control)
@@ -228,6 +231,14 @@ namespace DevExpress.XtraLayout
         public object MenuManager { get; set; }
         public void BeginInit() { initialized = false; }
         public void EndInit() { initialized = true; Snapshot(); root?.ApplyVisibility(); PerformLayout(); Invalidate(); }
+        bool shownRaised;
+        protected override void OnVisibleChanged(EventArgs e)
+        {
+            base.OnVisibleChanged(e);
+            if (!Visible || shownRaised || root == null) return;
+            shownRaised = true;
+            foreach (var i in root.AllItems().ToList()) if (i.IsShown) i.RaiseShown();
+        }
         public void BeginUpdate() { updating++; }
         public void EndUpdate() { if (updating > 0) updating--; if (updating == 0) { PerformLayout(); Invalidate(); } }
         public void BestFit() { }
@@ -289,8 +300,10 @@ namespace DevExpress.XtraLayout
         void Arrange(LayoutControlGroup group, Point offset, int dW, int dH)
         {
             var items = group.Items.Where(i => i.snapped).ToList();
-            var hs = EdgeShifts(items, group.design.Width, dW, true);
-            var vs = EdgeShifts(items, group.design.Height, dH, false);
+            if (items.Count == 0) return;
+            // The items' own extent, not the group's size, marks the edges (a group's padding is not known here).
+            var hs = EdgeShifts(items, items.Max(i => i.design.Right), dW, true);
+            var vs = EdgeShifts(items, items.Max(i => i.design.Bottom), dH, false);
             foreach (var i in items)
             {
                 int x1 = i.design.Left + hs[i.design.Left], x2 = i.design.Right + hs[i.design.Right];
@@ -316,7 +329,7 @@ namespace DevExpress.XtraLayout
             if (root == null) return Point.Empty;
             var ci = root.AllItems().OfType<LayoutControlItem>().FirstOrDefault(i => i.Control != null && i.snapped && i.Parent == root);
             if (ci == null) return new Point(12, 12);
-            var textW = ci.TextVisible && ci.TextLocation != TextLocation.Top && ci.Text.Length > 0 ? ci.TextSize.Width + ci.TextToControlDistance : 0;
+            var textW = ci.TextVisible && ci.TextLocation != Locations.Top && ci.Text.Length > 0 ? ci.TextSize.Width + ci.TextToControlDistance : 0;
             return new Point(ci.controlDesign.X - ci.design.X - textW - 2, ci.controlDesign.Y - ci.design.Y - 2);
         }
         protected override void OnPaint(PaintEventArgs e)
@@ -326,7 +339,7 @@ namespace DevExpress.XtraLayout
             var origin = Origin();
             foreach (var i in root.AllItems())
             {
-                if (!i.Shown) continue;
+                if (!i.IsShown) continue;
                 var font = i.AppearanceItemCaption.Font ?? Font;
                 var color = i.AppearanceItemCaption.ForeColor.IsEmpty ? ForeColor : i.AppearanceItemCaption.ForeColor;
                 if (i is LayoutControlItem ci && ci.Control != null && ci.TextVisible && ci.Text.Length > 0 && ci.Control.Visible)
@@ -334,7 +347,7 @@ namespace DevExpress.XtraLayout
                     var c = ci.Control.Bounds;
                     var tw = ci.TextSize.Width > 0 ? ci.TextSize.Width : TextRenderer.MeasureText(ci.Text, font).Width;
                     var th = ci.TextSize.Height > 0 ? ci.TextSize.Height : font.Height;
-                    Rectangle r = ci.TextLocation == TextLocation.Top ? new Rectangle(c.X, c.Y - th - 2, c.Width, th) : new Rectangle(c.X - tw - ci.TextToControlDistance, c.Y, tw, c.Height);
+                    Rectangle r = ci.TextLocation == Locations.Top ? new Rectangle(c.X, c.Y - th - 2, c.Width, th) : new Rectangle(c.X - tw - ci.TextToControlDistance, c.Y, tw, c.Height);
                     TextRenderer.DrawText(e.Graphics, ci.Text, font, r, color, TextFormatFlags.VerticalCenter | TextFormatFlags.Left | TextFormatFlags.EndEllipsis);
                 }
                 else if (i is SimpleLabelItem)

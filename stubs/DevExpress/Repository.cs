@@ -114,6 +114,8 @@ namespace DevExpress.XtraEditors.Controls
         public object DataSource { get; set; }
         public bool Handled { get; set; }
         public void RestoreDataSource() { }
+        /// <summary>The matching rows; filled by the editor from its list.</summary>
+        public System.Threading.Tasks.Task<List<object>> QuerySuggestions { get; set; } = System.Threading.Tasks.Task.FromResult(new List<object>());
     }
     public delegate void LookUpEditAutoSuggestCompleteEventHandler(object sender, LookUpEditAutoSuggestCompleteEventArgs e);
 
@@ -380,6 +382,8 @@ namespace DevExpress.XtraEditors.Repository
     {
         public SearchMode SearchMode { get; set; }
         public int AutoSearchColumnIndex { get; set; }
+        public bool UseDropDownRowsAsMaxCount { get; set; }
+        public DefaultBoolean AcceptEditorTextAsNewValue { get; set; }
         public void PopulateColumns() { }
         public void ForceInitialize() { NotifyChanged(); }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new LookUpEdit());
@@ -424,7 +428,7 @@ namespace DevExpress.XtraEditors.Repository
         public DefaultBoolean VistaDisplayMode { get; set; }
         public DefaultBoolean ShowClear { get; set; }
         public DefaultBoolean ShowToday { get; set; }
-        public RepositoryItemTextEdit CalendarTimeProperties { get; } = new RepositoryItemButtonEdit();
+        public RepositoryItemButtonEdit CalendarTimeProperties { get; } = new RepositoryItemButtonEdit();
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new DateEdit());
     }
     public class RepositoryItemCheckEdit : RepositoryItem
@@ -454,6 +458,7 @@ namespace DevExpress.XtraEditors.Repository
         public RadioGroupItemCollection Items { get; } = new RadioGroupItemCollection();
         public int Columns { get { return columns; } set { columns = value; NotifyChanged(); } }
         public RadioGroupItemsLayout ItemsLayout { get; set; }
+        public int ColumnIndent { get; set; }
         public bool EnableFocusRect { get; set; }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new RadioGroup());
     }

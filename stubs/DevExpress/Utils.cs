@@ -48,6 +48,7 @@ namespace DevExpress.Utils
         public bool UseBorderColor { get; set; }
         public bool UseTextOptions { get; set; }
         public bool UseImage { get; set; }
+        public bool UseLinkColor { get; set; }
     }
 
     /// <summary>Colours, font and text options of a part of a control. Changed tells the owner to repaint.</summary>
@@ -63,6 +64,7 @@ namespace DevExpress.Utils
         public Color BorderColor { get { return borderColor; } set { borderColor = value; Raise(); } }
         public Font Font { get { return font; } set { font = value; Raise(); } }
         public FontStyle FontStyleDelta { get; set; }
+        public Color LinkColor { get; set; }
         public Image Image { get; set; }
         public AppearanceOptions Options { get; } = new AppearanceOptions();
         public TextOptions TextOptions { get; } = new TextOptions();
@@ -170,6 +172,10 @@ namespace DevExpress.Utils
         public AnchorAlignment AnchorAlignment { get; set; }
         public int AnchorIndent { get; set; }
         public Point AnchorOffset { get; set; }
+        public Guid AnchorElementId { get; set; }
+        public int MaxHeight { get; set; }
+        public void BeginUpdate() { }
+        public void EndUpdate() { }
         public event ContextItemClickEventHandler Click;
         internal void RaiseClick(ContextItemClickEventArgs e) { Click?.Invoke(this, e); }
         internal ContextItem Clone()
@@ -192,7 +198,7 @@ namespace DevExpress.Utils
     }
     public class SimpleContextButton : ContextItem { }
     public class ContextItemCollection : List<ContextItem> { public void AddRange(ContextItem[] items) { base.AddRange(items); } }
-    public class ContextItemCollectionOptions { public int TopPanelPadding { get; set; } public int BottomPanelPadding { get; set; } public bool ShowToolTips { get; set; } }
+    public class ContextItemCollectionOptions { public int TopPanelPadding { get; set; } public int BottomPanelPadding { get; set; } public bool ShowToolTips { get; set; } public Cursor ItemCursor { get; set; } public Cursor PanelCursor { get; set; } }
     public class ContextItemClickEventArgs : EventArgs
     {
         public ContextItemClickEventArgs(ContextItem item, object dataItem) { Item = item; DataItem = dataItem; }
@@ -277,6 +283,13 @@ namespace DevExpress.Utils.Svg
 namespace DevExpress.Utils.Drawing
 {
     public enum ObjectState { Normal = 0, Hot = 1, Pressed = 2, Disabled = 4, Selected = 8 }
+    public class ObjectInfoArgs { public GraphicsCache Cache { get; set; } public Rectangle Bounds { get; set; } public ObjectState State { get; set; } }
+    public class OpenCloseButtonInfoArgs : ObjectInfoArgs
+    {
+        public OpenCloseButtonInfoArgs(GraphicsCache cache, Rectangle bounds, bool opened, AppearanceObject appearance, ObjectState state) { Cache = cache; Bounds = bounds; Opened = opened; State = state; }
+        public bool Opened { get; set; }
+    }
+    public class ObjectPainter { public virtual void DrawObject(object info) { } }
     public struct CornerRadius
     {
         public CornerRadius(int all) { TopLeft = TopRight = BottomLeft = BottomRight = all; }
@@ -295,6 +308,11 @@ namespace DevExpress.Utils.Drawing
         public void DrawRectangle(Pen pen, Rectangle r) { Graphics.DrawRectangle(pen, r); }
         public Brush GetSolidBrush(Color c) => new SolidBrush(c);
         public Pen GetPen(Color c) => new Pen(c);
+        public void DrawImage(Image image, Point p) { Graphics.DrawImage(image, p); }
+        public void DrawImage(Image image, Rectangle r) { Graphics.DrawImage(image, r); }
+        public void DrawImage(Image image, int x, int y) { Graphics.DrawImage(image, x, y); }
+        public void DrawRoundedRectangle(Pen pen, Rectangle r, CornerRadius radius) { Graphics.DrawRectangle(pen, r); }
+        public void FillRoundedRectangle(Rectangle r, CornerRadius radius, Color color) { FillRectangle(color, r); }
     }
 }
 
@@ -329,6 +347,7 @@ namespace DevExpress.Utils.Menu
         public DXSubMenuItem() { }
         public DXSubMenuItem(string caption) : base(caption) { }
         public List<DXMenuItem> Items { get; } = new List<DXMenuItem>();
+        public DXMenuItem Find(object tag) => Items.Find(i => Equals(i.Tag, tag));
     }
     public class DXPopupMenu : DXSubMenuItem
     {
@@ -419,6 +438,8 @@ namespace DevExpress.Utils.Layout
     /// <summary>Controls in a row or column, laid out by a WinForms FlowLayoutPanel.</summary>
     public class StackPanel : FlowLayoutPanel, ISupportInitialize
     {
+        public StackPanel() { Appearance = new AppearanceObject(); Appearance.Changed += (s, e) => Appearance.ApplyTo(this); }
+        public AppearanceObject Appearance { get; }
         StackPanelLayoutDirection direction;
         public StackPanelLayoutDirection LayoutDirection
         {
@@ -450,6 +471,8 @@ namespace DevExpress.LookAndFeel
         public void SetSkinStyle(string skinName) { SkinName = skinName; }
         public void SetSkinStyle(string skinName, string paletteName) { SkinName = skinName; }
         public void SetDefaultStyle() { UseDefaultLookAndFeel = true; }
+        public void SetStyle(LookAndFeelStyle style, bool useWindowsXPTheme, bool useDefaultLookAndFeel) { Style = style; UseWindowsXPTheme = useWindowsXPTheme; UseDefaultLookAndFeel = useDefaultLookAndFeel; }
+        public void SetStyle(LookAndFeelStyle style, bool useWindowsXPTheme, bool useDefaultLookAndFeel, string skinName) { SetStyle(style, useWindowsXPTheme, useDefaultLookAndFeel); SkinName = skinName; }
     }
     public class DefaultLookAndFeel : Component
     {
