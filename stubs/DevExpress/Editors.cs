@@ -457,7 +457,7 @@ namespace DevExpress.XtraEditors
     /// <summary>A text box with buttons at its right edge; a click raises ButtonClick and ButtonPressed.</summary>
     public class ButtonEdit : TextEdit
     {
-        readonly FlowLayoutPanel strip = new FlowLayoutPanel { Dock = DockStyle.Right, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink, WrapContents = false, Margin = Padding.Empty, Padding = Padding.Empty };
+        readonly Panel strip = new Panel { Dock = DockStyle.Right, Margin = Padding.Empty, Padding = Padding.Empty };
         public ButtonEdit()
         {
             Controls.Add(strip);
@@ -475,14 +475,16 @@ namespace DevExpress.XtraEditors
                 // A drop-down editor's hosted control has its own drop button.
                 if (this is PopupBaseEdit && !(inner is TextBox) && (b.Kind == ButtonPredefines.Combo || b.Kind == ButtonPredefines.DropDown)) continue;
                 var eb = b;
-                var btn = new Button { Width = b.Width > 0 ? b.Width : 22, Height = 18, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, Enabled = b.Enabled, TabStop = false, Tag = b };
+                var btn = new Button { Dock = DockStyle.Left, Width = b.Width > 0 ? b.Width : !string.IsNullOrEmpty(b.Caption) ? TextRenderer.MeasureText(b.Caption, Font).Width + 8 : 22, Height = 18, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, Enabled = b.Enabled, TabStop = false, Tag = b, UseVisualStyleBackColor = true };
                 btn.FlatAppearance.BorderSize = 0;
                 var img = b.ImageOptions.Resolve();
                 if (img != null) btn.Image = img;
                 else btn.Text = !string.IsNullOrEmpty(b.Caption) ? b.Caption : b.Kind == ButtonPredefines.Combo || b.Kind == ButtonPredefines.DropDown ? "▾" : b.Kind == ButtonPredefines.Ellipsis ? "…" : b.Kind == ButtonPredefines.Close || b.Kind == ButtonPredefines.Delete ? "×" : b.Kind == ButtonPredefines.Plus ? "+" : b.Kind == ButtonPredefines.Search ? "⌕" : "";
                 btn.Click += (s, e) => PerformClick(eb);
                 strip.Controls.Add(btn);
+                btn.BringToFront();
             }
+            strip.Width = strip.Controls.Cast<Control>().Sum(c => c.Width);
             strip.Visible = strip.Controls.Count > 0;
         }
         public void PerformClick(EditorButton button)
