@@ -187,8 +187,6 @@ namespace DevExpress.XtraBars.Navigation
         public AccordionElementImageOptions ImageOptions { get; } = new AccordionElementImageOptions();
         public Control FilterControl { get; set; }
         public AccordionOptionsMinimizing OptionsMinimizing { get; } = new AccordionOptionsMinimizing();
-        public bool AllowItemSelection { get; set; }
-        public bool ExpandGroupOnHeaderClick { get; set; } = true;
         public object StyleController { get; set; }
         public AccordionControlElement SelectedElement { get; set; }
         public event ElementClickEventHandler ElementClick;
@@ -199,11 +197,7 @@ namespace DevExpress.XtraBars.Navigation
         public void BeginInit() { building = true; }
         public void EndInit() { building = false; Rebuild(); }
         public void ExpandAll() { foreach (var e in AllElements()) e.Expanded = true; }
-        public void CollapseAll() { foreach (var e in AllElements()) e.Expanded = false; }
-        public void ExpandElement(AccordionControlElement element) { element.Expanded = true; }
-        public void CollapseElement(AccordionControlElement element) { element.Expanded = false; }
         public IEnumerable<AccordionControlElement> AllElements() { foreach (var e in Elements) { yield return e; foreach (var c in e.Elements) yield return c; } }
-        public AccordionControlElement GetElements_ByName(string name) => AllElements().FirstOrDefault(e => e.Name == name);
 
         class Header : Control
         {
@@ -346,7 +340,6 @@ namespace DevExpress.XtraBars.Alerter
         public AlertInfo(string caption, string text, Image image) : this(caption, text) { Image = image; }
         public string Caption { get; set; }
         public string Text { get; set; }
-        public string HotTrackedText { get; set; }
         public Image Image { get; set; }
         public object Tag { get; set; }
     }
@@ -360,7 +353,6 @@ namespace DevExpress.XtraBars.Alerter
     {
         public AlertButton CloseButton { get; } = new AlertButton();
         public AlertButton PinButton { get; } = new AlertButton();
-        public AlertButton DropDownButton { get; } = new AlertButton();
     }
     /// <summary>A small window with the alert's caption and text; a click on the text raises AlertClick.</summary>
     public class AlertForm : Form
@@ -418,7 +410,6 @@ namespace DevExpress.XtraBars.Alerter
         public AlertFormLocation FormLocation { get; set; } = AlertFormLocation.BottomRight;
         public bool AllowHtmlText { get; set; }
         public bool AutoHeight { get; set; }
-        public int AutoFormDelay { get; set; } = 7000;
         public AppearanceObject AppearanceCaption { get; } = new AppearanceObject();
         public AppearanceObject AppearanceText { get; } = new AppearanceObject();
         public AppearanceObject AppearanceHotTrackedText { get; } = new AppearanceObject();
@@ -460,8 +451,6 @@ namespace DevExpress.XtraNavBar
         public string Hint { get; set; }
         public bool Visible { get; set; } = true;
         public object Tag { get; set; }
-        public Image SmallImage { get; set; }
-        public Image LargeImage { get; set; }
         public string ItemName => Name;
     }
     public class NavBarItem : NavElement
@@ -551,11 +540,10 @@ namespace DevExpress.XtraNavBar
         public bool Expanded { get { return expanded; } set { expanded = value; NavBar?.Invalidate(); } }
         public NavBarGroupStyle GroupStyle { get; set; }
         public Control ControlContainer { get; set; }
-        public int GroupClientHeight { get; set; }
         protected virtual void OnItemLinksCollectionChanged(object sender, CollectionChangeEventArgs e) { NavBar?.Invalidate(); }
         public NavBarItemLink AddItem() { var i = new NavBarItem(); NavBar?.Items.Add(i); return ItemLinks.Add(i); }
     }
-    public class OptionsNavPane { public int ExpandedWidth { get; set; } public bool ShowOverflowPanel { get; set; } public bool ShowExpandButton { get; set; } = true; }
+    public class OptionsNavPane { public int ExpandedWidth { get; set; } }
 
     /// <summary>A list of groups and their item links, drawn as captions; a click raises LinkClicked.</summary>
     public class NavBarControl : Control, ISupportInitialize
@@ -573,7 +561,6 @@ namespace DevExpress.XtraNavBar
         public NavItemCollection Items { get; }
         public NavGroupCollection Groups { get; }
         public OptionsNavPane OptionsNavPane { get; } = new OptionsNavPane();
-        public NavBarGroup ActiveGroup { get; set; }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public event NavBarLinkEventHandler LinkClicked;
         public void BeginInit() { }
@@ -619,7 +606,7 @@ namespace DevExpress.XtraTab
         bool visible = true;
         public string Tooltip { get; set; }
     }
-    public class AppearanceTabPage { public AppearanceObject Header { get; } = new AppearanceObject(); public AppearanceObject PageClient { get; } = new AppearanceObject(); public AppearanceObject HeaderActive { get; } = new AppearanceObject(); }
+    public class AppearanceTabPage { public AppearanceObject Header { get; } = new AppearanceObject(); }
     public class TabPageChangedEventArgs : EventArgs
     {
         public TabPageChangedEventArgs(XtraTabPage prevPage, XtraTabPage page) { PrevPage = prevPage; Page = page; }
@@ -654,7 +641,6 @@ namespace DevExpress.XtraTab
         public event TabPageChangedEventHandler SelectedPageChanged;
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public AppearanceObject Appearance { get; } = new AppearanceObject();
-        public DefaultBoolean ShowTabHeader { get; set; }
         internal void UpdatePages() { }
         public void BeginInit() { }
         public void EndInit() { last = SelectedTabPage; }
@@ -663,7 +649,6 @@ namespace DevExpress.XtraTab
 
 namespace DevExpress.XtraSplashScreen
 {
-    public enum SplashFormStartPosition { Default, Manual }
     public class SplashScreen : XtraForm
     {
         public SplashScreen() { FormBorderStyle = FormBorderStyle.None; StartPosition = FormStartPosition.CenterScreen; ShowInTaskbar = false; }
@@ -673,7 +658,6 @@ namespace DevExpress.XtraSplashScreen
     {
         public WaitForm() { FormBorderStyle = FormBorderStyle.None; StartPosition = FormStartPosition.CenterParent; ShowInTaskbar = false; TopMost = true; }
         public virtual void SetCaption(string caption) { }
-        public virtual void SetDescription(string description) { }
         public virtual void ProcessCommand(Enum cmd, object arg) { }
     }
     /// <summary>Shows the wait (or splash) form of the given type over its parent form, and closes it.</summary>
@@ -696,9 +680,6 @@ namespace DevExpress.XtraSplashScreen
             Default = this;
         }
         public void CloseWaitForm() { if (shown != null) { shown.Close(); shown.Dispose(); shown = null; } if (Default == this) Default = null; }
-        public void SetWaitFormCaption(string caption) { (shown as WaitForm)?.SetCaption(caption); }
-        public void SetWaitFormDescription(string description) { (shown as WaitForm)?.SetDescription(description); }
-        public void SendCommand(Enum cmd, object arg) { (shown as WaitForm)?.ProcessCommand(cmd, arg); (shown as SplashScreen)?.ProcessCommand(cmd, arg); }
         public static void ShowForm(Type formType) { ShowForm(null, formType, true, true); }
         public static void ShowForm(Form parent, Type formType, bool useFadeIn, bool useFadeOut) { var m = new SplashScreenManager(parent, formType, useFadeIn, useFadeOut); m.ShowWaitForm(); }
         public static void CloseForm() { Default?.CloseWaitForm(); }

@@ -79,7 +79,6 @@ namespace DevExpress.XtraEditors
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public FormIconOptions IconOptions { get; } = new FormIconOptions();
         public FormBorderEffect FormBorderEffect { get; set; }
-        public bool AllowFormGlass { get; set; }
         public Image BackgroundImageStore { get { return BackgroundImage; } set { BackgroundImage = value; } }
         public ImageLayout BackgroundImageLayoutStore { get { return BackgroundImageLayout; } set { BackgroundImageLayout = value; } }
         protected override void OnLoad(EventArgs e)
@@ -137,7 +136,6 @@ namespace DevExpress.XtraEditors
         public DefaultBoolean AllowGlyphSkinning { get; set; }
         public ImageLocation Location { get; set; }
         public ImageAlignToText ImageToTextAlignment { get; set; }
-        public int ImageToTextIndent { get; set; }
         public SvgImageColorizationMode SvgImageColorizationMode { get; set; }
         internal Image Resolve()
         {
@@ -172,7 +170,6 @@ namespace DevExpress.XtraEditors
         }
         LabelAutoSizeMode autoSizeMode;
         public bool AllowHtmlString { get; set; }
-        public bool LineVisible { get; set; }
         public object StyleController { get; set; }
         public ImageAlignToText ImageAlignToText { get; set; }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
@@ -221,9 +218,7 @@ namespace DevExpress.XtraEditors
         public DefaultBoolean ShowFocusRectangle { get; set; }
         public object StyleController { get; set; }
         public bool AllowFocus { get { return GetStyle(ControlStyles.Selectable); } set { SetStyle(ControlStyles.Selectable, value); } }
-        public bool AutoWidthInLayoutControl { get; set; }
         public bool AllowGlyphSkinning { get; set; }
-        public bool AllowHtmlDraw { get; set; }
         public DefaultBoolean AllowHtmlTextInToolTip { get; set; }
         public ToolTipAnchor ToolTipAnchor { get; set; }
         public string ToolTip { get; set; }
@@ -307,9 +302,11 @@ namespace DevExpress.XtraEditors
                 inner.MouseUp += (s, e) => OnMouseUp(e);
                 inner.MouseEnter += (s, e) => OnMouseEnter(e);
                 inner.MouseLeave += (s, e) => OnMouseLeave(e);
+                inner.TextChanged += (s, e) => OnTextChanged(e);
                 inner.GotFocus += (s, e) => OnGotFocus(e);
                 inner.LostFocus += (s, e) => OnLostFocus(e);
             }
+            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
             properties.Appearance.Changed += (s, e) => { properties.Appearance.ApplyTo(inner ?? this); };
             Size = new Size(100, 20);
         }
@@ -376,18 +373,16 @@ namespace DevExpress.XtraEditors
         }
         public override Font Font { get { return base.Font; } set { base.Font = value; if (inner != null) inner.Font = value; } }
         public override Color ForeColor { get { return base.ForeColor; } set { base.ForeColor = value; if (inner != null) inner.ForeColor = value; } }
+        public override Color BackColor { get { return base.BackColor; } set { base.BackColor = value; if (inner != null && value.A == 255) inner.BackColor = value; } }
         public bool IsEditorActive => inner != null && inner.Focused;
         public override bool Focused => base.Focused || (inner != null && inner.Focused);
         public new bool Focus() { return inner != null ? inner.Focus() : base.Focus(); }
         public virtual void SelectAll() { }
         public virtual void Reset() { EditValue = null; }
-        public bool DoValidate() { return Validate(); }
         public bool Validate() { return true; }
         public void BeginInit() { }
         public void EndInit() { }
-        public void ClosePopup() { OnClosePopup(); }
         public void ShowPopup() { OnShowPopup(); }
-        public void CancelPopup() { OnClosePopup(); }
         protected virtual void OnShowPopup() { }
         protected virtual void OnClosePopup() { }
         public virtual void SendKey(object message, KeyPressEventArgs e) { }
@@ -441,7 +436,6 @@ namespace DevExpress.XtraEditors
         }
         public string SelectedText { get { return Box?.SelectedText ?? ""; } set { if (Box != null) Box.SelectedText = value; } }
         public override void SelectAll() { if (Box != null) Box.SelectAll(); else if (inner is ComboBox c && c.DropDownStyle != ComboBoxStyle.DropDownList) c.SelectAll(); }
-        public void DeselectAll() { SelectionLength = 0; }
         public bool Multiline { get { return Box?.Multiline ?? false; } set { if (Box != null) Box.Multiline = value; } }
         public override void SendKey(object message, KeyPressEventArgs e) { if (Box != null && !char.IsControl(e.KeyChar)) { Box.Text = e.KeyChar.ToString(); Box.SelectionStart = 1; } }
     }
@@ -602,7 +596,6 @@ namespace DevExpress.XtraEditors
         public object GetSelectedDataRow() { int i = Combo.SelectedIndex; return i >= 0 && i < rows.Count ? rows[i] : null; }
         public object GetDataSourceRowByKeyValue(object key) => rows.FirstOrDefault(r => DX.SameValue(ValueOf(r), key));
         public object GetColumnValue(string fieldName) => DX.GetValue(GetSelectedDataRow(), fieldName);
-        public void RefreshEditValue() { Fill(); }
         protected override void OnShowPopup() { Combo.DroppedDown = true; }
         protected override void OnClosePopup() { Combo.DroppedDown = false; }
         protected override void OnHandleCreated(EventArgs e) { base.OnHandleCreated(e); if (Combo.Items.Count != rows.Count) Fill(); }
@@ -679,7 +672,6 @@ namespace DevExpress.XtraEditors
         protected override void OnShowPopup() { Combo.DroppedDown = true; }
         protected override void OnClosePopup() { Combo.DroppedDown = false; }
     }
-    public class ImageComboBoxEdit : ComboBoxEdit { }
 
     /// <summary>A date picker; EditValue is a DateTime or null (shown blank).</summary>
     public class DateEdit : PopupBaseEdit
@@ -726,7 +718,6 @@ namespace DevExpress.XtraEditors
         public DateTimeOffset DateTimeOffset { get { return new DateTimeOffset(DateTime); } set { DateTime = value.DateTime; } }
         public override string Text { get { return EditValue == null || EditValue == DBNull.Value ? "" : Picker.Text; } set { if (DateTime.TryParse(value, out var d)) EditValue = d; else EditValue = null; } }
     }
-    public class TimeEdit : DateEdit { }
 
     public class BaseCheckEdit : BaseEdit { }
 
@@ -782,7 +773,6 @@ namespace DevExpress.XtraEditors
             finally { showing = false; }
         }
         public bool IsOn { get { return Box.Checked; } set { EditValue = value; } }
-        public void Toggle() { IsOn = !IsOn; }
     }
 
     /// <summary>Radio buttons made from Properties.Items; EditValue is the chosen item's Value.</summary>
@@ -849,15 +839,6 @@ namespace DevExpress.XtraEditors
         public decimal Value { get { decimal.TryParse(Text, out var d); return d; } set { EditValue = value; } }
     }
 
-    public class ProgressBarControl : BaseEdit
-    {
-        protected ProgressBar Bar => (ProgressBar)inner;
-        protected override Control CreateInner() => new ProgressBar();
-        protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemProgressBar();
-        public new RepositoryItemProgressBar Properties => (RepositoryItemProgressBar)base.Properties;
-        protected override void ShowValue(object value) { if (value != null && int.TryParse(value.ToString(), out var v)) Bar.Value = Math.Max(Bar.Minimum, Math.Min(Bar.Maximum, v)); }
-        public int Position { get { return Bar.Value; } set { EditValue = value; } }
-    }
     public class MarqueeProgressBarControl : BaseEdit
     {
         protected override Control CreateInner() => new ProgressBar { Style = ProgressBarStyle.Marquee, MarqueeAnimationSpeed = 30 };
@@ -933,7 +914,6 @@ namespace DevExpress.XtraEditors
         public bool HotTrackItems { get; set; }
         public bool ItemAutoHeight { get; set; }
         public bool ShowFocusRect { get; set; }
-        public bool HighlightedItemStyle { get; set; }
         public BorderStyles BorderStyle { get; set; }
         public event ListBoxDrawItemEventHandler DrawItem;
         public event ContextItemClickEventHandler ContextButtonClick;
@@ -1003,13 +983,11 @@ namespace DevExpress.XtraEditors
         }
         protected override void OnDataSourceChanged(EventArgs e) { hotButtons.Clear(); hotIndex.Clear(); base.OnDataSourceChanged(e); }
     }
-    public class ListBoxControl : BaseListBoxControl { }
     public class ImageListBoxControl : BaseListBoxControl
     {
         public object ImageList { get; set; }
         public string ImageMember { get; set; }
     }
-    public class CheckedListBoxControl : BaseListBoxControl { }
 
 }
 
@@ -1030,7 +1008,7 @@ namespace DevExpress.XtraEditors.TableLayout
     public class TableLength { public double Value { get; set; } public TableDefinitionLengthType Type { get; set; } }
     public enum TableDefinitionLengthType { Pixel, Star }
     public class TableColumnDefinition { public TableLength Length { get; } = new TableLength(); public int PaddingLeft { get; set; } public int PaddingRight { get; set; } }
-    public class TableRowDefinition { public TableLength Length { get; } = new TableLength(); public int PaddingTop { get; set; } public int PaddingBottom { get; set; } }
+    public class TableRowDefinition { public TableLength Length { get; } = new TableLength(); }
     public class TemplatedItemElementAppearance
     {
         public AppearanceObject Normal { get; } = new AppearanceObject();

@@ -55,31 +55,16 @@ namespace DevExpress.XtraGrid
         public BaseView DefaultView => mainView;
         public List<BaseView> ViewCollection { get; } = new List<BaseView>();
         public RepositoryItemCollection RepositoryItems { get; } = new RepositoryItemCollection();
-        public object ExternalRepository { get; set; }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
-        public bool UseEmbeddedNavigator { get; set; }
-        public bool ShowOnlyPredefinedDetails { get; set; }
         public ControlNavigator EmbeddedNavigator { get; } = new ControlNavigator();
         public event KeyEventHandler ProcessGridKey;
         public ToolTipController ToolTipController { get; set; }
-        public GridLevelTree LevelTree { get; } = new GridLevelTree();
         public object MenuManager { get; set; }
-        public void RefreshDataSource() { (mainView as ColumnView)?.Bind(); }
         public void BeginUpdate() { }
         public void EndUpdate() { }
         public void ForceInitialize() { }
         public void BeginInit() { }
         public void EndInit() { (mainView as ColumnView)?.Bind(); }
-        public void ExportToXlsx(string path) { ExportToCsv(path); }
-        public void ExportToXls(string path) { ExportToCsv(path); }
-        /// <summary>Writes the shown columns and rows as comma-separated text.</summary>
-        public void ExportToCsv(string path)
-        {
-            var cols = Columns.Cast<DataGridViewColumn>().Where(c => c.Visible).OrderBy(c => c.DisplayIndex).ToList();
-            var lines = new List<string> { string.Join(";", cols.Select(c => c.HeaderText)) };
-            foreach (DataGridViewRow r in Rows) lines.Add(string.Join(";", cols.Select(c => Convert.ToString(r.Cells[c.Index].FormattedValue))));
-            System.IO.File.WriteAllLines(path, lines);
-        }
         // The view handles Enter, Tab and arrows itself.
         protected override bool ProcessDialogKey(Keys keyData)
         {
@@ -95,8 +80,6 @@ namespace DevExpress.XtraGrid
         }
     }
     public class ControlNavigator { public AppearanceObject Appearance { get; } = new AppearanceObject(); public bool ShowToolTips { get; set; } }
-    public class GridLevelTree { public List<GridLevelNode> Nodes { get; } = new List<GridLevelNode>(); }
-    public class GridLevelNode { public string RelationName { get; set; } public BaseView LevelTemplate { get; set; } }
 }
 
 namespace DevExpress.XtraGrid.Controls
@@ -104,7 +87,6 @@ namespace DevExpress.XtraGrid.Controls
     public class FindControl : UserControl
     {
         public TextEdit FindEdit { get; } = new TextEdit();
-        public SimpleButton FindButton { get; } = new SimpleButton();
         public SimpleButton ClearButton { get; } = new SimpleButton();
         public ColumnView View { get; internal set; }
     }
@@ -143,9 +125,7 @@ namespace DevExpress.XtraGrid.Columns
         public bool AllowFocus { get { return allowFocus; } set { allowFocus = value; } }
         public bool TabStop { get; set; } = true;
         public bool ShowInCustomizationForm { get; set; } = true;
-        public bool AllowSize { get; set; } = true;
         public bool AllowMove { get; set; } = true;
-        public bool FixedWidth { get; set; }
         public DefaultBoolean AllowSort { get; set; }
         public DefaultBoolean AllowGroup { get; set; }
         public bool AllowShowHide { get; set; } = true;
@@ -155,7 +135,7 @@ namespace DevExpress.XtraGrid.Columns
         public bool ImmediateUpdateRowPosition { get; set; }
         public DefaultBoolean Printable { get; set; }
     }
-    public class OptionsColumnFilter { public bool AllowFilter { get; set; } = true; public bool AllowAutoFilter { get; set; } = true; public DefaultBoolean AllowFilterModeChanging { get; set; } }
+    public class OptionsColumnFilter { public bool AllowFilter { get; set; } = true; }
 
     public class GridColumn : Component
     {
@@ -166,7 +146,6 @@ namespace DevExpress.XtraGrid.Columns
         void Sync() { view?.SyncColumns(); }
         public string FieldName { get { return fieldName; } set { fieldName = value ?? ""; Sync(); } }
         public string Caption { get { return caption ?? fieldName; } set { caption = value; Sync(); } }
-        public string CustomizationCaption { get; set; }
         public bool Visible
         {
             get { return visible; }
@@ -188,7 +167,6 @@ namespace DevExpress.XtraGrid.Columns
         public int SortIndex { get; set; } = -1;
         public Data.ColumnSortOrder SortOrder { get; set; }
         public Data.UnboundColumnType UnboundType { get; set; }
-        public string UnboundExpression { get; set; }
         public Type ColumnType { get { return view?.FieldType(fieldName) ?? typeof(object); } }
         public RepositoryItem ColumnEdit { get; set; }
         public RepositoryItem RealColumnEdit => ColumnEdit;
@@ -213,9 +191,7 @@ namespace DevExpress.XtraGrid.Columns
         public GridColumnCollection(ColumnView view) { this.view = view; }
         public GridColumn this[string fieldName] => this.FirstOrDefault(c => string.Equals(c.FieldName, fieldName, StringComparison.Ordinal)) ?? this.FirstOrDefault(c => string.Equals(c.FieldName, fieldName, StringComparison.OrdinalIgnoreCase));
         public GridColumn ColumnByFieldName(string fieldName) => this[fieldName];
-        public GridColumn ColumnByName(string name) => this.FirstOrDefault(c => c.Name == name);
         public GridColumn Add() { var c = new GridColumn(); Add(c); return c; }
-        public GridColumn AddField(string fieldName) { var c = new GridColumn { FieldName = fieldName }; Add(c); return c; }
         public GridColumn AddVisible(string fieldName) => AddVisible(fieldName, fieldName);
         public GridColumn AddVisible(string fieldName, string caption)
         {

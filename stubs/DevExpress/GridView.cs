@@ -31,7 +31,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public void EndInit() { }
         public virtual void BeginUpdate() { }
         public virtual void EndUpdate() { }
-        public virtual void LayoutChanged() { grid?.Invalidate(); }
         public virtual void RefreshData() { grid?.Refresh(); }
         public void Invalidate() { grid?.Invalidate(); }
         public object DataSource => grid?.DataSource;
@@ -208,7 +207,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool Editable { get; set; } = true;
         public bool ReadOnly { get; set; }
         public DefaultBoolean AllowAddRows { get; set; }
-        public DefaultBoolean AllowDeleteRows { get; set; }
         public bool AutoUpdateTotalSummary { get; set; } = true;
         public bool KeepGroupExpandedOnSorting { get; set; }
         public bool SmartVertScrollBar { get; set; }
@@ -226,7 +224,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool AllowGroup { get; set; } = true;
         public bool AllowQuickHideColumns { get; set; } = true;
         public bool AllowSort { get; set; } = true;
-        public bool AllowRowSizing { get; set; }
     }
     public class GridOptionsDetail
     {
@@ -236,7 +233,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool ShowDetailTabs { get; set; } = true;
         public bool SmartDetailExpand { get; set; }
     }
-    public class GridOptionsFilter { public bool AllowColumnMRUFilterList { get; set; } = true; public bool AllowFilterEditor { get; set; } = true; }
+    public class GridOptionsFilter { public bool AllowColumnMRUFilterList { get; set; } = true; }
     public class GridOptionsFind
     {
         public bool AlwaysVisible { get; set; }
@@ -246,15 +243,12 @@ namespace DevExpress.XtraGrid.Views.Grid
         public string FindNullPrompt { get; set; }
         public GridFindPanelLocation FindPanelLocation { get; set; }
         public bool ShowFindButton { get; set; } = true;
-        public bool ShowClearButton { get; set; } = true;
-        public bool ShowCloseButton { get; set; } = true;
     }
     public class GridOptionsHint { public bool ShowCellHints { get; set; } public bool ShowColumnHeaderHints { get; set; } public bool ShowFooterHints { get; set; } }
-    public class GridOptionsMenu { public bool EnableColumnMenu { get; set; } = true; public bool EnableFooterMenu { get; set; } = true; public bool EnableGroupPanelMenu { get; set; } = true; public bool ShowGroupSortSummaryItems { get; set; } }
-    public class GridOptionsNavigation { public bool AutoMoveRowFocus { get; set; } public bool EnterMoveNextColumn { get; set; } public bool UseOfficePageNavigation { get; set; } public bool UseTabKey { get; set; } = true; public bool AutoFocusNewRow { get; set; } }
-    public class GridOptionsPrint { public bool ExpandAllGroups { get; set; } public bool PrintFooter { get; set; } public bool PrintGroupFooter { get; set; } public bool PrintHorzLines { get; set; } public bool UsePrintStyles { get; set; } public bool AutoWidth { get; set; } }
-    public class GridOptionsSelection { public bool EnableAppearanceFocusedCell { get; set; } = true; public bool EnableAppearanceFocusedRow { get; set; } = true; public bool MultiSelect { get; set; } public bool UseIndicatorForSelection { get; set; } public GridMultiSelectMode MultiSelectMode { get; set; } public bool EnableAppearanceHideSelection { get; set; } = true; }
-    public enum GridMultiSelectMode { RowSelect, CellSelect, CheckBoxRowSelect }
+    public class GridOptionsMenu { public bool EnableColumnMenu { get; set; } = true; public bool EnableFooterMenu { get; set; } = true; public bool EnableGroupPanelMenu { get; set; } = true; }
+    public class GridOptionsNavigation { public bool AutoMoveRowFocus { get; set; } public bool EnterMoveNextColumn { get; set; } public bool UseOfficePageNavigation { get; set; } public bool UseTabKey { get; set; } = true; }
+    public class GridOptionsPrint { public bool ExpandAllGroups { get; set; } public bool PrintFooter { get; set; } public bool PrintGroupFooter { get; set; } public bool PrintHorzLines { get; set; } public bool UsePrintStyles { get; set; } }
+    public class GridOptionsSelection { public bool EnableAppearanceFocusedCell { get; set; } = true; public bool EnableAppearanceFocusedRow { get; set; } = true; public bool MultiSelect { get; set; } public bool UseIndicatorForSelection { get; set; } }
     public class GridOptionsView
     {
         public int BestFitMaxRowCount { get; set; } = -1;
@@ -267,30 +261,20 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool ShowGroupPanel { get; set; } = true;
         public bool ShowGroupedColumns { get; set; }
         public DefaultBoolean ShowHorizontalLines { get; set; }
-        public DefaultBoolean ShowVerticalLines { get; set; }
         public bool ShowIndicator { get; set; } = true;
         public bool ShowFooter { get; set; }
         public bool ColumnAutoWidth { get; set; } = true;
-        public bool RowAutoHeight { get; set; }
-        public bool EnableAppearanceEvenRow { get; set; }
-        public bool EnableAppearanceOddRow { get; set; }
-        public bool ShowAutoFilterRow { get; set; }
         public WaitAnimationOptions WaitAnimationOptions { get; set; }
     }
     public class GridViewAppearances
     {
         public AppearanceObject Row { get; } = new AppearanceObject();
         public AppearanceObject FocusedRow { get; } = new AppearanceObject();
-        public AppearanceObject FocusedCell { get; } = new AppearanceObject();
         public AppearanceObject HideSelectionRow { get; } = new AppearanceObject();
-        public AppearanceObject SelectedRow { get; } = new AppearanceObject();
         public AppearanceObject HeaderPanel { get; } = new AppearanceObject();
         public AppearanceObject GroupRow { get; } = new AppearanceObject();
         public AppearanceObject FixedLine { get; } = new AppearanceObject();
-        public AppearanceObject EvenRow { get; } = new AppearanceObject();
-        public AppearanceObject OddRow { get; } = new AppearanceObject();
         public AppearanceObject Empty { get; } = new AppearanceObject();
-        public AppearanceObject FooterPanel { get; } = new AppearanceObject();
         public AppearanceObject ViewCaption { get; } = new AppearanceObject();
     }
 
@@ -307,7 +291,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public RowStyleEventArgs(int rowHandle, AppearanceObject appearance) { RowHandle = rowHandle; Appearance = appearance; }
         public int RowHandle { get; }
         public AppearanceObject Appearance { get; }
-        public bool HighPriority { get; set; }
     }
     public delegate void RowStyleEventHandler(object sender, RowStyleEventArgs e);
     public class CustomRowCellEditEventArgs : EventArgs
@@ -372,15 +355,9 @@ namespace DevExpress.XtraGrid.Views.Grid
         public GridOptionsSelection OptionsSelection { get; } = new GridOptionsSelection();
         public GridOptionsView OptionsView { get; } = new GridOptionsView();
         public GridViewAppearances Appearance { get; } = new GridViewAppearances();
-        public GridViewAppearances AppearancePrint { get; } = new GridViewAppearances();
         public DrawFocusRectStyle FocusRectStyle { get; set; }
         public BorderStyles BorderStyle { get; set; }
         public int RowHeight { get; set; } = -1;
-        public int ColumnPanelRowHeight { get; set; } = -1;
-        public int FixedLineWidth { get; set; }
-        public int IndicatorWidth { get; set; }
-        public ScrollVisibility VertScrollVisibility { get; set; }
-        public ScrollVisibility HorzScrollVisibility { get; set; }
         public string ViewCaption { get; set; }
         public string ActiveFilterString { get { return (list as DataView)?.RowFilter ?? ""; } set { if (list is DataView dv) try { dv.RowFilter = value; } catch (Exception) { } } }
         public bool ActiveFilterEnabled { get; set; } = true;
@@ -558,22 +535,14 @@ namespace DevExpress.XtraGrid.Views.Grid
         public int RowCount => list == null ? 0 : list.Count - (pendingNew != null ? 1 : 0);
         public int DataRowCount => RowCount;
         public bool IsValidRowHandle(int rowHandle) => rowHandle == GridControl.NewItemRowHandle ? pendingNew != null : rowHandle >= 0 && rowHandle < RowCount;
-        public bool IsDataRow(int rowHandle) => rowHandle >= 0 && rowHandle < RowCount;
         public bool IsGroupRow(int rowHandle) => false;
-        public bool IsNewItemRow(int rowHandle) => rowHandle == GridControl.NewItemRowHandle;
-        public bool IsRowVisible(int rowHandle) => IsValidRowHandle(rowHandle);
         public int GetDataSourceRowIndex(int rowHandle) => RowIndex(rowHandle);
-        public int GetRowHandle(int dataSourceIndex) => HandleOf(dataSourceIndex);
-        public int GetVisibleIndex(int rowHandle) => RowIndex(rowHandle);
-        public int GetVisibleRowHandle(int visibleIndex) => HandleOf(visibleIndex);
         public object GetRow(int rowHandle)
         {
             int i = RowIndex(rowHandle);
             return list != null && i >= 0 && i < list.Count ? list[i] : null;
         }
-        public DataRow GetDataRow(int rowHandle) => (GetRow(rowHandle) as DataRowView)?.Row;
         public object GetFocusedRow() => GetRow(FocusedRowHandle);
-        public DataRow GetFocusedDataRow() => GetDataRow(FocusedRowHandle);
         public int FocusedRowHandle
         {
             get
@@ -622,21 +591,14 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (col != lastColumn) { var prev = lastColumn; lastColumn = col; FocusedColumnChanged?.Invoke(this, new FocusedColumnChangedEventArgs(prev, col)); }
         }
         public void MoveFirst() { FocusedRowHandle = 0; }
-        public void MoveLast() { FocusedRowHandle = RowCount - 1; }
         public void MoveNext() { if (FocusedRowHandle >= 0) FocusedRowHandle = FocusedRowHandle + 1; }
-        public void MovePrev() { if (FocusedRowHandle > 0) FocusedRowHandle = FocusedRowHandle - 1; }
-        public void MoveBy(int delta) { FocusedRowHandle = Math.Max(0, FocusedRowHandle + delta); }
         public override void RefreshData() { GridControl?.Refresh(); }
         public void RefreshRow(int rowHandle) { int i = RowIndex(rowHandle); if (GridControl != null && i >= 0 && i < GridControl.Rows.Count) GridControl.InvalidateRow(i); }
         public void InvalidateRow(int rowHandle) { RefreshRow(rowHandle); }
-        public void InvalidateRowCell(int rowHandle, GridColumn column) { RefreshRow(rowHandle); }
         public void BestFitColumns() { GridControl?.AutoResizeColumns(); }
         public void BestFitColumns(bool all) { BestFitColumns(); }
         public void ExpandAllGroups() { }
         public void CollapseAllGroups() { }
-        public void ClearSorting() { }
-        public void ClearColumnsFilter() { ActiveFilterString = ""; }
-        public void ClearFindFilter() { ApplyFindFilter(""); }
         /// <summary>Keeps the rows whose shown text contains the given text (DataTable sources).</summary>
         public void ApplyFindFilter(string text)
         {
@@ -648,12 +610,7 @@ namespace DevExpress.XtraGrid.Views.Grid
                     parts.Add("CONVERT([" + c.FieldName.Replace("]", "\\]") + "], 'System.String') LIKE '%" + FindFilterText.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("*", "[*]") + "%'");
             try { dv.RowFilter = string.Join(" OR ", parts); } catch (Exception) { }
         }
-        public GridColumn GetVisibleColumn(int visibleIndex) => VisibleColumns.ElementAtOrDefault(visibleIndex);
         public List<GridColumn> VisibleColumns => Columns.Where(c => c.Visible).OrderBy(c => c.dgv?.DisplayIndex ?? c.VisibleIndex).ToList();
-        public void ShowCustomization() { ShowCustomizationForm?.Invoke(this, EventArgs.Empty); }
-        public void HideCustomization() { HideCustomizationForm?.Invoke(this, EventArgs.Empty); }
-        public void ShowFindPanel() { }
-        public void HideFindPanel() { }
 
         // ----- selection -----
         public int SelectedRowsCount => GetSelectedRows().Length;
@@ -667,7 +624,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         }
         public void SelectRow(int rowHandle) { int i = RowIndex(rowHandle); if (GridControl != null && i >= 0 && i < GridControl.Rows.Count) GridControl.Rows[i].Selected = true; }
         public void UnselectRow(int rowHandle) { int i = RowIndex(rowHandle); if (GridControl != null && i >= 0 && i < GridControl.Rows.Count) GridControl.Rows[i].Selected = false; }
-        public bool IsRowSelected(int rowHandle) { int i = RowIndex(rowHandle); return GridControl != null && i >= 0 && i < GridControl.Rows.Count && GridControl.Rows[i].Selected; }
         public void ClearSelection() { GridControl?.ClearSelection(); }
         public void SelectAll() { GridControl?.SelectAll(); }
 
@@ -697,12 +653,9 @@ namespace DevExpress.XtraGrid.Views.Grid
             var v = GetRowCellValue(rowHandle, column);
             return DisplayText(RowIndex(rowHandle), column, v);
         }
-        public string GetFocusedDisplayText() => GetRowCellDisplayText(FocusedRowHandle, FocusedColumn);
         public void SetRowCellValue(int rowHandle, string fieldName, object value) { SetRowCellValue(rowHandle, Columns[fieldName], value); }
         public void SetFocusedRowCellValue(string fieldName, object value) { SetRowCellValue(FocusedRowHandle, fieldName, value); }
         public void SetFocusedRowCellValue(GridColumn column, object value) { SetRowCellValue(FocusedRowHandle, column, value); }
-        public void SetFocusedValue(object value) { SetRowCellValue(FocusedRowHandle, FocusedColumn, value); }
-        public object GetFocusedValue() => GetRowCellValue(FocusedRowHandle, FocusedColumn);
         public void SetRowCellValue(int rowHandle, GridColumn column, object value)
         {
             if (column == null) return;
@@ -835,7 +788,6 @@ namespace DevExpress.XtraGrid.Views.Grid
             foreach (DataGridViewRow r in g.Rows) { r.ErrorText = ""; foreach (DataGridViewCell c in r.Cells) c.ErrorText = ""; }
         }
         public bool HasColumnErrors { get { var g = GridControl; return g != null && g.Rows.Cast<DataGridViewRow>().Any(r => r.Cells.Cast<DataGridViewCell>().Any(c => c.ErrorText.Length > 0)); } }
-        public string GetColumnError(GridColumn column) { int i = RowIndex(FocusedRowHandle); var g = GridControl; return g != null && column?.dgv != null && i >= 0 && i < g.Rows.Count ? g.Rows[i].Cells[column.dgv.Index].ErrorText : ""; }
 
         // ----- display -----
         string DisplayText(int rowIndex, GridColumn column, object value)
@@ -1054,7 +1006,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         }
     }
     public enum ErrorType { None, Default, Information, Warning, Critical, User1, User2, User3, User4, User5, User6, User7, User8, User9 }
-    public enum ScrollVisibility { Auto, Always, Never }
 }
 
 namespace DevExpress.Utils
@@ -1117,7 +1068,6 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         readonly GridView view;
         internal GridRowInfoCollection(GridView view) { this.view = view; }
         public GridRowInfo FindRow(int rowHandle) => view != null && view.IsValidRowHandle(rowHandle) ? new GridDataRowInfo(view, rowHandle) : null;
-        public GridRowInfo GetInfoByHandle(int rowHandle) => FindRow(rowHandle);
         public int GetLastVisibleRowIndex() => view == null ? -1 : view.RowCount - 1;
     }
     public class GridViewInfo

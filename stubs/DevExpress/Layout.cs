@@ -20,7 +20,6 @@ namespace DevExpress.XtraLayout.Utils
 {
     public enum LayoutVisibility { Always, Never, OnlyInCustomization, OnlyInRuntime }
     public enum LayoutMode { Regular, Flow, Table }
-    public enum LayoutType { Horizontal, Vertical }
     public struct Padding
     {
         public Padding(int all) { Left = Top = Right = Bottom = all; }
@@ -39,9 +38,8 @@ namespace DevExpress.XtraLayout
     public enum SizeConstraintsType { Default, SupportHorzAlignment, Custom }
     public enum TextAlignModeItem { UseParentOptions, AutoSize, CustomSize }
     public enum SimpleLabelAutoSizeMode { None, Horizontal, Vertical, Height }
-    public enum SizingType { Default, Custom }
 
-    public class OptionsTableLayoutItem { public int RowIndex { get; set; } public int ColumnIndex { get; set; } public int RowSpan { get; set; } = 1; public int ColumnSpan { get; set; } = 1; }
+    public class OptionsTableLayoutItem { public int RowIndex { get; set; } public int ColumnIndex { get; set; } public int ColumnSpan { get; set; } = 1; }
     public class RowDefinition
     {
         public RowDefinition() { }
@@ -71,9 +69,9 @@ namespace DevExpress.XtraLayout
     public class ItemImageOptions { public int ImageIndex { get; set; } = -1; public int PressedImageIndex { get; set; } = -1; public object Images { get; set; } public Image Image { get; set; } public DevExpress.Utils.Svg.SvgImage SvgImage { get; set; } public System.Windows.Forms.Padding Padding { get; set; } }
     public class CaptionImageOptions { public int ImageIndex { get; set; } = -1; public Image Image { get; set; } public DevExpress.Utils.Svg.SvgImage SvgImage { get; set; } public Utils.Padding Padding { get; set; } }
     public class BackgroundImageOptions { public DevExpress.Utils.Svg.SvgImage SvgImage { get; set; } public Image Image { get; set; } public bool Visible { get; set; } }
-    public class OptionsCustomizationForm { public Rectangle DesignTimeCustomizationFormPositionAndSize { get; set; } public bool ShowLayoutTreeView { get; set; } = true; }
-    public class OptionsFocus { public bool EnableAutoTabOrder { get; set; } = true; public bool AllowFocusGroups { get; set; } = true; }
-    public class OptionsView { public bool UseDefaultDragAndDropRendering { get; set; } public bool AlwaysScrollActiveControlIntoView { get; set; } = true; public bool DrawItemBorders { get; set; } }
+    public class OptionsCustomizationForm { public Rectangle DesignTimeCustomizationFormPositionAndSize { get; set; } }
+    public class OptionsFocus { }
+    public class OptionsView { public bool AlwaysScrollActiveControlIntoView { get; set; } = true; }
 
     public class ItemCustomDrawEventArgs : EventArgs
     {
@@ -85,7 +83,6 @@ namespace DevExpress.XtraLayout
         public bool Handled { get; set; }
         public void DefaultDraw() { }
     }
-    public delegate void ItemCustomDrawEventHandler(object sender, ItemCustomDrawEventArgs e);
 
     public abstract class BaseLayoutItem : Component, ISupportInitialize
     {
@@ -151,18 +148,14 @@ namespace DevExpress.XtraLayout
         public ContentAlignment ControlAlignment { get; set; }
         public HorzAlignment ContentHorzAlignment { get; set; }
         public VertAlignment ContentVertAlignment { get; set; }
-        public Size ControlMaxSize { get; set; }
-        public Size ControlMinSize { get; set; }
         internal override void ApplyVisibility() { if (control != null && (Owner == null || Owner.initialized)) control.Visible = IsShown; }
     }
     public class EmptySpaceItem : BaseLayoutItem { public EmptySpaceItem() { TextVisible = false; } }
     public class SimpleLabelItem : BaseLayoutItem
     {
         public SimpleLabelAutoSizeMode AutoSizeMode { get; set; }
-        public bool AllowHtmlStringInCaption { get; set; }
     }
     public class SimpleSeparator : BaseLayoutItem { public SimpleSeparator() { TextVisible = false; } }
-    public class SplitterItem : BaseLayoutItem { public bool IsSplit { get; set; } }
 
     public class LayoutGroupItemCollection : Collection<BaseLayoutItem>
     {
@@ -171,7 +164,6 @@ namespace DevExpress.XtraLayout
         public void AddRange(BaseLayoutItem[] items) { foreach (var i in items) Add(i); }
         protected override void InsertItem(int index, BaseLayoutItem item) { item.Parent = group; base.InsertItem(index, item); group.Owner?.ItemsChanged(); }
         protected override void RemoveItem(int index) { this[index].Parent = null; base.RemoveItem(index); group.Owner?.ItemsChanged(); }
-        public BaseLayoutItem FindByName(string name) => this.FirstOrDefault(i => i.Name == name);
     }
 
     public class LayoutGroup : BaseLayoutItem { }
@@ -188,7 +180,6 @@ namespace DevExpress.XtraLayout
         public AppearanceObject AppearanceGroup { get; } = new AppearanceObject();
         public BackgroundImageOptions BackgroundImageOptions { get; } = new BackgroundImageOptions();
         public CaptionImageOptions CaptionImageOptions { get; } = new CaptionImageOptions();
-        public bool ExpandButtonVisible { get; set; }
         public bool Expanded { get; set; } = true;
         public LayoutControlItem AddItem(string text, Control control)
         {
@@ -204,18 +195,12 @@ namespace DevExpress.XtraLayout
         internal IEnumerable<BaseLayoutItem> AllItems() { foreach (var i in Items) { yield return i; if (i is LayoutControlGroup g) foreach (var c in g.AllItems()) yield return c; } }
         internal override void ApplyVisibility() { foreach (var i in Items) i.ApplyVisibility(); }
     }
-    public class TabbedControlGroup : LayoutGroup
-    {
-        public List<LayoutControlGroup> TabPages { get; } = new List<LayoutControlGroup>();
-        public LayoutControlGroup SelectedTabPage { get; set; }
-        public int SelectedTabPageIndex { get; set; }
-    }
 
     public class LayoutControl : Panel, ISupportInitialize, IStyleController
     {
         LayoutControlGroup root;
         Size designSize; bool snapped; internal bool initialized = true; int updating;
-        public LayoutControl() { DoubleBuffered = true; SetStyle(ControlStyles.ResizeRedraw, true); Appearance = new AppearanceObject(); }
+        public LayoutControl() { SetStyle(ControlStyles.SupportsTransparentBackColor, true); DoubleBuffered = true; SetStyle(ControlStyles.ResizeRedraw, true); Appearance = new AppearanceObject(); }
         public LayoutControlGroup Root
         {
             get { return root; }
@@ -243,7 +228,6 @@ namespace DevExpress.XtraLayout
         public void EndUpdate() { if (updating > 0) updating--; if (updating == 0) { PerformLayout(); Invalidate(); } }
         public void BestFit() { }
         public void Clear() { root?.Items.Clear(); }
-        public LayoutControlItem GetItemByControl(Control control) => root?.AllItems().OfType<LayoutControlItem>().FirstOrDefault(i => i.Control == control);
         internal void ItemsChanged() { if (initialized && snapped) { snapped = false; } }
         /// <summary>Takes the designer's sizes and places as the base that resizing starts from.</summary>
         void Snapshot()

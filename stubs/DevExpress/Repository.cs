@@ -96,7 +96,6 @@ namespace DevExpress.XtraEditors.Controls
     {
         public QueryProcessKeyEventArgs(Keys keyData) { KeyData = keyData; }
         public Keys KeyData { get; }
-        public bool IsProcessKey { get; set; }
     }
     public delegate void QueryProcessKeyEventHandler(object sender, QueryProcessKeyEventArgs e);
 
@@ -113,7 +112,6 @@ namespace DevExpress.XtraEditors.Controls
         public string Text { get; }
         public object DataSource { get; set; }
         public bool Handled { get; set; }
-        public void RestoreDataSource() { }
         /// <summary>The matching rows; filled by the editor from its list.</summary>
         public System.Threading.Tasks.Task<List<object>> QuerySuggestions { get; set; } = System.Threading.Tasks.Task.FromResult(new List<object>());
     }
@@ -201,8 +199,6 @@ namespace DevExpress.XtraEditors.Mask
     public class MaskProperties
     {
         public MaskType MaskType { get; set; }
-        public string EditMask { get; set; }
-        public bool UseMaskAsDisplayFormat { get; set; }
     }
 }
 
@@ -221,11 +217,9 @@ namespace DevExpress.XtraEditors.Repository
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public AppearanceObject AppearanceFocused { get; } = new AppearanceObject();
         public AppearanceObject AppearanceDisabled { get; } = new AppearanceObject();
-        public AppearanceObject AppearanceReadOnly { get; } = new AppearanceObject();
         public AppearanceObject AppearanceDropDown { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
-        public FormatInfo EditFormat { get; } = new FormatInfo();
         public bool ReadOnly { get { return readOnly; } set { readOnly = value; NotifyChanged(); } }
         public BorderStyles BorderStyle { get { return borderStyle; } set { borderStyle = value; NotifyChanged(); } }
         public bool AutoHeight { get; set; } = true;
@@ -279,9 +273,7 @@ namespace DevExpress.XtraEditors.Repository
         public TextEditStyles TextEditStyle { get { return textEditStyle; } set { textEditStyle = value; NotifyChanged(); } }
         public CharacterCasing CharacterCasing { get; set; }
         public string NullValuePrompt { get; set; }
-        public bool NullValuePromptShowForEmptyValue { get; set; }
         public bool ValidateOnEnterKey { get; set; }
-        public bool AllowMouseWheel { get; set; } = true;
         public Mask.MaskProperties Mask { get; } = new Mask.MaskProperties();
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new TextEdit());
     }
@@ -295,7 +287,6 @@ namespace DevExpress.XtraEditors.Repository
     {
         public decimal MinValue { get; set; }
         public decimal MaxValue { get; set; }
-        public bool IsFloatValue { get; set; } = true;
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new SpinEdit());
     }
     public class RepositoryItemButtonEdit : RepositoryItemTextEdit
@@ -308,11 +299,8 @@ namespace DevExpress.XtraEditors.Repository
     {
         public RepositoryItemPopupBase() { Buttons.Clear(); Buttons.Add(new EditorButton(ButtonPredefines.Combo)); }
         public bool PopupSizeable { get; set; }
-        public Size PopupFormSize { get; set; }
-        public Size PopupFormMinSize { get; set; }
         public ShowDropDown ShowDropDown { get; set; }
         public PopupWidthMode PopupWidthMode { get; set; }
-        public bool ShowPopupShadow { get; set; }
         public event EventHandler Popup;
         public event CancelEventHandler QueryPopUp;
         public event CancelEventHandler QueryCloseUp;
@@ -345,10 +333,8 @@ namespace DevExpress.XtraEditors.Repository
         public int DropDownRows { get; set; } = 7;
         public BestFitMode BestFitMode { get; set; }
         public int BestFitRowCount { get; set; }
-        public bool ImmediatePopup { get; set; }
         public bool ShowHeader { get; set; } = true;
         public bool ShowFooter { get; set; } = true;
-        public bool ShowLines { get; set; } = true;
         public int ColumnIndent { get; set; }
         public LookUpColumnInfoCollection Columns { get; } = new LookUpColumnInfoCollection();
         public event LookUpEditAutoSearchCompleteEventHandler AutoSearchComplete;
@@ -381,7 +367,6 @@ namespace DevExpress.XtraEditors.Repository
     public class RepositoryItemLookUpEdit : RepositoryItemLookUpEditBase
     {
         public SearchMode SearchMode { get; set; }
-        public int AutoSearchColumnIndex { get; set; }
         public bool UseDropDownRowsAsMaxCount { get; set; }
         public DefaultBoolean AcceptEditorTextAsNewValue { get; set; }
         public void PopulateColumns() { }
@@ -426,8 +411,6 @@ namespace DevExpress.XtraEditors.Repository
         public DefaultBoolean CalendarTimeEditing { get; set; }
         public CalendarView CalendarView { get; set; }
         public DefaultBoolean VistaDisplayMode { get; set; }
-        public DefaultBoolean ShowClear { get; set; }
-        public DefaultBoolean ShowToday { get; set; }
         public RepositoryItemButtonEdit CalendarTimeProperties { get; } = new RepositoryItemButtonEdit();
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new DateEdit());
     }
@@ -435,10 +418,6 @@ namespace DevExpress.XtraEditors.Repository
     {
         string caption;
         public string Caption { get { return caption; } set { caption = value; NotifyChanged(); } }
-        public Controls.CheckStyles CheckStyle { get; set; }
-        public object ValueChecked { get; set; } = true;
-        public object ValueUnchecked { get; set; } = false;
-        public HorzAlignment GlyphAlignment { get; set; }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new CheckEdit());
     }
     public class RepositoryItemToggleSwitch : RepositoryItemCheckEdit
@@ -446,7 +425,6 @@ namespace DevExpress.XtraEditors.Repository
         string onText = "On", offText = "Off";
         public string OnText { get { return onText; } set { onText = value; NotifyChanged(); } }
         public string OffText { get { return offText; } set { offText = value; NotifyChanged(); } }
-        public bool ShowText { get; set; } = true;
         public event EventHandler Toggled;
         internal void RaiseToggled(object sender) { Toggled?.Invoke(sender, EventArgs.Empty); }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new ToggleSwitch());
@@ -459,7 +437,6 @@ namespace DevExpress.XtraEditors.Repository
         public int Columns { get { return columns; } set { columns = value; NotifyChanged(); } }
         public RadioGroupItemsLayout ItemsLayout { get; set; }
         public int ColumnIndent { get; set; }
-        public bool EnableFocusRect { get; set; }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new RadioGroup());
     }
     public class RepositoryItemPictureEdit : RepositoryItem
@@ -469,23 +446,10 @@ namespace DevExpress.XtraEditors.Repository
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new PictureEdit());
     }
     public enum PictureSizeMode { Clip, Stretch, Zoom, StretchHorizontal, StretchVertical, Squeeze }
-    public class RepositoryItemProgressBar : RepositoryItem
-    {
-        public int Minimum { get; set; }
-        public int Maximum { get; set; } = 100;
-        public bool ShowTitle { get; set; }
-    }
     public class RepositoryItemMarqueeProgressBar : RepositoryItem
     {
         public int MarqueeAnimationSpeed { get; set; } = 100;
-        public bool ShowTitle { get; set; }
     }
-    public class RepositoryItemHyperLinkEdit : RepositoryItemButtonEdit
-    {
-        public string Caption { get; set; }
-        public event EventHandler OpenLink;
-    }
-    public class RepositoryItemImageComboBox : RepositoryItemComboBox { }
 
     public class RepositoryItemCollection : Collection<RepositoryItem>
     {
@@ -501,5 +465,4 @@ namespace DevExpress.XtraEditors.Repository
 
 namespace DevExpress.XtraEditors.Controls
 {
-    public enum CheckStyles { Standard, Radio, UserDefined }
 }

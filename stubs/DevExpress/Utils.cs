@@ -86,7 +86,6 @@ namespace DevExpress.Utils
     }
 
     public class SerializableAppearanceObject : AppearanceObject { }
-    public class AppearanceObjectEx : AppearanceObject { }
 
     public class FormatInfo
     {
@@ -137,7 +136,6 @@ namespace DevExpress.Utils
         public Svg.SvgImage this[int index] => list[index];
         public Svg.SvgImage this[string name] => byName.TryGetValue(name, out var i) ? i : null;
         public int Count => list.Count;
-        public Image GetImage(int index) => list[index]?.Render(ImageSize);
         public void BeginInit() { }
         public void EndInit() { }
         public IEnumerator<Svg.SvgImage> GetEnumerator() => list.GetEnumerator();
@@ -192,13 +190,10 @@ namespace DevExpress.Utils
     public class ContextItemImageOptionsCollection
     {
         public ContextItemImageOptions ItemNormal { get; } = new ContextItemImageOptions();
-        public ContextItemImageOptions ItemHovered { get; } = new ContextItemImageOptions();
-        public ContextItemImageOptions ItemPressed { get; } = new ContextItemImageOptions();
-        public ContextItemImageOptions ItemDisabled { get; } = new ContextItemImageOptions();
     }
     public class SimpleContextButton : ContextItem { }
     public class ContextItemCollection : List<ContextItem> { public void AddRange(ContextItem[] items) { base.AddRange(items); } }
-    public class ContextItemCollectionOptions { public int TopPanelPadding { get; set; } public int BottomPanelPadding { get; set; } public bool ShowToolTips { get; set; } public Cursor ItemCursor { get; set; } public Cursor PanelCursor { get; set; } }
+    public class ContextItemCollectionOptions { public bool ShowToolTips { get; set; } public Cursor ItemCursor { get; set; } public Cursor PanelCursor { get; set; } }
     public class ContextItemClickEventArgs : EventArgs
     {
         public ContextItemClickEventArgs(ContextItem item, object dataItem) { Item = item; DataItem = dataItem; }
@@ -239,20 +234,15 @@ namespace DevExpress.Utils
         public ToolTipAnchor ToolTipAnchor { get; set; }
         public ToolTipLocation ToolTipLocation { get; set; }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
-        public AppearanceObject AppearanceTitle { get; } = new AppearanceObject();
-        public int InitialDelay { get; set; } = 500;
         public int AutoPopDelay { get; set; } = 5000;
         public bool AllowHtmlText { get; set; }
         public bool Rounded { get; set; }
-        public bool ShowBeak { get; set; }
-        public static ToolTipController DefaultController { get; } = new ToolTipController();
         internal ToolTipControlInfo RaiseGetActiveObjectInfo(Control c, object obj, Point p)
         {
             var e = new ToolTipControllerGetActiveObjectInfoEventArgs(c, obj, null, p);
             GetActiveObjectInfo?.Invoke(this, e);
             return e.Info;
         }
-        public void HideHint() { }
     }
 }
 
@@ -312,7 +302,6 @@ namespace DevExpress.Utils.Drawing
         public void DrawImage(Image image, Rectangle r) { Graphics.DrawImage(image, r); }
         public void DrawImage(Image image, int x, int y) { Graphics.DrawImage(image, x, y); }
         public void DrawRoundedRectangle(Pen pen, Rectangle r, CornerRadius radius) { Graphics.DrawRectangle(pen, r); }
-        public void FillRoundedRectangle(Rectangle r, CornerRadius radius, Color color) { FillRectangle(color, r); }
     }
 }
 
@@ -329,7 +318,6 @@ namespace DevExpress.Utils.Menu
         public object Tag { get; set; }
         public bool Enabled { get; set; } = true;
         public bool Visible { get; set; } = true;
-        public bool BeginGroup { get; set; }
         public event EventHandler Click;
         public ImageOptionsHolder ImageOptions { get; } = new ImageOptionsHolder();
         internal ToolStripItem ToToolStrip()
@@ -431,7 +419,6 @@ namespace DevExpress.Utils.Layout
         }
         public void SetRow(Control control, int row) { base.SetRow(control, row); }
         public void SetColumn(Control control, int column) { base.SetColumn(control, column); }
-        public void SetCell(Control control, int row, int column) { base.SetRow(control, row); base.SetColumn(control, column); }
         public void BeginInit() { }
         public void EndInit() { Sync(); }
     }
@@ -470,7 +457,6 @@ namespace DevExpress.LookAndFeel
         public string ActiveSkinName => SkinName;
         public void SetSkinStyle(string skinName) { SkinName = skinName; }
         public void SetSkinStyle(string skinName, string paletteName) { SkinName = skinName; }
-        public void SetDefaultStyle() { UseDefaultLookAndFeel = true; }
         public void SetStyle(LookAndFeelStyle style, bool useWindowsXPTheme, bool useDefaultLookAndFeel) { Style = style; UseWindowsXPTheme = useWindowsXPTheme; UseDefaultLookAndFeel = useDefaultLookAndFeel; }
         public void SetStyle(LookAndFeelStyle style, bool useWindowsXPTheme, bool useDefaultLookAndFeel, string skinName) { SetStyle(style, useWindowsXPTheme, useDefaultLookAndFeel); SkinName = skinName; }
     }
@@ -490,7 +476,6 @@ namespace DevExpress.Skins
         public static SkinManager Default { get; } = new SkinManager();
         public List<System.Reflection.Assembly> Assemblies { get; } = new List<System.Reflection.Assembly>();
         public void RegisterAssembly(System.Reflection.Assembly assembly) { if (!Assemblies.Contains(assembly)) Assemblies.Add(assembly); }
-        public static void EnableFormSkins() { }
     }
 }
 
