@@ -892,8 +892,10 @@ namespace DevExpress.XtraEditors
     /// the DisplayMember) and the captions of the visible context buttons at its right; a click on
     /// a caption raises ContextButtonClick.
     /// </summary>
-    public class BaseListBoxControl : ListBox
+    public class BaseListBoxControl : ListBox, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         readonly List<KeyValuePair<Rectangle, ContextItem>> hotButtons = new List<KeyValuePair<Rectangle, ContextItem>>();
         readonly List<int> hotIndex = new List<int>();
         public BaseListBoxControl()

@@ -84,11 +84,26 @@ namespace DevExpress.XtraGrid
 
 namespace DevExpress.XtraGrid.Controls
 {
+    /// <summary>The grid's find box: typing filters the view's rows after FindDelay ms.</summary>
     public class FindControl : UserControl
     {
+        readonly Timer timer = new Timer();
+        bool setting;
+        internal FindControl(GridView view, int delay)
+        {
+            View = view;
+            Height = 28;
+            Padding = new Padding(4);
+            FindEdit.Dock = DockStyle.Fill;
+            Controls.Add(FindEdit);
+            timer.Interval = Math.Max(1, delay);
+            timer.Tick += (s, e) => { timer.Stop(); view.ApplyFindFilter(FindEdit.Text); };
+            FindEdit.EditValueChanged += (s, e) => { if (!setting) { timer.Stop(); timer.Start(); } };
+        }
+        internal void SetText(string text) { setting = true; try { FindEdit.Text = text; } finally { setting = false; } }
         public TextEdit FindEdit { get; } = new TextEdit();
-        public SimpleButton ClearButton { get; } = new SimpleButton();
-        public ColumnView View { get; internal set; }
+        public ColumnView View { get; }
+        protected override void Dispose(bool disposing) { if (disposing) timer.Dispose(); base.Dispose(disposing); }
     }
 }
 

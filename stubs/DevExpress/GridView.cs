@@ -158,7 +158,7 @@ namespace DevExpress.XtraGrid.Views.Base
         protected ColumnView() { Columns = new GridColumnCollection(this); }
         public GridColumnCollection Columns { get; }
         internal int updating;
-        internal IList list;
+        internal IList list, source;
         public override void BeginUpdate() { updating++; }
         public override void EndUpdate() { if (updating > 0) updating--; if (updating == 0) SyncColumns(); }
         internal abstract void SyncColumns();
@@ -441,7 +441,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.CellFormatting += OnCellFormatting;
             g.SelectionChanged += (s, e) => SelectionChanged?.Invoke(this, new Data.SelectionChangedEventArgs(CollectionChangeAction.Refresh, FocusedRowHandle));
             g.ColumnWidthChanged += (s, e) => { var c = ColumnOf(e.Column); if (c != null) ColumnWidthChanged?.Invoke(this, new ColumnEventArgs(c)); };
-            g.ColumnDisplayIndexChanged += (s, e) => { if (updating == 0 && !syncing) ColumnPositionChanged?.Invoke(this, EventArgs.Empty); };
+            g.ColumnDisplayIndexChanged += (s, e) => { var c = ColumnOf(e.Column); if (updating == 0 && !syncing && c != null) ColumnPositionChanged?.Invoke(c, EventArgs.Empty); };
             g.Scroll += (s, e) => CloseEditor();
             g.DataError += (s, e) => e.ThrowException = false;
             g.MouseClick += (s, e) =>
@@ -460,6 +460,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             pendingNew = null;
             var src = g.DataSource;
             if (src is BindingSource bs) list = bs; else list = DevExpress.XtraEditors.DX.ToList(src);
+            source = list;
             if (Columns.Count == 0 && OptionsBehavior.AutoPopulateColumns && list != null) PopulateColumns();
             g.AutoGenerateColumns = false;
             ((DataGridView)g).DataSource = list;
@@ -506,6 +507,7 @@ namespace DevExpress.XtraGrid.Views.Grid
                 foreach (var c in Columns.Where(c => c.Visible).OrderBy(c => c.VisibleIndex < 0 ? int.MaxValue : c.VisibleIndex).ThenBy(c => Columns.IndexOf(c)))
                     if (c.dgv.DisplayIndex != order) c.dgv.DisplayIndex = Math.Min(order++, g.Columns.Count - 1); else order++;
                 g.ColumnHeadersVisible = OptionsView.ShowColumnHeaders;
+                ShowFindPanel(g);
                 g.MultiSelect = OptionsSelection.MultiSelect;
                 g.AutoSizeColumnsMode = OptionsView.ColumnAutoWidth ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None;
                 if (!Appearance.FocusedRow.BackColor.IsEmpty) g.DefaultCellStyle.SelectionBackColor = Appearance.FocusedRow.BackColor;
@@ -517,6 +519,23 @@ namespace DevExpress.XtraGrid.Views.Grid
                 if (RowHeight > 0) g.RowTemplate.Height = RowHeight;
             }
             finally { syncing = false; }
+        }
+        /// <summary>The find box (OptionsFind.AlwaysVisible) sits in the upper part of a taller header band.</summary>
+        void ShowFindPanel(GridControl g)
+        {
+            var find = g.Controls.OfType<XtraGrid.Controls.FindControl>().FirstOrDefault();
+            if (!OptionsFind.AlwaysVisible) { if (find != null) { g.Controls.Remove(find); find.Dispose(); } return; }
+            if (find == null)
+            {
+                find = new XtraGrid.Controls.FindControl(this, OptionsFind.FindDelay);
+                g.Controls.Add(find);
+                g.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing;
+                g.ColumnHeadersHeight = 2 * find.Height + 16; // header text stays visible below the box even where alignment is not honoured
+                g.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft;
+                g.ColumnHeadersDefaultCellStyle.Padding = new System.Windows.Forms.Padding(0, find.Height, 0, 0);
+            }
+            find.Bounds = new Rectangle(0, 0, g.ClientSize.Width, find.Height);
+            find.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
         }
         bool CanAddRows => OptionsView.NewItemRowPosition != NewItemRowPosition.None && OptionsBehavior.AllowAddRows != DefaultBoolean.False && OptionsBehavior.Editable && (list as IBindingList)?.AllowNew == true;
 
@@ -600,15 +619,39 @@ namespace DevExpress.XtraGrid.Views.Grid
         public void ExpandAllGroups() { }
         public void CollapseAllGroups() { }
         /// <summary>Keeps the rows whose shown text contains the given text (DataTable sources).</summary>
+        /// <summary>
+        /// Keeps the rows in which one of the find columns (OptionsFind.FindFilterColumns, "*" for
+        /// all shown columns) contains the text, ignoring case.
+        /// </summary>
         public void ApplyFindFilter(string text)
         {
             FindFilterText = text ?? "";
-            if (!(list is DataView dv)) return;
-            var parts = new List<string>();
+            var find = GridControl?.Controls.OfType<XtraGrid.Controls.FindControl>().FirstOrDefault();
+            if (find != null && find.FindEdit.Text != FindFilterText) find.SetText(FindFilterText);
+            var names = OptionsFind.FindFilterColumns == "*" || string.IsNullOrEmpty(OptionsFind.FindFilterColumns)
+                ? Columns.Where(c => c.Visible).Select(c => c.FieldName).ToList()
+                : OptionsFind.FindFilterColumns.Split(';').Select(n => n.Trim()).ToList();
+            if (source is DataView dv)
+            {
+                var parts = new List<string>();
+                if (FindFilterText.Length > 0)
+                    foreach (var n in names.Where(n => dv.Table.Columns.Contains(n)))
+                        parts.Add("CONVERT([" + n.Replace("]", "\\]") + "], 'System.String') LIKE '%" + FindFilterText.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("*", "[*]") + "%'");
+                try { dv.RowFilter = string.Join(" OR ", parts); } catch (Exception) { }
+                return;
+            }
+            if (source == null || GridControl == null) return;
+            IList shown = source;
             if (FindFilterText.Length > 0)
-                foreach (var c in Columns.Where(c => c.Visible && dv.Table.Columns.Contains(c.FieldName)))
-                    parts.Add("CONVERT([" + c.FieldName.Replace("]", "\\]") + "], 'System.String') LIKE '%" + FindFilterText.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("*", "[*]") + "%'");
-            try { dv.RowFilter = string.Join(" OR ", parts); } catch (Exception) { }
+            {
+                var type = ListBindingHelper.GetListItemType(source) ?? typeof(object);
+                shown = (IList)Activator.CreateInstance(typeof(List<>).MakeGenericType(type));
+                foreach (var row in source)
+                    if (names.Any(n => Convert.ToString(DevExpress.XtraEditors.DX.GetValue(row, n) ?? "").IndexOf(FindFilterText, StringComparison.CurrentCultureIgnoreCase) >= 0)) shown.Add(row);
+            }
+            list = shown;
+            ((DataGridView)GridControl).DataSource = list;
+            lastRow = FocusedRowHandle;
         }
         public List<GridColumn> VisibleColumns => Columns.Where(c => c.Visible).OrderBy(c => c.dgv?.DisplayIndex ?? c.VisibleIndex).ToList();
 
