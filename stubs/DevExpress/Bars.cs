@@ -658,6 +658,7 @@ namespace DevExpress.XtraSplashScreen
     {
         public WaitForm() { FormBorderStyle = FormBorderStyle.None; StartPosition = FormStartPosition.CenterParent; ShowInTaskbar = false; TopMost = true; }
         public virtual void SetCaption(string caption) { }
+        public virtual void SetDescription(string description) { }
         public virtual void ProcessCommand(Enum cmd, object arg) { }
     }
     /// <summary>Shows the wait (or splash) form of the given type over its parent form, and closes it.</summary>
