@@ -260,6 +260,7 @@ namespace BFOnline.Creditor
             this.IsSplitCheckBox.TabIndex = 13;
             this.IsSplitCheckBox.Text = "Bruger Split";
             this.IsSplitCheckBox.UseVisualStyleBackColor = true;
+            this.IsSplitCheckBox.Click += new System.EventHandler(this.IsSplitCheckBox_Click);
             // 
             // lblPhone
             // 
@@ -573,6 +574,7 @@ namespace BFOnline.Creditor
             this.cboCountryCode.Name = "cboCountryCode";
             this.cboCountryCode.Size = new System.Drawing.Size(113, 22);
             this.cboCountryCode.TabIndex = 10;
+            this.cboCountryCode.Leave += new System.EventHandler(this.CboCountryCode_Leave);
             // 
             // grpContact
             // 
@@ -863,6 +865,7 @@ namespace BFOnline.Creditor
             this.dg.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect;
             this.dg.Size = new System.Drawing.Size(875, 217);
             this.dg.TabIndex = 0;
+            this.dg.RowEnter += new System.Windows.Forms.DataGridViewCellEventHandler(this.dg_RowEnter);
             // 
             // ctDocument
             // 
@@ -1085,6 +1088,8 @@ namespace BFOnline.Creditor
             this.SplitList_Kreditor.TabIndex = 1;
             this.SplitList_Kreditor.UseCompatibleStateImageBehavior = false;
             this.SplitList_Kreditor.View = System.Windows.Forms.View.Details;
+            this.SplitList_Kreditor.ColumnWidthChanging += new System.Windows.Forms.ColumnWidthChangingEventHandler(this.SplitList_Kreditor_ColumnWidthChanging);
+            this.SplitList_Kreditor.MouseDoubleClick += new System.Windows.Forms.MouseEventHandler(this.SplitList_User_MouseDoubleClick);
             // 
             // BrugerCol
             // 

@@ -123,6 +123,7 @@ namespace BFOnline.Creditor
             this.StartPosition = FormStartPosition.CenterParent;
             this.Text = "frmCreditor";
             this.FormClosing += new FormClosingEventHandler(this.CreditorForm_FormClosing);
+            this.KeyDown += new KeyEventHandler(this.frmCreditor_KeyDown);
             this.ResumeLayout(false);
             this.PerformLayout();
         }
