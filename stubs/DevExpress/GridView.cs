@@ -465,6 +465,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.AutoGenerateColumns = false;
             ((DataGridView)g).DataSource = list;
             SyncColumns();
+            if (FindFilterText.Length > 0) ApplyFindFilter(FindFilterText);
             lastRow = FocusedRowHandle;
             DataSourceChanged?.Invoke(this, EventArgs.Empty);
         }
