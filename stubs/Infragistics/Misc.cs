@@ -1,0 +1,102 @@
+// Stand-in for Infragistics WinForms Misc controls (buttons, labels, panels, group boxes, tiles),
+// not the vendor's code: each derives from the nearest WinForms control. Written from the callers.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Infragistics.Win.Misc
+{
+    public enum GroupBoxBorderStyle { Default, None, Rectangular3D, RectangularInset, RectangularRaised, RectangularSolid, RectangularDotted, RectangularDashed, HeaderDoubleSolid, HeaderSolid, Office2007Ribbon }
+    public enum GroupBoxHeaderPosition { Default, TopInsideBorder, TopOnBorder, TopOutsideBorder, BottomInsideBorder, BottomOnBorder, BottomOutsideBorder, LeftInsideBorder, LeftOnBorder, LeftOutsideBorder, RightInsideBorder, RightOnBorder, RightOutsideBorder }
+    public enum GroupBoxCaptionAlignment { Default, Near, Center, Far }
+    public enum GroupBoxExpansionIndicator { Default, None, Near, Far }
+    public enum GroupBoxViewStyle { Default, Standard, XP, Office2000, Office2003, Office2007, VisualStudio2005 }
+
+    public class UltraButton : Button
+    {
+        public new Appearance Appearance { get; set; } = new Appearance();
+        public UIElementButtonStyle ButtonStyle { get; set; }
+        public bool UseAppStyling { get; set; }
+        public bool UseOsThemes { get; set; }
+    }
+
+    public class UltraLabel : Label
+    {
+        public new Appearance Appearance { get; set; } = new Appearance();
+        public bool UseAppStyling { get; set; }
+    }
+
+    /// <summary>Panel whose child controls live in ClientArea.</summary>
+    public class UltraPanel : Panel
+    {
+        public UltraPanel()
+        {
+            ClientArea = new Panel { Dock = DockStyle.Fill };
+            ClientArea.Paint += (s, e) => PaintClient?.Invoke(this, e);
+            Controls.Add(ClientArea);
+        }
+
+        public Panel ClientArea { get; }
+        public new Appearance Appearance { get; set; } = new Appearance();
+        public event PaintEventHandler PaintClient;
+    }
+
+    public class UltraGroupBox : GroupBox, ISupportInitialize
+    {
+        public new Appearance Appearance { get; set; } = new Appearance();
+        public Appearance HeaderAppearance { get; set; } = new Appearance();
+        public new GroupBoxBorderStyle BorderStyle { get; set; }
+        public GroupBoxHeaderPosition HeaderPosition { get; set; }
+        public GroupBoxCaptionAlignment CaptionAlignment { get; set; }
+        public GroupBoxViewStyle ViewStyle { get; set; }
+        public string StyleSetName { get; set; }
+        void ISupportInitialize.BeginInit() { }
+        void ISupportInitialize.EndInit() { }
+    }
+
+    /// <summary>Group box that folds to its header: a click on the header toggles Expanded.</summary>
+    public class UltraExpandableGroupBox : UltraGroupBox
+    {
+        private const int HeaderHeight = 21;
+        private bool _expanded = true;
+        private Size _expandedSize;
+
+        public GroupBoxExpansionIndicator ExpansionIndicator { get; set; }
+        public Size ExpandedSize { get => _expanded ? Size : _expandedSize; set { _expandedSize = value; if (_expanded) Size = value; } }
+
+        public event CancelEventHandler ExpandedStateChanging;
+        public event EventHandler ExpandedStateChanged;
+
+        public bool Expanded
+        {
+            get => _expanded;
+            set
+            {
+                if (value == _expanded) return;
+                var e = new CancelEventArgs();
+                ExpandedStateChanging?.Invoke(this, e);
+                if (e.Cancel) return;
+                if (!value) _expandedSize = Size;
+                _expanded = value;
+                Size = value ? _expandedSize : new Size(Width, HeaderHeight);
+                foreach (Control c in Controls) c.Visible = value;
+                ExpandedStateChanged?.Invoke(this, EventArgs.Empty);
+            }
+        }
+
+        protected override void OnMouseClick(MouseEventArgs e)
+        {
+            base.OnMouseClick(e);
+            if (e.Y < HeaderHeight) Expanded = !Expanded;
+        }
+    }
+
+    public class UltraExpandableGroupBoxPanel : Panel { }
+
+    /// <summary>A captioned tile.</summary>
+    public class UltraTile : Panel
+    {
+        public string Caption { get; set; }
+    }
+}

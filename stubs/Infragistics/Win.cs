@@ -1,0 +1,180 @@
+// Stand-in for Infragistics WinForms (Infragistics.Win, Infragistics.Shared, AppStyling), not the
+// vendor's code: appearances are plain property holders, value lists back the combo editors.
+// Written from the callers in this tree.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Infragistics.Win
+{
+    public enum DefaultableBoolean { Default, True, False }
+    public enum GradientStyle { Default, None, Vertical, Horizontal, BackwardDiagonal, ForwardDiagonal, Elliptical, Rectangular, Circular, GlassTop37, GlassTop50 }
+    public enum GradientAlignment { Default, Element, Client, Form }
+    public enum UIElementBorderStyle { Default, None, Dotted, Dashed, Solid, Inset, Raised, InsetSoft, RaisedSoft, Rounded1, Rounded4, TwoColor, WindowsVista }
+    public enum UIElementButtonStyle { Default, Button, Button3D, Flat, Office2007ToggleButton, WindowsVistaButton }
+    public enum HAlign { Default, Left, Center, Right }
+    public enum VAlign { Default, Top, Middle, Bottom }
+    public enum TextTrimming { Default, None, Character, Word, EllipsisCharacter, EllipsisWord, EllipsisPath }
+    public enum HeaderStyle { Default, Standard, WindowsXPCommand, XPThemed, WindowsVista }
+    public enum AutoCompleteMode { Default, None, Append, Suggest, SuggestAppend }
+    public enum Alpha { Default, Opaque, Transparent, UseAlphaLevel }
+    public enum DropDownStyle { Default, DropDown, DropDownList }
+    public enum EmbeddableElementDisplayStyle { Default, Standard, Office2007, WindowsVista }
+
+    /// <summary>Styling of an element: a plain holder that tells its owner when it changes.</summary>
+    public class Appearance
+    {
+        private HAlign _textHAlign;
+        private object _image;
+
+        public Appearance() { }
+        public Appearance(string key) { Key = key; }
+
+        internal event EventHandler Changed;
+
+        public string Key { get; set; }
+        public Color BackColor { get; set; }
+        public Color BackColor2 { get; set; }
+        public Color ForeColor { get; set; }
+        public Color BorderColor { get; set; }
+        public GradientStyle BackGradientStyle { get; set; }
+        public GradientAlignment BackGradientAlignment { get; set; }
+        public TextTrimming TextTrimming { get; set; }
+        public Alpha ThemedElementAlpha { get; set; }
+        public VAlign TextVAlign { get; set; }
+        public FontData FontData { get; } = new FontData();
+
+        /// <summary>An Image, or an index into the owner's image list.</summary>
+        public object Image { get => _image; set { _image = value; Changed?.Invoke(this, EventArgs.Empty); } }
+
+        public HAlign TextHAlign { get => _textHAlign; set { _textHAlign = value; Changed?.Invoke(this, EventArgs.Empty); } }
+
+        public string TextHAlignAsString
+        {
+            get => _textHAlign.ToString();
+            set => TextHAlign = (HAlign)Enum.Parse(typeof(HAlign), value, true);
+        }
+
+        public string TextVAlignAsString
+        {
+            get => TextVAlign.ToString();
+            set => TextVAlign = (VAlign)Enum.Parse(typeof(VAlign), value, true);
+        }
+
+        internal DataGridViewContentAlignment? Alignment
+        {
+            get
+            {
+                switch (_textHAlign)
+                {
+                    case HAlign.Left: return DataGridViewContentAlignment.MiddleLeft;
+                    case HAlign.Center: return DataGridViewContentAlignment.MiddleCenter;
+                    case HAlign.Right: return DataGridViewContentAlignment.MiddleRight;
+                    default: return null;
+                }
+            }
+        }
+    }
+
+    public class FontData
+    {
+        public DefaultableBoolean Bold { get; set; }
+        public string BoldAsString
+        {
+            get => Bold.ToString();
+            set => Bold = (DefaultableBoolean)Enum.Parse(typeof(DefaultableBoolean), value, true);
+        }
+        public string Name { get; set; }
+        public float SizeInPoints { get; set; }
+    }
+
+    /// <summary>One entry of a value list: the value it stands for and the text it shows.</summary>
+    public class ValueListItem
+    {
+        private string _displayText;
+
+        public ValueListItem() { }
+        public ValueListItem(object dataValue) { DataValue = dataValue; }
+        public ValueListItem(object dataValue, string displayText) { DataValue = dataValue; _displayText = displayText; }
+
+        public object DataValue { get; set; }
+        public string DisplayText { get => _displayText ?? DataValue?.ToString() ?? string.Empty; set => _displayText = value; }
+        public object Tag { get; set; }
+        public int Index { get; internal set; } = -1;
+
+        public override string ToString() { return DisplayText; }
+    }
+
+    /// <summary>The items of a combo editor; kept in step with the combo box's own item list.</summary>
+    public class ValueListItemsCollection : IEnumerable<ValueListItem>
+    {
+        private readonly ComboBox.ObjectCollection _items;
+
+        internal ValueListItemsCollection(ComboBox.ObjectCollection items) { _items = items; }
+
+        public int Count => _items.Count;
+        public ValueListItem this[int index] => (ValueListItem)_items[index];
+
+        /// <summary>Adds a value; a ValueListItem is taken as it is, anything else is wrapped.</summary>
+        public ValueListItem Add(object dataValue)
+        {
+            var item = dataValue as ValueListItem ?? new ValueListItem(dataValue);
+            item.Index = _items.Add(item);
+            return item;
+        }
+
+        public ValueListItem Add(object dataValue, string displayText)
+        {
+            var item = new ValueListItem(dataValue, displayText);
+            item.Index = _items.Add(item);
+            return item;
+        }
+
+        public void Remove(ValueListItem item) { _items.Remove(item); Renumber(); }
+        public void RemoveAt(int index) { _items.RemoveAt(index); Renumber(); }
+        public void Clear() { _items.Clear(); }
+
+        private void Renumber()
+        {
+            for (int i = 0; i < _items.Count; i++) ((ValueListItem)_items[i]).Index = i;
+        }
+
+        public IEnumerator<ValueListItem> GetEnumerator()
+        {
+            foreach (ValueListItem item in _items) yield return item;
+        }
+
+        IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
+    }
+}
+
+namespace Infragistics.Shared
+{
+    /// <summary>Replacement texts for the controls' built-in strings.</summary>
+    public class ResourceCustomizer
+    {
+        private readonly Dictionary<string, string> _strings = new Dictionary<string, string>();
+
+        public void SetCustomizedString(string name, string value) { _strings[name] = value; }
+        public string GetCustomizedString(string name) { return _strings.TryGetValue(name, out var s) ? s : null; }
+        public void ResetAllCustomizedStrings() { _strings.Clear(); }
+    }
+}
+
+namespace Infragistics.Win.AppStyling
+{
+    /// <summary>Application styling. Style libraries (.isl) are not applied here: the controls keep
+    /// the WinForms look.</summary>
+    public static class StyleManager
+    {
+        /// <summary>Loads a style library; answers whether the file was there.</summary>
+        public static bool Load(string fileName) { return System.IO.File.Exists(fileName); }
+    }
+}
+
+namespace Infragistics.Win.AppStyling.Styles
+{
+    internal static class NamespaceHolder { }
+}
