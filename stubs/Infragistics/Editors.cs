@@ -41,9 +41,7 @@ namespace Infragistics.Win.UltraWinMaskedEdit
     {
         public string InputMask { get; set; }
         public MaskMode DisplayMode { get; set; }
-        public MaskMode ClipMode { get; set; }
         public EditAsType EditAs { get; set; }
-        public char PromptChar { get; set; } = '_';
         public object Value { get => Text; set => Text = value == null || value == DBNull.Value ? string.Empty : value.ToString(); }
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
@@ -56,45 +54,27 @@ namespace Infragistics.Win.UltraWinEditors
     public class UltraTextEditor : TextBox, ISupportInitialize
     {
         public new Appearance Appearance { get; set; } = new Appearance();
-        public Color BackColorInternal { get => BackColor; set => BackColor = value; }
-        public string NullText { get; set; }
-        public bool AlwaysInEditMode { get; set; }
-        public bool UseAppStyling { get; set; }
-        public bool UseOsThemes { get; set; }
-        public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
-        public UIElementBorderStyle BorderStyle2 { get; set; }
-        public object Value { get => Text; set => Text = value == null || value == DBNull.Value ? string.Empty : value.ToString(); }
-        public event EventHandler ValueChanged;
-        protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); ValueChanged?.Invoke(this, e); }
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
     }
 
-    public enum NumericType { Integer, Double, Decimal }
-
     /// <summary>Number editor: a TextBox whose Value is the number typed, or null when empty and nullable.</summary>
     public class UltraNumericEditor : TextBox, ISupportInitialize
     {
-        public new Appearance Appearance { get; set; } = new Appearance();
         public bool Nullable { get; set; }
         public string NullText { get; set; }
-        public string MaskInput { get; set; }
         public MaskMode MaskClipMode { get; set; }
         public MaskMode MaskDisplayMode { get; set; }
         public char PromptChar { get; set; } = '_';
-        public NumericType NumericType { get; set; }
-        public object MinValue { get; set; }
-        public object MaxValue { get; set; }
 
+        /// <summary>The whole number (or decimal) typed; empty text is null when nullable, else 0.</summary>
         public object Value
         {
             get
             {
                 string t = Text.Trim();
-                if (t.Length == 0) return Nullable ? null : (object)0;
-                if (NumericType == NumericType.Integer && int.TryParse(t, NumberStyles.Integer, CultureInfo.CurrentCulture, out int i)) return i;
-                if (decimal.TryParse(t, NumberStyles.Number, CultureInfo.CurrentCulture, out decimal d))
-                    return NumericType == NumericType.Double ? (object)(double)d : d;
+                if (int.TryParse(t, NumberStyles.Integer, CultureInfo.CurrentCulture, out int i)) return i;
+                if (decimal.TryParse(t, NumberStyles.Number, CultureInfo.CurrentCulture, out decimal d)) return d;
                 return Nullable ? null : (object)0;
             }
             set => Text = value == null || value == DBNull.Value ? string.Empty : Convert.ToString(value, CultureInfo.CurrentCulture);
@@ -114,15 +94,12 @@ namespace Infragistics.Win.UltraWinEditors
         private DateTime _maxDate = new DateTime(9998, 12, 31);
         private EmbeddableEditorBase _editor;
 
-        public new Appearance Appearance { get; set; } = new Appearance();
         public string MaskInput { get; set; }
         public string FormatString { get; set; }
         public char PromptChar { get; set; } = '_';
         public bool Nullable { get; set; } = true;
-        public string NullText { get; set; }
         public AutoFillDate AutoFillDate { get; set; }
         public MaskedEditTabNavigation TabNavigation { get; set; }
-        public bool DropDownCalendarAlignment { get; set; }
         public DateTime MinDate { get => _minDate; set => _minDate = value; }
         public DateTime MaxDate { get => _maxDate; set => _maxDate = value; }
         public EmbeddableEditorBase Editor => _editor ?? (_editor = new EmbeddableEditorBase(() => Value, v => Value = v, this));
@@ -154,8 +131,6 @@ namespace Infragistics.Win.UltraWinEditors
             set => Value = value;
         }
 
-        public bool HasValue => Value != null;
-
         public event EventHandler ValueChanged;
         protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); ValueChanged?.Invoke(this, e); }
         void ISupportInitialize.BeginInit() { }
@@ -167,7 +142,6 @@ namespace Infragistics.Win.UltraWinEditors
     {
         public new Appearance Appearance { get; set; } = new Appearance();
         public Color BackColorInternal { get => BackColor; set => BackColor = value; }
-        public object Value { get => Checked; set => Checked = value is bool b && b; }
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
     }
@@ -182,9 +156,6 @@ namespace Infragistics.Win.UltraWinEditors
         public UltraComboEditor() { _items = new ValueListItemsCollection(base.Items); }
 
         public new ValueListItemsCollection Items => _items;
-        public new Appearance Appearance { get; set; } = new Appearance();
-        public bool UseAppStyling { get; set; }
-        public string NullText { get; set; }
 
         public new AutoCompleteMode AutoCompleteMode
         {
@@ -222,11 +193,9 @@ namespace Infragistics.Win.UltraWinEditors
 
         public event EventHandler ValueChanged;
         public event EventHandler AfterDropDown;
-        public event EventHandler AfterCloseUp;
 
         protected override void OnSelectedIndexChanged(EventArgs e) { base.OnSelectedIndexChanged(e); ValueChanged?.Invoke(this, e); }
         protected override void OnDropDown(EventArgs e) { base.OnDropDown(e); AfterDropDown?.Invoke(this, e); }
-        protected override void OnDropDownClosed(EventArgs e) { base.OnDropDownClosed(e); AfterCloseUp?.Invoke(this, e); }
 
         /// <summary>Clears the text and the selection (the items stay).</summary>
         public void Clear() { SelectedIndex = -1; Text = string.Empty; }
@@ -267,12 +236,8 @@ namespace Infragistics.Win.UltraWinToolTip
 
     public class UltraToolTipInfo
     {
-        public UltraToolTipInfo() { }
-        public UltraToolTipInfo(string toolTipText) { ToolTipText = toolTipText; }
-        public string ToolTipText { get; set; }
         public string ToolTipTextFormatted { get; set; }
         public ToolTipTextStyle ToolTipTextStyle { get; set; }
-        public string ToolTipTitle { get; set; }
     }
 
     /// <summary>Tool tips over a WinForms ToolTip; formatted text shows with its tags removed.</summary>
@@ -280,18 +245,12 @@ namespace Infragistics.Win.UltraWinToolTip
     {
         private readonly ToolTip _tip = new ToolTip();
 
-        public UltraToolTipManager() { }
-        public UltraToolTipManager(IContainer container) { container?.Add(this); }
-
         public int AutoPopDelay { get => _tip.AutoPopDelay; set => _tip.AutoPopDelay = value; }
-        public int InitialDelay { get => _tip.InitialDelay; set => _tip.InitialDelay = value; }
 
         public void SetUltraToolTip(Control control, UltraToolTipInfo info)
         {
-            string text = info == null ? null
-                : info.ToolTipTextStyle == ToolTipTextStyle.Formatted && info.ToolTipTextFormatted != null
-                    ? System.Text.RegularExpressions.Regex.Replace(info.ToolTipTextFormatted.Replace("<br/>", "\n").Replace("<br />", "\n"), "<[^>]+>", string.Empty)
-                    : info.ToolTipText;
+            string text = info?.ToolTipTextFormatted == null ? null
+                : System.Text.RegularExpressions.Regex.Replace(info.ToolTipTextFormatted.Replace("<br/>", "\n").Replace("<br />", "\n"), "<[^>]+>", string.Empty);
             _tip.SetToolTip(control, text);
         }
 

@@ -157,7 +157,6 @@ namespace Infragistics.Win.UltraWinGrid
 
         public int Count => Count0();
         public UltraGridBand this[int index] { get { EnsureFirst(); return _bands[index]; } }
-        public UltraGridBand this[string key] => this.FirstOrDefault(b => string.Equals(b.Key, key, StringComparison.OrdinalIgnoreCase));
 
         /// <summary>Adds a band laid out in the designer; the first one is the grid's only band.</summary>
         public void Add(UltraGridBand band)
@@ -284,13 +283,6 @@ namespace Infragistics.Win.UltraWinGrid
         public void AddRange(object[] columns)
         {
             foreach (UltraGridColumn c in columns) Attach(c);
-        }
-
-        public UltraGridColumn Add(string key)
-        {
-            var c = new UltraGridColumn(key);
-            Attach(c);
-            return c;
         }
 
         private void Attach(UltraGridColumn c)
@@ -435,7 +427,6 @@ namespace Infragistics.Win.UltraWinGrid
 
         /// <summary>Rows are never grouped here, so there is nothing to expand.</summary>
         public void ExpandAll(bool recursive) { }
-        public void CollapseAll(bool recursive) { }
 
         public IEnumerator<UltraGridRow> GetEnumerator() { return List.ToList().GetEnumerator(); }
         IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
@@ -451,12 +442,7 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridBand Band { get; }
         public object ListObject { get; }
         public int Index { get; internal set; }
-        public int ListIndex => Index;
         public CellsCollection Cells => _cells ?? (_cells = new CellsCollection(this));
-        public Appearance Appearance { get; set; } = new Appearance();
-        public bool IsGroupByRow => false;
-        public bool IsDataRow => true;
-        public bool IsActiveRow => Band.Host?.ActiveRow == this;
 
         public bool Selected
         {
@@ -471,11 +457,8 @@ namespace Infragistics.Win.UltraWinGrid
             set { _hidden = value; Band.Host?.SetHidden(this, value); }
         }
 
-        public void Activate() { if (Band.Host != null) Band.Host.ActiveRow = this; }
-
         public object GetCellValue(string key) { return Cells[key]?.Value; }
-        public object GetCellValue(UltraGridColumn column) { return column.GetValue(ListObject); }
-        public string GetCellText(UltraGridColumn column) { return column.Text(column.GetValue(ListObject)); }
+        internal object GetCellValue(UltraGridColumn column) { return column.GetValue(ListObject); }
     }
 
     public class CellsCollection : IEnumerable<UltraGridCell>
@@ -512,9 +495,6 @@ namespace Infragistics.Win.UltraWinGrid
 
         public UltraGridRow Row { get; }
         public UltraGridColumn Column { get; }
-        public Appearance Appearance { get; set; } = new Appearance();
-        public Activation Activation { get; set; }
-
         /// <summary>The value in the bound list; setting it writes the list (a DataRow directly).</summary>
         public object Value
         {
@@ -658,12 +638,6 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridRow Row { get; }
     }
 
-    public class CancelableRowEventArgs : CancelEventArgs
-    {
-        public CancelableRowEventArgs(UltraGridRow row) { Row = row; }
-        public UltraGridRow Row { get; }
-    }
-
     public class DoubleClickRowEventArgs : EventArgs
     {
         public DoubleClickRowEventArgs(UltraGridRow row) { Row = row; }
@@ -692,7 +666,6 @@ namespace Infragistics.Win.UltraWinGrid
     }
 
     public delegate void InitializeLayoutEventHandler(object sender, InitializeLayoutEventArgs e);
-    public delegate void InitializeRowEventHandler(object sender, RowEventArgs e);
     public delegate void RowEventHandler(object sender, RowEventArgs e);
     public delegate void DoubleClickRowEventHandler(object sender, DoubleClickRowEventArgs e);
     public delegate void DoubleClickCellEventHandler(object sender, DoubleClickCellEventArgs e);

@@ -16,7 +16,6 @@ namespace Infragistics.Win.UltraWinListView
     {
         public UltraListViewSubItemColumn(string key) { Key = key; }
         public string Key { get; set; }
-        public string Text { get; set; }
     }
 
     public class UltraListViewSubItem
@@ -66,7 +65,6 @@ namespace Infragistics.Win.UltraWinListView
         public int Add(UltraListViewItem item) { return _view.Items.Add(item.Item).Index; }
         public void Insert(int index, UltraListViewItem item) { _view.Items.Insert(index, item.Item); }
         public void Remove(UltraListViewItem item) { _view.Items.Remove(item.Item); }
-        public void Clear() { _view.Items.Clear(); }
         public IEnumerator<UltraListViewItem> GetEnumerator() { return _view.Items.Cast<ListViewItem>().Select(i => (UltraListViewItem)i.Tag).ToList().GetEnumerator(); }
         IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
     }
@@ -91,7 +89,7 @@ namespace Infragistics.Win.UltraWinListView
 
         public void AddRange(UltraListViewSubItemColumn[] columns)
         {
-            foreach (var c in columns) _view.Columns.Add(c.Key, c.Text ?? c.Key, 200);
+            foreach (var c in columns) _view.Columns.Add(c.Key, c.Key, 200);
         }
     }
 
@@ -158,7 +156,6 @@ namespace Infragistics.Win.UltraWinExplorerBar
     public class UltraExplorerBarGroup
     {
         public string Text { get; set; }
-        public string Key { get; set; }
     }
 
     public class GroupSettings
@@ -171,9 +168,6 @@ namespace Infragistics.Win.UltraWinExplorerBar
         private readonly List<UltraExplorerBarGroup> _groups = new List<UltraExplorerBarGroup>();
         private readonly UltraExplorerBar _bar;
         internal UltraExplorerBarGroupsCollection(UltraExplorerBar bar) { _bar = bar; }
-
-        public int Count => _groups.Count;
-        public UltraExplorerBarGroup this[int index] => _groups[index];
 
         public void AddRange(UltraExplorerBarGroup[] groups)
         {
@@ -242,7 +236,6 @@ namespace Infragistics.Win.UltraWinDataSource
     {
         public UltraDataColumn(string key) { Key = key; }
         public string Key { get; }
-        public Type DataType { get; set; } = typeof(string);
     }
 
     public class UltraDataBand
@@ -253,8 +246,6 @@ namespace Infragistics.Win.UltraWinDataSource
     public class UltraDataColumnsCollection : IEnumerable<UltraDataColumn>
     {
         private readonly List<UltraDataColumn> _columns = new List<UltraDataColumn>();
-        public int Count => _columns.Count;
-        public UltraDataColumn this[int index] => _columns[index];
         public void AddRange(object[] columns) { _columns.AddRange(columns.Cast<UltraDataColumn>()); }
         public IEnumerator<UltraDataColumn> GetEnumerator() { return _columns.GetEnumerator(); }
         IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }

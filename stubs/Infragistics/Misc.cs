@@ -13,18 +13,11 @@ namespace Infragistics.Win.Misc
     public enum GroupBoxExpansionIndicator { Default, None, Near, Far }
     public enum GroupBoxViewStyle { Default, Standard, XP, Office2000, Office2003, Office2007, VisualStudio2005 }
 
-    public class UltraButton : Button
-    {
-        public new Appearance Appearance { get; set; } = new Appearance();
-        public UIElementButtonStyle ButtonStyle { get; set; }
-        public bool UseAppStyling { get; set; }
-        public bool UseOsThemes { get; set; }
-    }
+    public class UltraButton : Button { }
 
     public class UltraLabel : Label
     {
         public new Appearance Appearance { get; set; } = new Appearance();
-        public bool UseAppStyling { get; set; }
     }
 
     /// <summary>Panel whose child controls live in ClientArea.</summary>
@@ -38,13 +31,11 @@ namespace Infragistics.Win.Misc
         }
 
         public Panel ClientArea { get; }
-        public new Appearance Appearance { get; set; } = new Appearance();
         public event PaintEventHandler PaintClient;
     }
 
     public class UltraGroupBox : GroupBox, ISupportInitialize
     {
-        public new Appearance Appearance { get; set; } = new Appearance();
         public Appearance HeaderAppearance { get; set; } = new Appearance();
         public new GroupBoxBorderStyle BorderStyle { get; set; }
         public GroupBoxHeaderPosition HeaderPosition { get; set; }
@@ -66,7 +57,6 @@ namespace Infragistics.Win.Misc
         public Size ExpandedSize { get => _expanded ? Size : _expandedSize; set { _expandedSize = value; if (_expanded) Size = value; } }
 
         public event CancelEventHandler ExpandedStateChanging;
-        public event EventHandler ExpandedStateChanged;
 
         public bool Expanded
         {
@@ -81,7 +71,6 @@ namespace Infragistics.Win.Misc
                 _expanded = value;
                 Size = value ? _expandedSize : new Size(Width, HeaderHeight);
                 foreach (Control c in Controls) c.Visible = value;
-                ExpandedStateChanged?.Invoke(this, EventArgs.Empty);
             }
         }
 

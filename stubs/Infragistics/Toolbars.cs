@@ -24,13 +24,11 @@ namespace Infragistics.Win.UltraWinToolbars
     {
         private string _caption;
         private bool _visible = true;
-        private bool _enabled = true;
 
         internal event EventHandler Changed;
 
         public string Caption { get => _caption; set { _caption = value; Changed?.Invoke(this, EventArgs.Empty); } }
         public bool Visible { get => _visible; set { _visible = value; Changed?.Invoke(this, EventArgs.Empty); } }
-        public bool Enabled { get => _enabled; set { _enabled = value; Changed?.Invoke(this, EventArgs.Empty); } }
         public AppearancesHolder AppearancesSmall { get; } = new AppearancesHolder();
         public AppearancesHolder AppearancesLarge { get; } = new AppearancesHolder();
         public Shortcut Shortcut { get; set; }
@@ -59,7 +57,7 @@ namespace Infragistics.Win.UltraWinToolbars
         /// it is in a manager).</summary>
         public SharedProps SharedProps => Root?._sharedProps ?? _sharedProps;
 
-        public UltraToolbarsManager ToolbarsManager => Collection?.Manager;
+        internal UltraToolbarsManager ToolbarsManager => Collection?.Manager;
         internal ToolsCollection Collection { get; set; }
         internal ToolBase Root => ToolbarsManager != null && ToolbarsManager.Tools.Exists(Key) ? ToolbarsManager.Tools[Key] : null;
     }
@@ -81,8 +79,7 @@ namespace Infragistics.Win.UltraWinToolbars
         internal ToolsCollection(Func<UltraToolbarsManager> manager) { _manager = manager; }
 
         internal UltraToolbarsManager Manager => _manager();
-        public int Count => _tools.Count;
-        public ToolBase this[int index] => _tools[index];
+        internal int Count => _tools.Count;
 
         public ToolBase this[string key]
         {
@@ -128,9 +125,7 @@ namespace Infragistics.Win.UltraWinToolbars
         public Point FloatingLocation { get; set; }
         public Size FloatingSize { get; set; }
         public bool IsMainMenuBar { get; set; }
-        public bool Visible { get; set; } = true;
         public ToolsCollection NonInheritedTools { get; }
-        public ToolsCollection Tools => NonInheritedTools;
         public ToolbarSettings Settings { get; } = new ToolbarSettings();
         internal UltraToolbarsManager Manager { get; set; }
     }
@@ -141,10 +136,6 @@ namespace Infragistics.Win.UltraWinToolbars
         private readonly UltraToolbarsManager _manager;
 
         internal ToolbarsCollection(UltraToolbarsManager manager) { _manager = manager; }
-
-        public int Count => _toolbars.Count;
-        public UltraToolbar this[int index] => _toolbars[index];
-        public UltraToolbar this[string key] => _toolbars.First(t => t.Key == key);
 
         public void AddRange(UltraToolbar[] toolbars)
         {
@@ -258,7 +249,6 @@ namespace Infragistics.Win.UltraWinToolbars
             {
                 item.Text = props.Caption ?? tool.Key;
                 item.Visible = props.Visible;
-                item.Enabled = props.Enabled;
                 var image = (tool.InstanceProps.AppearancesSmall.Appearance.Image ?? props.AppearancesSmall.Appearance.Image) as Image;
                 if (image != null) item.Image = image;
                 item.DisplayStyle = props.DisplayStyle == ToolDisplayStyle.TextOnlyAlways || image == null
@@ -299,7 +289,7 @@ namespace Infragistics.Win.UltraWinToolbars
             Controls.Clear();
             bool vertical = _position == DockedPosition.Left || _position == DockedPosition.Right;
             int size = 0;
-            foreach (var toolbar in _manager.Toolbars.Where(t => t.DockedPosition == _position && t.Visible).Reverse())
+            foreach (var toolbar in _manager.Toolbars.Where(t => t.DockedPosition == _position).Reverse())
             {
                 ToolStrip strip = toolbar.IsMainMenuBar ? new MenuStrip() : new ToolStrip();
                 strip.Dock = vertical ? DockStyle.Left : DockStyle.Top;

@@ -13,15 +13,12 @@ namespace Infragistics.Win
     public enum GradientStyle { Default, None, Vertical, Horizontal, BackwardDiagonal, ForwardDiagonal, Elliptical, Rectangular, Circular, GlassTop37, GlassTop50 }
     public enum GradientAlignment { Default, Element, Client, Form }
     public enum UIElementBorderStyle { Default, None, Dotted, Dashed, Solid, Inset, Raised, InsetSoft, RaisedSoft, Rounded1, Rounded4, TwoColor, WindowsVista }
-    public enum UIElementButtonStyle { Default, Button, Button3D, Flat, Office2007ToggleButton, WindowsVistaButton }
     public enum HAlign { Default, Left, Center, Right }
-    public enum VAlign { Default, Top, Middle, Bottom }
     public enum TextTrimming { Default, None, Character, Word, EllipsisCharacter, EllipsisWord, EllipsisPath }
     public enum HeaderStyle { Default, Standard, WindowsXPCommand, XPThemed, WindowsVista }
     public enum AutoCompleteMode { Default, None, Append, Suggest, SuggestAppend }
     public enum Alpha { Default, Opaque, Transparent, UseAlphaLevel }
     public enum DropDownStyle { Default, DropDown, DropDownList }
-    public enum EmbeddableElementDisplayStyle { Default, Standard, Office2007, WindowsVista }
 
     /// <summary>Styling of an element: a plain holder that tells its owner when it changes.</summary>
     public class Appearance
@@ -29,12 +26,8 @@ namespace Infragistics.Win
         private HAlign _textHAlign;
         private object _image;
 
-        public Appearance() { }
-        public Appearance(string key) { Key = key; }
-
         internal event EventHandler Changed;
 
-        public string Key { get; set; }
         public Color BackColor { get; set; }
         public Color BackColor2 { get; set; }
         public Color ForeColor { get; set; }
@@ -43,7 +36,6 @@ namespace Infragistics.Win
         public GradientAlignment BackGradientAlignment { get; set; }
         public TextTrimming TextTrimming { get; set; }
         public Alpha ThemedElementAlpha { get; set; }
-        public VAlign TextVAlign { get; set; }
         public FontData FontData { get; } = new FontData();
 
         /// <summary>An Image, or an index into the owner's image list.</summary>
@@ -57,11 +49,7 @@ namespace Infragistics.Win
             set => TextHAlign = (HAlign)Enum.Parse(typeof(HAlign), value, true);
         }
 
-        public string TextVAlignAsString
-        {
-            get => TextVAlign.ToString();
-            set => TextVAlign = (VAlign)Enum.Parse(typeof(VAlign), value, true);
-        }
+        public string TextVAlignAsString { get; set; }
 
         internal DataGridViewContentAlignment? Alignment
         {
@@ -86,8 +74,6 @@ namespace Infragistics.Win
             get => Bold.ToString();
             set => Bold = (DefaultableBoolean)Enum.Parse(typeof(DefaultableBoolean), value, true);
         }
-        public string Name { get; set; }
-        public float SizeInPoints { get; set; }
     }
 
     /// <summary>One entry of a value list: the value it stands for and the text it shows.</summary>
@@ -95,14 +81,10 @@ namespace Infragistics.Win
     {
         private string _displayText;
 
-        public ValueListItem() { }
         public ValueListItem(object dataValue) { DataValue = dataValue; }
-        public ValueListItem(object dataValue, string displayText) { DataValue = dataValue; _displayText = displayText; }
 
         public object DataValue { get; set; }
         public string DisplayText { get => _displayText ?? DataValue?.ToString() ?? string.Empty; set => _displayText = value; }
-        public object Tag { get; set; }
-        public int Index { get; internal set; } = -1;
 
         public override string ToString() { return DisplayText; }
     }
@@ -115,31 +97,16 @@ namespace Infragistics.Win
         internal ValueListItemsCollection(ComboBox.ObjectCollection items) { _items = items; }
 
         public int Count => _items.Count;
-        public ValueListItem this[int index] => (ValueListItem)_items[index];
 
         /// <summary>Adds a value; a ValueListItem is taken as it is, anything else is wrapped.</summary>
         public ValueListItem Add(object dataValue)
         {
             var item = dataValue as ValueListItem ?? new ValueListItem(dataValue);
-            item.Index = _items.Add(item);
+            _items.Add(item);
             return item;
         }
 
-        public ValueListItem Add(object dataValue, string displayText)
-        {
-            var item = new ValueListItem(dataValue, displayText);
-            item.Index = _items.Add(item);
-            return item;
-        }
-
-        public void Remove(ValueListItem item) { _items.Remove(item); Renumber(); }
-        public void RemoveAt(int index) { _items.RemoveAt(index); Renumber(); }
         public void Clear() { _items.Clear(); }
-
-        private void Renumber()
-        {
-            for (int i = 0; i < _items.Count; i++) ((ValueListItem)_items[i]).Index = i;
-        }
 
         public IEnumerator<ValueListItem> GetEnumerator()
         {
@@ -158,8 +125,6 @@ namespace Infragistics.Shared
         private readonly Dictionary<string, string> _strings = new Dictionary<string, string>();
 
         public void SetCustomizedString(string name, string value) { _strings[name] = value; }
-        public string GetCustomizedString(string name) { return _strings.TryGetValue(name, out var s) ? s : null; }
-        public void ResetAllCustomizedStrings() { _strings.Clear(); }
     }
 }
 
