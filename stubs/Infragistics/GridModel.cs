@@ -152,25 +152,33 @@ namespace Infragistics.Win.UltraWinGrid
     {
         private readonly List<UltraGridBand> _bands = new List<UltraGridBand>();
         private readonly UltraGridLayout _layout;
+        private UltraGridBand _implicit;
 
         internal BandsCollection(UltraGridLayout layout) { _layout = layout; }
 
         public int Count => Count0();
         public UltraGridBand this[int index] { get { EnsureFirst(); return _bands[index]; } }
 
-        /// <summary>Adds a band laid out in the designer; the first one is the grid's only band.</summary>
+        /// <summary>Adds a band laid out in the designer; the first one is the grid's only band and
+        /// takes the place of the band made when the layout was read before.</summary>
         public void Add(UltraGridBand band)
         {
+            var replaced = _implicit;
+            if (replaced != null) { _bands.Remove(replaced); _implicit = null; }
             band.Layout = _layout;
             band.Index = _bands.Count;
             _bands.Add(band);
+            if (replaced?.Source != null) band.Bind(replaced.Source);
         }
 
         private int Count0() { EnsureFirst(); return _bands.Count; }
 
         private void EnsureFirst()
         {
-            if (_bands.Count == 0) Add(new UltraGridBand("Band 0", -1));
+            if (_bands.Count > 0) return;
+            var band = new UltraGridBand("Band 0", -1);
+            Add(band);
+            _implicit = band;
         }
 
         public IEnumerator<UltraGridBand> GetEnumerator() { EnsureFirst(); return _bands.GetEnumerator(); }

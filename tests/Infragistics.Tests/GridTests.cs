@@ -51,8 +51,15 @@ namespace Infragistics.Tests
             var table = Invoices();
             using (var form = new Form())
             {
-                var grid = Shown(table, form);
-                grid.DisplayLayout.Bands[0].Columns["id"].Hidden = true;
+                // As a designer lays a grid out: settings first, then the band with a hidden column.
+                var grid = new ClickableGrid { Dock = DockStyle.Fill };
+                grid.DisplayLayout.AutoFitStyle = AutoFitStyle.ResizeAllColumns;
+                var band = new UltraGridBand("Band 0", -1);
+                band.Columns.AddRange(new object[] { new UltraGridColumn("id", -1, null, 0, SortIndicator.None, true) });
+                grid.DisplayLayout.BandsSerializer.Add(band);
+                form.Controls.Add(grid);
+                form.Show();
+                grid.DataSource = table;
 
                 grid.ActiveRow = grid.Rows[1];
                 grid.Rows[1].Selected = true;
