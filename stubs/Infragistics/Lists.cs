@@ -74,11 +74,13 @@ namespace Infragistics.Win.UltraWinListView
         private readonly ListView _view;
         internal UltraListViewSelectedItemsCollection(ListView view) { _view = view; }
 
-        public int Count => _view.SelectedItems.Count;
-        public UltraListViewItem this[int index] => (UltraListViewItem)_view.SelectedItems[index].Tag;
+        private List<UltraListViewItem> Items() { return _view.Items.Cast<ListViewItem>().Where(i => i.Selected).Select(i => (UltraListViewItem)i.Tag).ToList(); }
+
+        public int Count => Items().Count;
+        public UltraListViewItem this[int index] => Items()[index];
         public void Add(UltraListViewItem item) { item.Item.Selected = true; }
-        public void Clear() { foreach (ListViewItem i in _view.SelectedItems.Cast<ListViewItem>().ToList()) i.Selected = false; }
-        public IEnumerator<UltraListViewItem> GetEnumerator() { return _view.SelectedItems.Cast<ListViewItem>().Select(i => (UltraListViewItem)i.Tag).ToList().GetEnumerator(); }
+        public void Clear() { foreach (ListViewItem i in _view.Items) i.Selected = false; }
+        public IEnumerator<UltraListViewItem> GetEnumerator() { return Items().GetEnumerator(); }
         IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
     }
 
