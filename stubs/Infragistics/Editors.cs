@@ -53,7 +53,7 @@ namespace Infragistics.Win.UltraWinEditors
     /// <summary>Text editor: a TextBox with a Value.</summary>
     public class UltraTextEditor : TextBox, ISupportInitialize
     {
-        public new Appearance Appearance { get; set; } = new Appearance();
+        public Appearance Appearance { get; set; } = new Appearance();
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
     }

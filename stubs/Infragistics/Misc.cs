@@ -17,7 +17,7 @@ namespace Infragistics.Win.Misc
 
     public class UltraLabel : Label
     {
-        public new Appearance Appearance { get; set; } = new Appearance();
+        public Appearance Appearance { get; set; } = new Appearance();
     }
 
     /// <summary>Panel whose child controls live in ClientArea.</summary>
@@ -37,7 +37,7 @@ namespace Infragistics.Win.Misc
     public class UltraGroupBox : GroupBox, ISupportInitialize
     {
         public Appearance HeaderAppearance { get; set; } = new Appearance();
-        public new GroupBoxBorderStyle BorderStyle { get; set; }
+        public GroupBoxBorderStyle BorderStyle { get; set; }
         public GroupBoxHeaderPosition HeaderPosition { get; set; }
         public GroupBoxCaptionAlignment CaptionAlignment { get; set; }
         public GroupBoxViewStyle ViewStyle { get; set; }

@@ -184,7 +184,8 @@ namespace Infragistics.Win.UltraWinToolbars
         public string SettingsKey { get; set; }
 
         public event ToolClickEventHandler ToolClick;
-        public event BeforeToolbarListDropdownEventHandler BeforeToolbarListDropdown;
+        /// <summary>The strips have no toolbar list to drop down, so this never fires.</summary>
+        public event BeforeToolbarListDropdownEventHandler BeforeToolbarListDropdown { add { } remove { } }
 
         /// <summary>Gives the control a context menu made of the popup tool of that key.</summary>
         public void SetContextMenuUltra(Control control, string key)
