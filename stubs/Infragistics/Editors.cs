@@ -175,11 +175,17 @@ namespace Infragistics.Win.UltraWinEditors
 
         public new ValueListItem SelectedItem { get => base.SelectedItem as ValueListItem; set => base.SelectedItem = value; }
 
-        /// <summary>The selected item's DataValue; setting it selects the item holding that value
-        /// (or showing that text), else shows the value as text.</summary>
+        /// <summary>The DataValue of the item whose text is shown, else the text; setting it selects
+        /// the item holding that value (or showing that text), else shows the value as text.</summary>
         public object Value
         {
-            get => SelectedItem != null ? SelectedItem.DataValue : (Text.Length == 0 ? null : Text);
+            get
+            {
+                if (SelectedItem != null && SelectedItem.DisplayText == Text) return SelectedItem.DataValue;
+                foreach (ValueListItem item in _items)
+                    if (item.DisplayText == Text) return item.DataValue;
+                return Text.Length == 0 ? null : Text;
+            }
             set
             {
                 foreach (ValueListItem item in _items)
