@@ -200,12 +200,11 @@ namespace Infragistics.Win.UltraWinGrid
 
         public string Key { get; }
         public int Index { get; internal set; }
-        public UltraGridLayout Layout { get; internal set; }
+        internal UltraGridLayout Layout { get; set; }
         public ColumnsCollection Columns { get; }
         public ColumnFiltersCollection ColumnFilters { get; }
         public UltraGridOverride Override { get; }
         public bool ColHeadersVisible { get => _colHeadersVisible; set { _colHeadersVisible = value; Layout?.LayoutChanged(); } }
-        public bool Hidden { get; set; }
 
         internal BindingSource Source { get; set; }
         internal RowsCollection Rows { get; set; }
