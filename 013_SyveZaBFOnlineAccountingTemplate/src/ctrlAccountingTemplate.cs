@@ -9,7 +9,7 @@ using Syveza.BFOnline.Library.DTO;
 using Syveza.BFOnline.Library.DTO.CustomList;
 using static Syveza.SharedSession;
 using Syveza.Entities;
-using Syveza.Enumerations;
+using static Syveza.Enumerations;
 using Syveza.BFOnline.Controls;
 using SyveZa.BatchFlow4.Controls.CustomListTemplate;
 using SyveZa.BatchFlow4.Controls.CustomListTemplate.Forms;
@@ -476,13 +476,13 @@ namespace SyveZa.BFOnline.AccountingTemplate
                         dg.Columns[c.ColumnName].Visible = c.ShowInList;
                         switch (c.ColumnType)
                         {
-                            case enumColumnType.String:
+                            case enumColumnType.TEXTFIELD:
                                 break;
-                            case enumColumnType.AutoNumber:
+                            case enumColumnType.UNKNOWN:
                                 break;
                             // Currency columns are right-aligned and use the "N" number format.
                             // The docid column is left unformatted.
-                            case enumColumnType.Currency:
+                            case enumColumnType.CURRENCY:
                                 if (c.ColumnName.ToLower() != "docid")
                                 {
                                     dg.Columns[c.ColumnName].DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
@@ -490,9 +490,9 @@ namespace SyveZa.BFOnline.AccountingTemplate
                                     dg.Columns[c.ColumnName].DefaultCellStyle.Format = "N";
                                 }
                                 break;
-                            case enumColumnType.Int:
+                            case enumColumnType.NUMERIC:
                                 break;
-                            case enumColumnType.Bool:
+                            case enumColumnType.BIT:
                                 break;
                         }
                     }
@@ -1284,7 +1284,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             this.ctDocument.AutoSize = true;
             this.ctDocument.BackColor = System.Drawing.SystemColors.Window;
             this.ctDocument.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.ctDocument.Displaymode = Syveza.BFOnline.Controls.DisplayMode.Preview;
+            this.ctDocument.Displaymode = Syveza.BFOnline.Controls.DisplayMode.Normal;
             this.ctDocument.Dock = System.Windows.Forms.DockStyle.Fill;
             this.ctDocument.Location = new System.Drawing.Point(0, 0);
             this.ctDocument.Name = "ctDocument";

@@ -8,7 +8,7 @@ using DevExpress.XtraGrid.Views.Grid;
 using DevExpress.XtraGrid.Views.Grid.ViewInfo;
 using Syveza;
 using Syveza.Entities;
-using Syveza.Enumerations;
+using static Syveza.Enumerations;
 using AccountingTemplateEntity = Syveza.Entities.AccountingTemplate;
 
 namespace SyveZa.BFOnline.AccountingTemplate

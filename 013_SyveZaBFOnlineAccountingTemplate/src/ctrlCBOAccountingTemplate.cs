@@ -4,7 +4,7 @@ using System.Windows.Forms;
 using BFOnline.AccountingTemplate.Library;
 using Syveza;
 using Syveza.Entities;
-using Syveza.Enumerations;
+using static Syveza.Enumerations;
 using Infragistics.Win;
 using Infragistics.Win.UltraWinEditors;
 using AccountingTemplateEntity = Syveza.Entities.AccountingTemplate;

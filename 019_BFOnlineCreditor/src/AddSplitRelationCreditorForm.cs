@@ -1,7 +1,7 @@
 using Syveza.BFOnline.Controls;
 using Syveza.BFOnline.Library.DTO;
-using Syveza.Invoices;
-using Syveza.SharedSession;
+using static Syveza.Invoices;
+using static Syveza.SharedSession;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -28,7 +28,7 @@ namespace BFOnline.Creditor
             foreach (Entities.User item in Session.Users.Items())
                 UserCombo.Items.Add(item.DisplayName);
             if (_useAllFlows)
-                foreach (Entities.StepflowProfile item in Session.Flow.GetStepFlowProfiles(Syveza.Enumerations.CollectionLoadOption.All))
+                foreach (Entities.StepflowProfile item in Session.Flow.GetStepFlowProfiles(Syveza.Enumerations.CollectionLoadOption.UseCache))
                     FlowCombo.Items.Add(item.Name);
             translate();
             Split_ID = id;

@@ -872,7 +872,7 @@ namespace BFOnline.Creditor
             this.ctDocument.AutoSize = true;
             this.ctDocument.BackColor = System.Drawing.SystemColors.Window;
             this.ctDocument.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.ctDocument.Displaymode = Syveza.BFOnline.Controls.DisplayMode.DisplayApprove;
+            this.ctDocument.Displaymode = Syveza.BFOnline.Controls.DisplayMode.Normal;
             this.ctDocument.Dock = System.Windows.Forms.DockStyle.Fill;
             this.ctDocument.Location = new System.Drawing.Point(0, 0);
             this.ctDocument.Name = "ctDocument";

@@ -467,7 +467,7 @@ namespace BFOnline.Creditor
                         // Number format configuration
                         switch (field.ColumnType)
                         {
-                            case Syveza.Enumerations.enumColumnType.Number:
+                            case Syveza.Enumerations.enumColumnType.NUMERIC:
                                 // docid is numeric, but it is kept out of the "N" format so it
                                 // shows without thousand separators or decimals.
                                 if (field.ColumnName.ToLower() != "docid")
