@@ -4,7 +4,7 @@ using System.Drawing;
 using System.Windows.Forms;
 using Syveza.Entities;
 using Infragistics.Win.UltraWinGrid;
-using Syveza.Invoices;
+using static Syveza.Invoices;
 
 namespace Syveza.BFOnline.Controls.DocumentList
 {
@@ -30,7 +30,7 @@ namespace Syveza.BFOnline.Controls.DocumentList
             // Passes the shared session by ref, so the Document constructor may replace the
             // session object every later caller sees. Each call builds a fresh Document and
             // replaces the grid's previous selection.
-            Document eDoc = new Document(docId, ref Syveza.BFOnline.Library.SharedSession.Session);
+            Document eDoc = new Document(docId, ref Syveza.SharedSession.Session);
 
             // Fill in fields
             DocumentPropertyGrid.SelectedObject = eDoc;

@@ -1,9 +1,6 @@
 using System.Windows.Forms;
 using System.Data.SqlClient;
 
-using CustomControl;
-using Invoices.Ops;
-using Invoices.Transport;
 using Infragistics.Win.UltraWinGrid;
 using Syveza.BFOnline.Library;
 
