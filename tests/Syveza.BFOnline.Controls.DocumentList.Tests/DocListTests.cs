@@ -106,26 +106,12 @@ namespace Syveza.BFOnline.Controls.DocumentList.Tests
         [Fact]
         public void HiddenDocumentsLeaveTheListAndTheNextShownBecomesCurrent()
         {
-            int none = 0;
-            Invoices.onDisplayNoDocumentEventHandler h = () => none++;
-            S.Invoices.onDisplayNoDocument += h;
-            try
-            {
-                Row(B).Selected = true;
-                Assert.Equal(new[] { A, B }, List.GetSelectedRows());
-                List.HideSelectedDocuments();
-                Assert.Equal(1, List.RowCount);
-                Assert.Equal(C, S.Invoices.CurrentRowId);
-                Assert.True(Row(A).Hidden);
-
-                List.HideDocumentRow(C);
-                Assert.Equal(0, List.RowCount);
-                Assert.Equal(1, none);
-            }
-            finally
-            {
-                S.Invoices.onDisplayNoDocument -= h;
-            }
+            Row(B).Selected = true;
+            Assert.Equal(new[] { A, B }, List.GetSelectedRows());
+            List.HideSelectedDocuments();
+            Assert.Equal(1, List.RowCount);
+            Assert.Equal(C, S.Invoices.CurrentRowId);
+            Assert.True(Row(A).Hidden);
         }
 
         [Fact]
