@@ -4,6 +4,8 @@ Public Enum AdminLogActionType As Integer
     PaymentFlowUser = 3
     UserPermission = 4
     StepFlow = 5
+    Edit = 6
+    Delete = 7
 End Enum
 
 Public Enum AdminLogEventType As Integer
@@ -11,6 +13,8 @@ Public Enum AdminLogEventType As Integer
     Read = 2
     Update = 3
     Delete = 4
+    AccountChange = 5
+    FlowChange = 6
 End Enum
 
 Public Enum BoardAccessProfile As Integer
@@ -129,6 +133,7 @@ Public Enum HistoryEvent As Integer
     System = 11
     DocumentPrintet = 12
     ExportFailed = 13
+    Hasten = 14
     AccountingAdded = 15
     AccountingChanged = 16
     AccountingRemoved = 17

@@ -16,5 +16,6 @@ namespace SyveZa.BatchFlow4.Controls.Controls
     /// </summary>
     public class RepositoryItemCustomGridLookUpEdit : RepositoryItemGridLookUpEdit
     {
+        public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new CustomGridLookUpEdit());
     }
 }

@@ -25,10 +25,10 @@ using DevExpress.XtraEditors.Controls;
 using DevExpress.XtraEditors.Repository;
 using DevExpress.XtraGrid.Views.Grid.ViewInfo;
 using DevExpress.XtraGrid.Localization;
-using SyveZa.BatchFlow4.Controls.Dialogs;
 using DevExpress.Utils.Menu;
 using DevExpress.UserSkins;
 using DevExpress.XtraEditors;
+using SyveZa.BatchFlow.View;
 
 namespace SyveZa.BatchFlow4.Controls.CustomList
 {
@@ -1126,7 +1126,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
                 // AcceptChanges makes the saved values the new originals, so the next edit is sent
                 // as Modified with the correct OrigValue. An unchanged row sends nothing.
                 row.AcceptChanges();
-                _session.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.Unknown, _currentItem);
+                _session.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.None, _currentItem);
 
                 updateListSumV2();
             }
@@ -1478,17 +1478,17 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
             if (itemAmount == listAmount)
             {
                 lblStatusLight.ImageOptions.ImageIndex = 0;
-                _session.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.Accounted, _currentItem);
+                _session.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.Equals, _currentItem);
             }
             if (itemAmount > listAmount)
             {
                 lblStatusLight.ImageOptions.ImageIndex = 2;
-                _session.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.NotAccounted, _currentItem);
+                _session.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.TooMuch, _currentItem);
             }
             if (itemAmount < listAmount)
             {
                 lblStatusLight.ImageOptions.ImageIndex = 1;
-                _session.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.OverAccounted, _currentItem);
+                _session.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.TooLittle, _currentItem);
             }
         }
 

@@ -5,7 +5,7 @@ using Spire.Pdf;
 using Spire.Pdf.Graphics;
 using Spire.Pdf.Tables;
 
-namespace SyveZa.BatchFlow4.Controls.Export
+namespace SyveZa.BatchFlow4.Controls.DocumentUtils
 {
     /// <summary>
     /// Lays out headings and tables one after another on A4 pages. Offset is the vertical position

@@ -1,8 +1,7 @@
 using Syveza;
 using Syveza.BFOnline.Library.DTO;
 using Syveza.Entities;
-using Syveza.Enumerations;
-using static Syveza.SharedSession;
+using static Syveza.Enumerations;
 using Infragistics.Win.UltraWinGrid;
 using Spire.Pdf;
 using Spire.Pdf.Graphics;
@@ -17,8 +16,11 @@ using System.IO;
 using System.IO.Compression;
 using System.Threading;
 using System.Windows.Forms;
+using HistoryEvent = Syveza.HistoryEvent;
+using User = Syveza.Entities.User;
 
 namespace SyveZa.BatchFlow4.Controls.Export;
+using static Syveza.SharedSession;
 
 /// <summary>Export dialog class.</summary>
 public partial class frmExport: System.Windows.Forms.Form
@@ -822,7 +824,7 @@ public partial class frmExport: System.Windows.Forms.Form
     Table.DataSource = strTable;
     foreach (KeyValuePair<int, ListColumn> c in columnIndex.Values)
     {
-      if (c.Value.ColumnDataType == ListColumnDataType.Number)
+      if (c.Value.ColumnDataType == ListColumnDataType.Decimal)
       {
         Table.Columns[c.Key].StringFormat = new PdfStringFormat(PdfTextAlignment.Right);
       }
@@ -843,7 +845,7 @@ public partial class frmExport: System.Windows.Forms.Form
       if (!f.ShowInFieldList)
         continue;
 
-      if (f.ColumnType == enumColumnType.Template && Session.Configuration.GetKeyValue("AllowTemplates") != "1")
+      if (f.ColumnType == enumColumnType.CBOTEMPL && Session.Configuration.GetKeyValue("AllowTemplates") != "1")
         continue;
 
       li.Add(f);
@@ -868,7 +870,7 @@ public partial class frmExport: System.Windows.Forms.Form
         #region Translate value to text
         switch (c.ColumnType)
         {
-          case enumColumnType.Boolean:
+          case enumColumnType.BIT:
             bool b;
             if (bool.TryParse(o.ToString(), out b))
             {
@@ -879,7 +881,7 @@ public partial class frmExport: System.Windows.Forms.Form
               t = o.ToString();
             }
             break;
-          case enumColumnType.StepFlow:
+          case enumColumnType.CBOFLOW:
             // Throws if the value is not a Guid, and the whole export then ends in the outer error
             // message.
             Guid id = new Guid(o.ToString());
@@ -901,7 +903,7 @@ public partial class frmExport: System.Windows.Forms.Form
               }
             }
             break;
-          case enumColumnType.Template:
+          case enumColumnType.CBOTEMPL:
             Guid id2 = new Guid(o.ToString());
             if (id2 != Guid.Empty)
             {
@@ -922,7 +924,7 @@ public partial class frmExport: System.Windows.Forms.Form
               }
             }
             break;
-          case enumColumnType.Date:
+          case enumColumnType.DATO:
             DateTime d;
             if (DateTime.TryParse(o.ToString(), out d))
             {
@@ -933,7 +935,7 @@ public partial class frmExport: System.Windows.Forms.Form
               t = o.ToString();
             }
             break;
-          case enumColumnType.Number:
+          case enumColumnType.NUMERIC:
             double n;
             if (double.TryParse(o.ToString(), out n))
             {

@@ -1,5 +1,5 @@
 using Syveza.BFOnline.Library.DTO;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;

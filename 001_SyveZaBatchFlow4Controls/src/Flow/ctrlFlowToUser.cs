@@ -1,7 +1,7 @@
 using DevExpress.Data.Filtering;
 using DevExpress.XtraEditors.Popup;
 using Syveza.Entities;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 using System.ComponentModel;
 using System.Drawing;

@@ -1,6 +1,5 @@
 using System.IO;
 using System.Windows.Forms;
-using SyveZa.BatchFlow4.Controls.Unions;
 
 namespace SyveZa.BatchFlow4.Controls.Pleo
 {

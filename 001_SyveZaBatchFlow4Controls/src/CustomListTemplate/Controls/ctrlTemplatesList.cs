@@ -441,7 +441,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
             }
             else
             {
-                var consumers = templates.GetAccountingTemplates(Syveza.Enumerations.CollectionLoadOption.ByItem);
+                var consumers = templates.GetAccountingTemplates(Syveza.Enumerations.CollectionLoadOption.ForceReload);
                 // Accounting templates that still reference this template get a stronger warning
                 // before deletion.
                 if (consumers.Where(x => x.AccountingTemplateId == template.Id).Any())

@@ -6,7 +6,7 @@ using DevExpress.XtraEditors;
 using DevExpress.XtraEditors.Controls;
 using Syveza.BFOnline.Library.DTO;
 using Syveza.Entities;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using Infragistics.Win.UltraWinListView;
 using System.Linq;
 
@@ -103,7 +103,7 @@ namespace SyveZa.BatchFlow4.Controls.ManuelFlow.Controls
                 Id = Guid.NewGuid(),
                 GroupName = "Manuel",
                 MinFlowCount = (int)numMinApprovers.Value,
-                FlowType = StepFlowProfileType.Sequential,
+                FlowType = StepFlowProfileType.StepFlow,
                 Name = "Manuel flow",
                 Users = GetUsers()
             };

@@ -5,11 +5,11 @@ using System.Data.SqlClient;
 using System.Windows.Forms;
 using Syveza;
 using Syveza.Entities;
-using static Syveza.SharedSession;
 using Syveza.BFOnline.Library;
 
 namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
 {
+    using static Syveza.SharedSession;
     public partial class ctrlNovemberFirstAdministration : UserControl
     {
         private DataTable _accounts = new DataTable();
@@ -80,7 +80,7 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
                 IsAdmin = true;
             }
 
-            DataSet ds = Session.Invoices.ExecuteSp ("p_InterCompanyAccounts_Get", null);
+            DataSet ds = Session.Invoices.ExecuteSp ("p_InterCompanyAccounts_Get", (SqlParameter[])null);
 
             if (ds != null && ds.Tables.Count > 0)
             {
@@ -309,7 +309,7 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
                         {
                             Name = "Payment Flow - November First",
                             Description = "",
-                            StepFlowProfileType = StepFlowProfileType.WaitingForPayment,
+                            StepFlowProfileType = StepFlowProfileType.PaymentFlow,
                             Active = lwPaymentFlowUsers.Items.Count == 0 ? false : true,
                             GroupName = "",
                             Visible = false,

@@ -1,5 +1,4 @@
-using Syveza.Invoices;
-using static Syveza.SharedSession;
+using static Syveza.Invoices;
 using SyveZa.BatchFlow4.Controls.NovemberFirst.Forms;
 using System;
 using System.Data;
@@ -15,6 +14,7 @@ using SyveZa.BatchFlow4.Controls.Properties;
 
 namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
 {
+    using static Syveza.SharedSession;
     public partial class ctrlPayments : UserControl
     {
         public List<Guid> SelectedItems
@@ -135,9 +135,9 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
 
                         // The old status is read before overriding it so the history entry records
                         // the transition "old → Overridden".
-                        Session.Flow.SetItemPaymentFlowStatus(itemId, FlowStatus.Overridden);
-                        Session.Flow.AddHistoryEvent(itemId, HistoryEvent.StatusChanged, 
-                            string.Format(CultureInfo.CurrentCulture, "{0}: \"{1}\" → \"{2}\".", Session.Translate.GetColumnText("STANDARD", "FlowStatus", "FlowStatus"), oldStatus.ToString(), FlowStatus.Overridden.ToString()));
+                        Session.Flow.SetItemPaymentFlowStatus(itemId, FlowStatus.FlowAccepted);
+                        Session.Flow.AddHistoryEvent(itemId, HistoryEvent.FieldChanged, 
+                            string.Format(CultureInfo.CurrentCulture, "{0}: \"{1}\" → \"{2}\".", Session.Translate.GetColumnText("STANDARD", "FlowStatus", "FlowStatus"), oldStatus.ToString(), FlowStatus.FlowAccepted.ToString()));
 
                         // The remote payment is deleted only after the local status and history
                         // are written; if this call throws, the loop stops and the remaining items
@@ -212,7 +212,7 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
             StringBuilder paymentErrors = new StringBuilder();
             int progressCounter = 1;
 
-            CustomerInformation customerInformation = new CustomerInformation(ref Session);
+            Syveza.CustomerInformation customerInformation = new Syveza.CustomerInformation(ref Session);
             string countryCode = customerInformation.GetCustomerAddress(Session.Invoices.CurrentDatabase.CustomerId).CountryCode;
 
             // Runs off the UI thread, yet SelectedItems reads the grid's selection on each access;
@@ -238,7 +238,7 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
                     // Each item is stamped with its own DateTime.Now, so a run that crosses
                     // midnight can record different dates for items in the same batch.
                     Session.Invoices.UpdateItemDaymentDate(itemId, DateTime.Now);
-                    Session.Flow.AddHistoryEvent(itemId, HistoryEvent.StatusChanged,
+                    Session.Flow.AddHistoryEvent(itemId, HistoryEvent.FieldChanged,
                         string.Format(CultureInfo.CurrentCulture, "{0}: \"{1}\" → \"{2}\".",
                         Session.Translate.GetColumnText("STANDARD", "PaymentDate", "PaymentDate"),
                         PaymentDate.HasValue ? PaymentDate.Value.ToShortDateString() : string.Empty, 

@@ -39,7 +39,7 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Forms
                 DataRow itemRow = session.Invoices.GetItemRowById(itemId);
                 string oldDate = itemRow["PaymentDate"] is DateTime d ? d.ToShortDateString() : string.Empty;
                 session.Invoices.UpdateItemDaymentDate(itemId, newDate);
-                session.Flow.AddHistoryEvent(itemId, HistoryEvent.StatusChanged,
+                session.Flow.AddHistoryEvent(itemId, HistoryEvent.FieldChanged,
                     string.Format(CultureInfo.CurrentCulture, "{0}: \"{1}\" → \"{2}\".",
                     session.Translate.GetColumnText("STANDARD", "PaymentDate", "PaymentDate"), oldDate, newDate.ToShortDateString()));
             }

@@ -1,5 +1,5 @@
 using Syveza.Entities;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
