@@ -174,6 +174,10 @@ public partial class frmExport: System.Windows.Forms.Form
     _allowZipExport = allowZipExport;
 
     Changed();
+    CheckBox_Accounting.CheckedChanged += (sender, e) => Changed();
+    CheckBox_Fields.CheckedChanged += (sender, e) => Changed();
+    CheckBox_History.CheckedChanged += (sender, e) => Changed();
+    CheckBox_Notes.CheckedChanged += (sender, e) => Changed();
 
     FormClosing += FrmExport_FormClosing;
   }
