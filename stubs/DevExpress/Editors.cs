@@ -262,7 +262,7 @@ namespace DevExpress.XtraEditors
         internal bool syncing;
         [ThreadStatic] static RepositoryItem pending;
         /// <summary>Makes an editor whose Properties is the given item (a grid column's editor).</summary>
-        internal static BaseEdit CreateFor(RepositoryItem item, Func<BaseEdit> make)
+        public static BaseEdit CreateFor(RepositoryItem item, Func<BaseEdit> make)
         {
             pending = item;
             BaseEdit edit;

@@ -1139,6 +1139,6 @@ namespace DevExpress.XtraGrid.Views.Grid.Drawing
         public GroupRowPainter GroupRow { get; } = new GroupRowPainter();
         public Utils.Drawing.ObjectPainter OpenCloseButton { get; } = new Utils.Drawing.ObjectPainter();
     }
-    public class GridSkinElementsPainter : GridElementsPainter { }
+    public class GridSkinElementsPainter : GridElementsPainter { public GridSkinElementsPainter(DevExpress.XtraGrid.Views.Grid.GridView view) { } }
 }
 namespace DevExpress.XtraGrid.Skins { internal class NamespaceHolder { } }

@@ -369,7 +369,12 @@ namespace DevExpress.XtraEditors.Repository
         public SearchMode SearchMode { get; set; }
         public bool UseDropDownRowsAsMaxCount { get; set; }
         public DefaultBoolean AcceptEditorTextAsNewValue { get; set; }
-        public void PopulateColumns() { }
+        /// <summary>A column for each property of the data source's rows.</summary>
+        public void PopulateColumns()
+        {
+            Columns.Clear();
+            foreach (PropertyDescriptor p in System.Windows.Forms.ListBindingHelper.GetListItemProperties(DataSource)) Columns.Add(new LookUpColumnInfo(p.Name, p.DisplayName));
+        }
         public void ForceInitialize() { NotifyChanged(); }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new LookUpEdit());
     }

@@ -115,7 +115,8 @@ namespace DevExpress.Utils
         public ImageCollection(IContainer container) { container?.Add(this); }
         public Size ImageSize { get; set; } = new Size(16, 16);
         public ImageCollectionStreamer ImageStream { get; set; }
-        public List<Image> Images { get; } = new List<Image>();
+        public ImageList Images { get; } = new ImageList();
+        public class ImageList : List<Image> { public void SetKeyName(int index, string name) { } }
         public void AddImage(Image image) { Images.Add(image); }
         public void AddImage(Image image, string name) { Images.Add(image); }
         public void BeginInit() { }
