@@ -9,6 +9,7 @@ using System.IO;
 using PdfSharp.Drawing;
 using PdfSharp.Fonts;
 using Spire.Pdf;
+using Sharp = PdfSharp.Pdf;
 
 namespace Spire.Pdf.Graphics
 {
@@ -178,24 +179,37 @@ namespace Spire.Pdf.Graphics
     internal XImage X() { return XImage.FromStream(new MemoryStream(_png)); }
   }
 
-  /// <summary>One page of a written document, to be drawn on another page.</summary>
+  /// <summary>One page of a written document as a viewer shows it, turned by its rotation, to be
+  /// drawn on another page.</summary>
   public class PdfTemplate
   {
     readonly byte[] _pdf;
     readonly int _pageNumber;
 
-    internal PdfTemplate(byte[] pdf, int pageNumber, SizeF size)
+    internal PdfTemplate(byte[] pdf, int pageNumber, SizeF size, int rotation)
     {
       _pdf = pdf;
       _pageNumber = pageNumber;
-      Size = size;
+      Rotation = rotation;
+      Size = rotation % 180 == 0 ? size : new SizeF(size.Height, size.Width);
     }
 
     public SizeF Size { get; }
+    internal int Rotation { get; }
 
+    /// <summary>The page's content, unturned: the canvas turns it.</summary>
     internal XPdfForm Form()
     {
-      XPdfForm form = XPdfForm.FromStream(new MemoryStream(_pdf));
+      byte[] pdf = _pdf;
+      if (Rotation != 0)
+      {
+        Sharp.PdfDocument source = PdfSharp.Pdf.IO.PdfReader.Open(new MemoryStream(_pdf), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Modify);
+        source.Pages[_pageNumber - 1].Rotate = 0;
+        var ms = new MemoryStream();
+        source.Save(ms, false);
+        pdf = ms.ToArray();
+      }
+      XPdfForm form = XPdfForm.FromStream(new MemoryStream(pdf));
       form.PageNumber = _pageNumber;
       return form;
     }
@@ -218,6 +232,12 @@ namespace Spire.Pdf.Graphics
         if (_graphics == null)
         {
           _graphics = XGraphics.FromPdfPage(_page.Inner, XGraphicsPdfPageOptions.Append);
+          // A page turned upside down is drawn on upside down, so that it shows upright.
+          if (_page.Rotation == PdfPageRotateAngle.RotateAngle180)
+          {
+            _graphics.TranslateTransform(_page.Size.Width, _page.Size.Height);
+            _graphics.RotateTransform(180);
+          }
           _graphics.TranslateTransform(_page.Margins.Left, _page.Margins.Top);
         }
         _page.Document.Changed();
@@ -248,7 +268,29 @@ namespace Spire.Pdf.Graphics
 
     public void DrawTemplate(PdfTemplate template, PointF location, SizeF size)
     {
-      G.DrawImage(template.Form(), location.X, location.Y, size.Width, size.Height);
+      XGraphicsState state = G.Save();
+      double width = size.Width, height = size.Height;
+      G.TranslateTransform(location.X, location.Y);
+      // The content is turned clockwise by the page's rotation, as a viewer turns the page.
+      switch (template.Rotation)
+      {
+        case 90:
+          G.TranslateTransform(width, 0);
+          G.RotateTransform(90);
+          (width, height) = (height, width);
+          break;
+        case 180:
+          G.TranslateTransform(width, height);
+          G.RotateTransform(180);
+          break;
+        case 270:
+          G.TranslateTransform(0, height);
+          G.RotateTransform(270);
+          (width, height) = (height, width);
+          break;
+      }
+      G.DrawImage(template.Form(), 0, 0, width, height);
+      G.Restore(state);
     }
 
     internal void DrawRectangle(PdfPen pen, PdfBrush brush, RectangleF r)

@@ -273,7 +273,7 @@ namespace Spire.Pdf
     /// <summary>The page as it stands, to be drawn on another page.</summary>
     public PdfTemplate CreateTemplate()
     {
-      return new PdfTemplate(Document.Snapshot(), Document.Pages.IndexOf(this) + 1, Size);
+      return new PdfTemplate(Document.Snapshot(), Document.Pages.IndexOf(this) + 1, Size, (int)Rotation * 90);
     }
 
     internal void CloseCanvas() { _canvas?.Close(); }

@@ -1,4 +1,6 @@
+using System.Drawing;
 using System.IO;
+using System.Reflection;
 using System.Linq;
 using Spire.Pdf.Tables;
 using SyveZa.BatchFlow4.Controls.DocumentUtils;
@@ -47,6 +49,25 @@ namespace SyveZa.BatchFlow4.Controls.Tests
                 Assert.True(page.Width < page.Height);
                 string text = string.Join(" ", page.GetWords().Select(w => w.Text));
                 Assert.Equal("FIELDS Name Value Field 1 Value 1 Field 2 Value 2 NOTES Name Value Field 1 Value 1", text);
+            }
+        }
+
+        [Fact]
+        public void ImageDocumentBecomesAPageTurnedToItsShape()
+        {
+            MethodInfo generate = typeof(SyveZa.BatchFlow4.Controls.Export.frmExport).GetMethod("GeneratePDF", BindingFlags.NonPublic | BindingFlags.Static);
+            foreach (var size in new[] { new Size(300, 100), new Size(100, 300) })
+            {
+                var ms = new MemoryStream();
+                using (var image = new Bitmap(size.Width, size.Height))
+                using (var pdf = (Spire.Pdf.PdfDocument)generate.Invoke(null, new object[] { image }))
+                    pdf.SaveToStream(ms);
+                using (var read = UglyToad.PdfPig.PdfDocument.Open(ms.ToArray()))
+                {
+                    var page = Assert.Single(read.GetPages());
+                    Assert.Equal(size.Width > size.Height, page.Width > page.Height);
+                    Assert.Single(page.GetImages());
+                }
             }
         }
 

@@ -361,13 +361,13 @@ public partial class frmExport: System.Windows.Forms.Form
 
                 SizeF clientSize = page.GetClientSize();
 
-                // Only a rotated page gets its width and height swapped. For example, a 595x842
+                // Only a page turned a quarter gets its width and height swapped. For example, a 595x842
                 // page rotated 90 degrees becomes an 842x595 target page. The landscape test by
                 // itself does not change the size.
                 if ( (clientSize.Width < clientSize.Height && defaultSize.Width > defaultSize.Height) // landscape
                      || page.Rotation != PdfPageRotateAngle.RotateAngle0) // has rotation
                 {
-                  if (page.Rotation != PdfPageRotateAngle.RotateAngle0)
+                  if (page.Rotation == PdfPageRotateAngle.RotateAngle90 || page.Rotation == PdfPageRotateAngle.RotateAngle270)
                   {
                     newSize.Height = defaultSize.Width;
                     newSize.Width = defaultSize.Height;
