@@ -1,8 +1,7 @@
 using Syveza;
 using Syveza.BFOnline.Library.DTO;
 using Syveza.Entities;
-using Syveza.Enumerations;
-using static Syveza.SharedSession;
+using static Syveza.Enumerations;
 using Infragistics.Win.UltraWinGrid;
 using Spire.Pdf;
 using Spire.Pdf.Graphics;
@@ -17,8 +16,11 @@ using System.IO;
 using System.IO.Compression;
 using System.Threading;
 using System.Windows.Forms;
+using HistoryEvent = Syveza.HistoryEvent;
+using User = Syveza.Entities.User;
 
 namespace SyveZa.BatchFlow4.Controls.Export;
+using static Syveza.SharedSession;
 
 /// <summary>Export dialog class.</summary>
 public partial class frmExport: System.Windows.Forms.Form
@@ -172,6 +174,10 @@ public partial class frmExport: System.Windows.Forms.Form
     _allowZipExport = allowZipExport;
 
     Changed();
+    CheckBox_Accounting.CheckedChanged += (sender, e) => Changed();
+    CheckBox_Fields.CheckedChanged += (sender, e) => Changed();
+    CheckBox_History.CheckedChanged += (sender, e) => Changed();
+    CheckBox_Notes.CheckedChanged += (sender, e) => Changed();
 
     FormClosing += FrmExport_FormClosing;
   }
@@ -355,13 +361,13 @@ public partial class frmExport: System.Windows.Forms.Form
 
                 SizeF clientSize = page.GetClientSize();
 
-                // Only a rotated page gets its width and height swapped. For example, a 595x842
+                // Only a page turned a quarter gets its width and height swapped. For example, a 595x842
                 // page rotated 90 degrees becomes an 842x595 target page. The landscape test by
                 // itself does not change the size.
                 if ( (clientSize.Width < clientSize.Height && defaultSize.Width > defaultSize.Height) // landscape
                      || page.Rotation != PdfPageRotateAngle.RotateAngle0) // has rotation
                 {
-                  if (page.Rotation != PdfPageRotateAngle.RotateAngle0)
+                  if (page.Rotation == PdfPageRotateAngle.RotateAngle90 || page.Rotation == PdfPageRotateAngle.RotateAngle270)
                   {
                     newSize.Height = defaultSize.Width;
                     newSize.Width = defaultSize.Height;
@@ -822,7 +828,7 @@ public partial class frmExport: System.Windows.Forms.Form
     Table.DataSource = strTable;
     foreach (KeyValuePair<int, ListColumn> c in columnIndex.Values)
     {
-      if (c.Value.ColumnDataType == ListColumnDataType.Number)
+      if (c.Value.ColumnDataType == ListColumnDataType.Decimal)
       {
         Table.Columns[c.Key].StringFormat = new PdfStringFormat(PdfTextAlignment.Right);
       }
@@ -843,7 +849,7 @@ public partial class frmExport: System.Windows.Forms.Form
       if (!f.ShowInFieldList)
         continue;
 
-      if (f.ColumnType == enumColumnType.Template && Session.Configuration.GetKeyValue("AllowTemplates") != "1")
+      if (f.ColumnType == enumColumnType.CBOTEMPL && Session.Configuration.GetKeyValue("AllowTemplates") != "1")
         continue;
 
       li.Add(f);
@@ -868,7 +874,7 @@ public partial class frmExport: System.Windows.Forms.Form
         #region Translate value to text
         switch (c.ColumnType)
         {
-          case enumColumnType.Boolean:
+          case enumColumnType.BIT:
             bool b;
             if (bool.TryParse(o.ToString(), out b))
             {
@@ -879,7 +885,7 @@ public partial class frmExport: System.Windows.Forms.Form
               t = o.ToString();
             }
             break;
-          case enumColumnType.StepFlow:
+          case enumColumnType.CBOFLOW:
             // Throws if the value is not a Guid, and the whole export then ends in the outer error
             // message.
             Guid id = new Guid(o.ToString());
@@ -901,7 +907,7 @@ public partial class frmExport: System.Windows.Forms.Form
               }
             }
             break;
-          case enumColumnType.Template:
+          case enumColumnType.CBOTEMPL:
             Guid id2 = new Guid(o.ToString());
             if (id2 != Guid.Empty)
             {
@@ -922,7 +928,7 @@ public partial class frmExport: System.Windows.Forms.Form
               }
             }
             break;
-          case enumColumnType.Date:
+          case enumColumnType.DATO:
             DateTime d;
             if (DateTime.TryParse(o.ToString(), out d))
             {
@@ -933,7 +939,7 @@ public partial class frmExport: System.Windows.Forms.Form
               t = o.ToString();
             }
             break;
-          case enumColumnType.Number:
+          case enumColumnType.NUMERIC:
             double n;
             if (double.TryParse(o.ToString(), out n))
             {
