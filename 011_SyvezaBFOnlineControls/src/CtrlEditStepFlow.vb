@@ -16,7 +16,7 @@ Public Class CtrlEditStepFlow
         lvwColumnSorter = New ListViewColumnSorter
 
         SetCaptions()
-        LoadProfiles(Enumerations.CollectionLoadOption.All)
+        LoadProfiles(Enumerations.CollectionLoadOption.ForceReload)
         LoadListView()
         ' This runs last because it clears the loading flag that blocks saving.
         InitializeMasterApprovers()
@@ -83,7 +83,7 @@ Public Class CtrlEditStepFlow
         ' id.
         cboMasterFlow.Items.Add("")
 
-        For Each OneFlow As StepflowProfile In SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.Active)
+        For Each OneFlow As StepflowProfile In SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.UseCache)
             cboMasterFlow.Items.Add(OneFlow)
         Next
     End Sub
@@ -121,7 +121,7 @@ Public Class CtrlEditStepFlow
 
         ' All profiles are loaded here so the new one can be found and opened, even before it is
         ' activated.
-        LoadProfiles(Enumerations.CollectionLoadOption.All)
+        LoadProfiles(Enumerations.CollectionLoadOption.ForceReload)
         LoadListView()
 
         For Each Item As ListViewItem In lw.Items
@@ -195,10 +195,8 @@ Public Class CtrlEditStepFlow
 
         Cursor = Cursors.Default
         If _Add.ShowDialog(Me) = DialogResult.OK Then
-            ' After an edit or delete, only active profiles are reloaded, while Initialize and
-            ' AddProfile load all of them. Inactive profiles drop out of the list until the next
-            ' full load.
-            LoadProfiles(Enumerations.CollectionLoadOption.Active)
+            ' Reloaded from the database, because the profile cache does not see the saved values.
+            LoadProfiles(Enumerations.CollectionLoadOption.ForceReload)
             LoadListView()
         End If
     End Sub
@@ -223,7 +221,7 @@ Public Class CtrlEditStepFlow
         Dim step_flow As StepflowProfile = lw.SelectedItems(0).Tag
         If MessageBox.Show(SharedSession.Session.Translate.GetText("DELETE") & " " & step_flow.Name & "?", SharedSession.Session.Translate.GetText("DELETE"), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             SharedSession.Session.Flow.DeleteStepFlowProfile(step_flow.Id)
-            LoadProfiles(Enumerations.CollectionLoadOption.Active)
+            LoadProfiles(Enumerations.CollectionLoadOption.ForceReload)
             LoadListView()
             SharedSession.Session.Flow.FireonFlowProfilesEdited()
         End If

@@ -24,7 +24,7 @@ Partial Public Class Split
         ' A setting of 1 lists every stepflow profile from the database; any other number lists
         ' only the flows returned for this user's login.
         If CType(SharedSession.Session.Configuration.GetKeyValue("SPLIT_ALL_FLOWS"), Double) = 1 Then
-            For Each f As Entities.StepflowProfile In SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.LoadFromDatabase)
+            For Each f As Entities.StepflowProfile In SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.ForceReload)
                 FlowCombo.Items.Add(f.Name)
             Next
         Else

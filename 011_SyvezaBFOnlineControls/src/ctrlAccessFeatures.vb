@@ -57,7 +57,7 @@ Public Class ctrlAccessFeatures
         RaiseEvent onLeaveFeature()
     End Sub
 
-    Public Sub ShowGroupAccess(Group As Usergroup)
+    Public Sub ShowGroupAccess(Group As Entities.Usergroup)
         For Each c As ctrlAccessFeature In _Controls
             c.ShowGroupAccess(Group)
         Next
@@ -77,7 +77,7 @@ Public Class ctrlAccessFeatures
     ''' Rows with no matching permission, or every row when the call returns Nothing, are cleared so
     ''' values from an earlier object do not remain.
     ''' </summary>
-    Public Sub ShowObjectAccess(ByVal ObjectId As Guid, ByVal Group As Usergroup)
+    Public Sub ShowObjectAccess(ByVal ObjectId As Guid, ByVal Group As Entities.Usergroup)
         Dim prms As List(Of PermissionGroupInfo) = SharedSession.Session.ApiClient.Permissions_GetByObjectAndGroup(ObjectId, Group.Id)
         For Each ctrl As ctrlAccessFeature In _Controls
             Dim feature As Feature = ctrl.Feature

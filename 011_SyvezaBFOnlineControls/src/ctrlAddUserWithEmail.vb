@@ -14,7 +14,7 @@ Public Class ctrlAddUserWithEmail
     Public Event onOK()
     ''' <summary> Raised when user has clicked Cancel button. </summary>
     Public Event onCancel()
-    Private _User As User
+    Private _User As Entities.User
 
     ''' <summary> Initializes components for new user creation. </summary>
     Public Sub Initialize()
@@ -41,7 +41,7 @@ Public Class ctrlAddUserWithEmail
         RaiseEvent onCancel()
     End Sub
 
-    Public ReadOnly Property NewUser As User
+    Public ReadOnly Property NewUser As Entities.User
         Get
             Return _User
         End Get
@@ -75,8 +75,8 @@ Public Class ctrlAddUserWithEmail
 
                 iState = 3
 
-                Dim dbUser As New User(SharedSession.Session)
-                Dim dbUserOLD As New User(SharedSession.Session)
+                Dim dbUser As New Entities.User(SharedSession.Session)
+                Dim dbUserOLD As New Entities.User(SharedSession.Session)
 
                 iState = 4
 
@@ -106,7 +106,7 @@ Public Class ctrlAddUserWithEmail
                 iState = 12
                 ' The user is already saved at this point, so any exception from here on leaves
                 ' the account in place and is only reported with the last iState.
-                Dim oStandardGroup As Usergroup = SharedSession.Session.AccessControl.Usergroups.GetGroup(New System.Guid("44f50b74-e053-4276-8256-3e528b385560"))
+                Dim oStandardGroup As Entities.Usergroup = SharedSession.Session.AccessControl.Usergroups.GetGroup(New System.Guid("44f50b74-e053-4276-8256-3e528b385560"))
 
                 iState = 13
                 'Add the new user to the insert default standard user group
@@ -121,7 +121,7 @@ Public Class ctrlAddUserWithEmail
                 Try
                     ' Only the exact value "1" enables the personal group and home folder.
                     If SharedSession.Session.Configuration.GetKeyValue("AutoCreateUserGroupOnNewUser") = "1" Then
-                        Dim oNewUserGroup As Usergroup = SharedSession.Session.AccessControl.Usergroups.Add(dbUser.DisplayName)
+                        Dim oNewUserGroup As Entities.Usergroup = SharedSession.Session.AccessControl.Usergroups.Add(dbUser.DisplayName)
                         ' The personal group is named after the display name, so the user joins it
                         ' by that same name.
                         dbUser.JoinGroup(dbUser.DisplayName)

@@ -48,7 +48,7 @@ Public Class ctrlCBOSelectFlow
     End Sub
 
     Private Sub LoadProfiles()
-        LoadProfiles(Enumerations.CollectionLoadOption.OnDemand)
+        LoadProfiles(Enumerations.CollectionLoadOption.UseCache)
     End Sub
 
     Private Sub onProfileChangedByCode(ByVal Profileid As Guid)
@@ -95,7 +95,7 @@ Public Class ctrlCBOSelectFlow
         flowtemplate.Active = False
         flowtemplate.Id = Guid.Empty
         flowtemplate.Name = ""
-        flowtemplate.StepFlowProfileType = Enumerations.StepFlowProfileType.Profile
+        flowtemplate.StepFlowProfileType = StepFlowProfileType.StepFlow
         CboFlow.Items.Add(flowtemplate)
 
         For Each Item As Syveza.Entities.StepFlowProfile In SharedSession.Session.Flow.GetStepFlowProfiles(Mode)
@@ -371,7 +371,7 @@ Public Class ctrlCBOSelectFlow
     ''' Each group change reloads the flow list filtered by the new group.
     ''' </summary>
     Private Sub cboFlowGroup_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboFlowGroup.SelectedIndexChanged
-        LoadProfiles(Enumerations.CollectionLoadOption.OnDemand)
+        LoadProfiles(Enumerations.CollectionLoadOption.UseCache)
 
     End Sub
 

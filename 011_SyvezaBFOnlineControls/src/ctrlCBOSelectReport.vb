@@ -2,7 +2,7 @@ Public Class ctrlCBOSelectReport
   Public Sub Initialize()
     ' Clearing first keeps repeated calls from listing a report twice.
     cbo.Items.Clear()
-    For Each Rep As Entities.Report In Library.SharedSession.Session.Reports.Items()
+    For Each Rep As Entities.Report In SharedSession.Session.Reports.Items()
       cbo.Items.Add(Rep)
     Next
   End Sub

@@ -506,7 +506,7 @@ Public Class ctrlCreditor
                     dg.Columns(F.ColumnName).HeaderText = SharedSession.Session.Translate.GetColumnText("STANDARD", F.ColumnName, F.ColumnName)
                     dg.Columns(F.ColumnName).Visible = True
                     Select Case F.ColumnType
-                        Case Enumerations.enumColumnType.coCURRENCY
+                        Case Enumerations.enumColumnType.CURRENCY
                             ' Currency columns are right-aligned and formatted as "N", except the
                             ' docid column.
                             If F.ColumnName.ToLower() <> "docid" Then

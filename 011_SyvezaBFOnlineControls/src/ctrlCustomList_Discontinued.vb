@@ -18,7 +18,7 @@ Public Class ctrlCustomList_Discontinued
     Public Event onAccountingStatusChanged As onAccountingStatusChangedEventHandler
 
     Private AccessFullControl As Boolean = False
-    Private Accountingstatus As ItemAccountingStatus = ItemAccountingStatus.Unknown
+    Private Accountingstatus As ItemAccountingStatus = ItemAccountingStatus.None
     Private ActualValue As Object
     Private AllowAll As Boolean = False
     Private ReadOnly Cache As New Dictionary(Of Guid, Dictionary(Of String, Object))
@@ -361,7 +361,7 @@ Public Class ctrlCustomList_Discontinued
         Profile = Nothing
         Regarding = Nothing
         AccessFullControl = False
-        Accountingstatus = ItemAccountingStatus.Unknown
+        Accountingstatus = ItemAccountingStatus.None
         AllowAll = False
 
         ' Disconnect event handlers 
@@ -529,15 +529,15 @@ Public Class ctrlCustomList_Discontinued
                 Case Is > A
                     btnIcon.Image = lstImg.Images(0)
                     lblResult.Visible = True
-                    Accountingstatus = ItemAccountingStatus.Overbooked
+                    Accountingstatus = ItemAccountingStatus.TooMuch
                 Case Is < A
                     btnIcon.Image = lstImg.Images(1)
                     lblResult.Visible = True
-                    Accountingstatus = ItemAccountingStatus.Incomplete
+                    Accountingstatus = ItemAccountingStatus.TooLittle
                 Case Else
                     btnIcon.Image = lstImg.Images(2)
                     lblResult.Visible = False
-                    Accountingstatus = ItemAccountingStatus.Completed
+                    Accountingstatus = ItemAccountingStatus.Equals
             End Select
 
             lblResult.Text = Math.Round(A - D, 2).ToString("N")
@@ -578,7 +578,7 @@ Public Class ctrlCustomList_Discontinued
             ' Um zu sehen, ob der angemeldete Benutzer die Nutzung der Selective-Checkboxen überspringen kann
             noUseSelectivAccounting = SharedSession.Session.ApiClient.UserUseSelectivAccounting()
 
-            Accountingstatus = ItemAccountingStatus.Unknown
+            Accountingstatus = ItemAccountingStatus.None
             Me.TotalAmount = TotalAmount
             Me.Profile = Profile
             Me.Regarding = Regarding
@@ -804,12 +804,12 @@ Public Class ctrlCustomList_Discontinued
 
                 If B1.Length > 0 Then
                     B1.Append(".")
-                    SharedSession.Session.Flow.AddHistoryEvent(Regarding, HistoryEvent.Added, B1.ToString)
+                    SharedSession.Session.Flow.AddHistoryEvent(Regarding, HistoryEvent.AccountingAdded, B1.ToString)
                 End If
             Else
                 If B.Length > 0 Then
                     B.Append(".")
-                    SharedSession.Session.Flow.AddHistoryEvent(Regarding, HistoryEvent.Modified, B.ToString)
+                    SharedSession.Session.Flow.AddHistoryEvent(Regarding, HistoryEvent.AccountingChanged, B.ToString)
                 End If
             End If
 

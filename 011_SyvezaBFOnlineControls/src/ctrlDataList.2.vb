@@ -253,7 +253,7 @@ Partial Public Class ctrlDataList
                                 For Each attachment As System.Net.Mail.Attachment In mail.Attachments
                                     attachment.Dispose()
                                 Next
-                                UpdateHistoryEvents(Sorted, HistoryEvent.SentEmail)
+                                UpdateHistoryEvents(Sorted, HistoryEvent.DocumentEmailed)
                             Catch ex As Exception
                                 MessageBox.Show(SharedSession.Session.Translate.GetText("ERR_CustomeMail_MSG") & vbCrLf & vbCrLf & ex.Message, SharedSession.Session.Translate.GetText("SEND_MAIL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
@@ -305,7 +305,7 @@ Partial Public Class ctrlDataList
                                 End Try
                             Next
                         End If
-                        UpdateHistoryEvents(Sorted, HistoryEvent.SentEmail)
+                        UpdateHistoryEvents(Sorted, HistoryEvent.DocumentEmailed)
                     Catch exEmail As Exception
                         MessageBox.Show(SharedSession.Session.Translate.GetText("ERR_OUTLOOK_MSG") & vbCrLf & vbCrLf & exEmail.Message, SharedSession.Session.Translate.GetText("SEND_MAIL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     End Try
@@ -393,7 +393,7 @@ Partial Public Class ctrlDataList
                                     export.Result.SaveToFile(file.FileName)
                                 End If
 
-                                UpdateHistoryEvents(Sorted, HistoryEvent.SavedOnFolder)
+                                UpdateHistoryEvents(Sorted, HistoryEvent.DocumentSaved)
                             End If
 
                         End Using

@@ -134,7 +134,7 @@ Partial Public Class ctrlDataList
             End Try
             For Each Field As Syveza.Entities.InvoiceField In InvoiceFields
                 If Field.ShowInList AndAlso
-                        (Field.ColumnType <> Enumerations.enumColumnType.Template OrElse Session.Configuration.GetKeyValue("AllowTemplates") = "1") Then
+                        (Field.ColumnType <> Enumerations.enumColumnType.CBOTEMPL OrElse Session.Configuration.GetKeyValue("AllowTemplates") = "1") Then
                     Dim Column As New DataGridViewTextBoxColumn
                     Column.Name = "Field_" & Field.ColumnName
                     Column.HeaderText = Session.Translate.GetColumnText(Field.ColumnTranslatorProfile, Field.ColumnName, Field.Label)
@@ -142,14 +142,14 @@ Partial Public Class ctrlDataList
                         Column.Tag = GetType(Integer)
                     Else
                         Select Case Field.ColumnType
-                            Case Enumerations.enumColumnType.YesNo : Column.Tag = GetType(Boolean)
-                            Case Enumerations.enumColumnType.DateTime : Column.Tag = GetType(DateTime)
-                            Case Enumerations.enumColumnType.Value : Column.Tag = GetType(Double)
+                            Case Enumerations.enumColumnType.BIT : Column.Tag = GetType(Boolean)
+                            Case Enumerations.enumColumnType.DATO : Column.Tag = GetType(DateTime)
+                            Case Enumerations.enumColumnType.MONEY : Column.Tag = GetType(Double)
                             Case Else : Column.Tag = GetType(String)
                         End Select
                     End If
 
-                    If Field.ColumnType = Enumerations.enumColumnType.Value Then
+                    If Field.ColumnType = Enumerations.enumColumnType.MONEY Then
                         Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                         Column.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     End If
@@ -165,23 +165,23 @@ Partial Public Class ctrlDataList
                     Column.Name = "Accounting_" & c.ColumnName
                     Column.HeaderText = Session.Translate.GetColumnText(AccountingList.Name, c.ColumnName, c.Caption)
                     Select Case c.ColumnDataType
-                        Case Entities.ListColumnDataType.ldtBoolean
+                        Case Entities.ListColumnDataType.Boolean
                             Column.Tag = GetType(Boolean)
-                        Case Entities.ListColumnDataType.ldtDateTime
+                        Case Entities.ListColumnDataType.DATE
                             Column.Tag = GetType(DateTime)
-                        Case Entities.ListColumnDataType.ldtDecimal
+                        Case Entities.ListColumnDataType.Decimal
                             Column.Tag = GetType(Decimal)
-                        Case Entities.ListColumnDataType.ldtGuid
+                        Case Entities.ListColumnDataType.GUID
                             Column.Tag = GetType(Guid)
-                        Case Entities.ListColumnDataType.ldtInteger
+                        Case Entities.ListColumnDataType.Integer
                             Column.Tag = GetType(Integer)
-                        Case Entities.ListColumnDataType.ldtLong
+                        Case Entities.ListColumnDataType.Long
                             Column.Tag = GetType(Long)
                         Case Else
                             Column.Tag = GetType(String)
                     End Select
 
-                    If c.ColumnDataType = Entities.ListColumnDataType.ldtDecimal Then
+                    If c.ColumnDataType = Entities.ListColumnDataType.Decimal Then
                         Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                         Column.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     End If

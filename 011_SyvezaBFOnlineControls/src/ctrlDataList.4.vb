@@ -198,7 +198,7 @@ Partial Public Class ctrlDataList
                         Dim id As Guid = rw.Cells("Id").Value
                         Dim docId As String = rw.Cells("Docid").Value.ToString
                         Dim invoiceNo As String = rw.Cells("InvoiceNo").Value.ToString
-                        Dim actions As List(Of String) = SharedSession.Session.ApiClient.DocumentValidation(id, ExportTarget.Erp)
+                        Dim actions As List(Of String) = SharedSession.Session.ApiClient.DocumentValidation(id, ValidationContext.Export)
                         Dim actits() As String = actions.ToArray
 
                         If actits.Length > 0 Then
@@ -283,9 +283,9 @@ Partial Public Class ctrlDataList
 
             'Set item flow
             For Each i In Documents
-                SharedSession.Session.Flow.SetItemFlowStatus(i, Libraries.Types.FlowStatus.InExportQueue)
+                SharedSession.Session.Flow.SetItemFlowStatus(i, FlowStatus.ExportReady)
 
-                SharedSession.Session.Flow.AddHistoryEvent(i, Libraries.Types.HistoryEvent.ExportInQueue, "")
+                SharedSession.Session.Flow.AddHistoryEvent(i, HistoryEvent.ExportReady, "")
             Next
 
             docList.HideSelectedDocuments()
@@ -334,12 +334,12 @@ Partial Public Class ctrlDataList
                         ' the flow status. Otherwise it is collected and sent in one
                         ' ExportItems call after the loop.
                         If SharedSession.Session.Configuration.GetKeyValue("Export_OldVersion") = "1" Then
-                            SharedSession.Session.Flow.SetItemFlowStatus(i.Key, FlowStatus.InExportQueue)
+                            SharedSession.Session.Flow.SetItemFlowStatus(i.Key, FlowStatus.ExportReady)
                         Else
                             exportList.Add(New ExportRequestDto(i.Key, False, IntegrationType.None))
                         End If
                     End If
-                    SharedSession.Session.Flow.AddHistoryEvent(i.Key, HistoryEvent.ExportInQueue, "")
+                    SharedSession.Session.Flow.AddHistoryEvent(i.Key, HistoryEvent.ExportReady, "")
                 End If
             Next
 
@@ -562,7 +562,7 @@ Partial Public Class ctrlDataList
     End Sub
 
     Private Sub btnMarkNone_Click(sender As Object, e As EventArgs) Handles btnMarkNone.Click
-        SetMarks(ItemMarkColor.NoColor)
+        SetMarks(ItemMarkColor.Blank)
     End Sub
 
     Private Sub btnMarkRed_Click(sender As Object, e As EventArgs) Handles btnMarkRed.Click
@@ -588,7 +588,7 @@ Partial Public Class ctrlDataList
     End Sub
 
     Private Sub btnFilterMarkBlank_Click(sender As Object, e As EventArgs) Handles btnFilterMarkBlank.Click
-        FilterOnMarks(ItemMarkColor.NoColor)
+        FilterOnMarks(ItemMarkColor.Blank)
     End Sub
 
     Private Sub btnFilterMarkYellow_Click(sender As Object, e As EventArgs) Handles btnFilterMarkYellow.Click

@@ -254,7 +254,7 @@ Partial Public Class ctrlDataList
 		Dim _insertId As Guid = CType(CType(session.Invoices.currentRow, DataRow)("Id"), Guid)
 		Dim _button As ToolStripItem = CType(sender, ToolStripItem)
 		Dim _user As Syveza.Entities.User = CType(_button.Tag, Syveza.Entities.User)
-		session.Flow.FlowTo(_user.login, _insertId, SharedInterface.FlowToUserMethod.Me)
+		session.Flow.FlowTo(_user.login, _insertId, FlowToUserMethod.RemoveMe)
 		Dim _body As String = ""
 	End Sub
 

@@ -46,7 +46,7 @@ Public Class ctrlDeclineNote
     End Sub
 
     Private Sub Recheck()
-        If Mode = DeclineNoteDisplayMode.RESEND Then
+        If Mode = DeclineNoteDisplayMode.DisplayMandatory Then
             If txtMessage.Text.Trim.Length >= Minimum Then
                 btnOK.Enabled = True
                 Label_Count.ForeColor = Color.Green

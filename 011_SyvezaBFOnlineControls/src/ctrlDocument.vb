@@ -496,7 +496,7 @@ Public Class ctrldocument
                 Dim accIsOn As Boolean = CBool(SharedSession.Session.UserSettings.GetSetting("SHOW_ACCOUNTING", Boolean.FalseString).Value)
                 If (SharedSession.Session.Configuration.GetKeyValue("ACCOUNTING_KEEP_OPEN") = "1") And accIsOn Then
                     btnAcounting.Checked = True
-                    SharedSession.Session.Accounting.FireonDisplayAccounting(DisplayAccounting.Display, Guid.Empty, CallSign)
+                    SharedSession.Session.Accounting.FireonDisplayAccounting(DisplayAccounting.Show, Guid.Empty, CallSign)
                 End If
             Else
                 btnAcounting.Visible = False
@@ -831,13 +831,13 @@ Public Class ctrldocument
     Private Sub btnShowDoc_Click(sender As Object, e As EventArgs) Handles btnShowDoc.Click
         Try
             If btnShowDoc.Checked Then
-                RaiseEvent onCollapse(Enumerations.CollapseMode.Collapse)
+                RaiseEvent onCollapse(Enumerations.CollapseMode.Close)
                 btnShowDoc.Checked = False
                 _AutoShowDoc = False
                 ControlPanel.Visible = False
                 onDisplayNoDocument(True)
             Else
-                RaiseEvent onCollapse(Enumerations.CollapseMode.Expand)
+                RaiseEvent onCollapse(Enumerations.CollapseMode.Open)
                 btnShowDoc.Checked = True
                 _AutoShowDoc = True
                 DisplayFile(_LastFile, True)
@@ -981,7 +981,7 @@ Public Class ctrldocument
             Mail.Attachments.Add(_LastFile.LocalReadonlyFilePath)
             Mail.Display()
 
-            SharedSession.Session.Flow.AddHistoryEvent(SharedSession.Session.Invoices.CurrentRowId, HistoryEvent.Email, "")
+            SharedSession.Session.Flow.AddHistoryEvent(SharedSession.Session.Invoices.CurrentRowId, HistoryEvent.DocumentEmailed, "")
         Catch ex As Exception
             MessageBox.Show(SharedSession.Session.Translate.GetText("ERR_OUTLOOK_MSG") & ControlChars.NewLine & ex.Message, SharedSession.Session.Translate.GetText("SEND_MAIL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
@@ -1005,7 +1005,7 @@ Public Class ctrldocument
                     Case webView.Visible
                         Await webView.CoreWebView2.ExecuteScriptAsync("window.print();")
                 End Select
-                SharedSession.Session.Flow.AddHistoryEvent(SharedSession.Session.Invoices.CurrentRowId, HistoryEvent.Print, "")
+                SharedSession.Session.Flow.AddHistoryEvent(SharedSession.Session.Invoices.CurrentRowId, HistoryEvent.DocumentPrintet, "")
             Catch ex As Exception
                 SharedSession.Session.Exceptions.Report("ctrlDocument.PrintDocument():" & ex.Message, ex)
             End Try
@@ -1177,7 +1177,7 @@ Public Class ctrldocument
                 Else
                     btnAcounting.Checked = True
                     SharedSession.Session.UserSettings.SetValue("SHOW_ACCOUNTING", Boolean.TrueString)
-                    SharedSession.Session.Accounting.FireonDisplayAccounting(DisplayAccounting.Display, _LastFile.ItemId, CallSign)
+                    SharedSession.Session.Accounting.FireonDisplayAccounting(DisplayAccounting.Show, _LastFile.ItemId, CallSign)
                 End If
             Catch ex As Exception
                 SharedSession.Session.Exceptions.Report("CtrlDocument.BtnAccountingClick():" & ex.Message, ex)
@@ -1196,7 +1196,7 @@ Public Class ctrldocument
         Try
             Dim Mode As DisplayAccounting = DisplayAccounting.Hide
 
-            If btnAcounting.Checked AndAlso btnAcounting.Visible Then Mode = DisplayAccounting.Display
+            If btnAcounting.Checked AndAlso btnAcounting.Visible Then Mode = DisplayAccounting.Show
 
             SharedSession.Session.Accounting.FireonDisplayAccounting(Mode, Item, CallSign)
 
@@ -1212,10 +1212,10 @@ Public Class ctrldocument
         Try
             If btnCollapse.Checked Then
                 btnCollapse.Checked = False
-                RaiseEvent onCollapse(Enumerations.CollapseMode.Expand)
+                RaiseEvent onCollapse(Enumerations.CollapseMode.Open)
             Else
                 btnCollapse.Checked = True
-                RaiseEvent onCollapse(Enumerations.CollapseMode.Collapse)
+                RaiseEvent onCollapse(Enumerations.CollapseMode.Close)
             End If
 
         Catch ex As Exception

@@ -18,7 +18,7 @@ Public Class ctrlFlowChooser
         ' removes.
         SetCaptions()
         FlowAll.Initialize()
-        FlowAll.LoadList(Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.All))
+        FlowAll.LoadList(Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.UseCache))
 
         FlowHistory.Initialize()
         If CreditorName.Trim <> "" Then

@@ -36,16 +36,16 @@ Public Class ctrlJobEdit
         RunEvery.Text = Job.RunEvery.ToString
         ' A RunStep outside these four cases leaves RunInterval with no selection.
         Select Case (Job.RunStep)
-            Case SchedulInterval.Minutes
+            Case SchedulInterval.Minute
                 RunInterval.SelectedIndex = 0
 
-            Case SchedulInterval.Hours
+            Case SchedulInterval.Hour
                 RunInterval.SelectedIndex = 1
 
-            Case SchedulInterval.Days
+            Case SchedulInterval.Day
                 RunInterval.SelectedIndex = 2
 
-            Case SchedulInterval.Months
+            Case SchedulInterval.Month
                 RunInterval.SelectedIndex = 3
         End Select
         RunWeekends.Checked = Job.RunWeekends
@@ -78,16 +78,16 @@ Public Class ctrlJobEdit
         ' SelectedIndex -1, meaning no selection, leaves RunStep at its previous value.
         Select Case (RunInterval.SelectedIndex)
             Case 0
-                _Job.RunStep = SchedulInterval.Minutes
+                _Job.RunStep = SchedulInterval.Minute
 
             Case 1
-                _Job.RunStep = SchedulInterval.Hours
+                _Job.RunStep = SchedulInterval.Hour
 
             Case 2
-                _Job.RunStep = SchedulInterval.Days
+                _Job.RunStep = SchedulInterval.Day
 
             Case 3
-                _Job.RunStep = SchedulInterval.Months
+                _Job.RunStep = SchedulInterval.Month
         End Select
         _Job.RunWeekends = RunWeekends.Checked
 

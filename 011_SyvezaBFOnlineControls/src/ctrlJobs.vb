@@ -99,7 +99,7 @@ Public Class ctrlJobs
         itmJob.Rundate = thisMinute.AddHours(1)
         itmJob.RunEvery = 1
         itmJob.RunWeekends = False
-        itmJob.RunStep = Syveza.BFOnline.Library.SchedulInterval.Hour
+        itmJob.RunStep = SchedulInterval.Hour
 
         SharedSession.Session.Jobs.Add(itmJob)
         ShowJobs()

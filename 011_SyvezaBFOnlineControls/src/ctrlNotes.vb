@@ -368,7 +368,7 @@ Public Class ctrlNotes
                         CInt(SharedSession.Session.Invoices.CurrentRow("flowstatus")) < 2 Then
                         ' The history event is written only when RemoveNote reports success.
                         If SharedSession.Session.Notes.RemoveNote(nGuid) Then
-                            SharedSession.Session.Flow.AddHistoryEvent(_Regarding, HistoryEvent.NoteDeleted, note.Substring(0, lngth))
+                            SharedSession.Session.Flow.AddHistoryEvent(_Regarding, HistoryEvent.NoteRemoved, note.Substring(0, lngth))
                         End If
                     Else
                         errorlist.AppendFormat(CultureInfo.CurrentCulture,

@@ -20,7 +20,7 @@ Public Class ctrlObjectSecurity
     ''' </summary>
     Public Sub Initialize(ObjectId As Guid)
         _ObjectId = ObjectId
-        ctAccess.Initialize(FeatureType.ObjectFeature)
+        ctAccess.Initialize(FeatureType.OBJECT)
         LoadGroups()
     End Sub
 

@@ -35,7 +35,7 @@ Public Class ctrlStepFlowProfilesTree
             End If
         Next
 
-        For Each prof As Entities.StepflowProfile In SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.Default)
+        For Each prof As Entities.StepflowProfile In SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.UseCache)
             If prof.Active AndAlso prof.Visible Then
                 ' Lookup by key returns Nothing when no node matches, which triggers the fallback.
                 Dim root As TreeNode = tree.Nodes.Item(prof.GroupName)

@@ -17,7 +17,7 @@ Public Class ctrlSuperSearchField
         lblCaption.Text = Session.Translate.GetColumnText("STANDARD", field.ColumnName, field.ColumnName)
         _field = field
         Select Case field.ColumnType
-            Case Enumerations.enumColumnType.BOL
+            Case Enumerations.enumColumnType.BIT
                 ' Items are rebuilt in a fixed order (blank, yes, no) because GetBolValue maps by
                 ' index, not by text.
                 cboBol.Items.Clear()
@@ -25,13 +25,13 @@ Public Class ctrlSuperSearchField
                 cboBol.Items.Add(Session.Translate.GetText("YES"))
                 cboBol.Items.Add(Session.Translate.GetText("NO"))
                 panel_Boolean.Visible = True
-            Case Enumerations.enumColumnType.Datetime
+            Case Enumerations.enumColumnType.DATO
                 panel_Date.Visible = True
-            Case Enumerations.enumColumnType.Number
+            Case Enumerations.enumColumnType.MONEY
                 panel_number.Visible = True
-            Case Enumerations.enumColumnType.Text
+            Case Enumerations.enumColumnType.TEXTFIELD
                 panel_Text.Visible = True
-            Case Enumerations.enumColumnType.CRED
+            Case Enumerations.enumColumnType.CREDITOR
                 panel_Text.Visible = True
                 btnTxtSearch.Visible = True
             Case Else

@@ -43,7 +43,7 @@ Public Class ctrlTasklist
             ' Appends after the last shown task: with three tasks listed, the new one gets index
             ' 3.
             TaskListItem.TaskIndex = lw.Items.Count
-            TaskListItem.TaskType = TaskType.SEND_EMAIL
+            TaskListItem.TaskType = TaskType.EmailReport
             _Job.TaskList.Save(TaskListItem)
 
             LoadTasks()
@@ -80,7 +80,7 @@ Public Class ctrlTasklist
 
         ' Only e-mail reports can be edited; other task types are ignored.
         Select Case _Task.TaskType
-            Case TaskType.SEND_EMAIL
+            Case TaskType.EmailReport
                 Dim Dlg As New frmTaskEmailReport
                 Dim Email As New Entities.Tasks.EmailReport(SharedSession.Session)
 

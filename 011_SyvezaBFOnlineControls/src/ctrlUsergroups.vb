@@ -173,7 +173,7 @@ Public Class ctrlUsergroups
 
     Private Sub BtnAdminLog_Click(sender As Object, e As EventArgs) Handles btnAdminLog.Click
         Dim frm As New frmAdminLog
-        frm.InitializeData(AdminLogActionType.Groups)
+        frm.InitializeData(AdminLogActionType.Group)
         frm.ShowDialog()
     End Sub
 

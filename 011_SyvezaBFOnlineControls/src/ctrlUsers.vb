@@ -15,7 +15,7 @@ Public Class ctrlUsers
     Private Sub initialize()
         ' Only users with the SHOWLOGS permission may see the user log
         If CType(SharedSession.Session.AccessControl.Permissions.GetPermission("SHOWLOGS"), Entities.AccessProfile).Read = True Then
-            CtrlAdminLog1.InitializeData(AdminLogActionType.Permissions, False)
+            CtrlAdminLog1.InitializeData(AdminLogActionType.UserPermission, False)
         Else
             UsersTabs.Controls.Remove(TabLog)
         End If
@@ -150,7 +150,7 @@ Public Class ctrlUsers
 
         ' The log tab is removed only when SHOWLOGS read is denied, so its presence gates
         ' reloading the log.
-        If UsersTabs.Controls.Contains(TabLog) Then CtrlAdminLog1.InitializeData(AdminLogActionType.Permissions, False)
+        If UsersTabs.Controls.Contains(TabLog) Then CtrlAdminLog1.InitializeData(AdminLogActionType.UserPermission, False)
     End Sub
 
     Private Sub lw_DoubleClick(sender As Object, e As EventArgs) Handles lw.DoubleClick

@@ -28,7 +28,7 @@ Public Class frmAddSplitRelationCreditor
 
 
         If _useAllFlows Then
-            Dim flows = Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.All)
+            Dim flows = Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.UseCache)
             For Each flow In flows
                 FlowCombo.Items.Add(flow.Name)
             Next

@@ -1,6 +1,6 @@
 Public Class frmChangeUserPassword
 	Sub Initialize(ByVal User As Syveza.Entities.User)
-		Me.Text = Syveza.BFOnline.SharedSession.Session.Translate.GetText("CHANGE_PWD")
+		Me.Text = Syveza.SharedSession.Session.Translate.GetText("CHANGE_PWD")
 		ctPassword.Initialize(User)
 	End Sub
 
@@ -14,7 +14,7 @@ Public Class frmChangeUserPassword
 		End If
 
 		If (e.KeyCode = Keys.F1) Then
-			Syveza.BFOnline.SharedSession.Session.AppHelp.Displayhelp(Me.Name)
+			Syveza.SharedSession.Session.AppHelp.Displayhelp(Me.Name)
 		End If
 	End Sub
 

@@ -1,7 +1,7 @@
 Public Class frmDeclineNote
-	Sub Initialize(ByVal DocumentId As Guid, ByVal Mode As Syveza.BFOnline.Controls.DeclineNoteDisplayMode)
+	Sub Initialize(ByVal DocumentId As Guid, ByVal Mode As Syveza.DeclineNoteDisplayMode)
 		ctlDeclineNote.Initialize(DocumentId, Mode)
-		Me.Text = Syveza.BFOnline.SharedSession.Session.Translate.GetText("DECLINE_NOTE")
+		Me.Text = Syveza.SharedSession.Session.Translate.GetText("DECLINE_NOTE")
 	End Sub
 
 	''' <summary>
@@ -14,7 +14,7 @@ Public Class frmDeclineNote
 		End If
 
 		If (e.KeyCode = Keys.F1) Then
-			Syveza.BFOnline.SharedSession.Session.AppHelp.Displayhelp(Me.Name)
+			Syveza.SharedSession.Session.AppHelp.Displayhelp(Me.Name)
 		End If
 	End Sub
 

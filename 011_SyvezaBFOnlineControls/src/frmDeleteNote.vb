@@ -4,10 +4,10 @@ Public Class frmDeleteNote
 	''' </summary>
 	Dim minSize As Object = 5
 	Sub Initialize()
-		Me.Text = Syveza.BFOnline.SharedSession.Session.Translate.GetText("DELETE_ADD_NOTE")
-		btnOK.Text = Syveza.BFOnline.SharedSession.Session.Translate.GetText("OK")
-		btnCancel.Text = Syveza.BFOnline.SharedSession.Session.Translate.GetText("CANCEL")
-		lblDeleteNote.Text = Syveza.BFOnline.SharedSession.Session.Translate.GetText("DELETE_ADD_NOTE_MSG")
+		Me.Text = Syveza.SharedSession.Session.Translate.GetText("DELETE_ADD_NOTE")
+		btnOK.Text = Syveza.SharedSession.Session.Translate.GetText("OK")
+		btnCancel.Text = Syveza.SharedSession.Session.Translate.GetText("CANCEL")
+		lblDeleteNote.Text = Syveza.SharedSession.Session.Translate.GetText("DELETE_ADD_NOTE_MSG")
 		' Sets button state and counter before first input, since the designer shows placeholder
 		' text.
 		Recheck()

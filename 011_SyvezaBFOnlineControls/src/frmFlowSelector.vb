@@ -12,15 +12,15 @@ Public Class frmFlowSelector
         _CreditorName = CreditorName
 
         If CreditorName.Trim <> "" Then
-            Me.Text = BFOnline.SharedSession.Session.Translate.GetText("CHOOSEFLOW") & " [" & CreditorName & "]"
-            chkSetDefault.Text = BFOnline.SharedSession.Session.Translate.GetText("SETDEFULTCREDFLOW", CreditorName)
+            Me.Text = SharedSession.Session.Translate.GetText("CHOOSEFLOW") & " [" & CreditorName & "]"
+            chkSetDefault.Text = SharedSession.Session.Translate.GetText("SETDEFULTCREDFLOW", CreditorName)
         Else
-            Me.Text = BFOnline.SharedSession.Session.Translate.GetText("CHOOSEFLOW")
+            Me.Text = SharedSession.Session.Translate.GetText("CHOOSEFLOW")
             chkSetDefault.Visible = False
         End If
 
-        btnOk.Text = BFOnline.SharedSession.Session.Translate.GetText("OK")
-        btnCancel.Text = BFOnline.SharedSession.Session.Translate.GetText("CANCEL")
+        btnOk.Text = SharedSession.Session.Translate.GetText("OK")
+        btnCancel.Text = SharedSession.Session.Translate.GetText("CANCEL")
 
         FlowChooser.Initialize(CreditorName)
 
@@ -64,10 +64,10 @@ Public Class frmFlowSelector
         If chkSetDefault.Checked Then
             ' If no creditor matches the name, the default is not saved, but the dialog still
             ' returns OK.
-            Dim Creditor = Syveza.BFOnline.SharedSession.Session.Creditors.GetByName(_CreditorName)
+            Dim Creditor = Syveza.SharedSession.Session.Creditors.GetByName(_CreditorName)
             If Creditor IsNot Nothing Then
                 Creditor.FlowProfileId = _Flow.Id
-                Syveza.BFOnline.SharedSession.Session.Creditors.Save(Creditor)
+                Syveza.SharedSession.Session.Creditors.Save(Creditor)
             End If
         End If
 
@@ -76,6 +76,6 @@ Public Class frmFlowSelector
 
     Private Sub frmFlowSelector_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then Me.Close()
-        If e.KeyCode = Keys.F1 Then Syveza.BFOnline.SharedSession.Session.AppHelp.Displayhelp(Me.Name)
+        If e.KeyCode = Keys.F1 Then Syveza.SharedSession.Session.AppHelp.Displayhelp(Me.Name)
     End Sub
 End Class

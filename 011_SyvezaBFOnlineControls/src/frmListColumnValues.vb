@@ -30,7 +30,7 @@ Public Class frmListColumnValues
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
             Case Keys.F1
-                BFOnline.SharedSession.Session.AppHelp.Displayhelp(Me.Name)
+                SharedSession.Session.AppHelp.Displayhelp(Me.Name)
         End Select
     End Sub
 #End Region
@@ -52,7 +52,7 @@ Public Class frmListColumnValues
     Public Sub Initialize(ByVal Column As Syveza.Entities.ListColumn, ByVal Lookup As String)
         _column = Column
 
-        Dim searchSetting = BFOnline.SharedSession.Session.Users.getSearchSetting(BFOnline.SharedSession.Session.Users.CurrentUser.Id, _column.ColumnName)
+        Dim searchSetting = SharedSession.Session.Users.getSearchSetting(SharedSession.Session.Users.CurrentUser.Id, _column.ColumnName)
         ' Any stored value other than "0" or "1", including an empty one, falls back to searching
         ' both.
         If searchSetting = "0" Then
@@ -65,15 +65,15 @@ Public Class frmListColumnValues
             End If
         End If
 
-        searchBoth.Text = BFOnline.SharedSession.Session.Translate.GetText("SELECT_BOTH")
+        searchBoth.Text = SharedSession.Session.Translate.GetText("SELECT_BOTH")
 
-        btnOk.Text = BFOnline.SharedSession.Session.Translate.GetText("OK")
-        btnCancel.Text = BFOnline.SharedSession.Session.Translate.GetText("CANCEL")
+        btnOk.Text = SharedSession.Session.Translate.GetText("OK")
+        btnCancel.Text = SharedSession.Session.Translate.GetText("CANCEL")
 
         ' The "KONTERING" list profile must exist, or Item fails before the list is loaded.
-        Me.Text = BFOnline.SharedSession.Session.Translate.GetColumnText(SharedSession.Session.ListProfiles.Item("KONTERING").Name, Column.ColumnName, Column.Caption)
+        Me.Text = SharedSession.Session.Translate.GetColumnText(SharedSession.Session.ListProfiles.Item("KONTERING").Name, Column.ColumnName, Column.Caption)
 
-        Dim SQLData = BFOnline.SharedSession.Session.Invoices.ExecuteSQL(Lookup)
+        Dim SQLData = SharedSession.Session.Invoices.ExecuteSQL(Lookup)
         searchName.Text = SQLData.Tables(0).Columns(0).ColumnName
         searchDim.Text = SQLData.Tables(0).Columns(1).ColumnName
 
@@ -97,21 +97,21 @@ Public Class frmListColumnValues
     ''' </summary>
     Private Sub searchBoth_CheckedChanged(sender As Object, e As EventArgs) Handles searchBoth.Click
         If (CBool(isInit)) Then
-            BFOnline.SharedSession.Session.Users.updateSearchSetting(SharedSession.Session.Users.CurrentUser.Id, _column.ColumnName, EnumSortOnColumn.both)
+            SharedSession.Session.Users.updateSearchSetting(SharedSession.Session.Users.CurrentUser.Id, _column.ColumnName, EnumSortOnColumn.both)
             ctList.whereToSearch(EnumSortOnColumn.both)
         End If
     End Sub
 
     Private Sub searchDim_CheckedChanged(sender As Object, e As EventArgs) Handles searchDim.Click
         If (CBool(isInit)) Then
-            BFOnline.SharedSession.Session.Users.updateSearchSetting(SharedSession.Session.Users.CurrentUser.Id, _column.ColumnName, EnumSortOnColumn.description)
+            SharedSession.Session.Users.updateSearchSetting(SharedSession.Session.Users.CurrentUser.Id, _column.ColumnName, EnumSortOnColumn.description)
             ctList.whereToSearch(EnumSortOnColumn.description)
         End If
     End Sub
 
     Private Sub searchName_CheckedChanged(sender As Object, e As EventArgs) Handles searchName.Click
         If (CBool(isInit)) Then
-            BFOnline.SharedSession.Session.Users.updateSearchSetting(SharedSession.Session.Users.CurrentUser.Id, _column.ColumnName, EnumSortOnColumn.name)
+            SharedSession.Session.Users.updateSearchSetting(SharedSession.Session.Users.CurrentUser.Id, _column.ColumnName, EnumSortOnColumn.name)
             ctList.whereToSearch(EnumSortOnColumn.name)
         End If
     End Sub

@@ -77,12 +77,12 @@ Public Class frmSuperSearch
         Dim result As String = String.Empty
         For Each c As ctrlSuperSearchField In ctFields.InvoicefieldControls
             Select Case c.iField.ColumnType
-                Case Enumerations.enumColumnType.Bol
+                Case Enumerations.enumColumnType.BIT
                     result = c.GetBolValue
                     If result <> "" Then
                         sqlmain.AppendLine(c.iField.ColumnName & " = " & result & " AND ")
                     End If
-                Case Enumerations.enumColumnType.DateTime
+                Case Enumerations.enumColumnType.DATO
                     ' Quotes are doubled so the date text stays inside its SQL string literal.
                     Dim d1 As String = c.GetDate1().Replace("'", "''")
                     Dim d2 As String = c.GetDate2().Replace("'", "''")
@@ -100,7 +100,7 @@ Public Class frmSuperSearch
                     End If
 
 
-                Case Enumerations.enumColumnType.Num
+                Case Enumerations.enumColumnType.MONEY
                     ' A non-numeric entry throws ArgumentException here. btnSearch_Click catches
                     ' it and shows it to the user as a search error.
                     Dim n1 As String = NumberLiteral(c.GetNum1())
@@ -120,7 +120,7 @@ Public Class frmSuperSearch
                         sqlmain.AppendLine(c.iField.ColumnName & " BETWEEN " & n1 & " AND " & n2 & " AND ")
                     End If
 
-                Case Enumerations.enumColumnType.Text
+                Case Enumerations.enumColumnType.TEXTFIELD
                     Dim s As String = c.GetStringValue()
                     If s <> "" Then
                         ' These characters are stripped rather than escaped, and the value is
@@ -134,7 +134,7 @@ Public Class frmSuperSearch
                         s = s.Replace("*", "").Trim()
                         sqlmain.AppendLine(c.iField.ColumnName & " LIKE '%" & s & "%' AND ")
                     End If
-                Case Enumerations.enumColumnType.Combo
+                Case Enumerations.enumColumnType.COMBOLIST
                     Dim s As String = c.GetStringValue()
                     If s <> "" Then
                         ' Combo values must match exactly. Quotes are doubled rather than removed.
@@ -240,7 +240,7 @@ Public Class frmSuperSearch
                         dg.Columns(field.ColumnName).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
                 End Select
 
-                If field.ColumnType = Enumerations.enumColumnType.Num And field.ColumnName.ToLower = "belob" Then
+                If field.ColumnType = Enumerations.enumColumnType.MONEY And field.ColumnName.ToLower = "belob" Then
                     ' Only the numeric column named belob gets thousands separators and two
                     ' decimals, e.g. 1234.5 shows as 1,234.50 under an English culture.
                     dg.Columns(field.ColumnName).DefaultCellStyle.Format = "0,0.00"

@@ -20,7 +20,7 @@ Public Class frmUserGroup
         Me.Text = Group.Name
         ' Initialize controls
         ctGroup.Initialize(Group)
-        ctFeatures.Initialize(FeatureType.Feature)
+        ctFeatures.Initialize(FeatureType.APPLICATION)
         ctFeatures.ShowGroupAccess(Group)
 
         ' Set captions
