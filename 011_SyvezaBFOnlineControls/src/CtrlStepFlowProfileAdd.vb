@@ -98,17 +98,18 @@ Public Class ctrlStepFlowProfileAdd
         Dim It As ComboListItem
 
         It = New ComboListItem
-        It.Tag = Syveza.Entities.StepflowProfile.ProfileType.STEPFLOW
+        It.Tag = Syveza.StepFlowProfileType.StepFlow
         It.Text = "StepFlow"
         Me.cboType.Items.Add(It)
 
         It = New ComboListItem
-        It.Tag = Syveza.Entities.StepflowProfile.ProfileType.ACCEPTNOW
+        ' 004 StepFlowProfileType has no name for 1, the type between StepFlow and the approve limit.
+        It.Tag = CType(1, Syveza.StepFlowProfileType)
         It.Text = "Accept now"
         Me.cboType.Items.Add(It)
 
         It = New ComboListItem
-        It.Tag = Syveza.Entities.StepflowProfile.ProfileType.APPROVELIMIT
+        It.Tag = Syveza.StepFlowProfileType.AcceptByMaxLimitAndNextApprover
         It.Text = "Approvelimit"
         Me.cboType.Items.Add(It)
     End Sub
@@ -368,7 +369,7 @@ Public Class ctrlStepFlowProfileAdd
         End If
     End Sub
 
-    Private Sub lstCreditors_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub lstCreditors_KeyDown(sender As Object, e As KeyEventArgs) Handles lstCreditors.KeyDown
         If e.KeyCode = Keys.Right Then
             AddCreditor()
         End If

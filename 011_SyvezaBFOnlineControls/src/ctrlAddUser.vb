@@ -153,7 +153,7 @@ Public Class ctrlAddUser
             ' NewUser is set only on full success. On early exits it keeps its earlier value.
             _User = newUsr
 
-            Session.ApiClient.CreateAuditDifferences(oldUsr, _User, Library.DTO.AdminLogInfo.ActionTypes.Insert, Library.DTO.AdminLogInfo.EventTypes.User)
+            Session.ApiClient.CreateAuditDifferences(oldUsr, _User, Library.DTO.AdminLogInfo.ActionTypes.User, Library.DTO.AdminLogInfo.EventTypes.Create)
             RaiseEvent onOK()
 
         Catch ex As Exception

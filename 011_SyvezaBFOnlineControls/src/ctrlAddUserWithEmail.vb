@@ -173,8 +173,8 @@ Public Class ctrlAddUserWithEmail
 
                 'SERVER
                 SharedSession.Session.ApiClient.CreateAuditDifferences(dbUserOLD, _User,
-                                                          AdminLogInfo.ActionTypes.ActionTypeAddRecord,
-                                                          AdminLogInfo.EventTypes.EventAdminUsers)
+                                                          AdminLogInfo.ActionTypes.User,
+                                                          AdminLogInfo.EventTypes.Create)
 
                 ' Everything is created now try sending notifications to a new user
                 If SharedSession.Session.Users.SendCreateUserNotification(dbUser.Id.ToString) Then

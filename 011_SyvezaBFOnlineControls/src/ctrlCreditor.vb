@@ -540,7 +540,7 @@ Public Class ctrlCreditor
 
 
     Public Sub LoadIntercompanyAccounts()
-        Dim IntercompanyAccountsDataSet As DataSet = SharedSession.Session.Invoices.ExecuteSp("p_InterCompanyAccounts_Get", Nothing)
+        Dim IntercompanyAccountsDataSet As DataSet = SharedSession.Session.Invoices.ExecuteSp("p_InterCompanyAccounts_Get")
         If Not (IntercompanyAccountsDataSet Is Nothing) Then
             If (IntercompanyAccountsDataSet.Tables.Count > 0) Then
 

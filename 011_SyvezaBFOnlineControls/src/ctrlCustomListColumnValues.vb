@@ -178,7 +178,7 @@ Public Class ctrlCustomListColumnValues
     Next
 
     ' Set up list sorting.
-    CheckBox_SortMode.Checked = (SharedSession.Session.UserSettings.GetSetting(Of String)("ACCOUNTING_SORTM_" + ListColumn.Id.ToString("N").ToUpperInvariant(), "1").Value = "1")
+    CheckBox_SortMode.Checked = (SharedSession.Session.UserSettings.GetSetting("ACCOUNTING_SORTM_" + ListColumn.Id.ToString("N").ToUpperInvariant(), "1").Value = "1")
     CheckBox_SortMode.Text = SharedSession.Session.Translate.GetText("NUMERICAL_SORTING")
     ' The search box is hidden when none of the configured search columns exists.
     txtSearch.Visible = (ArrayColumns.Count > 0)
@@ -199,7 +199,7 @@ Public Class ctrlCustomListColumnValues
 #Region "Sorts list"
   Private Sub Sort()
     Dim SortedColumnNumber As Integer = 0
-    If Integer.TryParse(SharedSession.Session.UserSettings.GetSetting(Of String)("ACCOUNTING_SORT_" + ListColumn.Id.ToString("N").ToUpperInvariant(), "1").Value, SortedColumnNumber) Then
+    If Integer.TryParse(SharedSession.Session.UserSettings.GetSetting("ACCOUNTING_SORT_" + ListColumn.Id.ToString("N").ToUpperInvariant(), "1").Value, SortedColumnNumber) Then
       Try
         ' This decodes the stored sort value, which defaults to "1" (first column, ascending). A
         ' value naming no column, such as 0, makes the lookup throw, and the list is then left

@@ -35,6 +35,10 @@ Partial Public Class ctrlDataList
         AddHandler Session.Invoices.onReloadCurrentList, AddressOf RefreshDatagridView
         AddHandler Session.Notes.onnoteCountChanged, AddressOf onNoteCountChanged
         AddHandler Session.Invoices.onItemUnlockedByForce, AddressOf SetDeleteButtonLock
+        AddHandler Session.Invoices.onChangeRow, AddressOf onChangeRow
+        AddHandler docList.Grid.SelectionChanged, AddressOf dg_SelectionChanged
+        AddHandler docList.Grid.SelectionChanged, AddressOf docList_SelectionChanged
+        AddHandler docList.Grid.CursorChanged, AddressOf dg_CursorChanged
 
         AddHandler docList.DocumentListLoaded, AddressOf DocListLoaded
         AddHandler docList.DoPrint, AddressOf Print

@@ -122,7 +122,7 @@ Partial Public Class ctrlDataList
         End Try
     End Sub
 
-    Private Sub DataGridView_Search_CellLeave(Sender As Object, Argument As DataGridViewCellEventArgs)
+    Private Sub DataGridView_Search_CellLeave(Sender As Object, Argument As DataGridViewCellEventArgs) Handles DataGridView_Search.CellLeave
         Try
         Catch ex As Exception
             SharedSession.Session.Exceptions.Report("ctrlList.DataGridView_Search_CellLeave: " & ex.Message, ex)
@@ -402,7 +402,7 @@ Partial Public Class ctrlDataList
         showNewSearchButtons(CheckBox_AdvancedSearch.Checked)
     End Sub
 
-    Private Sub SendTilToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SendTilToolStripMenuItem.Click
+    Private Sub SendTilToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SendTilToolStripMenuItem.Click, btnApprove.Click, ctxBtnApprove.Click
         Try
             ' Context menu actions run only while the matching toolbar button is visible, so
             ' the menu follows the toolbar's availability.
@@ -415,7 +415,7 @@ Partial Public Class ctrlDataList
         End Try
     End Sub
 
-    Private Sub AfvisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AfvisToolStripMenuItem.Click
+    Private Sub AfvisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AfvisToolStripMenuItem.Click, btnDecline.Click, ctxBtnDecline.Click
         Try
             If Not btnDecline.Visible Then Exit Sub
 
@@ -426,7 +426,7 @@ Partial Public Class ctrlDataList
         End Try
     End Sub
 
-    Private Sub SendTilToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles SendTilToolStripMenuItem1.Click
+    Private Sub SendTilToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles SendTilToolStripMenuItem1.Click, btnAssign.ButtonClick, btnAssignOther.Click
         Try
             If Not btnAssign.Visible Then Exit Sub
 

@@ -444,7 +444,7 @@ Partial Class ctrldocument
         Me.dv.CurrentPage = 0
         Me.dv.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dv.Location = New System.Drawing.Point(0, 0)
-        Me.dv.MouseMode = SyveZa.Batchflow4.Controls.DocumentViewer.MouseModes.Normal
+        Me.dv.MouseMode = SyveZa.Batchflow4.Controls.DocumentViewer.MouseModes.Default
         Me.dv.Name = "dv"
         Me.dv.ShowMainToolbar = False
         Me.dv.ShowPageToolbar = False
@@ -452,8 +452,8 @@ Partial Class ctrldocument
         Me.dv.ShowSizeToolbar = False
         Me.dv.Size = New System.Drawing.Size(875, 365)
         Me.dv.TabIndex = 8
-        Me.dv.ViewRotation = SyveZa.Batchflow4.Controls.DocumentViewer.Rotations.None
-        Me.dv.ZoomMode = SyveZa.Batchflow4.Controls.DocumentViewer.ZoomModes.Width
+        Me.dv.ViewRotation = SyveZa.Batchflow4.Controls.DocumentViewer.Rotations.RotateNormal
+        Me.dv.ZoomMode = SyveZa.Batchflow4.Controls.DocumentViewer.ZoomModes.FitToWidth
         '
         'ctrldocument
         '

@@ -55,7 +55,7 @@ Public Class ctrldocument
     Private _ReadonlyUser As Boolean = False
 
     Public Event onCollapse(ByVal Mode As Enumerations.CollapseMode)
-    Private _ZoomMode As ZoomModes = ZoomModes.Width
+    Private _ZoomMode As ZoomModes = ZoomModes.FitToWidth
     Private _GdFilename As String = String.Empty
     ''' <summary>
     ''' Items(0) is the standard view and Items(1) is zoom; the Tag of each equals its index.
@@ -147,9 +147,9 @@ Public Class ctrldocument
             ' setStandartViewSelected goes through selectToolStripMenuItem, so this also applies
             ' the mode to dv and writes DOCUMENTZOOM back.
             Select Case _ZoomMode
-                Case ZoomModes.Height
+                Case ZoomModes.FitToHeight
                     setStandartViewSelected(0)
-                Case ZoomModes.Width
+                Case ZoomModes.FitToWidth
                     setStandartViewSelected(1)
                 Case Else
                     setStandartViewSelected(2)
@@ -283,7 +283,7 @@ Public Class ctrldocument
 
                     Case 0
                         Try
-                            _ZoomMode = ZoomModes.Height
+                            _ZoomMode = ZoomModes.FitToHeight
                             dv.ZoomMode = _ZoomMode
                             SaveZoom()
                         Catch ex As Exception
@@ -291,7 +291,7 @@ Public Class ctrldocument
                         End Try
                     Case 1
                         Try
-                            _ZoomMode = ZoomModes.Width
+                            _ZoomMode = ZoomModes.FitToWidth
                             dv.ZoomMode = _ZoomMode
                             SaveZoom()
                         Catch ex As Exception
@@ -299,7 +299,7 @@ Public Class ctrldocument
                         End Try
                     Case Else
                         Try
-                            _ZoomMode = ZoomModes.Original
+                            _ZoomMode = ZoomModes.FitToSize
                             dv.ZoomMode = _ZoomMode
                             SaveZoom()
                         Catch ex As Exception
@@ -311,19 +311,19 @@ Public Class ctrldocument
 
                     Case 0
                         Try
-                            dv.ZoomMode = ZoomModes.Height
+                            dv.ZoomMode = ZoomModes.FitToHeight
                         Catch ex As Exception
                             SharedSession.Session.Exceptions.Report("ctrlDocument.menuChoice():" & ex.Message, ex)
                         End Try
                     Case 1
                         Try
-                            dv.ZoomMode = ZoomModes.Width
+                            dv.ZoomMode = ZoomModes.FitToWidth
                         Catch ex As Exception
                             SharedSession.Session.Exceptions.Report("ctrlDocument.menuChoice():" & ex.Message, ex)
                         End Try
                     Case 2
                         Try
-                            dv.ZoomMode = ZoomModes.Original
+                            dv.ZoomMode = ZoomModes.FitToSize
                         Catch ex As Exception
                             SharedSession.Session.Exceptions.Report("ctrlDocument.menuChoice():" & ex.Message, ex)
                         End Try
@@ -1042,7 +1042,7 @@ Public Class ctrldocument
         Try
             If _Relations Is Nothing Then Exit Sub
 
-            Dim sb As New Text.StringBuilder
+            Dim sb As New System.Text.StringBuilder
             sb.Append("##DocId in (")
             For Each i As Integer In _Relations
                 sb.Append(i.ToString & ",")
@@ -1065,14 +1065,14 @@ Public Class ctrldocument
     Private Sub btnZoom_ButtonClick(ByVal Sender As System.Object, ByVal Argument As System.EventArgs) Handles btnZoom.ButtonClick
         Try
             Select Case _ZoomMode
-                Case ZoomModes.Width
-                    _ZoomMode = ZoomModes.Height
+                Case ZoomModes.FitToWidth
+                    _ZoomMode = ZoomModes.FitToHeight
                     setStandartViewSelected(0)
-                Case ZoomModes.Height
-                    _ZoomMode = ZoomModes.Original
+                Case ZoomModes.FitToHeight
+                    _ZoomMode = ZoomModes.FitToSize
                     setStandartViewSelected(2)
-                Case ZoomModes.Original
-                    _ZoomMode = ZoomModes.Width
+                Case ZoomModes.FitToSize
+                    _ZoomMode = ZoomModes.FitToWidth
                     setStandartViewSelected(1)
             End Select
 
@@ -1312,23 +1312,23 @@ Public Class ctrldocument
         Try
             ' Each click turns the view a quarter turn clockwise: None → 90 → 180 → 270 → None.
             Select Case dv.ViewRotation
-                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.None
-                    dv.ViewRotation = SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees90
-                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees90
-                    dv.ViewRotation = SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees180
-                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees180
-                    dv.ViewRotation = SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees270
-                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees270
-                    dv.ViewRotation = SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.None
+                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.RotateNormal
+                    dv.ViewRotation = SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate90
+                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate90
+                    dv.ViewRotation = SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate180
+                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate180
+                    dv.ViewRotation = SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate270
+                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate270
+                    dv.ViewRotation = SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.RotateNormal
             End Select
 
             Dim RotVal As String = "0"
             Select Case dv.ViewRotation
-                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees90
+                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate90
                     RotVal = "90"
-                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees180
+                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate180
                     RotVal = "180"
-                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Degrees270
+                Case SyveZa.BatchFlow4.Controls.DocumentViewer.Rotations.Rotate270
                     RotVal = "270"
             End Select
 
@@ -1410,11 +1410,11 @@ Public Class ctrldocument
     Private Sub dv_KeyDown(sender As Object, e As KeyEventArgs) Handles dv.KeyDown
         Try
             If ((e.KeyCode And Keys.KeyCode) = Keys.H) AndAlso e.Shift AndAlso e.Control Then
-                dv.ZoomMode = ZoomModes.Height
+                dv.ZoomMode = ZoomModes.FitToHeight
             ElseIf ((e.KeyCode And Keys.KeyCode) = Keys.W) AndAlso e.Control AndAlso e.Shift Then
-                dv.ZoomMode = ZoomModes.Width
+                dv.ZoomMode = ZoomModes.FitToWidth
             ElseIf ((e.KeyCode And Keys.KeyCode) = Keys.O) AndAlso e.Control AndAlso e.Shift Then
-                dv.ZoomMode = ZoomModes.Original
+                dv.ZoomMode = ZoomModes.FitToSize
             End If
             If ((e.KeyCode And Keys.KeyCode) = Keys.PageDown) Then
                 NextPage()
@@ -1670,15 +1670,15 @@ document.body.appendChild(script)"
         CheckNextPrevButtons()
     End Sub
 
-    Private Sub dv_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub dv_MouseUp(sender As Object, e As MouseEventArgs) Handles dv.MouseUp
     End Sub
 
-    Private Sub dv_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub dv_MouseDown(sender As Object, e As MouseEventArgs) Handles dv.MouseDown
     End Sub
-    Private Sub dv_MouseClick(sender As Object, e As MouseEventArgs)
+    Private Sub dv_MouseClick(sender As Object, e As MouseEventArgs) Handles dv.MouseClick
     End Sub
 
-    Private Sub dv_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub dv_MouseEnter(sender As Object, e As EventArgs) Handles dv.MouseEnter
     End Sub
 
     ''' <summary>

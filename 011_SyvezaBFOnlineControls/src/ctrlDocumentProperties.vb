@@ -6,7 +6,7 @@ Public Class ctrlDocumentProperties
     ''' Each call builds a new Document for DocId and shows its properties.
     ''' </summary>
     Public Sub Initialize(ByVal DocId As Guid)
-        Dim d As New Document(DocId, SharedSession.DxSession)
+        Dim d As New Document(DocId, SharedSession.Session)
         pg.SelectedObject = d
     End Sub
 End Class

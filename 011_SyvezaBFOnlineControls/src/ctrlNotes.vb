@@ -180,7 +180,7 @@ Public Class ctrlNotes
                     Dim usr As User = SharedSession.Session.Users.GetByLoginOld(dr("Bruger").ToString)
                     ' Shows the display name when the login resolves to a user, otherwise the raw
                     ' login in parentheses.
-                    li.SubItems.Add(If(usr.IsNull, "(" & dr("Bruger").ToString & ")", usr.DisplayName))
+                    li.SubItems.Add(If(usr Is Nothing, "(" & dr("Bruger").ToString & ")", usr.DisplayName))
                     ' Line breaks become spaces so the list row stays on one line. Tag keeps the
                     ' full text.
                     li.SubItems.Add(dr("Note").ToString.Replace(vbCrLf, " "))

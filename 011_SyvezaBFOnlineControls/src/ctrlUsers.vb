@@ -48,7 +48,7 @@ Public Class ctrlUsers
 
     Private Sub Edit()
         If _User Is Nothing Then Return
-        Dim clone = _User.CloneThis()
+        Dim clone = _User.Clone()
 
         Dim frm As New Controls.frmUser
         ' The cache is cleared and the user re-read, so the dialog edits current data rather than

@@ -28,7 +28,7 @@ Public Class frmCreditors
         f.Initialize(c)
         f.ShowDialog()
         ' The list is reloaded whatever the dialog returned, so a newly saved creditor shows up.
-        Creds.Initialize()
+        Creds.Initialize("")
     End Sub
 
     Public Sub Initialize(SearchMode As Boolean, SearchString As String, Optional deprecated As Boolean = False)
