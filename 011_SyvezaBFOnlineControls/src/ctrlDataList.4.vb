@@ -336,7 +336,7 @@ Partial Public Class ctrlDataList
                         If SharedSession.Session.Configuration.GetKeyValue("Export_OldVersion") = "1" Then
                             SharedSession.Session.Flow.SetItemFlowStatus(i.Key, FlowStatus.ExportReady)
                         Else
-                            exportList.Add(New ExportRequestDto(i.Key, False, IntegrationType.None))
+                            exportList.Add(New ExportRequestDto(i.Key, False, Nothing))
                         End If
                     End If
                     SharedSession.Session.Flow.AddHistoryEvent(i.Key, HistoryEvent.ExportReady, "")

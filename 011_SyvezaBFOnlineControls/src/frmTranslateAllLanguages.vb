@@ -15,7 +15,7 @@ Public Class frmTranslateAllLanguages
         ctLanguages.Initialize()
         ctLanguages.ToolStrip1.Visible = False
 
-        If SharedSession.Session.Configuration.DatabaseType = Entities.DatabaseType.DBFILE Then
+        If SharedSession.Session.Configuration.Databasemode = DatabaseModeEnum.Local Then
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage2)
         End If
