@@ -151,7 +151,7 @@ Partial Public Class ctrlDataList
     Public Shared Sub ExportDocumentsToMail(Message As String, Sorted As SortedList(Of Integer, Infragistics.Win.UltraWinGrid.UltraGridRow))
         Dim maxSize As Integer
         Dim maxFileSize As Integer
-        Using export As New frmExport(Message, SharedSession.Session.Translate.GetText("SEND"), Sorted.Values, True, True)
+        Using export As New SyveZa.BatchFlow4.Controls.Export.frmExport(Message, SharedSession.Session.Translate.GetText("SEND"), Sorted.Values, True, True)
             If export.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Integer.TryParse(SharedSession.Session.Configuration.GetKeyValue("EMAIL_MAX_ATTACHMENT_TOTAL_SIZE_MB"), maxSize)
                 Integer.TryParse(SharedSession.Session.Configuration.GetKeyValue("EMAIL_MAX_ATTACHMENT_FILE_SIZE_MB"), maxFileSize)
