@@ -16,27 +16,27 @@ Public Class ctrlUser
     Private ReadOnly TabGeneral As New TabPage
     Private ReadOnly TabGroups As New TabPage
     Private ReadOnly TabSplit As New TabPage
-    Private ReadOnly txtLogin As New TextBox With {.ReadOnly = True}
-    Private ReadOnly txtDisplayName As New TextBox
-    Private ReadOnly txtEmail As New TextBox
-    Private ReadOnly txtPhone As New TextBox
-    Private ReadOnly txtDescription As New TextBox
-    Private ReadOnly txtEmployeeId As New TextBox
-    Private ReadOnly txtLanguage As New TextBox
-    Private ReadOnly txtCurrency As New TextBox
-    Private ReadOnly numMaxApprove As New NumericUpDown With {.Maximum = Integer.MaxValue}
-    Private ReadOnly cboNextApprove As New ctrlCBOSelectUser
-    Private ReadOnly chkEnabled As New CheckBox With {.AutoSize = True}
-    Private ReadOnly chkChangePassword As New CheckBox With {.AutoSize = True}
-    Private ReadOnly lstGroups As New CheckedListBox With {.Dock = DockStyle.Fill, .CheckOnClick = True}
-    Private ReadOnly lwSplits As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
+    Friend ReadOnly txtLogin As New TextBox With {.ReadOnly = True}
+    Friend ReadOnly txtDisplayName As New TextBox
+    Friend ReadOnly txtEmail As New TextBox
+    Friend ReadOnly txtPhone As New TextBox
+    Friend ReadOnly txtDescription As New TextBox
+    Friend ReadOnly txtEmployeeId As New TextBox
+    Friend ReadOnly txtLanguage As New TextBox
+    Friend ReadOnly txtCurrency As New TextBox
+    Friend ReadOnly numMaxApprove As New NumericUpDown With {.Maximum = Integer.MaxValue}
+    Friend ReadOnly cboNextApprove As New ctrlCBOSelectUser
+    Friend ReadOnly chkEnabled As New CheckBox With {.AutoSize = True}
+    Friend ReadOnly chkChangePassword As New CheckBox With {.AutoSize = True}
+    Friend ReadOnly lstGroups As New CheckedListBox With {.Dock = DockStyle.Fill, .CheckOnClick = True}
+    Friend ReadOnly lwSplits As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
     Private ReadOnly SplitButtons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True}
-    Private ReadOnly btnAddSplit As New Button With {.AutoSize = True}
-    Private ReadOnly btnDeleteSplit As New Button With {.AutoSize = True}
+    Friend ReadOnly btnAddSplit As New Button With {.AutoSize = True}
+    Friend ReadOnly btnDeleteSplit As New Button With {.AutoSize = True}
     Private ReadOnly Buttons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True, .FlowDirection = FlowDirection.RightToLeft}
-    Private ReadOnly btnSave As New Button With {.AutoSize = True}
-    Private ReadOnly btnCancel As New Button With {.AutoSize = True}
-    Private ReadOnly btnPassword As New Button With {.AutoSize = True}
+    Friend ReadOnly btnSave As New Button With {.AutoSize = True}
+    Friend ReadOnly btnCancel As New Button With {.AutoSize = True}
+    Friend ReadOnly btnPassword As New Button With {.AutoSize = True}
 
     Public Sub New()
         TabGroups.Controls.Add(lstGroups)
