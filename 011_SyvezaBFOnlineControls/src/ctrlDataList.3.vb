@@ -36,9 +36,6 @@ Partial Public Class ctrlDataList
         AddHandler Session.Notes.onnoteCountChanged, AddressOf onNoteCountChanged
         AddHandler Session.Invoices.onItemUnlockedByForce, AddressOf SetDeleteButtonLock
         AddHandler Session.Invoices.onChangeRow, AddressOf onChangeRow
-        AddHandler docList.Grid.SelectionChanged, AddressOf dg_SelectionChanged
-        AddHandler docList.Grid.SelectionChanged, AddressOf docList_SelectionChanged
-        AddHandler docList.Grid.CursorChanged, AddressOf dg_CursorChanged
 
         AddHandler docList.DocumentListLoaded, AddressOf DocListLoaded
         AddHandler docList.DoPrint, AddressOf Print
@@ -54,6 +51,9 @@ Partial Public Class ctrlDataList
         End If
 
         docList.Initialize()
+        AddHandler docList.Grid.SelectionChanged, AddressOf dg_SelectionChanged
+        AddHandler docList.Grid.SelectionChanged, AddressOf docList_SelectionChanged
+        AddHandler docList.Grid.CursorChanged, AddressOf dg_CursorChanged
 
         SetCaptions()
         SetReadonlyButtons()
