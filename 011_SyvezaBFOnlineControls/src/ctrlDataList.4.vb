@@ -520,7 +520,7 @@ Partial Public Class ctrlDataList
     End Sub
 
     Private Sub doStartFlow()
-        docList.doStartFlow()
+        beginFlow(GetSelectedRows())
     End Sub
 
     ''' <summary>

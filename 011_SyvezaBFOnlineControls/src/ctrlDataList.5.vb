@@ -386,7 +386,7 @@ Partial Public Class ctrlDataList
 	End Sub
 
 	Private Sub btnFlowToUser_Click(sender As Object, e As EventArgs) Handles btnFlowToUser.Click
-		docList.LoadFlowToUserDialog()
+		loadFlowToUserDialog()
 	End Sub
 
 	Private Sub Merge(sender As Object, e As EventArgs) Handles ToolStripButton_Merge.Click
