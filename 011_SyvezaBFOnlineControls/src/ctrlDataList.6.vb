@@ -72,13 +72,11 @@ Partial Public Class ctrlDataList
     End Sub
 
     ''' <summary>
-    ''' Invoices.ChangeRow (next or previous document) moves the list's active row.
+    ''' Invoices.ChangeRow (next or previous document): the list moves its active row itself; the
+    ''' lock of the document it comes to is read once the list has settled.
     ''' </summary>
     Private Sub onChangeRow(NextDocument As Boolean)
-        Dim grid = docList.Grid
-        If grid.ActiveRow Is Nothing Then Exit Sub
-        Dim index As Integer = grid.ActiveRow.Index + If(NextDocument, 1, -1)
-        If index >= 0 AndAlso index < grid.Rows.Count Then grid.ActiveRow = grid.Rows(index)
+        docList_SelectionChanged(Me, EventArgs.Empty)
     End Sub
 
     ''' <summary>

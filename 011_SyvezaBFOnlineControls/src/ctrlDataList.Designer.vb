@@ -945,7 +945,6 @@ Partial Class ctrlDataList
         '
         'bs
         '
-        Me.bs.Sort = "Id"
         '
         'docList
         '

@@ -84,4 +84,49 @@ Public Class ControlsTests
         Assert.True(closed)
     End Sub
 
+    <Fact>
+    Public Sub ListShowsTheActionsTheFolderAllowsAndRelatesOnlySeveralSelectedRows()
+        Dim s = FakeApi.SignIn()
+        Dim folder = Guid.NewGuid
+        Dim permissions = FakeApi.Table({"KeyValue"})
+        For Each c In {"SecurityCreate", "SecurityDelete", "SecurityExecute", "SecurityRead", "SecurityWrite"}
+            permissions.Tables(0).Columns.Add(c, GetType(Integer))
+        Next
+        permissions.Tables(0).Columns.Add("ObjectId", GetType(Guid))
+        permissions.Tables(0).Rows.Add("ACCEPT", 0, 0, 1, 1, 0, folder)
+        permissions.Tables(0).Rows.Add("DELETE", 0, 0, 1, 1, 0, folder)
+        Api.Answers("p_GetUserPermissions") = permissions
+        s.AccessControl.ClearCache()
+        Dim rows = FakeApi.Table({"DocId"})
+        rows.Tables(0).Columns.Add("Id", GetType(Guid))
+        For i = 1 To 3
+            rows.Tables(0).Rows.Add(i.ToString, Guid.NewGuid)
+        Next
+        Api.Answers("p_GetListByQuery") = rows
+        Dim menu = FakeApi.Table({"x"})
+        menu.Tables(0).Columns.Add("id", GetType(Guid))
+        Dim item As New Entities.TreeMenuItem(menu.Tables(0).Rows.Add("", folder), s)
+
+        Dim list As New ctrlDataList
+        Using Host(list)
+            list.Initialize()
+            s.Invoices.TreeMenuClick(item)
+            Application.DoEvents()
+            Assert.True(list.btnApprove.Available)
+            Assert.True(list.ctxBtnApprove.Available)
+            Assert.True(list.btnDelete.Available)
+            Assert.False(list.btnDecline.Available)
+            Assert.False(list.btnPayed.Available)
+
+            Dim grid = list.docList.Grid
+            grid.Rows(0).Selected = True
+            Application.DoEvents()
+            Assert.False(list.btnRelate.Available)
+            Assert.True(list.ToolStripButton_Mail.Enabled)
+            grid.Rows(1).Selected = True
+            Application.DoEvents()
+            Assert.True(list.btnRelate.Available)
+            Assert.True(list.btnCancelRelations.Available)
+        End Using
+    End Sub
 End Class

@@ -75,7 +75,8 @@ Public Class FakeApi
         Dim s = SharedSession.Session
         s.UseApiCalls = True
         s.Invoices.CurrentDatabase = New Entities.ServerDatabase("S1", "Test", "", "", "", "INVOICE", s)
-        s.Users.CurrentUser = New BFOnline.Library.DTO.CompanyUser With {.Id = Guid.NewGuid, .UserLogin = "tester"}
+        s.Users.CurrentUser = New BFOnline.Library.DTO.CompanyUser With {.Id = Guid.NewGuid, .UserLogin = "tester",
+            .UserInfo = New BFOnline.Library.DTO.User With {.Login = "tester", .Name = "Tester"}}
         Dim r = New Entities.Database(s).Userlogin4("S1", "tester", "pw", Instance.Url)
         Return s
     End Function
