@@ -151,7 +151,7 @@ Partial Public Class ctrlDataList
     Public Shared Sub ExportDocumentsToMail(Message As String, Sorted As SortedList(Of Integer, Infragistics.Win.UltraWinGrid.UltraGridRow))
         Dim maxSize As Integer
         Dim maxFileSize As Integer
-        Using export As New frmExport(Message, SharedSession.Session.Translate.GetText("SEND"), Sorted.Values, True, True)
+        Using export As New SyveZa.BatchFlow4.Controls.Export.frmExport(Message, SharedSession.Session.Translate.GetText("SEND"), Sorted.Values, True, True)
             If export.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Integer.TryParse(SharedSession.Session.Configuration.GetKeyValue("EMAIL_MAX_ATTACHMENT_TOTAL_SIZE_MB"), maxSize)
                 Integer.TryParse(SharedSession.Session.Configuration.GetKeyValue("EMAIL_MAX_ATTACHMENT_FILE_SIZE_MB"), maxFileSize)
@@ -253,7 +253,7 @@ Partial Public Class ctrlDataList
                                 For Each attachment As System.Net.Mail.Attachment In mail.Attachments
                                     attachment.Dispose()
                                 Next
-                                UpdateHistoryEvents(Sorted, HistoryEvent.SentEmail)
+                                UpdateHistoryEvents(Sorted, HistoryEvent.DocumentEmailed)
                             Catch ex As Exception
                                 MessageBox.Show(SharedSession.Session.Translate.GetText("ERR_CustomeMail_MSG") & vbCrLf & vbCrLf & ex.Message, SharedSession.Session.Translate.GetText("SEND_MAIL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
@@ -305,7 +305,7 @@ Partial Public Class ctrlDataList
                                 End Try
                             Next
                         End If
-                        UpdateHistoryEvents(Sorted, HistoryEvent.SentEmail)
+                        UpdateHistoryEvents(Sorted, HistoryEvent.DocumentEmailed)
                     Catch exEmail As Exception
                         MessageBox.Show(SharedSession.Session.Translate.GetText("ERR_OUTLOOK_MSG") & vbCrLf & vbCrLf & exEmail.Message, SharedSession.Session.Translate.GetText("SEND_MAIL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     End Try
@@ -393,7 +393,7 @@ Partial Public Class ctrlDataList
                                     export.Result.SaveToFile(file.FileName)
                                 End If
 
-                                UpdateHistoryEvents(Sorted, HistoryEvent.SavedOnFolder)
+                                UpdateHistoryEvents(Sorted, HistoryEvent.DocumentSaved)
                             End If
 
                         End Using
