@@ -777,7 +777,7 @@ Public Class Flow
             ' Every status accepted here first closes a still-open flow as FlowCancelled,
             ' whatever status the document is being given. The item status is written after
             ' that.
-            Case FlowStatus.ExportReady, FlowStatus.Archived, FlowStatus.Exported, FlowStatus.FlowCancelled, FlowStatus.NotInFlow
+            Case FlowStatus.ExportReady, FlowStatus.Archived, FlowStatus.Exported, FlowStatus.FlowCancelled, FlowStatus.NotInFlow, FlowStatus.Deleted, FlowStatus.Paid
                 Dim flowId As Guid = GetFlowIdByItemId(DocumentId)
                 If Not flowId.Equals(Guid.Empty) Then CloseFlow(flowId, FlowStatus.FlowCancelled)
 
