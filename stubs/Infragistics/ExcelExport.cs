@@ -21,7 +21,7 @@ namespace Infragistics.Win.UltraWinGrid.ExcelExport
         public UltraGridExcelExporter(IContainer container) { container?.Add(this); }
 
         /// <summary>Writes the grid as it shows (visible columns in their order under their captions,
-        /// rows as filtered and sorted) to an .xlsx file, replacing an existing one.</summary>
+        /// rows as filtered and sorted, hidden rows left out) to an .xlsx file, replacing an existing one.</summary>
         public void Export(UltraGrid grid, string fileName, WorkbookFormat format)
         {
             var band = grid.DisplayLayout.Bands[0];
@@ -36,7 +36,7 @@ namespace Infragistics.Win.UltraWinGrid.ExcelExport
                 bool plain = type.IsPrimitive || type == typeof(decimal) || type == typeof(DateTime) || type == typeof(string);
                 table.Columns.Add(name, plain ? type : typeof(string));
             }
-            foreach (var row in grid.Rows)
+            foreach (var row in grid.Rows.Where(r => !r.Hidden))
             {
                 var values = new object[columns.Count];
                 for (int i = 0; i < columns.Count; i++)
