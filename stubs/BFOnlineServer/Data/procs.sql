@@ -160,7 +160,8 @@ SELECT CASE WHEN EXISTS (SELECT 1 FROM Items i JOIN Flows f ON f.Id = i.CurrentF
 -- proc p_IsDocumentReadyForExport(@ItemId uniqueidentifier)
 SELECT CASE WHEN EXISTS (SELECT 1 FROM Items WHERE Id = @ItemId AND FlowStatus IN (4, 10)) THEN 1 ELSE 0 END AS [Result:bit];
 -- proc p_GetFlowIdByItemId(@ItemId uniqueidentifier)
-SELECT f.Id AS FlowId FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @ItemId AND f.Ended IS NULL;
+-- One row; FlowId is NULL when the invoice has no open flow.
+SELECT (SELECT f.Id FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @ItemId AND f.Ended IS NULL) AS [FlowId:uniqueidentifier];
 -- proc p_GetLastFlowByItemId(@ItemId uniqueidentifier)
 SELECT Id AS FlowId FROM Flows WHERE DocumentId = @ItemId ORDER BY Created DESC LIMIT 1;
 -- proc p_GetFlowProfileIdByItemId(@DocumentId uniqueidentifier)

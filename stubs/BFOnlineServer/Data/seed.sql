@@ -733,6 +733,17 @@ INSERT INTO MenuItems (id, parent, menutype, label, action, Query, CountQuery, s
   ('55555555-0000-0000-0000-000000000006', '55555555-0000-0000-0000-000000000000', 'LIST', 'Deleted', 'DELETED',
    'SELECT i.* FROM Items i WHERE i.FlowStatus = 6 ORDER BY i.DocId DESC', NULL, 6, 0);
 
+-- Folder rights (object features, ObjectId = the folder): administrators may do everything in
+-- every folder, approvers see the inbox and all invoices and approve or decline in the inbox.
+INSERT INTO Features (Id, KeyValue, Name, FeatureType)
+  SELECT newid(), column1, column1, 3 FROM (VALUES ('VIEW'), ('ASSIGN'), ('PAID'), ('ARCHIVE'), ('DELETE'));
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m
+   WHERE f.KeyValue IN ('VIEW', 'ACCEPT', 'DECLINE', 'ASSIGN', 'PAID', 'ARCHIVE', 'DELETE');
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000002', f.Id, m.id, 1, 0, 0, 1, 0 FROM Features f CROSS JOIN MenuItems m
+   WHERE (f.KeyValue = 'VIEW' AND m.action IN ('INVOICES', 'INBOX', 'ALL')) OR (f.KeyValue IN ('ACCEPT', 'DECLINE') AND m.action = 'INBOX');
+
 -- The invoice fields, the same in every folder.
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
   SELECT v.column1, f.column1, f.column2, f.column3, f.column4, f.column5, f.column6, f.column7
