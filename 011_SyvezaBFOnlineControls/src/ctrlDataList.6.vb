@@ -177,21 +177,30 @@ Partial Public Class ctrlDataList
         RefreshDatagridView()
     End Sub
 
+    ''' <summary>
+    ''' Shows the properties of the first selected invoice's document (its first file).
+    ''' </summary>
     Private Sub ctxBtnProperties_Click(sender As Object, e As EventArgs) Handles ctxBtnProperties.Click
         Dim ids As List(Of Guid) = GetSelectedRows()
         If ids.Count = 0 Then Exit Sub
+        Dim files As List(Of Document) = Session.Invoices.GetDocumentList(ids(0))
+        If files.Count = 0 Then Exit Sub
         Using frm As New frmFileProperties
-            frm.Initialize(ids(0))
+            frm.Initialize(files(0).Id)
             frm.ShowDialog(Me)
         End Using
     End Sub
 
     ''' <summary>
-    ''' Exports the list as it shows to a workbook and opens it.
+    ''' Exports the list as it shows to a workbook and opens it; a failure to open it is reported.
     ''' </summary>
     Private Sub btnExcel_ButtonClick(sender As Object, e As EventArgs) Handles btnExcel.ButtonClick
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
-        If ExportToExcel(file) Then Process.Start(file)
+        Try
+            If ExportToExcel(file) Then Process.Start(file)
+        Catch ex As Exception
+            Session.Exceptions.Report("ctrlList.btnExcel_ButtonClick(): " & file & ": " & ex.Message, ex)
+        End Try
     End Sub
 
     Private Sub SaveAsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveAsToolStripMenuItem.Click
