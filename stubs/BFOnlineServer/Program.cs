@@ -81,6 +81,8 @@ app.Map("{**path}", async (HttpContext ctx) =>
         var counts = Regex.Match(path, @"^api/User/GetDocumentCounts/([^/]+)$", RegexOptions.IgnoreCase);
         if (counts.Success && session != null) { await DocumentCounts(ctx, session, counts.Groups[1].Value); return; }
 
+        if (session?.Serial != null && await CustomLists.TryAnswer(ctx, path, values, store, session.Serial)) return;
+
         var apiPath = path.StartsWith("api/", StringComparison.OrdinalIgnoreCase) ? path[4..] : path;
         foreach (var route in store.Routes)
         {
@@ -265,7 +267,7 @@ async Task ExecuteDb(HttpContext ctx, string body, Session session, bool server)
             case "p_getlistbyquery":
                 ds = store.Run(c, TSql.ToSqlite(values.GetValueOrDefault("Query") as string), values); break;
             case "p_getprocparameters":
-                ds = ProcParameters(values.GetValueOrDefault("Name") as string); break;
+                ds = ProcParameters(values.GetValueOrDefault("SpName") as string); break;
             default:
                 if (store.Procs.TryGetValue(spName, out var proc)) ds = store.Run(c, proc.Sql, values);
                 else
@@ -283,13 +285,14 @@ async Task ExecuteDb(HttpContext ctx, string body, Session session, bool server)
     await ctx.Response.WriteAsync(Store.ToXml(ds));
 }
 
-/// <summary>The parameters a procedure declares in procs.sql, as sys.parameters would list them.</summary>
+/// <summary>The parameters a procedure declares in procs.sql (name with "@", SQL Server type), as
+/// INFORMATION_SCHEMA.PARAMETERS lists them.</summary>
 DataSet ProcParameters(string name)
 {
     var ds = new DataSet("NewDataSet");
     var t = ds.Tables.Add("Table");
-    t.Columns.Add("name", typeof(string));
-    t.Columns.Add("type", typeof(string));
+    t.Columns.Add("PARAMETER_NAME", typeof(string));
+    t.Columns.Add("DATA_TYPE", typeof(string));
     if (name != null && store.Procs.TryGetValue(name, out var proc))
         foreach (var (n, type) in proc.Parameters) t.Rows.Add(n, type);
     ds.AcceptChanges();

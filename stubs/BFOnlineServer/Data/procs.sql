@@ -1,6 +1,7 @@
 -- Stand-in for the BFOnline stored procedures, written as SQLite SQL with the callers' @Name
 -- parameters. "-- proc NAME(@Param type, ...)" starts one; the list is what p_GetProcParameters
--- answers (only needed where the program fills a procedure from its declared parameters).
+-- @SpName answers (PARAMETER_NAME, DATA_TYPE), for callers that fill a procedure from its
+-- declared parameters (p_SaveItemRow).
 -- "server" after the header marks a server-database procedure (Document/ExecuteServerDB).
 -- @CurrentLogin, @CurrentUserId (global user) and @CurrentSerial come from the bearer token.
 -- A result column aliased "Name:type" gets that SQL Server type.
@@ -61,8 +62,32 @@ SELECT UserId FROM UserGroupMembers WHERE GroupId = @GroupId;
 SELECT NULL AS [folderid:uniqueidentifier], 0 AS [denyaccess:bit] WHERE 0;
 -- proc p_TreeItemSecurity_Get
 SELECT NULL AS [Id:uniqueidentifier], '' AS treename, NULL AS [FolderId:uniqueidentifier], NULL AS [UserGroupId:uniqueidentifier], 0 AS [DenyAccess:bit] WHERE 0;
+-- proc p_UserColumnSettings_Save(@ObjectId uniqueidentifier, @UserId uniqueidentifier, @ColumnName nvarchar, @DisplayIndex int, @Visible bit, @Width int)
+DELETE FROM UserColumnSettings WHERE ObjectId = @ObjectId AND UserId = @UserId AND ColumnName = @ColumnName COLLATE NOCASE;
+INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visible, Width) VALUES (@ObjectId, @UserId, @ColumnName, @DisplayIndex, @Visible, @Width);
+-- A group's rights on a feature as a whole (no object), and on a feature for one object (a folder).
+-- proc p_Access_Group_Feature_Set(@GroupId uniqueidentifier, @FeatureId uniqueidentifier, @Read bit, @Create bit, @Execute bit, @Delete bit, @Write bit)
+DELETE FROM GroupSecurity WHERE GroupId = @GroupId AND FeatureId = @FeatureId AND ObjectId IS NULL;
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+VALUES (@GroupId, @FeatureId, NULL, @Read, @Write, @Delete, @Execute, @Create);
+-- proc p_Access_Group_Feature_Get(@GroupId uniqueidentifier, @FeatureId uniqueidentifier)
+SELECT SecurityRead AS [Read:bit], SecurityCreate AS [Create:bit], SecurityExecute AS [Execute:bit], SecurityDelete AS [Delete:bit], SecurityWrite AS [Write:bit]
+  FROM GroupSecurity WHERE GroupId = @GroupId AND FeatureId = @FeatureId AND ObjectId IS NULL;
+-- proc p_Access_Object_Feature_Set(@ObjectId uniqueidentifier, @GroupId uniqueidentifier, @FeatureId uniqueidentifier, @Read bit, @Create bit, @Execute bit, @Delete bit, @Write bit)
+DELETE FROM GroupSecurity WHERE GroupId = @GroupId AND FeatureId = @FeatureId AND ObjectId = @ObjectId;
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+VALUES (@GroupId, @FeatureId, @ObjectId, @Read, @Write, @Delete, @Execute, @Create);
+-- proc p_Access_Object_Feature_Get(@ObjectId uniqueidentifier, @GroupId uniqueidentifier, @FeatureId uniqueidentifier)
+SELECT SecurityRead AS [Read:bit], SecurityCreate AS [Create:bit], SecurityExecute AS [Execute:bit], SecurityDelete AS [Delete:bit], SecurityWrite AS [Write:bit]
+  FROM GroupSecurity WHERE GroupId = @GroupId AND FeatureId = @FeatureId AND ObjectId = @ObjectId;
 -- proc p_AddAdminLog(@ActionType int, @EventType int, @AlteredByUsername nvarchar, @AlteredByUserId uniqueidentifier, @PreState nvarchar, @PostState nvarchar, @EntityName nvarchar, @Context nvarchar, @ContextIdentifier nvarchar)
-SELECT 1 AS Result WHERE 0;
+INSERT INTO AdminLog (Created, ActionType, EventType, AlteredByUsername, AlteredByUserId, PreState, PostState, EntityName, Context, ContextIdentifier)
+VALUES (getdate(), @ActionType, @EventType, @AlteredByUsername, @AlteredByUserId, @PreState, @PostState, @EntityName, @Context, @ContextIdentifier);
+-- The entries of one action type, or (@ActionType NULL) of one context; newest first.
+-- proc p_GetAdminLog(@ActionType int, @Context nvarchar)
+SELECT Created, ActionType, EventType, AlteredByUsername, EntityName, Context, ContextIdentifier, PreState, PostState FROM AdminLog
+ WHERE (@ActionType IS NULL OR ActionType = @ActionType) AND (@Context IS NULL OR Context = @Context COLLATE NOCASE)
+ ORDER BY Created DESC, Id DESC;
 
 -- ============================================================ folder tree, fields, item rows
 -- proc p_getMenuItems
@@ -82,6 +107,13 @@ SELECT name, lower(CASE WHEN instr(type, '(') > 0 THEN substr(type, 1, instr(typ
   FROM pragma_table_info(@TableName);
 -- proc p_GetItemRowById(@Id uniqueidentifier)
 SELECT i.*, (SELECT count(*) FROM Owners o WHERE o.DocumentId = i.Id) AS Antal FROM Items i WHERE i.Id = @Id;
+-- The invoice fields the program edits; each parameter is filled from the row column of its name.
+-- proc p_SaveItemRow(@Id uniqueidentifier, @Kreditor nvarchar, @KreditorNo nvarchar, @InvoiceNo nvarchar, @InvoiceDate datetime, @PaymentDate datetime, @Belob decimal, @CurrencyCode nvarchar, @IsCreditNote bit, @Note nvarchar, @DocumentType int)
+UPDATE Items SET Kreditor = @Kreditor, KreditorNo = @KreditorNo, InvoiceNo = @InvoiceNo, InvoiceDate = @InvoiceDate, PaymentDate = @PaymentDate,
+       Belob = @Belob, CurrencyCode = @CurrencyCode, IsCreditNote = coalesce(@IsCreditNote, 0), Note = @Note, DocumentType = coalesce(@DocumentType, 0)
+ WHERE Id = @Id;
+-- proc p_SetERPExportFlag(@ItemId uniqueidentifier)
+UPDATE Items SET ERP_Export = 1 WHERE Id = @ItemId;
 -- proc p_GetItemsRowById(@iD uniqueidentifier)
 SELECT * FROM Items WHERE Id = @iD;
 -- proc p_GetItemsUserOwnerCount(@Name nvarchar)

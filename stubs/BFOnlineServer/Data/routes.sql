@@ -140,7 +140,9 @@ SELECT 1;
 -- route GET Document/GetCountryCodes list company
 SELECT Code, Country FROM srv.CountryCodes ORDER BY Country;
 -- route GET Document/GetDocumentTypes list company
-SELECT 1 WHERE 0;
+SELECT Id, Name, Label, DefaultListProfile, Visible FROM DocumentTypes ORDER BY Id;
+-- route GET Document/{id}/GetDocumentType object company
+SELECT Id, Name, Label, DefaultListProfile, Visible FROM DocumentTypes WHERE Id = @id;
 -- route GET Document/{id}/GetDocumentFile object company
 SELECT Id, ItemId, Created, Filename, OcrDone, ParentFolderId, OrgFilename AS OrgFileName, OrgFilename AS DisplayName,
        (SELECT count(*) FROM Notes n WHERE n.Regarding = d.ItemId) AS NoteCount, DocVersion AS Version, Uploader, CheckOutDate, CheckOutUser, CheckOutPath, FileData
@@ -166,8 +168,20 @@ SELECT 1 WHERE 0;
 SELECT 1 WHERE 0;
 -- route GET Vendor/{id}/GetCustomData list company
 SELECT 1 WHERE 0;
+-- Custom lists (the accounting lines): profiles and their columns. The lines themselves, their
+-- look-up lists, validation and saving are answered by CustomLists.cs from these rows.
 -- route GET CustomList/GetProfiles list company
-SELECT 1 WHERE 0;
+SELECT Id, Name, '' AS AmountField, '' AS ValidateAmountField, 0 AS [UseTemplate:bit], Name AS TranslationProfile, 7 AS Attrib, 1 AS [Visible:bit]
+  FROM ListProfiles ORDER BY Name;
+-- route GET CustomList/{name}/GetProfileByName object company
+SELECT Id, Name, '' AS AmountField, '' AS ValidateAmountField, 0 AS [UseTemplate:bit], Name AS TranslationProfile, 7 AS Attrib, 1 AS [Visible:bit]
+  FROM ListProfiles WHERE Name = @name COLLATE NOCASE;
+-- route GET CustomList/{name}/GetColumnsByName list company
+SELECT lc.Id, lc.ListProfileId, lc.Columnname AS ColumnName, lc.DefaultValue, lc.Readonly AS ReadOnly, lc.DisplayIndex, lc.Visible,
+       lc.DataType AS ColumnType, lc.Formatting AS Formating, lc.caption AS Caption, lc.mandatory AS Mandatory, lc.Selective AS SelectiveAccounting,
+       0 AS [UsedInTravel:bit], lc.ValidateSQL, CASE WHEN lc.LookupListSQL <> '' THEN 1 ELSE 0 END AS [IsListField:bit], lc.LookupListSQL AS LookupListSql,
+       lc.LookupListReturnColumnName, lc.LookupListSearchColumns, 0 AS [ListMustReloadOnEdit:bit]
+  FROM ListColumns lc JOIN ListProfiles p ON p.Id = lc.ListProfileId WHERE p.Name = @name COLLATE NOCASE ORDER BY lc.DisplayIndex;
 -- route POST match/ResetInvoiceMatch/{ItemId} ok company
 SELECT 1;
 -- route GET NovemberFirst/ApproveUrlGet scalar company

@@ -46,6 +46,13 @@ CREATE TABLE GroupSecurity (
   SecurityExecute INT NOT NULL DEFAULT 0, SecurityCreate INT NOT NULL DEFAULT 0
 );
 
+-- Changes to users, groups and rights (p_AddAdminLog / p_GetAdminLog); types are 004's AdminLog enums.
+CREATE TABLE AdminLog (
+  Id INTEGER PRIMARY KEY AUTOINCREMENT, Created DATETIME, ActionType INT, EventType INT,
+  AlteredByUsername NVARCHAR(200), AlteredByUserId UNIQUEIDENTIFIER COLLATE NOCASE,
+  PreState NVARCHAR(4000), PostState NVARCHAR(4000), EntityName NVARCHAR(200), Context NVARCHAR(100), ContextIdentifier NVARCHAR(200)
+);
+
 CREATE TABLE UserSettings (
   Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY DEFAULT (newid()),
   UserId UNIQUEIDENTIFIER COLLATE NOCASE,
@@ -115,6 +122,7 @@ CREATE TABLE Items (
   ERP_Export BIT NOT NULL DEFAULT 0,
   Owner NVARCHAR(200),
   FlowStatus INT NOT NULL DEFAULT 0,
+  DocumentType INT NOT NULL DEFAULT 0,                -- DocumentTypes.Id
   FlowId UNIQUEIDENTIFIER COLLATE NOCASE,
   CurrentFlowId UNIQUEIDENTIFIER COLLATE NOCASE,
   AccountingStatus INT,
@@ -258,5 +266,9 @@ CREATE TABLE ListColumnMappings (
   Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY, ListColumnId UNIQUEIDENTIFIER COLLATE NOCASE,
   SourceColumn NVARCHAR(100), DestinationColumn NVARCHAR(100), GetValueColumn NVARCHAR(100), GetValueSQL NVARCHAR(2000), ExecuteSubEvents BIT NOT NULL DEFAULT 0
 );
+
+-- Kinds of document (Items.DocumentType, numbered as 016 Enums.IntegrationDocumentType) and the
+-- custom list each opens with.
+CREATE TABLE DocumentTypes (Id INT PRIMARY KEY, Name NVARCHAR(50), Label NVARCHAR(100), DefaultListProfile NVARCHAR(100) DEFAULT '', Visible BIT NOT NULL DEFAULT 1);
 
 CREATE TABLE DesktopAlarms (ItemId UNIQUEIDENTIFIER COLLATE NOCASE, AlarmType INT, Discarded DATETIME);

@@ -734,15 +734,15 @@ INSERT INTO MenuItems (id, parent, menutype, label, action, Query, CountQuery, s
    'SELECT i.* FROM Items i WHERE i.FlowStatus = 6 ORDER BY i.DocId DESC', NULL, 6, 0);
 
 -- Folder rights (object features, ObjectId = the folder): administrators may do everything in
--- every folder, approvers see the inbox and all invoices and approve or decline in the inbox.
+-- every folder, approvers see the inbox and all invoices and approve, decline and account in the inbox.
 INSERT INTO Features (Id, KeyValue, Name, FeatureType)
   SELECT newid(), column1, column1, 3 FROM (VALUES ('VIEW'), ('ASSIGN'), ('PAID'), ('ARCHIVE'), ('DELETE'));
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m
-   WHERE f.KeyValue IN ('VIEW', 'ACCEPT', 'DECLINE', 'ASSIGN', 'PAID', 'ARCHIVE', 'DELETE');
+   WHERE f.KeyValue IN ('VIEW', 'ACCEPT', 'DECLINE', 'ASSIGN', 'PAID', 'ARCHIVE', 'DELETE', 'Accounting');
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000002', f.Id, m.id, 1, 0, 0, 1, 0 FROM Features f CROSS JOIN MenuItems m
-   WHERE (f.KeyValue = 'VIEW' AND m.action IN ('INVOICES', 'INBOX', 'ALL')) OR (f.KeyValue IN ('ACCEPT', 'DECLINE') AND m.action = 'INBOX');
+   WHERE (f.KeyValue = 'VIEW' AND m.action IN ('INVOICES', 'INBOX', 'ALL')) OR (f.KeyValue IN ('ACCEPT', 'DECLINE', 'Accounting') AND m.action = 'INBOX');
 
 -- The invoice fields, the same in every folder.
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
@@ -799,12 +799,14 @@ INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text) VALUES
   ('bbbbbbbb-0000-0000-0000-000000000001', '88888888-0000-0000-0000-000000001001', 1, '2200', 12500.00, 'Office supplies'),
   ('bbbbbbbb-0000-0000-0000-000000000002', '88888888-0000-0000-0000-000000001004', 1, '3100', 8900.00, 'Desk chairs');
 
+INSERT INTO DocumentTypes (Id, Name, Label, DefaultListProfile) VALUES (0, 'INVOICE', 'Invoice', 'Kontering');
+
 -- Accounting lines ("Kontering"): $ObjectId$ is the invoice; an account must be in the chart.
 INSERT INTO ListProfiles (Id, Name, UpSertProc, DeleteProc, ValidateProc, SelectSQL) VALUES
   ('cccccccc-0000-0000-0000-000000000001', 'Kontering', 'p_Accounting_Upsert', 'p_Accounting_Delete', '',
    'SELECT Id, ItemId, LineNo, Account, Amount, Text FROM Accounting WHERE ItemId = ''$ObjectId$'' ORDER BY LineNo');
 INSERT INTO ListColumns (Id, ListProfileId, Columnname, caption, DataType, DisplayIndex, Visible, Readonly, mandatory, DefaultValue, LookupListSQL, LookupListReturnColumnName, LookupListSearchColumns, ValidateSQL) VALUES
-  ('cccccccc-0000-0000-0000-000000000011', 'cccccccc-0000-0000-0000-000000000001', 'Id', 'Id', 3, 0, 0, 1, 0, '', '', '', '', ''),
+  ('cccccccc-0000-0000-0000-000000000011', 'cccccccc-0000-0000-0000-000000000001', 'Id', 'Id', 3, 0, 0, 1, 0, '$NewId$', '', '', '', ''),
   ('cccccccc-0000-0000-0000-000000000012', 'cccccccc-0000-0000-0000-000000000001', 'ItemId', 'Invoice', 3, 1, 0, 1, 0, '$ObjectId$', '', '', '', ''),
   ('cccccccc-0000-0000-0000-000000000013', 'cccccccc-0000-0000-0000-000000000001', 'LineNo', 'Line', 0, 2, 1, 1, 0, '', '', '', '', ''),
   ('cccccccc-0000-0000-0000-000000000014', 'cccccccc-0000-0000-0000-000000000001', 'Account', 'Account', 2, 3, 1, 0, 1, '',
