@@ -27,7 +27,7 @@ static class CustomLists
         {
             using var c = store.OpenCompany(serial);
             var profile = Profile(store, c, "Name", values.GetValueOrDefault("profile"));
-            var sql = ((string)profile["SelectSQL"]).Replace("$ObjectId$", "@ObjectId", StringComparison.OrdinalIgnoreCase);
+            var sql = Regex.Replace((string)profile["SelectSQL"], @"'?\$ObjectId\$'?", "@ObjectId", RegexOptions.IgnoreCase);
             answer = store.Run(c, TSql.ToSqlite(sql), new Dictionary<string, object> { ["ObjectId"] = m.Groups[1].Value });
             foreach (DataColumn col in answer.Tables[0].Columns) col.ColumnName = col.ColumnName.ToLowerInvariant();
         }
