@@ -341,6 +341,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         GridColumn lastColumn;
         BaseEdit editor; int editRow; GridColumn editColumn; bool closing;
         DataRowView pendingNew;
+        /// <summary>A new item row: InitNewRow waits until its first editor opens, as the grid does.</summary>
+        bool pendingInit;
         public GridView() { }
         public GridView(GridControl grid) { GridControl = grid; }
         public GridOptionsBehavior OptionsBehavior { get; } = new GridOptionsBehavior();
@@ -748,7 +750,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (pendingNew == null) { FocusedRowHandle = list.IndexOf(item); InitNewRow?.Invoke(this, new InitNewRowEventArgs(FocusedRowHandle)); return; }
             FocusedRowHandle = GridControl.NewItemRowHandle;
             lastRow = GridControl.NewItemRowHandle;
-            InitNewRow?.Invoke(this, new InitNewRowEventArgs(GridControl.NewItemRowHandle));
+            pendingInit = true;
         }
         void CommitNewRow()
         {
@@ -943,6 +945,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             ed.Focus();
             if (ed is TextEdit te && OptionsBehavior.AutoSelectAllInEditor) te.SelectAll();
             ShownEditor?.Invoke(this, EventArgs.Empty);
+            if (handle == GridControl.NewItemRowHandle && pendingInit) { pendingInit = false; InitNewRow?.Invoke(this, new InitNewRowEventArgs(handle)); }
         }
         public override bool PostEditor()
         {

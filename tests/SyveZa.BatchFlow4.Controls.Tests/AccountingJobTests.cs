@@ -24,7 +24,6 @@ namespace SyveZa.BatchFlow4.Controls.Tests
     {
         // The DevExpress stand-in raises InitNewRow when the new row is made, before an editor is
         // open, so the list writes no defaults (the line's $NewId$ Id) and cannot save it.
-        const string NeedsInitNewRow = "DevExpress stand-in: InitNewRow must come when the editor opens in the new item row";
         static readonly Guid Invoice = new Guid("88888888-0000-0000-0000-000000001002");
         readonly ServerFixture _server = new ServerFixture();
         readonly Form _form = new Form { ShowInTaskbar = false, Size = new Size(900, 400) };
@@ -92,7 +91,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
 
         DataRow[] SavedLines() => _session.ApiClient.GetCustomListLines(Invoice, "Kontering").Tables[0].Rows.Cast<DataRow>().ToArray();
 
-        [Fact(Skip = NeedsInitNewRow)]
+        [Fact]
         public void ALineTypedIntoTheListIsSaved()
         {
             AddLine("2750", "3480,50", "Electricity, March");
@@ -102,7 +101,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             Assert.Equal("Electricity, March", line["text"]);
         }
 
-        [Fact(Skip = NeedsInitNewRow)]
+        [Fact]
         public void ALineWithAnAccountOutsideTheChartIsRefused()
         {
             AddLine("9999", "100", "Unknown");
