@@ -6,7 +6,7 @@ using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 using Syveza.Entities;
 using Syveza;
-using Syveza.Enumerations;
+using static Syveza.Enumerations;
 
 namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
 {

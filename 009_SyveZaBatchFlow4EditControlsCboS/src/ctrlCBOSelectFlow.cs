@@ -3,11 +3,10 @@ using System.ComponentModel;
 using System.Data;
 using System.Linq;
 using System.Windows.Forms;
-using Syveza;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using Syveza.Entities;
-using Syveza.Enumerations;
+using static Syveza.Enumerations;
 using static Syveza.SharedSession;
 
 namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
@@ -77,7 +76,7 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
 
         private void LoadProfiles()
         {
-            LoadProfiles(CollectionLoadOption.ActiveOnly);
+            LoadProfiles(CollectionLoadOption.UseCache);
         }
 
         private void onProfileChangedByCode(Guid Profileid)
@@ -123,7 +122,7 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
                 Active = false,
                 Id = Guid.Empty,
                 Name = "",
-                StepFlowProfileType = StepFlowProfileType.Normal
+                StepFlowProfileType = Syveza.StepFlowProfileType.StepFlow
             };
 
             CboFlow.Items.Add(blank);
