@@ -3,7 +3,7 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using Syveza.BFOnline.Controls;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using Infragistics.Win;
 using Infragistics.Win.Misc;
 

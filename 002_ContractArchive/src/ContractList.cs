@@ -4,7 +4,7 @@ using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
 using System.Data;
 
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 
 using Syveza.Entities;
 
@@ -267,7 +267,7 @@ namespace ContractArchive
                         }
                         // "N" is the standard numeric format with group separators and the
                         // culture's decimal places, so 1234.5 shows as "1,234.50" under en-US.
-                        if (field.ColumnType == Syveza.Enumerations.enumColumnType.typeNumber)
+                        if (field.ColumnType == Syveza.Enumerations.enumColumnType.NUMERIC)
                             dg.DisplayLayout.Bands[0].Columns[field.ColumnName].Format = "N";
                         }
 

@@ -40,6 +40,7 @@ namespace ContractArchive
         {
             this.mainMenuCtrl1.Initialize();
             this.mainMenuCtrl1.NewContract += MainMenuCtrl1_NewContract;
+            this.mainMenuCtrl1.RefreshContractList += MainMenuCtrl1_RefreshContractList;
 
             // Setup contract list
             this.contractList1.Initialize(Session);
@@ -74,6 +75,11 @@ namespace ContractArchive
         private void MainMenuCtrl1_NewContract(object sender, EventArgs e)
         {
             CreateNewContract();
+        }
+
+        private void MainMenuCtrl1_RefreshContractList()
+        {
+            this.contractList1.Initialize(Session);
         }
 
         private void UpdateDesktopAlarm()

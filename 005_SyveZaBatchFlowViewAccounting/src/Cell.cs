@@ -7,7 +7,7 @@ using System.Windows.Input;
 using System.Text.RegularExpressions;
 
 using Syveza.BFOnline.Controls;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using Syveza.Entities;
 
 using Data = System.Data;

@@ -6,7 +6,7 @@ using System.Globalization;
 using System.Text.RegularExpressions;
 
 using Syveza.Entities;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 
 namespace SyveZa.BatchFlow.View.Accounting 
 {
@@ -22,7 +22,7 @@ namespace SyveZa.BatchFlow.View.Accounting
       this.ListColumn = ListColumn;
       this.Table      = Table;
 
-      Inverted        = ListColumn.ColumnDataType == ListColumnDataType.Debet || ListColumn.ColumnDataType == ListColumnDataType.Credit || ListColumn.ColumnDataType == ListColumnDataType.Money;
+      Inverted        = ListColumn.ColumnDataType == ListColumnDataType.Decimal;
 
       Name            = ListColumn.ColumnName;
       Visible         = ListColumn.Visible;

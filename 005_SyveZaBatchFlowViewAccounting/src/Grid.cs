@@ -16,11 +16,11 @@ using System.Windows.Input;
 using System.Windows.Media;
 using Syveza;
 using Syveza.Entities;
-using static Syveza.SharedSession;
 using SyveZa.BatchFlow.View;
 
 namespace SyveZa.BatchFlow.View.Accounting
 {
+	using static Syveza.SharedSession;
 	public partial class Grid: System.Windows.Controls.UserControl
 	{
 		#region Fields
@@ -662,7 +662,7 @@ namespace SyveZa.BatchFlow.View.Accounting
 								}
 							}
 							if (Record.Length > 0) Record.Append(".");
-							Session.Flow.AddHistoryEvent(Table.Item, HistoryEvent.AccountingRowsDeleted, Record.ToString());
+							Session.Flow.AddHistoryEvent(Table.Item, HistoryEvent.AccountingRemoved, Record.ToString());
 						}
 					}
 				}
@@ -691,7 +691,7 @@ namespace SyveZa.BatchFlow.View.Accounting
 								}
 							}
 							if (Record.Length > 0) Record.Append(".");
-							Session.Flow.AddHistoryEvent(Table.Item, Row.Added ? HistoryEvent.AccountingRowsAdded : HistoryEvent.AccountingRowsChanged, Record.ToString());
+							Session.Flow.AddHistoryEvent(Table.Item, Row.Added ? HistoryEvent.AccountingAdded : HistoryEvent.AccountingChanged, Record.ToString());
 						}
 					}
 				}
@@ -775,20 +775,20 @@ namespace SyveZa.BatchFlow.View.Accounting
 				this.TextBlock_DocumentAmount.Text = Session.Translate.GetText("AMOUNT") + ": " + DocumentAmount.ToString("N", CultureInfo.CurrentCulture);
 
 				// The difference shown is document minus coded. Amount 100 coded as 120 shows
-				// "-20.00" with Red and status Ready. Coded as 80 it shows "20.00" with Yellow and
-				// status New. Equal totals give Green, Validated and no text.
+				// "-20.00" with Red and status TooLittle. Coded as 80 it shows "20.00" with Yellow and
+				// status TooMuch. Equal totals give Green, Equals and no text.
 				if (AccountingAmount > DocumentAmount) {
-					Status = ItemAccountingStatus.Ready;
+					Status = ItemAccountingStatus.TooLittle;
 					this.Image_ResultAmount.Source = Images.Red;
 					this.TextBlock_ResultAmount.Text = (DocumentAmount - AccountingAmount).ToString("N", CultureInfo.CurrentCulture);
 				}
 				else if (AccountingAmount < DocumentAmount) {
-					Status = ItemAccountingStatus.New;
+					Status = ItemAccountingStatus.TooMuch;
 					this.Image_ResultAmount.Source = Images.Yellow;
 					this.TextBlock_ResultAmount.Text = (DocumentAmount - AccountingAmount).ToString("N", CultureInfo.CurrentCulture);
 				}
 				else {
-					Status = ItemAccountingStatus.Validated;
+					Status = ItemAccountingStatus.Equals;
 					this.Image_ResultAmount.Source = Images.Green;
 					this.TextBlock_ResultAmount.Text = "";
 				}

@@ -1,4 +1,4 @@
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 
 namespace SyveZa.BatchFlow.View.Accounting

@@ -1,5 +1,5 @@
 using Syveza.Entities;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -35,19 +35,19 @@ namespace SyveZa.BatchFlow.View.Accounting
           case ListColumnDataType.Boolean:
             columns.Add(new Column<bool>(this, listColumn));
             break;
-          case ListColumnDataType.DateTime:
+          case ListColumnDataType.DATE:
             columns.Add(new Column<DateTime>(this, listColumn));
             break;
           case ListColumnDataType.Decimal:
             columns.Add(new Column<decimal>(this, listColumn));
             break;
-          case ListColumnDataType.Guid:
+          case ListColumnDataType.GUID:
             columns.Add(new Column<Guid>(this, listColumn));
             break;
-          case ListColumnDataType.Int32:
+          case ListColumnDataType.Integer:
             columns.Add(new Column<int>(this, listColumn));
             break;
-          case ListColumnDataType.Int64:
+          case ListColumnDataType.Long:
             columns.Add(new Column<long>(this, listColumn));
             break;
           case ListColumnDataType.String:

@@ -1,4 +1,4 @@
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 using System.Collections.Generic;
 using System.Runtime.CompilerServices;

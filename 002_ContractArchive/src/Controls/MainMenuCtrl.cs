@@ -1,6 +1,6 @@
 using System;
 using System.Windows.Forms;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using BFOnline.Creditor;
 using Syveza.BFOnline.Library.DTO;
 using Syveza.BFOnline.Controls;

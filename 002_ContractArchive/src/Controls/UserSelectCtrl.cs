@@ -1,10 +1,8 @@
 using Syveza.Entities;
-using Syveza.BFOnline.Library.DAL;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Windows.Forms;
-using Syveza.BFOnline.Library.Entities;
 using Syveza.BFOnline.Library;
 
 namespace ContractArchive.Controls
