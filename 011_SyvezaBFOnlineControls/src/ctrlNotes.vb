@@ -180,7 +180,7 @@ Public Class ctrlNotes
                     Dim usr As User = SharedSession.Session.Users.GetByLoginOld(dr("Bruger").ToString)
                     ' Shows the display name when the login resolves to a user, otherwise the raw
                     ' login in parentheses.
-                    li.SubItems.Add(If(usr.IsNull, "(" & dr("Bruger").ToString & ")", usr.DisplayName))
+                    li.SubItems.Add(If(usr Is Nothing, "(" & dr("Bruger").ToString & ")", usr.DisplayName))
                     ' Line breaks become spaces so the list row stays on one line. Tag keeps the
                     ' full text.
                     li.SubItems.Add(dr("Note").ToString.Replace(vbCrLf, " "))
@@ -368,7 +368,7 @@ Public Class ctrlNotes
                         CInt(SharedSession.Session.Invoices.CurrentRow("flowstatus")) < 2 Then
                         ' The history event is written only when RemoveNote reports success.
                         If SharedSession.Session.Notes.RemoveNote(nGuid) Then
-                            SharedSession.Session.Flow.AddHistoryEvent(_Regarding, HistoryEvent.NoteDeleted, note.Substring(0, lngth))
+                            SharedSession.Session.Flow.AddHistoryEvent(_Regarding, HistoryEvent.NoteRemoved, note.Substring(0, lngth))
                         End If
                     Else
                         errorlist.AppendFormat(CultureInfo.CurrentCulture,
