@@ -57,7 +57,7 @@ namespace ContractArchive
 
             // The procedure takes no parameters; only the first table of the result is read, and a
             // null set leaves the list empty.
-            DataSet set = _session.Invoices.ExecuteSp("p_Contract_Get_DesktopAlarms", null);
+            DataSet set = _session.Invoices.ExecuteSp("p_Contract_Get_DesktopAlarms", (SqlParameter[])null);
             if (set != null)
             {
                 foreach(DataRow row in set.Tables[0].Rows)

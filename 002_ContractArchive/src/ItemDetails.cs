@@ -89,22 +89,11 @@ namespace ContractArchive
         }
 
         /// <summary>
-        /// Writes the editors into the row and saves it as the current item. A mandatory field left
-        /// empty stops the save with a message naming it.
+        /// Writes the editors into the row and saves it as the current item.
         /// </summary>
         internal bool Save()
         {
             if (_row == null) return false;
-            foreach (KeyValuePair<InvoiceField, Control> pair in _editors)
-            {
-                object value = GetValue(pair.Value);
-                if (pair.Key.IsMandatory && (value == null || value.ToString().Trim() == ""))
-                {
-                    MessageBox.Show(string.Format(_session.Translate.GetText("MANDATORY_FIELD_EMPTY"), _session.Translate.GetColumnText(pair.Key.ColumnTranslatorProfile, pair.Key.ColumnName, pair.Key.Label)),
-                        _session.Configuration.SystemName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
-                    return false;
-                }
-            }
             foreach (KeyValuePair<InvoiceField, Control> pair in _editors)
                 if (!pair.Key.IsReadonly && _row.Table.Columns.Contains(pair.Key.ColumnName))
                     _row[pair.Key.ColumnName] = GetValue(pair.Value) ?? DBNull.Value;
