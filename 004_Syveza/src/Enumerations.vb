@@ -19,6 +19,39 @@ Public Class Enumerations
 		CBOTEMPL
 		NUMERIC
 		DOCTYPE
+		' The names the field editors use (ctrlField, ctrlSearchField, ctrlFields, ctrlSearchFields in Faktura).
+		eString = TEXTFIELD
+		eList = SEARCH
+		eCreditor = CREDITOR
+		eBoolean = COMBOLIST
+		eMoney = MONEY
+		eBool = BIT
+		eText = NOTE
+		eDate = DATO
+		eDisplay = CURRENCY
+		eStepFlow = CBOFLOW
+		eDocumentType = DOCTYPE
+		eTemplate = CBOTEMPL
+		ccText = TEXTFIELD
+		ccTextbox = SEARCH
+		ccCreditor = CREDITOR
+		ccCombobox = COMBOLIST
+		ccMoney = MONEY
+		ccNumeric = NUMERIC
+		ccCheckbox = BIT
+		ccNote = NOTE
+		ccDato = DATO
+		ccExchangeRate = CURRENCY
+		ccFlow = CBOFLOW
+		ccTemplate = CBOTEMPL
+		DropDownList = COMBOLIST
+		JournalList = COMBOLIST_STATIC
+		SearchList = SEARCH
+		OCR = CBOTEMPL
+		Calendar = DATO
+		FileItem = DOCTYPE
+		HiddenMemo = NUMERIC
+		TemplateOrder = CBOTEMPL
 	End Enum
 	Enum enumRuntimeMode
 		Normal = 0
@@ -28,6 +61,8 @@ Public Class Enumerations
 	Public Enum CollapseMode
 		Open
 		Close
+		Expand = Open
+		Detatched = Close
 	End Enum
 	Public Enum CollectionLoadOption
 		UseCache

@@ -30,6 +30,12 @@ Public Enum DatabaseType As Integer
     INVOICES = 0
     PROJECTS = 1
     BOARD = 2
+    ''' <summary>The invoice database, on SQL Server.</summary>
+    SQLServer = INVOICES
+    ''' <summary>Kinds of database this program does not open as an invoice workspace.</summary>
+    Archive = 3
+    BatchFlow3 = 4
+    SaldoSQLDatabase = 5
     ''' <summary>
     ''' UNKNOWN is 255, outside the 0 to 2 range of the known databases.
     ''' </summary>
@@ -154,6 +160,10 @@ Public Enum HistoryEvent As Integer
     UserReplacedInFlow = 37
     UserRemoved = 38
     OCROptimized = 39
+    DOCUMENT_ADDITIONALINFORMATION = DocumentAttached
+    REMOVE_ADDITIONAL_INFORMATION = DocumentDeleted
+    CHANGE_FILENAME = DocumentRenamed
+    ItemDeleted = Deleted
 End Enum
 
 Public Enum ItemAccountingStatus As Integer

@@ -38,7 +38,7 @@ Partial Class ctrlField
         Me.RisikaTooltip = New System.Windows.Forms.ToolTip(Me.components)
         Me.cboDocType = New Syveza.BatchFlow4.Controls.FieldControls.CtrlDocumentType()
         Me.cboTemplate = New Syveza.BFOnline.AccountingTemplate.ctrlCBOAccountingTemplate()
-        Me.cboFlow = New Faktura.ctrlCBOSelectFlow()
+        Me.cboFlow = New Syveza.BFOnline.Controls.ctrlCBOSelectFlow()
         Me.cDato = New Syveza.BatchFlow4.Controls.FieldControls.BFCustomDatePicker()
         CType(Me.txtMoney, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cNote, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -305,7 +305,7 @@ Partial Class ctrlField
     Friend WithEvents btnCreditor As System.Windows.Forms.Button
     Friend WithEvents txtCreditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
     Friend WithEvents cboCurrency As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFlow As Faktura.ctrlCBOSelectFlow
+    Friend WithEvents cboFlow As Syveza.BFOnline.Controls.ctrlCBOSelectFlow
     Friend WithEvents cboTemplate As Syveza.BFOnline.AccountingTemplate.ctrlCBOAccountingTemplate
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents oTxt As Infragistics.Win.UltraWinEditors.UltraTextEditor

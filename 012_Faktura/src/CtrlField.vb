@@ -9,7 +9,7 @@ Public Class ctrlField
     Private Shared ReadOnly Fonts As New System.Drawing.Text.PrivateFontCollection
     Private Shared ReadOnly Invisible As Font
 
-    Private _credLib As Creditors = New Creditors(SharedSession.Session)
+    Private _credLib As BFOnline.Creditor.Creditors = New BFOnline.Creditor.Creditors(SharedSession.Session)
 
     ' Test Invisible
     Shared Sub New()

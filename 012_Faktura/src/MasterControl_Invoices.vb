@@ -24,7 +24,7 @@ Public Class MasterControl_Invoices
     ''' </summary>
     Private Property DoSetSplitters As Boolean = False
 
-    Private _credLib As New Creditors(SharedSession.Session)
+    Private _credLib As New BFOnline.Creditor.Creditors(SharedSession.Session)
 
     ''' <summary>
     ''' Only copied into the missing payment info by setMissingPaymentInfo during Initialize, so it

@@ -215,7 +215,7 @@ Partial Class ctrlFrontpageFields
         Me.ctNotes2.Regarding = New System.Guid("00000000-0000-0000-0000-000000000000")
         Me.ctNotes2.Size = New System.Drawing.Size(150, 46)
         Me.ctNotes2.TabIndex = 0
-        Me.ctNotes2.ViewStyle = Syveza.BFOnline.Controls.ctrlNotes.NoteViewStyle.Simple
+        Me.ctNotes2.ViewStyle = Syveza.BFOnline.Controls.ctrlNotes.NoteViewStyle.Normal
         '
         'ToolStrip1
         '
@@ -283,7 +283,7 @@ Partial Class ctrlFrontpageFields
         Me.Notes.Regarding = New System.Guid("00000000-0000-0000-0000-000000000000")
         Me.Notes.Size = New System.Drawing.Size(868, 418)
         Me.Notes.TabIndex = 0
-        Me.Notes.ViewStyle = Syveza.BFOnline.Controls.ctrlNotes.NoteViewStyle.Simple
+        Me.Notes.ViewStyle = Syveza.BFOnline.Controls.ctrlNotes.NoteViewStyle.Normal
         '
         'tabFlow
         '

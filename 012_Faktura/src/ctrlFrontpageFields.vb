@@ -1,4 +1,4 @@
-Imports Syveza
+Imports Syveza.SharedSession
 Imports Syveza.Entities
 Imports Syveza.BFOnline.OIONotification
 Imports Syveza.BFOnline.Controls
@@ -44,7 +44,7 @@ Public Class ctrlFrontpageFields
 
         ' Only the exact value "1" switches notes to multiline.
         If Session.Configuration.GetKeyValue("NotesMultiLineView") = "1" Then
-            Notes.ViewStyle = ctrlNotes.NoteViewStyle.Multiline
+            Notes.ViewStyle = ctrlNotes.NoteViewStyle.Large
         End If
 
         SetCaptions()
@@ -256,7 +256,7 @@ Public Class ctrlFrontpageFields
         ' value leaves the label blank.
         If Not Session.Invoices.CurrentRow("flowstatus").Equals(DBNull.Value) Then
             Try
-                Dim fs As FlowStatus = CInt(Session.Invoices.CurrentRow("flowstatus"))
+                Dim fs As Syveza.FlowStatus = CInt(Session.Invoices.CurrentRow("flowstatus"))
                 Dim status As String = fs.ToString()
                 lblFlowStatus.Text = Session.Translate.GetText("FLOW_" & fs.ToString)
 

@@ -135,7 +135,7 @@ Partial Class ctrlInvoiceDubletter
         Me.ctDoc.AutoSize = True
         Me.ctDoc.BackColor = System.Drawing.SystemColors.Window
         Me.ctDoc.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ctDoc.Displaymode = Syveza.BFOnline.Controls.DisplayMode.View
+        Me.ctDoc.Displaymode = Syveza.BFOnline.Controls.DisplayMode.ExtraScreen
         Me.ctDoc.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ctDoc.Location = New System.Drawing.Point(0, 0)
         Me.ctDoc.Name = "ctDoc"

@@ -71,7 +71,7 @@ Partial Class ctrlInvoicing
         Me.cDoc.AutoSize = True
         Me.cDoc.BackColor = System.Drawing.SystemColors.Window
         Me.cDoc.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.cDoc.Displaymode = Syveza.BFOnline.Controls.DisplayMode.Docked
+        Me.cDoc.Displaymode = Syveza.BFOnline.Controls.DisplayMode.Normal
         Me.cDoc.Dock = System.Windows.Forms.DockStyle.Fill
         Me.cDoc.Location = New System.Drawing.Point(0, 0)
         Me.cDoc.Name = "cDoc"

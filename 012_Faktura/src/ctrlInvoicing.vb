@@ -183,10 +183,10 @@ Public Class ctrlInvoicing
     cList.Initialize()
     cDoc.Initialize(CallSign, False)
 
-    Accounting_Main.Initialize(SharedSession.Session, Nothing)
+    Accounting_Main.Initialize(SharedSession.Session, CType(Nothing, String()))
   End Sub
 
-  Private Sub Accounting_ListProfileChanged(ByRef profile As BFOnline.Library.DTO.CustomList.Profile)
+  Private Sub Accounting_ListProfileChanged(ByRef profile As Syveza.BFOnline.Library.DTO.CustomList.Profile)
     Dim amountfield As String = profile.ValidateAmountField()
     ' An empty amount field falls back to the "belob" column.
     If profile.ValidateAmountField.Length = 0 Then amountfield = "belob"

@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports Syveza.SharedSession.Session
+Imports Syveza.SharedSession
 Imports Syveza.Invoices.FacturaLibrary
 Imports Syveza.BFOnline.Library
 Imports Syveza.Entities
@@ -15,6 +15,13 @@ Imports SyveZa.BatchFlow4.Controls.VendorCustomFields
 Partial Public Class ctrlMainMenu
     Inherits System.Windows.Forms.UserControl
     Implements IAppUpdatable
+
+    ''' <summary>The session's translator, which the captions below are read from.</summary>
+    Private ReadOnly Property Translate As Syveza.Translate
+        Get
+            Return Session.Translate
+        End Get
+    End Property
 
     ''' <summary>
     ''' Sets the text of every menu entry from the translation table and then prepares update
@@ -265,7 +272,7 @@ Partial Public Class ctrlMainMenu
     End Sub
 
     Private Sub btnFlowEditor_Click(sender As System.Object, e As System.EventArgs) Handles btnFlowEditor.Click
-        Dim frm As New frmEditStepFlowProfiles
+        Dim frm As New Syveza.BFOnline.Controls.frmEditStepFlowProfiles
         frm.Initialize()
         frm.ShowDialog(Me)
     End Sub

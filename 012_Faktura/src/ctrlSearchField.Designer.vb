@@ -36,7 +36,7 @@ Partial Class ctrlSearchField
         Me.btnInterval = New Infragistics.Win.Misc.UltraButton()
         Me.lblInterval = New Infragistics.Win.Misc.UltraLabel()
         Me.cDato = New SyveZa.BatchFlow4.Controls.FieldControls.BFCustomDatePicker()
-        Me.cboFlow = New Faktura.ctrlCBOSelectFlow()
+        Me.cboFlow = New Syveza.BFOnline.Controls.ctrlCBOSelectFlow()
         Me.cNum = New Infragistics.Win.UltraWinEditors.UltraNumericEditor()
         Me.cboTemplate = New SyveZa.BFOnline.AccountingTemplate.ctrlCBOAccountingTemplate()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
@@ -313,7 +313,7 @@ Partial Class ctrlSearchField
     Friend WithEvents btnCreditor As System.Windows.Forms.Button
     Friend WithEvents txtCreditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
     Friend WithEvents cboCurrency As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFlow As Faktura.ctrlCBOSelectFlow
+    Friend WithEvents cboFlow As Syveza.BFOnline.Controls.ctrlCBOSelectFlow
     Friend WithEvents cboTemplate As SyveZa.BFOnline.AccountingTemplate.ctrlCBOAccountingTemplate
     Friend WithEvents btnInterval As Infragistics.Win.Misc.UltraButton
     Friend WithEvents lblInterval As Infragistics.Win.Misc.UltraLabel

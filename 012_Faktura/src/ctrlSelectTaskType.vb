@@ -1,3 +1,5 @@
+Imports Syveza.BFOnline.Controls
+
 Public Class ctrlSelectTaskType
     Private Sub ctrlSelectTaskType_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         LoadCbo()

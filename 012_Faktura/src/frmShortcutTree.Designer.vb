@@ -22,7 +22,7 @@ Partial Class frmShortcutTree
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.tree = New Syveza.BFOnline.Controls.ctrlShortcutTree()
+        Me.tree = New Faktura.ctrlShortcutTree()
         Me.SuspendLayout()
         '
         'tree
@@ -48,5 +48,5 @@ Partial Class frmShortcutTree
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents tree As Syveza.BFOnline.Controls.ctrlShortcutTree
+    Friend WithEvents tree As Faktura.ctrlShortcutTree
 End Class

@@ -33,8 +33,8 @@ Public Class frmTest
         ' Ds.Tables(0) assumes the returned DataSet holds at least one table.
         cList.DataSource = Ds.Tables(0)
         ' Defines a single grid column that maps the AccountNo field under the label set below.
-        Dim Columns As New Generic.List(Of BFOnline.Controls.GridColumn)
-        Dim GC As New BFOnline.Controls.GridColumn
+        Dim Columns As New Generic.List(Of Syveza.BFOnline.Controls.GridColumn)
+        Dim GC As New Syveza.BFOnline.Controls.GridColumn
 
         GC.GridColumnLabel = "Alex"
         GC.ColumnName = "AccountNo"

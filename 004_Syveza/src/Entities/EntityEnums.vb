@@ -4,6 +4,10 @@ Public Enum EventType As Integer
     NewVersion = 1
     IsCheckedOut = 2
     ErrorOccured = 3
+    FileSucessfulyUploaded = NewFileOk
+    NewVersionOfFileCreated = NewVersion
+    FileIsCheckedOutByOtherUser = IsCheckedOut
+    EventError = ErrorOccured
 End Enum
 
 Public Enum ItemMarkColor As Integer

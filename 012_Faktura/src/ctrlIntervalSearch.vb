@@ -1,0 +1,25 @@
+''' <summary>
+''' Two search fields of the same column, for a from and a to value.
+''' </summary>
+Public Class ctrlIntervalSearch
+    Inherits UserControl
+
+    Friend fldFrom As New ctrlSearchField With {.Dock = DockStyle.Top}
+    Friend fldTo As New ctrlSearchField With {.Dock = DockStyle.Top}
+
+    Public Sub New()
+        Controls.Add(fldTo)
+        Controls.Add(fldFrom)
+    End Sub
+
+    ''' <summary>
+    ''' Value, when given, is the from value to start with.
+    ''' </summary>
+    Public Sub Init(ByVal Field As Syveza.Entities.InvoiceField, ByVal Caption As String, ByVal Value As Object)
+        fldFrom.SetField(Field, False)
+        fldTo.SetField(Field, False)
+        fldFrom.Caption = Syveza.SharedSession.Session.Translate.GetText("FROM")
+        fldTo.Caption = Syveza.SharedSession.Session.Translate.GetText("TO")
+        If Value IsNot Nothing Then fldFrom.Value = Value
+    End Sub
+End Class
