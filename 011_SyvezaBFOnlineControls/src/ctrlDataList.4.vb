@@ -122,7 +122,7 @@ Partial Public Class ctrlDataList
         End Try
     End Sub
 
-    Private Sub DataGridView_Search_CellLeave(Sender As Object, Argument As DataGridViewCellEventArgs)
+    Private Sub DataGridView_Search_CellLeave(Sender As Object, Argument As DataGridViewCellEventArgs) Handles DataGridView_Search.CellLeave
         Try
         Catch ex As Exception
             SharedSession.Session.Exceptions.Report("ctrlList.DataGridView_Search_CellLeave: " & ex.Message, ex)
@@ -198,7 +198,7 @@ Partial Public Class ctrlDataList
                         Dim id As Guid = rw.Cells("Id").Value
                         Dim docId As String = rw.Cells("Docid").Value.ToString
                         Dim invoiceNo As String = rw.Cells("InvoiceNo").Value.ToString
-                        Dim actions As List(Of String) = SharedSession.Session.ApiClient.DocumentValidation(id, ExportTarget.Erp)
+                        Dim actions As List(Of String) = SharedSession.Session.ApiClient.DocumentValidation(id, ValidationContext.Export)
                         Dim actits() As String = actions.ToArray
 
                         If actits.Length > 0 Then
@@ -283,9 +283,9 @@ Partial Public Class ctrlDataList
 
             'Set item flow
             For Each i In Documents
-                SharedSession.Session.Flow.SetItemFlowStatus(i, Libraries.Types.FlowStatus.InExportQueue)
+                SharedSession.Session.Flow.SetItemFlowStatus(i, FlowStatus.ExportReady)
 
-                SharedSession.Session.Flow.AddHistoryEvent(i, Libraries.Types.HistoryEvent.ExportInQueue, "")
+                SharedSession.Session.Flow.AddHistoryEvent(i, HistoryEvent.ExportReady, "")
             Next
 
             docList.HideSelectedDocuments()
@@ -334,12 +334,12 @@ Partial Public Class ctrlDataList
                         ' the flow status. Otherwise it is collected and sent in one
                         ' ExportItems call after the loop.
                         If SharedSession.Session.Configuration.GetKeyValue("Export_OldVersion") = "1" Then
-                            SharedSession.Session.Flow.SetItemFlowStatus(i.Key, FlowStatus.InExportQueue)
+                            SharedSession.Session.Flow.SetItemFlowStatus(i.Key, FlowStatus.ExportReady)
                         Else
-                            exportList.Add(New ExportRequestDto(i.Key, False, IntegrationType.None))
+                            exportList.Add(New ExportRequestDto(i.Key, False, Nothing))
                         End If
                     End If
-                    SharedSession.Session.Flow.AddHistoryEvent(i.Key, HistoryEvent.ExportInQueue, "")
+                    SharedSession.Session.Flow.AddHistoryEvent(i.Key, HistoryEvent.ExportReady, "")
                 End If
             Next
 
@@ -402,7 +402,7 @@ Partial Public Class ctrlDataList
         showNewSearchButtons(CheckBox_AdvancedSearch.Checked)
     End Sub
 
-    Private Sub SendTilToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SendTilToolStripMenuItem.Click
+    Private Sub SendTilToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SendTilToolStripMenuItem.Click, btnApprove.Click, ctxBtnApprove.Click
         Try
             ' Context menu actions run only while the matching toolbar button is visible, so
             ' the menu follows the toolbar's availability.
@@ -415,7 +415,7 @@ Partial Public Class ctrlDataList
         End Try
     End Sub
 
-    Private Sub AfvisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AfvisToolStripMenuItem.Click
+    Private Sub AfvisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AfvisToolStripMenuItem.Click, btnDecline.Click, ctxBtnDecline.Click
         Try
             If Not btnDecline.Visible Then Exit Sub
 
@@ -426,7 +426,7 @@ Partial Public Class ctrlDataList
         End Try
     End Sub
 
-    Private Sub SendTilToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles SendTilToolStripMenuItem1.Click
+    Private Sub SendTilToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles SendTilToolStripMenuItem1.Click, btnAssign.ButtonClick, btnAssignOther.Click
         Try
             If Not btnAssign.Visible Then Exit Sub
 
@@ -520,7 +520,7 @@ Partial Public Class ctrlDataList
     End Sub
 
     Private Sub doStartFlow()
-        docList.doStartFlow()
+        beginFlow(GetSelectedRows())
     End Sub
 
     ''' <summary>
@@ -562,7 +562,7 @@ Partial Public Class ctrlDataList
     End Sub
 
     Private Sub btnMarkNone_Click(sender As Object, e As EventArgs) Handles btnMarkNone.Click
-        SetMarks(ItemMarkColor.NoColor)
+        SetMarks(ItemMarkColor.Blank)
     End Sub
 
     Private Sub btnMarkRed_Click(sender As Object, e As EventArgs) Handles btnMarkRed.Click
@@ -588,7 +588,7 @@ Partial Public Class ctrlDataList
     End Sub
 
     Private Sub btnFilterMarkBlank_Click(sender As Object, e As EventArgs) Handles btnFilterMarkBlank.Click
-        FilterOnMarks(ItemMarkColor.NoColor)
+        FilterOnMarks(ItemMarkColor.Blank)
     End Sub
 
     Private Sub btnFilterMarkYellow_Click(sender As Object, e As EventArgs) Handles btnFilterMarkYellow.Click
