@@ -431,7 +431,7 @@ Public Class ctrlField
 
                     _Control = cboFlow
                     cboFlow.Initialize()
-                    cboFlow.CboFlow.ForeColor = Color.Black
+                    cboFlow.ForeColor = Color.Black
 
                     If Not f.FieldValue.Equals(DBNull.Value) Then
                         Dim UID As Guid = If(f.FieldValue, CType(Nothing, Guid))
@@ -444,7 +444,7 @@ Public Class ctrlField
                         cboFlow.ClearSelected()
                     End If
 
-                    cboFlow.CboFlow.ForeColor = Color.Black
+                    cboFlow.ForeColor = Color.Black
 
                 Case Enumerations.enumColumnType.eDocumentType
                     cboDocType.Top = 0
@@ -1295,7 +1295,7 @@ Public Class ctrlField
 
     Private Sub cboTemplate_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTemplate.Leave
         Try
-            If cboTemplate.SelectedId Is Nothing OrElse CType(cboTemplate.SelectedId, Guid) = Guid.Empty Then
+            If cboTemplate.SelectedId = Nothing OrElse CType(cboTemplate.SelectedId, Guid) = Guid.Empty Then
                 _field.FieldValue = Nothing
             Else
                 _field.FieldValue = cboTemplate.SelectedId

@@ -1,4 +1,3 @@
-Imports Syveza
 Imports Syveza.Entities
 Imports Syveza.SharedSession
 Public Class ctrlEditColumnsProfiles

@@ -83,6 +83,13 @@ Public Class ctrlInvoicing
   End Sub
 
   ''' <summary>
+  ''' The accounting lines (Accounting_Main) report their status through Invoices.onAccountingChanged.
+  ''' </summary>
+  Private Sub Invoices_onAccountingChanged(ByVal Status As ItemAccountingStatus, ByVal Item As Guid)
+    Accounting_Main_AccountingStatusChanged(Accounting_Main, New AccountingStatusChangedEventArgs(Item, Status))
+  End Sub
+
+  ''' <summary>
   ''' When the detached window closes, the docked document gets its old height back and becomes
   ''' active again.
   ''' </summary>
@@ -179,6 +186,7 @@ Public Class ctrlInvoicing
     AddHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache
     AddHandler SharedSession.Session.Invoices.onHideDocument, AddressOf HideExternalDocument
     AddHandler SharedSession.Session.Invoices.onCustomListProfileChanged, AddressOf Accounting_ListProfileChanged
+    AddHandler SharedSession.Session.Invoices.onAccountingChanged, AddressOf Invoices_onAccountingChanged
 
     cList.Initialize()
     cDoc.Initialize(CallSign, False)
@@ -208,6 +216,7 @@ Public Class ctrlInvoicing
 
     RemoveHandler SharedSession.Session.Invoices.EnsureEverythingIsSaved, AddressOf Invoices_EnsureEverythingIsSaved
     RemoveHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache
+    RemoveHandler SharedSession.Session.Invoices.onAccountingChanged, AddressOf Invoices_onAccountingChanged
 
         Accounting_Main.HideCustomizationForm()
         LastDocumentHeight = 0

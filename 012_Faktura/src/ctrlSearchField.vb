@@ -246,7 +246,7 @@ Public Class ctrlSearchField
 
                     cboFlow.Initialize()
 
-                    cboFlow.CboFlow.ForeColor = Color.Black
+                    cboFlow.ForeColor = Color.Black
                     cboFlow.ClearSelected()
                     cboFlow.Readonly = False
                     If Session.Invoices.CurrentTreeItem IsNot Nothing Then
@@ -254,7 +254,7 @@ Public Class ctrlSearchField
                     Else
                         cboFlow.ShowButtons = False
                     End If
-                    cboFlow.CboFlow.ForeColor = Color.Black
+                    cboFlow.ForeColor = Color.Black
                 Case enumColumnType.ccTemplate
                     cboTemplate.Top = 0
                     cboTemplate.Visible = True

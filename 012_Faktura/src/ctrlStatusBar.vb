@@ -1,6 +1,6 @@
 Imports System.Globalization
 Imports System.Threading
-Imports Syveza
+Imports DatabaseType = Syveza.DatabaseType
 Imports Syveza.Entities
 Imports Syveza.Invoices
 Imports Syveza.SharedSession

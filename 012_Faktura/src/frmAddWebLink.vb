@@ -1,4 +1,4 @@
-Imports Syveza
+Imports Entities = Syveza.Entities
 Imports Syveza.SharedSession
 Public Class frmAddWebLink
     Public Sub Initialize(ByVal Item As Entities.WebLink)

@@ -98,7 +98,7 @@ Public Class frmSelectServer
         Try
             ' The file always holds exactly one server row, replacing any earlier default.
             If Exists(Combine(Session.Documents.LocalUserAppDataPath, "defaultserver.xml")) Then
-                Delete(Combine(Session.Documents.LocalUserAppDataPath, "defaultserver.xml"))
+                IO.File.Delete(Combine(Session.Documents.LocalUserAppDataPath, "defaultserver.xml"))
             End If
 
             Dim ds As New DataSet

@@ -1,4 +1,3 @@
-Imports Syveza
 Imports Syveza.SharedSession
 
 Public Class frmTest

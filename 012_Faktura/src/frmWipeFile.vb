@@ -24,7 +24,7 @@ Public Class frmWipeFile
         ' Wipe events may come from another thread; Invoke runs this on the UI thread and blocks
         ' the caller until done.
         If Me.pBar.InvokeRequired = True Then
-            Dim d As New dlgProgress((AddressOf WipeProgress))
+            Dim d As New dlgProgress(AddressOf WipeProgress)
             Me.pBar.Invoke(d, New Object() {Totalsize, Value})
         Else
             Try
