@@ -48,6 +48,7 @@ Public Class MasterControl_Invoices
         AddHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache
         AddHandler SharedSession.Session.Documents.onBeforeUploadBatch, AddressOf ShowUploadProgress
         AddHandler SharedSession.Session.Invoices.onChangeCustomListProfile, AddressOf ChangeCustomListProfile
+        AddHandler SharedSession.Session.AppHelp.HelpRequested, AddressOf ShowHelp
 
         _WindowLoading = False
 
@@ -81,6 +82,15 @@ Public Class MasterControl_Invoices
         SharedSession.Session.PlugIns.RunPlugIns(Me)
 
         Statusbar.Initialize()
+    End Sub
+
+    ''' <summary>
+    ''' F1 on a screen asks for help on it (AppHelp.Displayhelp); the help window shows it.
+    ''' </summary>
+    Private Sub ShowHelp(ByVal Context As String)
+        Dim frm As New frmAppHelp
+        frm.Initialize(Context)
+        frm.Show()
     End Sub
 
     Private Sub ChangeCustomListProfile()
@@ -165,6 +175,7 @@ Public Class MasterControl_Invoices
         ' and enable garbage collector work.
         RemoveHandler SharedSession.Session.Documents.onBeforeUploadBatch, AddressOf ShowUploadProgress
         RemoveHandler SharedSession.Session.Invoices.OnTreeMenuChanged, AddressOf MenuChanged
+        RemoveHandler SharedSession.Session.AppHelp.HelpRequested, AddressOf ShowHelp
 
         ' Then we remove links in the Invoices class
         RemoveHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache
