@@ -49,6 +49,7 @@ Public Class MasterControl_Invoices
         AddHandler SharedSession.Session.Documents.onBeforeUploadBatch, AddressOf ShowUploadProgress
         AddHandler SharedSession.Session.Invoices.onChangeCustomListProfile, AddressOf ChangeCustomListProfile
         AddHandler SharedSession.Session.AppHelp.HelpRequested, AddressOf ShowHelp
+        AddHandler SharedSession.Session.Configuration.onLostConnection, AddressOf SelectServer
 
         _WindowLoading = False
 
@@ -91,6 +92,16 @@ Public Class MasterControl_Invoices
         Dim frm As New frmAppHelp
         frm.Initialize(Context)
         frm.Show()
+    End Sub
+
+    ''' <summary>
+    ''' When the invoice server cannot be reached, the user picks a server to go on with, or quits.
+    ''' </summary>
+    Private Sub SelectServer()
+        Using frm As New frmSelectServer
+            frm.Initialize(True)
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub ChangeCustomListProfile()
@@ -176,6 +187,7 @@ Public Class MasterControl_Invoices
         RemoveHandler SharedSession.Session.Documents.onBeforeUploadBatch, AddressOf ShowUploadProgress
         RemoveHandler SharedSession.Session.Invoices.OnTreeMenuChanged, AddressOf MenuChanged
         RemoveHandler SharedSession.Session.AppHelp.HelpRequested, AddressOf ShowHelp
+        RemoveHandler SharedSession.Session.Configuration.onLostConnection, AddressOf SelectServer
 
         ' Then we remove links in the Invoices class
         RemoveHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache

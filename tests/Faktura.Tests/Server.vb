@@ -52,8 +52,9 @@ Public Class Server
         AddHandler s.Exceptions.onError, Sub(m, ex) Errors.Add(m)
         s.UseApiCalls = True
         s.ApiClient.ApiUrl = Url
+        s.Databases.ApiUrl = Url
         If Not s.ApiClient.ValidateUserLogin("<SYSTEM_USER>", "<SYSTEM_USER_PASSWORD>", "anna@nordlys.example", "Anna-2024!", "BatchFlow", True, "") Then Throw New InvalidOperationException("login")
-        Dim user = s.Users.CurrentUser.UserInfo
+        Dim user = s.Users.GetByLogin("anna@nordlys.example")
         If Not s.ApiClient.ValidateCompanyLogin("10001") Then Throw New InvalidOperationException("company login")
         s.Invoices.CurrentDatabase = s.Invoices.GetDatabase("10001")
         s.Configuration.ClearCache()

@@ -1,0 +1,173 @@
+Imports System.Reflection
+Imports Faktura
+Imports Syveza
+
+Public Class FakturaTests
+    Private ReadOnly Srv As Server = Server.Instance
+    Private ReadOnly S As Session = SharedSession.Session
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        S.Invoices.TreeMenuClick(TreeItem("LIST", ""))
+        Srv.Errors.Clear()
+    End Sub
+
+    ''' <summary>A folder of the menu tree of the given type.</summary>
+    Private Function TreeItem(menuType As String, action As String) As Entities.TreeMenuItem
+        Dim t As New DataTable
+        For Each c In {"id", "parent", "menutype", "label", "action", "tooltip", "rowsreadonly", "columntranslator", "TreeExpand", "Query", "CountQuery", "profilename", "sortorder"}
+            t.Columns.Add(c, GetType(Object))
+        Next
+        Return New Entities.TreeMenuItem(t.Rows.Add(Guid.NewGuid, DBNull.Value, menuType, "Folder", action, "", False, "", False, "", DBNull.Value, "Standard", 1), S)
+    End Function
+
+    ''' <summary>Shows the control on a form, so that its events fire as on screen.</summary>
+    Private Shared Function Host(c As Control) As Form
+        Dim f As New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1000, 700)}
+        c.Dock = DockStyle.Fill
+        f.Controls.Add(c)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>An invoice field of the given database column type.</summary>
+    Private Function Field(columnType As String, Optional name As String = "felt") As Entities.InvoiceField
+        Dim t As New DataTable
+        For Each c In {"Id", "ViewName", "ColumnName", "Label", "ColumnType", "ComboViewName", "IsReadonly", "SearchListName",
+                       "SearchListReturnColumn", "sortorder", "showinlist", "showinfieldlist", "columntranslator", "ismandatory",
+                       "TextAlign", "SearchValidateSQL", "SearchReturnSQL", "SearchErrorMessageKey"}
+            t.Columns.Add(c, GetType(Object))
+        Next
+        Dim r = t.Rows.Add(Guid.NewGuid, "v", name, "Felt", columnType, "", False, "", "", 1, True, True, "", False, "LEFT", DBNull.Value, DBNull.Value, DBNull.Value)
+        Return New Entities.InvoiceField(r, S) With {.FieldValue = DBNull.Value}
+    End Function
+
+    Private Shared Function Shown(parent As Control, ParamArray names As String()) As String()
+        Return names.Where(Function(n) parent.Controls.Find(n, True).Any(Function(c) c.Visible)).ToArray()
+    End Function
+
+    <Fact(Skip:="Needs the server stand-in to answer the accounting list's profile (CustomList/GetProfiles, GetProfileByName, GetColumnsByName): 001's ctrlCustomList opens its first profile")>
+    Public Sub TheWorkspaceOpensWithEveryResourceAndF1OpensTheHelpWindow()
+        Dim m As New MasterControl_Invoices
+        Using Host(m)
+            m.Initialize()
+            m.MenuTree.SelectDefaultNode()
+            Application.DoEvents()
+            Assert.Empty(Srv.Errors)
+            Assert.NotNull(m.MainMenu.MenuStrip1.Renderer)
+
+            S.AppHelp.Displayhelp("frmTest")
+            Dim help = Application.OpenForms.OfType(Of frmAppHelp).Single()
+            Assert.Equal("frmTest", help.IE.Context)
+            help.Close()
+            S.Invoices.ClearAllCache()
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("TEXT", "oTxt", "oTxt")>
+    <InlineData("SEARCH", "btnSearch", "btnSearch")>
+    <InlineData("CREDITOR", "txtCreditor", "txtCreditor")>
+    <InlineData("COMBOLIST", "oCbo", "oCbo")>
+    <InlineData("MONEY", "txtMoney", "txtMoney")>
+    <InlineData("BIT", "oChk", "oChk")>
+    <InlineData("NOTE", "cNote", "cNote")>
+    <InlineData("DATE", "cDato", "cDato")>
+    <InlineData("CURRENCY", "cboCurrency", "cboCurrency")>
+    <InlineData("CBOFLOW", "cboFlow", "cboFlow")>
+    <InlineData("CBOTEMPL", "cboTemplate", "cboTemplate")>
+    <InlineData("DOCTYPE", "cboDocType", "")>
+    <InlineData("NUMERIC", "", "cNum")>
+    Public Sub EachColumnTypeShowsItsEditor(columnType As String, editor As String, searchEditor As String)
+        Dim editors = {"oTxt", "btnSearch", "txtCreditor", "oCbo", "txtMoney", "oChk", "cNote", "cDato", "cboCurrency", "cboFlow", "cboTemplate", "cboDocType", "cNum"}
+        Dim edit As New ctrlField
+        Using Host(edit)
+            edit.SetField(Field(columnType))
+            Application.DoEvents()
+            Assert.Equal(If(editor = "", {}, If(editor = "btnSearch", {"oTxt", editor}, {editor})), Shown(edit, editors))
+        End Using
+        Dim search As New ctrlSearchField
+        Using Host(search)
+            search.SetField(Field(columnType), False)
+            Application.DoEvents()
+            Assert.Equal(If(searchEditor = "", {}, If(searchEditor = "btnSearch", {"oTxt", searchEditor}, {searchEditor})), Shown(search, editors))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchFieldsTurnTheirValueIntoAWhereClause()
+        Dim text As New ctrlSearchField
+        text.SetField(Field("TEXT", "Kreditor"), False)
+        text.oTxt.Text = "O'Brien*"
+        Assert.Equal("Kreditor like 'O''Brien%'", text.GetSearchString())
+        text.oTxt.Text = ""
+        Assert.Equal("", text.GetSearchString())
+
+        Dim bit As New ctrlSearchField
+        bit.SetField(Field("BIT", "Betalt"), False)
+        Assert.Equal("", bit.GetSearchString())
+        bit.oChk.Checked = True
+        Assert.Equal("Betalt = 1", bit.GetSearchString())
+
+        Dim money As New ctrlSearchField
+        money.SetField(Field("MONEY", "Belob"), True)
+        money.Value = "1234.5"
+        Assert.Equal("Belob = 1234.5", money.GetSearchString())
+
+        Dim dato As New ctrlSearchField
+        dato.SetField(Field("DATE", "Dato"), True)
+        dato.Value = New Date(2024, 3, 5)
+        Assert.Equal("Dato >= '3/5/2024 00:00:00' AND Dato <= '3/5/2024 23:59:59'", dato.GetSearchString())
+    End Sub
+
+    <Fact>
+    Public Sub TheDocumentNumberIsSearchedAsANumber()
+        Dim fields As New ctrlSearchFields
+        Using Host(fields)
+            Dim docid = Field("TEXT", "docid")
+            docid.ColumnType = Enumerations.enumColumnType.HiddenMemo
+            Assert.Equal(Enumerations.enumColumnType.NUMERIC, docid.ColumnType)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CollapsingTheDocumentDetachesItAndExpandingDocksItAgain()
+        Dim c As New ctrlInvoicing
+        Using Host(c)
+            Dim split = CType(GetType(ctrlInvoicing).GetField("_SplitContainer1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c), SplitContainer)
+            split.SplitterDistance = 300
+            Dim collapse = CType(GetType(Syveza.BFOnline.Controls.ctrlDocument).GetField("onCollapseEvent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c.cDoc), [Delegate])
+
+            collapse.DynamicInvoke(Enumerations.CollapseMode.Close)
+            Application.DoEvents()
+            Assert.True(split.Panel2.Height <= 25)
+            Assert.True(c.ExternalDialog.Visible)
+
+            c.ExternalDialog.Close()
+            Application.DoEvents()
+            Assert.Equal(300, split.SplitterDistance)
+            Assert.False(c.ExternalDialog.Visible)
+            Assert.False(c.ExternalDialog.IsDisposed)
+
+            collapse.DynamicInvoke(Enumerations.CollapseMode.Open)
+            Assert.Equal(300, split.SplitterDistance)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnAddedServerIsListedForSelection()
+        IO.File.Delete(ctrlAddServer.ServerFile)
+        Dim item As New ctrlAddServerItem
+        item.txtUrl.Text = "127.0.0.1"
+        item.txtPort.Text = "8085"
+        item.txtName.Text = "Test"
+        item.txtSerial.Text = "10001"
+        item.btnOk.PerformClick()
+        Dim list As New ctrlAddServer
+        list.LoadServers()
+        Dim srv = list.Servers.Single()
+        Assert.Equal({"127.0.0.1", "8085", "Test", "10001"}, {srv.ServerURL, srv.ServerPort.ToString, srv.Displayname, srv.SerialNumber})
+        IO.File.Delete(ctrlAddServer.ServerFile)
+    End Sub
+End Class
