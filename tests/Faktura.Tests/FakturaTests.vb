@@ -82,17 +82,18 @@ Public Class FakturaTests
     Public Sub EachColumnTypeShowsItsEditor(columnType As String, editor As String, searchEditor As String)
         Dim editors = {"oTxt", "btnSearch", "txtCreditor", "oCbo", "txtMoney", "oChk", "cNote", "cDato", "cboCurrency", "cboFlow", "cboTemplate", "cboDocType", "cNum"}
         Dim edit As New ctrlField
+        Dim f = Field(columnType)
+        If columnType = "DOCTYPE" Then f.FieldValue = 0
+        edit.SetField(f)
         Using Host(edit)
-            edit.SetField(Field(columnType))
-            Application.DoEvents()
             Assert.Equal(If(editor = "", {}, If(editor = "btnSearch", {"oTxt", editor}, {editor})), Shown(edit, editors))
         End Using
         Dim search As New ctrlSearchField
+        search.SetField(Field(columnType), False)
         Using Host(search)
-            search.SetField(Field(columnType), False)
-            Application.DoEvents()
             Assert.Equal(If(searchEditor = "", {}, If(searchEditor = "btnSearch", {"oTxt", searchEditor}, {searchEditor})), Shown(search, editors))
         End Using
+        Assert.Empty(Srv.Errors.Where(Function(m) m.Contains("SetField") OrElse m.Contains(".New(")))
     End Sub
 
     <Fact>
