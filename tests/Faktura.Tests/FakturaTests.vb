@@ -47,7 +47,7 @@ Public Class FakturaTests
         Return names.Where(Function(n) parent.Controls.Find(n, True).Any(Function(c) c.Visible)).ToArray()
     End Function
 
-    <Fact(Skip:="Needs the server stand-in to answer the accounting list's profile (CustomList/GetProfiles, GetProfileByName, GetColumnsByName): 001's ctrlCustomList opens its first profile")>
+    <Fact>
     Public Sub TheWorkspaceOpensWithEveryResourceAndF1OpensTheHelpWindow()
         Dim m As New MasterControl_Invoices
         Using Host(m)
