@@ -38,7 +38,7 @@ SELECT Id AS id, KeyName, KeyValue FROM UserSettings WHERE UserId = @UserId;
 -- proc p_Usersettings_Save(@UserId uniqueidentifier, @Id uniqueidentifier, @KeyName nvarchar, @KeyValue nvarchar)
 DELETE FROM UserSettings WHERE UserId = @UserId AND (Id = @Id OR KeyName = @KeyName);
 INSERT INTO UserSettings (Id, UserId, KeyName, KeyValue) VALUES (idornew(@Id), @UserId, @KeyName, @KeyValue);
--- proc p_UserColumnSettings_Load(@ObjectId nvarchar, @UserId uniqueidentifier)
+-- proc p_UserColumnSettings_Load(@ObjectId uniqueidentifier, @UserId uniqueidentifier)
 SELECT ColumnName AS columnname, DisplayIndex AS displayindex, ObjectId, Visible, Width FROM UserColumnSettings WHERE ObjectId = @ObjectId AND UserId = @UserId;
 -- proc p_Features_Load
 SELECT Id AS id, KeyValue AS keyvalue, Name AS name, FeatureType, SecurityCreate AS securitycreate, SecurityDelete AS securitydelete,

@@ -697,7 +697,8 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 -- database: 10001
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('DBTYPE', 'INVOICE'), ('DefaultLanguage', 'UK'), ('FTPCONNECTION_ENGINE', '2'),
   ('USE_API_FILETRANSFER', '1'), ('FTPTimeout', '20000'), ('treeitem_rowcount', '0'), ('AutoExportOnFlowAccepted', '0'),
-  ('AutoAccountViews', ''), ('DeclineUser', 'anna@nordlys.example');
+  ('AutoAccountViews', ''), ('DeclineUser', 'anna@nordlys.example'), ('START_TREE_NODE', '55555555-0000-0000-0000-000000000001'),
+  ('BaseFolder', 'ftp://localhost/');
 INSERT INTO Users (Id, UserId, UserLogin, DisplayName, Email, MaxApprove) VALUES
   ('33333333-0000-0000-0000-000000000001', '22222222-0000-0000-0000-000000000001', 'anna@nordlys.example', 'Anna Berg', 'anna@nordlys.example', 50000),
   ('33333333-0000-0000-0000-000000000002', '22222222-0000-0000-0000-000000000002', 'bo@nordlys.example', 'Bo Holm', 'bo@nordlys.example', 1000000);
@@ -749,8 +750,8 @@ INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, so
   SELECT v.column1, f.column1, f.column2, f.column3, f.column4, f.column5, f.column6, f.column7
     FROM (VALUES ('INBOX'), ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED')) v
    CROSS JOIN (VALUES ('DocId', 'Doc. no.', 'NUMERIC', 1, 1, 1, 'RIGHT'), ('Kreditor', 'Creditor', 'CREDITOR', 0, 2, 1, 'LEFT'),
-     ('KreditorNo', 'Creditor no.', 'TEXTFIELD', 0, 3, 1, 'LEFT'), ('InvoiceNo', 'Invoice no.', 'TEXTFIELD', 0, 4, 1, 'LEFT'),
-     ('InvoiceDate', 'Invoice date', 'DATO', 0, 5, 1, 'LEFT'), ('PaymentDate', 'Payment date', 'DATO', 0, 6, 1, 'LEFT'),
+     ('KreditorNo', 'Creditor no.', 'TEXT', 0, 3, 1, 'LEFT'), ('InvoiceNo', 'Invoice no.', 'TEXT', 0, 4, 1, 'LEFT'),
+     ('InvoiceDate', 'Invoice date', 'DATE', 0, 5, 1, 'LEFT'), ('PaymentDate', 'Payment date', 'DATE', 0, 6, 1, 'LEFT'),
      ('Belob', 'Amount', 'MONEY', 0, 7, 1, 'RIGHT'), ('CurrencyCode', 'Currency', 'CURRENCY', 0, 8, 1, 'LEFT'),
      ('IsCreditNote', 'Credit note', 'BIT', 0, 9, 0, 'LEFT'), ('Note', 'Note', 'NOTE', 0, 10, 0, 'LEFT')) f;
 
