@@ -114,6 +114,7 @@ Partial Public Class Invoices
 				End If
 			Next
 			ExecuteSp("p_SaveItemRow", Params.ToArray)
+			AddFieldChangedHistory(Row)
 			RowChanged = False
 			RaiseEvent onAfterSave()
 			RaiseEvent onAfterSaveItemRow()
@@ -125,6 +126,21 @@ Partial Public Class Invoices
 			IsSavingData = False
 		End Try
 	End Function
+
+	''' <summary>
+	''' Records each invoice field of the current view whose saved value differs from the row as it
+	''' was loaded (LoadedRow) as a FieldChanged history event, e.g. Invoice no.: "K-311" → "K-312".
+	''' The saved row then counts as loaded, so a change is recorded once.
+	''' </summary>
+	Private Sub AddFieldChangedHistory(ByVal Row As DataRow)
+		If _LoadedRow Is Nothing OrElse CurrentTreeItem Is Nothing OrElse Not Row.Table.Columns.Contains("Id") OrElse Not _LoadedRow("Id").Equals(Row("Id")) Then Return
+		For Each Field As InvoiceField In GetInvoiceEditFields(CurrentTreeItem.ViewName)
+			If Not Row.Table.Columns.Contains(Field.ColumnName) OrElse Row(Field.ColumnName).Equals(_LoadedRow(Field.ColumnName)) Then Continue For
+			_session.Flow.AddHistoryEvent(CType(Row("Id"), Guid), HistoryEvent.FieldChanged, String.Format(Globalization.CultureInfo.CurrentCulture, "{0}: ""{1}"" → ""{2}"".",
+				_session.Translate.GetColumnText(Field.ColumnTranslatorProfile, Field.ColumnName, Field.Label), _LoadedRow(Field.ColumnName), Row(Field.ColumnName)))
+		Next
+		LoadedRow = Row
+	End Sub
 
 	Public Property CurrentRow() As DataRow
 		Get

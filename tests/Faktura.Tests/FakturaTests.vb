@@ -47,20 +47,69 @@ Public Class FakturaTests
         Return names.Where(Function(n) parent.Controls.Find(n, True).Any(Function(c) c.Visible)).ToArray()
     End Function
 
+    ''' <summary>The company's workspace, opened as 010's company selection opens it, on a form.</summary>
+    Private Function OpenWorkspace(ByRef m As MasterControl_Invoices) As Form
+        Srv.SignIn()
+        m = New MasterControl_Invoices With {.Visible = False}
+        m.Initialize()
+        m.Visible = True
+        m.MenuTree.SelectDefaultNode()
+        Return Host(m)
+    End Function
+
+    Private Shared Function ListGrid(m As MasterControl_Invoices) As Infragistics.Win.UltraWinGrid.UltraGrid
+        Return CType(m.ctrlMainContents.cInvoicing.cList.Controls.Find("dg", True).Single(), Infragistics.Win.UltraWinGrid.UltraGrid)
+    End Function
+
+    ''' <summary>
+    ''' Job 3: the company opens on its inbox: the list holds the user's inbox invoices, the first is
+    ''' selected, its fields show its values and the viewer its PDF.
+    ''' </summary>
     <Fact>
-    Public Sub TheWorkspaceOpensWithEveryResourceAndF1OpensTheHelpWindow()
-        Dim m As New MasterControl_Invoices
-        Using Host(m)
-            m.Initialize()
-            m.MenuTree.SelectDefaultNode()
-            Application.DoEvents()
+    Public Sub TheWorkspaceOpensOnTheInboxWithTheSelectedInvoicesFieldsAndPdfAndF1OpensTheHelpWindow()
+        Dim m As MasterControl_Invoices = Nothing
+        Using OpenWorkspace(m)
             Assert.Empty(Srv.Errors)
             Assert.NotNull(m.MainMenu.MenuStrip1.Renderer)
+            Assert.Equal("INBOX", S.Invoices.CurrentTreeItem.Action)
+            Assert.Equal({1003, 1002, 1001}, ListGrid(m).Rows.Select(Function(r) CInt(r.Cells("DocId").Value)).ToArray())
+            Dim fields = m.FrontFields.Fields.FieldControls.Cast(Of ctrlField).Where(Function(f) f.Visible).ToDictionary(Function(f) f.Field.ColumnName, Function(f) f.Field.FieldValue)
+            Assert.Equal({"Papirhuset I/S", "5003", "K-311", -750D}, {fields("Kreditor"), fields("KreditorNo"), fields("InvoiceNo"), fields("Belob")})
+            Assert.Equal("invoice-1003.pdf", S.Invoices.CurrentFile.OrgFilename)
+            Dim viewer = m.ctrlMainContents.cInvoicing.cDoc.Controls.Find("dv", True).OfType(Of SyveZa.Batchflow4.Controls.DocumentViewer.ctrlDocumentViewer).Single()
+            Assert.True(viewer.Visible)
+            Assert.Equal(1, viewer.PageCount)
 
             S.AppHelp.Displayhelp("frmTest")
             Dim help = Application.OpenForms.OfType(Of frmAppHelp).Single()
             Assert.Equal("frmTest", help.IE.Context)
             help.Close()
+            S.Invoices.ClearAllCache()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Job 5: an invoice field edited in the field panel is saved when the user leaves it, and the
+    ''' history tab shows the change.
+    ''' </summary>
+    <Fact>
+    Public Sub AnEditedFieldIsSavedOnLeavingItAndTheHistoryTabShowsTheChange()
+        Dim m As MasterControl_Invoices = Nothing
+        Using f = OpenWorkspace(m)
+            Dim grid = ListGrid(m)
+            grid.ActiveRow = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = 1002)
+            Application.DoEvents()
+            Dim fields = m.FrontFields.Fields.FieldControls.Cast(Of ctrlField).ToDictionary(Function(c) c.Field.ColumnName)
+            f.Activate()
+            fields("InvoiceNo").oTxt.Focus()
+            fields("InvoiceNo").oTxt.Text = "77812-B"
+            fields("KreditorNo").oTxt.Focus()
+            Assert.Equal("77812-B", S.Invoices.GetItemRow(New Guid("88888888-0000-0000-0000-000000001002"))("InvoiceNo"))
+
+            m.FrontFields.TabControl1.SelectedTab = m.FrontFields.tabHistory
+            Dim latest = m.FrontFields.History.dg.Rows(0)
+            Assert.Equal({"Log in", "anna@nordlys.example", "Field changed", "Invoice no.: ""77812"" → ""77812-B""."},
+                         {m.FrontFields.History.dg.Columns(1).HeaderText, latest.Cells(1).Value, latest.Cells(2).Value, latest.Cells(3).Value})
             S.Invoices.ClearAllCache()
         End Using
     End Sub

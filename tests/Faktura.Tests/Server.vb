@@ -44,12 +44,13 @@ Public Class Server
             End Try
         Loop
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) Dispose()
+        AddHandler SharedSession.Session.Exceptions.onError, Sub(m, ex) Errors.Add(m)
         SignIn()
     End Sub
 
-    Private Sub SignIn()
+    ''' <summary>Logs in and opens the company, as after a logout (ClearAllCache).</summary>
+    Public Sub SignIn()
         Dim s = SharedSession.Session
-        AddHandler s.Exceptions.onError, Sub(m, ex) Errors.Add(m)
         s.UseApiCalls = True
         s.ApiClient.ApiUrl = Url
         s.Databases.ApiUrl = Url
