@@ -64,6 +64,8 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         {
             _form.Dispose();
             _session.Invoices.ClearAllCache();
+            // Signed out, as the other tests of the assembly find the session: nothing reads the stopped server.
+            _session.Users.CurrentUser = null;
             _server.Dispose();
             Directory.Delete(_app, true);
         }

@@ -66,7 +66,9 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             Assert.Equal(249.5m, (decimal)Call("getRestAmount"));
 
             var fired = new List<ItemAccountingStatus>();
-            Invoices.onAccountingChangedEventHandler handler = (ItemAccountingStatus status, Guid item) => fired.Add(status);
+            // Setting the lines starts the list's own sum on a worker thread, which fires too; only the calls below count.
+            var thread = Thread.CurrentThread;
+            Invoices.onAccountingChangedEventHandler handler = (ItemAccountingStatus status, Guid item) => { if (Thread.CurrentThread == thread) fired.Add(status); };
             SharedSession.Session.Invoices.onAccountingChanged += handler;
             try
             {

@@ -53,6 +53,8 @@ Public NotInheritable Class Server
     ''' </summary>
     Public Function SignIn(login As String, password As String, Optional serial As String = "10001") As Session
         Dim s = SharedSession.Session
+        ' A session starts logged out, as 010 leaves it: nothing cached (rights, folders) from a test before.
+        s.Invoices.ClearAllCache()
         s.UseApiCalls = False
         s.Documents.LocalUserAppDataPath = Path.Combine(_data, "app")
         Directory.CreateDirectory(s.Documents.LocalUserAppDataPath)
