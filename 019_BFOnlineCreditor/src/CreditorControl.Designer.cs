@@ -197,7 +197,8 @@ namespace BFOnline.Creditor
             this.GrpCreditor.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
             | System.Windows.Forms.AnchorStyles.Left) 
             | System.Windows.Forms.AnchorStyles.Right)));
-            this.GrpCreditor.AutoSize = true;
+            // Not AutoSize: Mono grows an AutoSize group box around its docked table on every layout pass.
+            this.GrpCreditor.AutoSize = false;
             this.GrpCreditor.Controls.Add(this.TableLayoutPanel5);
             this.GrpCreditor.Location = new System.Drawing.Point(3, 3);
             this.GrpCreditor.Name = "GrpCreditor";
@@ -370,7 +371,7 @@ namespace BFOnline.Creditor
             this.grpAddress.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
             | System.Windows.Forms.AnchorStyles.Left) 
             | System.Windows.Forms.AnchorStyles.Right)));
-            this.grpAddress.AutoSize = true;
+            this.grpAddress.AutoSize = false;
             this.grpAddress.Controls.Add(this.TableLayoutPanel6);
             this.grpAddress.Location = new System.Drawing.Point(3, 132);
             this.grpAddress.Name = "grpAddress";
@@ -580,7 +581,7 @@ namespace BFOnline.Creditor
             // 
             this.grpContact.Anchor = ((System.Windows.Forms.AnchorStyles)(((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Left) 
             | System.Windows.Forms.AnchorStyles.Right)));
-            this.grpContact.AutoSize = true;
+            this.grpContact.AutoSize = false;
             this.grpContact.Controls.Add(this.TableLayoutPanel7);
             this.grpContact.Location = new System.Drawing.Point(3, 263);
             this.grpContact.Name = "grpContact";

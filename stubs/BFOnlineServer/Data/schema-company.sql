@@ -130,6 +130,7 @@ CREATE TABLE Items (
   LockedBy NVARCHAR(200),
   LockedDate DATETIME,
   PaperflowId NVARCHAR(50) NOT NULL DEFAULT '',
+  FlowProfileId UNIQUEIDENTIFIER COLLATE NOCASE,
   -- contract archive
   ContractNo NVARCHAR(50),
   ContractId INT,

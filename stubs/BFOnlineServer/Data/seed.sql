@@ -698,7 +698,7 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('DBTYPE', 'INVOICE'), ('DefaultLanguage', 'UK'), ('FTPCONNECTION_ENGINE', '2'),
   ('USE_API_FILETRANSFER', '1'), ('FTPTimeout', '20000'), ('treeitem_rowcount', '0'), ('AutoExportOnFlowAccepted', '0'),
   ('AutoAccountViews', ''), ('DeclineUser', 'anna@nordlys.example'), ('START_TREE_NODE', '55555555-0000-0000-0000-000000000001'),
-  ('BaseFolder', 'ftp://localhost/');
+  ('BaseFolder', 'ftp://localhost/'), ('btn_editcred', '1');
 INSERT INTO Users (Id, UserId, UserLogin, DisplayName, Email, MaxApprove) VALUES
   ('33333333-0000-0000-0000-000000000001', '22222222-0000-0000-0000-000000000001', 'anna@nordlys.example', 'Anna Berg', 'anna@nordlys.example', 50000),
   ('33333333-0000-0000-0000-000000000002', '22222222-0000-0000-0000-000000000002', 'bo@nordlys.example', 'Bo Holm', 'bo@nordlys.example', 1000000);
