@@ -14,11 +14,12 @@ using System.Threading.Tasks;
 using System.Windows.Forms;
 using DevExpress.XtraBars.Alerter;
 using SyveZa.BatchFlow4.Interface.DTO;
-using Markdig;
 using Syveza.BFOnline.Library;
 using Microsoft.AspNet.SignalR.Client;
 using SyveZa.BatchFlow4.Interface.Properties;
 using MessageBox = SyveZa.BatchFlow4.Interface.Controls.Messages.MessageBox;
+using User = Syveza.BFOnline.Library.DTO.User;
+using TreeMenuItem = Syveza.BFOnline.Library.DTO.TreeMenuItem;
 
 namespace SyveZa.BatchFlow4.Interface
 {
@@ -353,8 +354,8 @@ namespace SyveZa.BatchFlow4.Interface
 
             alertControl1.FormLocation = AlertFormLocation.TopRight;
 
-            List<MessageDTO> MsgSmallList = Syveza.SharedSession.Session.ApiClient.messages_GetPublished(MessageType.SMALL, ShowMessageType.BLUE_AND_RED);
-            List<MessageDTO> MsgPopList = Syveza.SharedSession.Session.ApiClient.messages_GetPublished(MessageType.POP, ShowMessageType.BLUE_AND_RED);
+            List<MessageDTO> MsgSmallList = Syveza.SharedSession.Session.ApiClient.messages_GetPublished(MessageType.NOTIFICATION, ShowMessageType.BOTH);
+            List<MessageDTO> MsgPopList = Syveza.SharedSession.Session.ApiClient.messages_GetPublished(MessageType.POPUP, ShowMessageType.BOTH);
 
             // The message icon is cleared only when both lists are missing. Empty lists leave the
             // icon as it was.
@@ -389,10 +390,10 @@ namespace SyveZa.BatchFlow4.Interface
                 {
                     switch (Msg.MessageType)
                     {
-                        case MessageType.SMALL:
+                        case MessageType.NOTIFICATION:
                             ShowMessageBox(Msg);
                             break;
-                        case MessageType.POP:
+                        case MessageType.POPUP:
                             ShowPopupControl(Msg);
                             break;
                     }
@@ -542,7 +543,7 @@ namespace SyveZa.BatchFlow4.Interface
 
         private void TopBarControl1_MessageHistoryButtonClicked(object sender, EventArgs e)
         {
-            List<MessageDTO> MessageList = Syveza.SharedSession.Session.ApiClient.messages_GetHistory(ShowMessageType.BLUE_AND_RED);
+            List<MessageDTO> MessageList = Syveza.SharedSession.Session.ApiClient.messages_GetHistory(ShowMessageType.BOTH);
 
             MessageHistoryControl MessageHistory = new MessageHistoryControl(MessageList);
 
@@ -1037,7 +1038,7 @@ namespace SyveZa.BatchFlow4.Interface
                     case "INVOICE":
                         {
                             // Er det en BFOnline sværm 
-                            Syveza.SharedSession.Session.Configuration.DatabaseType = Syveza.DatabaseType.INVOICE;
+                            Syveza.SharedSession.Session.Configuration.DatabaseType = Syveza.DatabaseType.INVOICES;
 
                             Faktura.MasterControl_Invoices MasterControl = new Faktura.MasterControl_Invoices();
 
@@ -1185,7 +1186,7 @@ namespace SyveZa.BatchFlow4.Interface
                         }
 
                     default:
-                        Syveza.SharedSession.Session.Configuration.DatabaseType = Syveza.DatabaseType.NOTSET;
+                        Syveza.SharedSession.Session.Configuration.DatabaseType = Syveza.DatabaseType.UNKNOWN;
                         break;
                 }
 
@@ -2288,6 +2289,7 @@ namespace SyveZa.BatchFlow4.Interface
             this.tablePanel1.Appearance.BackColor = System.Drawing.Color.Transparent;
             this.tablePanel1.Appearance.Options.UseBackColor = true;
             this.tablePanel1.AutoScroll = true;
+            this.tablePanel1.Scroll += new DevExpress.XtraEditors.XtraScrollEventHandler(this.tablePanel1_Scroll);
             this.tablePanel1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink;
             this.tablePanel1.Columns.AddRange(new DevExpress.Utils.Layout.TablePanelColumn[] {
             new DevExpress.Utils.Layout.TablePanelColumn(DevExpress.Utils.Layout.TablePanelEntityStyle.Absolute, 0F)});

@@ -21,6 +21,12 @@ namespace SyveZa.BatchFlow4.Interface
             // Custom skins are found through the assembly containing this type.
             System.Reflection.Assembly skinsAssembly = typeof(DevExpress.UserSkins.BatchFlowSkin).Assembly;
             DevExpress.Skins.SkinManager.Default.RegisterAssembly(skinsAssembly);
+
+            // rememberMe.txt and bfonlineserver.txt live in the user's application-data folder;
+            // the server named there is where the login window logs in.
+            Syveza.SharedSession.Session.Documents.LocalUserAppDataPath = Application.LocalUserAppDataPath;
+            Syveza.SharedSession.Session.ApiClient.ApiUrl = Syveza.SharedSession.Session.Configuration.GetConnectionString();
+            Application.Run(new LoginForm());
         }
     }
 }

@@ -1,6 +1,6 @@
 using System;
 using DevExpress.XtraSplashScreen;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 
 namespace SyveZa.BatchFlow4.Interface
 {

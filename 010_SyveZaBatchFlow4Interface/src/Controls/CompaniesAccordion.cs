@@ -1,6 +1,6 @@
 using DevExpress.Utils;
 using Syveza.BFOnline.Library.DTO;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using SyveZa.BatchFlow4.Interface.DTO;
 using SyveZa.BatchFlow4.Interface.Properties;
 using System;

@@ -4,7 +4,7 @@ using DevExpress.XtraEditors;
 using DevExpress.XtraEditors.Controls;
 using DevExpress.XtraEditors.ViewInfo;
 using Syveza.BFOnline.Library.DTO;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -107,17 +107,14 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 
             companyIndexQueue = index;
             senderQueue = sender;
-            // Taken on the UI thread that raised the click, so Invoke later runs ExecuteQueue back
-            // on that thread, where the controls and the queued fields are used.
-            Dispatcher mainDispatcher = Dispatcher.CurrentDispatcher;
-
             // The click is acted on 100 ms later, on the UI thread, so a context button click on
             // the same item can first set handleContextFirst and stop the company from also being
-            // opened.
+            // opened. Control.Invoke runs ExecuteQueue back on the UI thread, where the controls
+            // and the queued fields are used (a WPF Dispatcher is not pumped by the WinForms loop).
             Task task1 = new Task(() =>
             {
                 System.Threading.Thread.Sleep(100);
-                mainDispatcher.Invoke(ExecuteQueue);
+                this.Invoke((MethodInvoker)ExecuteQueue);
             });
             task1.Start();
         }

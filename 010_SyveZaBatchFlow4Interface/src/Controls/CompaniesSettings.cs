@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
-using SyveZa.BatchFlow4.Interface.Components;
 using SyveZa.BatchFlow4.Interface.Properties;
 using DevExpress.XtraLayout;
 using DevExpress.XtraLayout.Utils;
@@ -34,7 +33,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls {
             foreach (CustomerInfo c in companyLists)
             {
                 UsersAccordion usersAccordion = new UsersAccordion();
-                usersAccordion.users = new List<DTO.User>();
+                usersAccordion.users = new List<User>();
                 usersAccordion.Cursor = Cursors.Hand;
                 usersAccordion.Location = new Point(2, 2);
                 // Accordion names use Name while the other controls use DisplayName, so two

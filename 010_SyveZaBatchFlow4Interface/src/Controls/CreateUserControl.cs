@@ -4,7 +4,7 @@ using System.ComponentModel;
 using System.Linq;
 using System.Windows.Forms;
 using Syveza.BFOnline.Library.DTO;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using DevExpress.LookAndFeel;
 using SyveZa.BatchFlow4.Interface.DTO;
 using Syveza.BFOnline.Library;

@@ -1,7 +1,7 @@
 using System;
 using System.Drawing;
 using System.Windows.Forms;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 
 namespace SyveZa.BatchFlow4.Interface.Controls
 {

@@ -17,7 +17,7 @@ using System.Collections.Generic;
 using System.Linq;
 using DevExpress.XtraGrid.Views.Grid.ViewInfo;
 using System.Drawing;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using SyveZa.BatchFlow4.Interface.DTO;
 using SyveZa.BatchFlow4.Interface.Custom;
 using DevExpress.XtraEditors;

@@ -1,6 +1,6 @@
 using Syveza.BFOnline.Library;
 using Syveza.BFOnline.Library.DTO;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 using System.Windows.Forms;
 
@@ -356,7 +356,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
                 else
                 {
                     /// Password complexity
-                    SyveZa.BFOnline.Library.DTO.ValidationResult passwordValidation = Session.ApiClient.ValidatePasswordComplexity(newpass);
+                    Syveza.BFOnline.Library.DTO.ValidationResult passwordValidation = Session.ApiClient.ValidatePasswordComplexity(newpass);
 
                     if (passwordValidation.IsValid)
                     {

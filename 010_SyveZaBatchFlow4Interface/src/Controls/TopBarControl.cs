@@ -1,7 +1,6 @@
 using DevExpress.Utils.Svg;
 using DevExpress.XtraGrid;
-using Syveza.BFOnline.Library.DM;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using SyveZa.BatchFlow4.Interface.Properties;
 using System;
 using System.Diagnostics;
@@ -66,7 +65,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 
 		public void ShowImpersonationButton()
 		{
-            btnShowImpersonationCompanies.Visible = false;
+            btnShowImpersonationCompanies.Visible = true;
 			layoutImpersonationButton.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always;
 		}
 		public void HideImpersonationButton()

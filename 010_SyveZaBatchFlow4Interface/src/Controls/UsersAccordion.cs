@@ -1,5 +1,5 @@
 using DevExpress.XtraBars.Navigation;
-using SyveZa.BatchFlow4.Interface.DTO;
+using Syveza.BFOnline.Library.DTO;
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -53,9 +53,9 @@ namespace SyveZa.BatchFlow4.Interface.Controls
                 accordionControlElement1.ContextButtons.Add(accordionContextButton1);
                 accordionControlElement1.ImageOptions.SvgImage = Properties.Resources.user_grey;
                 // The element is named by e-mail, so users sharing an e-mail share a name.
-                accordionControlElement1.Name = u.email;
+                accordionControlElement1.Name = u.eMail;
                 accordionControlElement1.Style = ElementStyle.Item;
-                accordionControlElement1.Text = u.name + " (" + u.email + ")";
+                accordionControlElement1.Text = u.Name + " (" + u.eMail + ")";
 
                 usersAccordionControl.Elements.AddRange(new AccordionControlElement[] { accordionControlElement1 });
             }

@@ -12,7 +12,7 @@ using DevExpress.XtraLayout;
 using SyveZa.BatchFlow4.Interface.DTO;
 using SyveZa.BatchFlow4.Interface.Properties;
 using Syveza.BFOnline.Library.DTO;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System.Windows.Threading;
 using System.Data;
 using DevExpress.XtraEditors.Popup;

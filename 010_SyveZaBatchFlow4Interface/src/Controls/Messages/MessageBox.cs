@@ -2,7 +2,7 @@ using DevExpress.XtraEditors;
 using Syveza.BFOnline.Library;
 using Syveza.BFOnline.Library.DTO.Message;
 using Syveza.BFOnline.Library.Requests;
-using Syveza.SharedSession;
+using static Syveza.SharedSession;
 using System;
 using System.Collections.Generic;
 using System.Drawing;

@@ -1,6 +1,4 @@
 using DevExpress.XtraCharts;
-using Syveza.BFOnline.Library.Data;
-using Syveza.BFOnline.Library.Exceptions;
 using SyveZa.BatchFlow4.Interface.Controls.Dashboard.Modules;
 
 namespace SyveZa.BatchFlow4.Interface.Controls.Dashboard.Modules

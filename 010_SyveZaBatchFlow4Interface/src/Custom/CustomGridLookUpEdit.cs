@@ -1,0 +1,21 @@
+using DevExpress.XtraEditors;
+using DevExpress.XtraEditors.Repository;
+
+namespace SyveZa.BatchFlow4.Interface.Custom
+{
+    /// <summary>
+    /// The program's own grid lookup editor, so that a popup handler can tell its editors from
+    /// others (OutOfOfficeControl sizes their popups to their rows).
+    /// </summary>
+    public class RepositoryItemCustomGridLookUpEdit : RepositoryItemGridLookUpEdit
+    {
+        public override string EditorTypeName => nameof(CustomGridLookUpEdit);
+    }
+
+    public class CustomGridLookUpEdit : GridLookUpEdit
+    {
+        public override string EditorTypeName => nameof(CustomGridLookUpEdit);
+
+        public new RepositoryItemCustomGridLookUpEdit Properties => (RepositoryItemCustomGridLookUpEdit)base.Properties;
+    }
+}
