@@ -1,4 +1,4 @@
-using DevExpress.XtraWaitForm;
+using DevExpress.XtraSplashScreen;
 using static Syveza.SharedSession;
 
 namespace SyveZa.BatchFlow4.Interface
