@@ -318,5 +318,28 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 Assert.Contains(api.Requests, r => r.StartsWith("POST /api/Analytics/Report/GetCreditorAnalysis") && r.Contains(company.Id.ToString()));
             }
         }
+        [Fact]
+        public void OutOfOfficeDeputiesKeepOneDeputyPerCompanyAndShowItsName()
+        {
+            LogIn();
+            Guid companyA = Guid.NewGuid(), companyB = Guid.NewGuid(), flow = Guid.NewGuid();
+            api.Routes["GET /api/User/GetCompanies"] = Json(new[] { new { Id = companyA, DisplayName = "A" }, new { Id = companyB, DisplayName = "B" } });
+            api.Routes["GET /api/Flow/" + companyA + "/GetProfilesByCompanyId"] = Json(new[] { new { Id = flow, Name = "Approvers" } });
+            using (var host = new Form())
+            {
+                var control = new OutOfOfficeControl() { DeputyList = new List<CompanyDeputyInfo>() { new CompanyDeputyInfo() { CompanyId = companyA, DeputyFlow = flow } } };
+                host.Controls.Add(control);
+                control.initialize();
+                host.Show();
+
+                var deputies = control.DeputyList;
+                Assert.Equal(new[] { companyA, companyB }, deputies.Select(x => x.CompanyId));
+                Assert.Equal(flow, deputies[0].DeputyFlow);
+                Assert.Equal(Guid.Empty, deputies[0].DeputyUser);
+                Assert.Equal(Guid.Empty, deputies[1].DeputyFlow);
+                var grid = Get<DevExpress.XtraGrid.Views.Grid.GridView>(control, "gridView1");
+                Assert.Equal("Approvers", grid.GetRowCellDisplayText(0, "DeputyId"));
+            }
+        }
     }
 }
