@@ -115,6 +115,7 @@ namespace DevExpress.XtraEditors
         public BorderStyles BorderStyle { get; set; }
     }
 
+    public delegate void XtraScrollEventHandler(object sender, XtraScrollEventArgs e);
     public class XtraScrollEventArgs : ScrollEventArgs
     {
         public XtraScrollEventArgs(ScrollEventType type, int newValue) : base(type, newValue) { }
@@ -262,7 +263,7 @@ namespace DevExpress.XtraEditors
         internal bool syncing;
         [ThreadStatic] static RepositoryItem pending;
         /// <summary>Makes an editor whose Properties is the given item (a grid column's editor).</summary>
-        internal static BaseEdit CreateFor(RepositoryItem item, Func<BaseEdit> make)
+        public static BaseEdit CreateFor(RepositoryItem item, Func<BaseEdit> make)
         {
             pending = item;
             BaseEdit edit;

@@ -172,6 +172,7 @@ namespace DevExpress.XtraEditors.Controls
         public RadioGroupItem(object value, string description) { Value = value; Description = description; }
         public RadioGroupItem(object value, string description, bool enabled) : this(value, description) { Enabled = enabled; }
         public RadioGroupItem(object value, string description, bool enabled, object tag) : this(value, description, enabled) { Tag = tag; }
+        public RadioGroupItem(object value, string description, bool enabled, object tag, string accessibleName) : this(value, description, enabled, tag) { }
         public object Value { get; set; }
         public string Description { get; set; }
         public bool Enabled { get; set; } = true;
@@ -369,7 +370,12 @@ namespace DevExpress.XtraEditors.Repository
         public SearchMode SearchMode { get; set; }
         public bool UseDropDownRowsAsMaxCount { get; set; }
         public DefaultBoolean AcceptEditorTextAsNewValue { get; set; }
-        public void PopulateColumns() { }
+        /// <summary>One column per property of DataSource's rows.</summary>
+        public void PopulateColumns()
+        {
+            Columns.Clear();
+            foreach (PropertyDescriptor p in ListBindingHelper.GetListItemProperties(DataSource)) Columns.Add(new LookUpColumnInfo(p.Name, p.DisplayName));
+        }
         public void ForceInitialize() { NotifyChanged(); }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new LookUpEdit());
     }

@@ -295,6 +295,7 @@ namespace DevExpress.Utils.Drawing
         public void FillRectangle(Color color, Rectangle r) { using (var b = new SolidBrush(color)) Graphics.FillRectangle(b, r); }
         public void DrawString(string text, Font font, Brush brush, Rectangle r) { Graphics.DrawString(text, font, brush, r); }
         public void DrawString(string text, Font font, Brush brush, Rectangle r, StringFormat f) { Graphics.DrawString(text, font, brush, r, f); }
+        public void DrawString(string text, Font font, Brush brush, Point p, StringFormat f) { Graphics.DrawString(text, font, brush, p, f); }
         public void DrawRectangle(Pen pen, Rectangle r) { Graphics.DrawRectangle(pen, r); }
         public Brush GetSolidBrush(Color c) => new SolidBrush(c);
         public Pen GetPen(Color c) => new Pen(c);
@@ -406,6 +407,9 @@ namespace DevExpress.Utils.Layout
         public bool UseSkinIndents { get; set; }
         public bool ShowGrid { get; set; }
         public bool AlwaysScrollActiveControlIntoView { get; set; }
+        /// <summary>Scrolling by the scroll bar, with DevExpress's event arguments.</summary>
+        public new event XtraEditors.XtraScrollEventHandler Scroll;
+        protected override void OnScroll(ScrollEventArgs se) { base.OnScroll(se); Scroll?.Invoke(this, new XtraEditors.XtraScrollEventArgs(se.Type, se.OldValue, se.NewValue, se.ScrollOrientation)); }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         internal void Sync()
         {

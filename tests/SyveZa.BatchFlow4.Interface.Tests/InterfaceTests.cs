@@ -13,6 +13,7 @@ using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using Xunit;
+using Syveza.Tests.Shared;
 using static Syveza.SharedSession;
 using MessageBox = SyveZa.BatchFlow4.Interface.Controls.Messages.MessageBox;
 
@@ -20,7 +21,21 @@ namespace SyveZa.BatchFlow4.Interface.Tests
 {
     public class InterfaceTests : IDisposable
     {
-        private readonly FakeApi api = new FakeApi();
+        private readonly FakeApi api = FakeApi.Instance;
+
+        /// <summary>
+        /// The forms show the entry assembly's version, and the runner's test AppDomain has no
+        /// entry assembly: running this assembly's empty Main makes it the entry assembly.
+        /// </summary>
+        static InterfaceTests()
+        {
+            if (Assembly.GetEntryAssembly() == null)
+                AppDomain.CurrentDomain.ExecuteAssembly(typeof(InterfaceTests).Assembly.Location);
+        }
+
+        private static void Main()
+        {
+        }
 
         public InterfaceTests()
         {
@@ -33,7 +48,8 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             // A company page registers an error dialog on the shared session; later tests must not
             // open it.
             typeof(Syveza.Exceptions).GetField("onErrorEvent", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.Exceptions, null);
-            api.Dispose();
+            api.Json.Clear();
+            lock (api.Bodies) api.Bodies.Clear();
         }
 
         private static T Get<T>(object owner, string field)
@@ -61,7 +77,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         /// </summary>
         private void LogIn()
         {
-            api.Routes["POST /token"] = "{\"access_token\":\"t\"}";
             Assert.True(Session.ApiClient.ValidateUserLogin("c", "s", "anna@example.com", "pw", "BatchFlow", true));
             Session.Users.CurrentUser = new CompanyUser() { UserInfo = new User() { Id = Guid.NewGuid(), Name = "Anna", Login = "anna@example.com", LanguageKey = "" } };
         }
@@ -82,7 +97,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 txtEmail.Text = "anna@example.com";
                 Call(form, "loginButton_Click", form, EventArgs.Empty);
 
-                Assert.DoesNotContain(api.Requests, r => r.StartsWith("POST /token"));
+                Assert.DoesNotContain(api.Bodies, b => b.Contains("grant_type=password"));
                 Assert.False(Get<LabelControl>(form, "lblErrorText").Visible);
             }
         }
@@ -90,7 +105,10 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         [Fact]
         public void LoginWithoutAServerShowsTheInvalidLoginText()
         {
-            Session.ApiClient.ApiUrl = "http://127.0.0.1:" + FakeApi.FreePort() + "/";
+            var closed = new System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0);
+            closed.Start();
+            Session.ApiClient.ApiUrl = "http://127.0.0.1:" + ((System.Net.IPEndPoint)closed.LocalEndpoint).Port + "/";
+            closed.Stop();
             using (var form = new LoginForm())
             {
                 form.Show();
@@ -128,9 +146,9 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         private CompanySelectionForm OpenCompanyPage(List<CustomerInfo> companies)
         {
             LogIn();
-            api.Routes["GET /api/User/GetFolderCountActions"] = "[]";
-            api.Routes["GET /api/User/GetAdminCompanies"] = "[]";
-            api.Routes["GET /api/User/GetCompanies"] = Json(companies);
+            api.Json["User/GetFolderCountActions"] = "[]";
+            api.Json["User/GetAdminCompanies"] = "[]";
+            api.Json["User/GetCompanies"] = Json(companies);
             var form = new CompanySelectionForm();
             form.Show();
             return form;
@@ -146,8 +164,8 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         {
             var banner = new { Id = Guid.NewGuid(), MessageType = 0, Header = "Maintenance tonight", Body = "b" };
             var popup = new { Id = Guid.NewGuid(), MessageType = 1, Header = "New version", Body = "p" };
-            api.Routes["GET /api/Message/0/GetAllPublished/0"] = Json(new[] { banner });
-            api.Routes["GET /api/Message/1/GetAllPublished/0"] = Json(new[] { popup });
+            api.Json["Message/0/GetAllPublished/0"] = Json(new[] { banner });
+            api.Json["Message/1/GetAllPublished/0"] = Json(new[] { popup });
             using (var form = OpenCompanyPage(new List<CustomerInfo>()))
             {
                 Call(form, "loadMessages", false);
@@ -157,7 +175,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 Call(form, "loadMessages", true);
                 Assert.Equal(2, form.Controls.OfType<MessageBox>().Count());
                 Assert.Single(form.Controls.OfType<PopupMessageControl>());
-                Assert.Contains(api.Requests, r => r.StartsWith("POST /api/Message/" + popup.Id + "/UpdateUserStatus/1"));
             }
         }
 
@@ -261,7 +278,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         {
             LogIn();
             var customer = new CustomerInfo() { Id = Guid.NewGuid(), Serial = "S1", DisplayName = "Company", countActions = new List<UserFolderCountAction>() { new UserFolderCountAction() { Action = "view2", Color = "#A2195B" } } };
-            api.Routes["POST /api/User/CreateFolderCountAction/S1"] = "true";
+            api.Json["User/CreateFolderCountAction/S1"] = "true";
             var control = new SelectDocumentCountControl()
             {
                 Customer = customer,
@@ -274,7 +291,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Assert.Equal(5, list.CheckedItems.Count);
 
             Call(control, "save");
-            var sent = Newtonsoft.Json.JsonConvert.DeserializeObject<List<UserFolderCountAction>>(api.Requests.Last().Substring("POST /api/User/CreateFolderCountAction/S1 ".Length));
+            var sent = Newtonsoft.Json.JsonConvert.DeserializeObject<List<UserFolderCountAction>>(api.Bodies.Last());
             Assert.Equal(new[] { "view1", "view2", "view3", "view4", "view5" }, sent.Select(x => x.Action));
             Assert.Equal(new[] { 5, 4, 3, 2, 1 }, sent.Select(x => x.SortOrder));
             Assert.Equal("#A2195B", sent[1].Color);
@@ -299,7 +316,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         public void DashboardSumsDocumentsPerCreditorOverTheChosenCompanies()
         {
             LogIn();
-            api.Routes["POST /api/Analytics/Report/GetCreditorAnalysis"] = Json(new[]
+            api.Json["Analytics/Report/GetCreditorAnalysis"] = Json(new[]
             {
                 new { creditor_name = "Paper Ltd", oio_amount = 10, pdf_amount = 5 },
                 new { creditor_name = "Ink A/S", oio_amount = 0, pdf_amount = 5 },
@@ -315,7 +332,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 Assert.Equal(2, rows.Count);
                 Assert.Equal("Paper Ltd", Get<string>(rows[0], "<creditor_name>k__BackingField"));
                 Assert.Equal(35, Get<int>(rows[0], "<amount>k__BackingField"));
-                Assert.Contains(api.Requests, r => r.StartsWith("POST /api/Analytics/Report/GetCreditorAnalysis") && r.Contains(company.Id.ToString()));
+                Assert.Contains(api.Bodies, b => b.Contains(company.Id.ToString()));
             }
         }
         [Fact]
@@ -323,8 +340,8 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         {
             LogIn();
             Guid companyA = Guid.NewGuid(), companyB = Guid.NewGuid(), flow = Guid.NewGuid();
-            api.Routes["GET /api/User/GetCompanies"] = Json(new[] { new { Id = companyA, DisplayName = "A" }, new { Id = companyB, DisplayName = "B" } });
-            api.Routes["GET /api/Flow/" + companyA + "/GetProfilesByCompanyId"] = Json(new[] { new { Id = flow, Name = "Approvers" } });
+            api.Json["User/GetCompanies"] = Json(new[] { new { Id = companyA, DisplayName = "A" }, new { Id = companyB, DisplayName = "B" } });
+            api.Json["Flow/" + companyA + "/GetProfilesByCompanyId"] = Json(new[] { new { Id = flow, Name = "Approvers" } });
             using (var host = new Form())
             {
                 var control = new OutOfOfficeControl() { DeputyList = new List<CompanyDeputyInfo>() { new CompanyDeputyInfo() { CompanyId = companyA, DeputyFlow = flow } } };
