@@ -61,12 +61,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
                 lookupRole.EditValue = row.selectedRole == Guid.Empty ? null : (object)row.selectedRole;
 
                 chkCompany.CheckedChanged += (s, e) => row.isChecked = chkCompany.Checked;
-                lookupRole.EditValueChanged += (s, e) =>
-                {
-                    row.selectedRole = lookupRole.EditValue is Guid id ? id : Guid.Empty;
-                    // Choosing a role for a company also attaches the user to it.
-                    if (row.selectedRole != Guid.Empty) chkCompany.Checked = true;
-                };
+                lookupRole.EditValueChanged += (s, e) => row.selectedRole = lookupRole.EditValue is Guid id ? id : Guid.Empty;
                 btnAdd.Click += (s, e) => ButtonAddClicked?.Invoke(this, new ButtonAddArgs() { companyName = row.companyName, companyId = row.companyId });
                 btnEdit.Click += (s, e) => ButtonEditClicked?.Invoke(this, new ButtonEditArgs()
                 {
