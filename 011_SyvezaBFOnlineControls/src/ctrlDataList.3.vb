@@ -35,6 +35,7 @@ Partial Public Class ctrlDataList
         AddHandler Session.Invoices.onReloadCurrentList, AddressOf RefreshDatagridView
         AddHandler Session.Notes.onnoteCountChanged, AddressOf onNoteCountChanged
         AddHandler Session.Invoices.onItemUnlockedByForce, AddressOf SetDeleteButtonLock
+        AddHandler Session.Invoices.onChangeRow, AddressOf onChangeRow
 
         AddHandler docList.DocumentListLoaded, AddressOf DocListLoaded
         AddHandler docList.DoPrint, AddressOf Print
@@ -50,6 +51,9 @@ Partial Public Class ctrlDataList
         End If
 
         docList.Initialize()
+        AddHandler docList.Grid.SelectionChanged, AddressOf dg_SelectionChanged
+        AddHandler docList.Grid.SelectionChanged, AddressOf docList_SelectionChanged
+        AddHandler docList.Grid.CursorChanged, AddressOf dg_CursorChanged
 
         SetCaptions()
         SetReadonlyButtons()
@@ -134,7 +138,7 @@ Partial Public Class ctrlDataList
             End Try
             For Each Field As Syveza.Entities.InvoiceField In InvoiceFields
                 If Field.ShowInList AndAlso
-                        (Field.ColumnType <> Enumerations.enumColumnType.Template OrElse Session.Configuration.GetKeyValue("AllowTemplates") = "1") Then
+                        (Field.ColumnType <> Enumerations.enumColumnType.CBOTEMPL OrElse Session.Configuration.GetKeyValue("AllowTemplates") = "1") Then
                     Dim Column As New DataGridViewTextBoxColumn
                     Column.Name = "Field_" & Field.ColumnName
                     Column.HeaderText = Session.Translate.GetColumnText(Field.ColumnTranslatorProfile, Field.ColumnName, Field.Label)
@@ -142,14 +146,14 @@ Partial Public Class ctrlDataList
                         Column.Tag = GetType(Integer)
                     Else
                         Select Case Field.ColumnType
-                            Case Enumerations.enumColumnType.YesNo : Column.Tag = GetType(Boolean)
-                            Case Enumerations.enumColumnType.DateTime : Column.Tag = GetType(DateTime)
-                            Case Enumerations.enumColumnType.Value : Column.Tag = GetType(Double)
+                            Case Enumerations.enumColumnType.BIT : Column.Tag = GetType(Boolean)
+                            Case Enumerations.enumColumnType.DATO : Column.Tag = GetType(DateTime)
+                            Case Enumerations.enumColumnType.MONEY : Column.Tag = GetType(Double)
                             Case Else : Column.Tag = GetType(String)
                         End Select
                     End If
 
-                    If Field.ColumnType = Enumerations.enumColumnType.Value Then
+                    If Field.ColumnType = Enumerations.enumColumnType.MONEY Then
                         Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                         Column.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     End If
@@ -165,23 +169,23 @@ Partial Public Class ctrlDataList
                     Column.Name = "Accounting_" & c.ColumnName
                     Column.HeaderText = Session.Translate.GetColumnText(AccountingList.Name, c.ColumnName, c.Caption)
                     Select Case c.ColumnDataType
-                        Case Entities.ListColumnDataType.ldtBoolean
+                        Case Entities.ListColumnDataType.Boolean
                             Column.Tag = GetType(Boolean)
-                        Case Entities.ListColumnDataType.ldtDateTime
+                        Case Entities.ListColumnDataType.DATE
                             Column.Tag = GetType(DateTime)
-                        Case Entities.ListColumnDataType.ldtDecimal
+                        Case Entities.ListColumnDataType.Decimal
                             Column.Tag = GetType(Decimal)
-                        Case Entities.ListColumnDataType.ldtGuid
+                        Case Entities.ListColumnDataType.GUID
                             Column.Tag = GetType(Guid)
-                        Case Entities.ListColumnDataType.ldtInteger
+                        Case Entities.ListColumnDataType.Integer
                             Column.Tag = GetType(Integer)
-                        Case Entities.ListColumnDataType.ldtLong
+                        Case Entities.ListColumnDataType.Long
                             Column.Tag = GetType(Long)
                         Case Else
                             Column.Tag = GetType(String)
                     End Select
 
-                    If c.ColumnDataType = Entities.ListColumnDataType.ldtDecimal Then
+                    If c.ColumnDataType = Entities.ListColumnDataType.Decimal Then
                         Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                         Column.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     End If
