@@ -1629,6 +1629,7 @@ namespace SyveZa.BatchFlow4.Interface
                 foreach (var pb in Controls.OfType<System.Windows.Forms.PictureBox>())
                 {
                     Controls.Remove(pb);
+                    pb.Dispose();
 
                     var i = pb.Image;
                     // The blurred bitmap is created per blur and owned by nothing else, so it is

@@ -379,6 +379,7 @@ namespace SyveZa.BatchFlow4.Interface
             foreach (var c in this.Controls.OfType<PictureBox>())
             {
                 this.Controls.Remove(c);
+                c.Dispose();
                 var i = c.Image;
                 if (i != null)
                     i.Dispose();

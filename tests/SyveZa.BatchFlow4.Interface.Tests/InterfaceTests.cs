@@ -123,6 +123,28 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         }
 
         [Fact]
+        public void ChangingTheServerAddressOnTheLoginWindowPointsTheSessionAtIt()
+        {
+            using (var form = new LoginForm())
+            {
+                form.Show();
+                Call(form, "ShowChangeApiUrl");
+                var blur = form.Controls.OfType<PictureBox>().Single();
+                var dialog = form.Controls.OfType<ChangeApiUrlControl>().Single();
+                Get<TextEdit>(dialog, "txtApiUrl").Text = "http://127.0.0.1:5999/";
+                dialog.Controls.OfType<SimpleButton>().Single(b => b.Text == "OK").PerformClick();
+                Application.DoEvents();
+
+                Assert.Equal("http://127.0.0.1:5999/api", Session.ApiClient.ApiUrl);
+                Assert.Equal("http://127.0.0.1:5999/", Session.Databases.ApiUrl);
+                Assert.Empty(form.Controls.OfType<ChangeApiUrlControl>());
+                // The blur layer is gone for good: under Mono a removed picture box still paints.
+                Assert.True(blur.IsDisposed);
+                Assert.True(Get<Control>(form, "layoutControl1").Enabled);
+            }
+        }
+
+        [Fact]
         public void BlurSoftensAnEdgeAndLeavesEvenAreas()
         {
             using (var bitmap = new Bitmap(20, 10))
