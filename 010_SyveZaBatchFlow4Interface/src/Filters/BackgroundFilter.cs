@@ -22,45 +22,43 @@ namespace SyveZa.BatchFlow4.Interface.Filters.BackgroundFilter
     public static class BitmapFilter
     {
         /// <summary>
-        /// Blurs the bitmap in place with a 3x3 Gaussian kernel: each pixel becomes the weighted
-        /// average of itself (weight 4 * weight), its four neighbours (2 each) and its corners (1
-        /// each). A smaller weight blurs more. Edge pixels use the nearest pixel inside the bitmap.
+        /// Blurs the bitmap in place: weight times over, each pixel becomes the weighted average of
+        /// its 3x3 neighbourhood (centre 4, sides 2, corners 1), done as a 1-2-1 pass along the
+        /// rows and one down the columns. Edge pixels count the nearest pixel inside the bitmap.
         /// </summary>
         public static void GaussianBlur(Bitmap bitmap, int weight)
         {
             Rectangle rect = new Rectangle(0, 0, bitmap.Width, bitmap.Height);
             BitmapData data = bitmap.LockBits(rect, ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb);
-            int[] source = new int[bitmap.Width * bitmap.Height];
-            Marshal.Copy(data.Scan0, source, 0, source.Length);
-            int[] target = new int[source.Length];
-            int centre = 4 * weight;
-            int total = centre + 12;
-
-            for (int y = 0; y < bitmap.Height; y++)
+            byte[] pixels = new byte[data.Stride * bitmap.Height];
+            Marshal.Copy(data.Scan0, pixels, 0, pixels.Length);
+            byte[] buffer = new byte[pixels.Length];
+            for (int pass = 0; pass < weight; pass++)
             {
-                for (int x = 0; x < bitmap.Width; x++)
+                Smooth(pixels, buffer, bitmap.Width, bitmap.Height, 4, data.Stride);
+                Smooth(buffer, pixels, bitmap.Height, bitmap.Width, data.Stride, 4);
+            }
+            Marshal.Copy(pixels, 0, data.Scan0, pixels.Length);
+            bitmap.UnlockBits(data);
+        }
+
+        /// <summary>
+        /// One 1-2-1 pass along lines of count pixels that lie step bytes apart; the lines start
+        /// lineStep bytes apart.
+        /// </summary>
+        private static void Smooth(byte[] source, byte[] target, int count, int lines, int step, int lineStep)
+        {
+            for (int line = 0; line < lines; line++)
+            {
+                for (int i = 0; i < count; i++)
                 {
-                    int a = 0, r = 0, g = 0, b = 0;
-                    for (int dy = -1; dy <= 1; dy++)
-                    {
-                        for (int dx = -1; dx <= 1; dx++)
-                        {
-                            int px = Math.Min(bitmap.Width - 1, Math.Max(0, x + dx));
-                            int py = Math.Min(bitmap.Height - 1, Math.Max(0, y + dy));
-                            int w = dx == 0 && dy == 0 ? centre : (dx == 0 || dy == 0 ? 2 : 1);
-                            int c = source[py * bitmap.Width + px];
-                            a += ((c >> 24) & 0xFF) * w;
-                            r += ((c >> 16) & 0xFF) * w;
-                            g += ((c >> 8) & 0xFF) * w;
-                            b += (c & 0xFF) * w;
-                        }
-                    }
-                    target[y * bitmap.Width + x] = (a / total << 24) | (r / total << 16) | (g / total << 8) | (b / total);
+                    int at = line * lineStep + i * step;
+                    int before = i > 0 ? at - step : at;
+                    int after = i < count - 1 ? at + step : at;
+                    for (int channel = 0; channel < 4; channel++)
+                        target[at + channel] = (byte)((source[before + channel] + 2 * source[at + channel] + source[after + channel] + 2) / 4);
                 }
             }
-
-            Marshal.Copy(target, 0, data.Scan0, target.Length);
-            bitmap.UnlockBits(data);
         }
     }
 }

@@ -19,7 +19,6 @@ namespace SyveZa.BatchFlow4.Interface.Controls.Dashboard
     /// </summary>
     public class MainDashboardControl : XtraUserControl
     {
-        private readonly List<CustomerInfo> _companies;
         private readonly CheckedListBox lstCompanies = new CheckedListBox() { CheckOnClick = true, DisplayMember = "DisplayName", Dock = DockStyle.Left, Width = 260 };
         private readonly DateEdit dateStart = new DateEdit() { Location = new Point(10, 8), Width = 150 };
         private readonly DateEdit dateEnd = new DateEdit() { Location = new Point(170, 8), Width = 150 };
@@ -27,7 +26,8 @@ namespace SyveZa.BatchFlow4.Interface.Controls.Dashboard
 
         public MainDashboardControl(List<CustomerInfo> companies)
         {
-            _companies = companies;
+            // The page is laid out with AutoSize, so it keeps at least the room its list and grid need.
+            MinimumSize = new Size(800, 500);
             BaseModule.SelectedCompanies = companies.Select(x => x.Id).ToList();
             BaseModule.EndPeriod = DateTime.Today;
             BaseModule.StartPeriod = DateTime.Today.AddYears(-1);
