@@ -390,7 +390,7 @@ namespace DevExpress.XtraEditors.Repository
             View.Columns.Clear();
             if (list is System.Data.DataView dv) foreach (System.Data.DataColumn c in dv.Table.Columns) View.Columns.AddVisible(c.ColumnName, c.Caption);
             else if (list is ITypedList tl) foreach (PropertyDescriptor p in tl.GetItemProperties(null)) View.Columns.AddVisible(p.Name, p.DisplayName);
-            else if (list != null && list.Count > 0) foreach (PropertyDescriptor p in TypeDescriptor.GetProperties(list[0])) View.Columns.AddVisible(p.Name, p.DisplayName);
+            else if (list != null) foreach (PropertyDescriptor p in System.Windows.Forms.ListBindingHelper.GetListItemProperties(list)) View.Columns.AddVisible(p.Name, p.DisplayName);
         }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new GridLookUpEdit());
     }

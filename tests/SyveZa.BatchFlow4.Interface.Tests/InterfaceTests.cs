@@ -378,6 +378,8 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 Assert.Equal(Guid.Empty, deputies[1].DeputyFlow);
                 var grid = Get<DevExpress.XtraGrid.Views.Grid.GridView>(control, "gridView1");
                 Assert.Equal("Approvers", grid.GetRowCellDisplayText(0, "DeputyId"));
+                // Company B has no users to offer; its deputy cell still shows.
+                Assert.NotNull(grid.GetRowCellDisplayText(1, "DeputyId"));
             }
         }
     }
