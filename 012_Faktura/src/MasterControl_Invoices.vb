@@ -24,7 +24,7 @@ Public Class MasterControl_Invoices
     ''' </summary>
     Private Property DoSetSplitters As Boolean = False
 
-    Private _credLib As New Creditors(SharedSession.Session)
+    Private _credLib As New BFOnline.Creditor.Creditors(SharedSession.Session)
 
     ''' <summary>
     ''' Only copied into the missing payment info by setMissingPaymentInfo during Initialize, so it
@@ -48,6 +48,8 @@ Public Class MasterControl_Invoices
         AddHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache
         AddHandler SharedSession.Session.Documents.onBeforeUploadBatch, AddressOf ShowUploadProgress
         AddHandler SharedSession.Session.Invoices.onChangeCustomListProfile, AddressOf ChangeCustomListProfile
+        AddHandler SharedSession.Session.AppHelp.HelpRequested, AddressOf ShowHelp
+        AddHandler SharedSession.Session.Configuration.onLostConnection, AddressOf SelectServer
 
         _WindowLoading = False
 
@@ -81,6 +83,25 @@ Public Class MasterControl_Invoices
         SharedSession.Session.PlugIns.RunPlugIns(Me)
 
         Statusbar.Initialize()
+    End Sub
+
+    ''' <summary>
+    ''' F1 on a screen asks for help on it (AppHelp.Displayhelp); the help window shows it.
+    ''' </summary>
+    Private Sub ShowHelp(ByVal Context As String)
+        Dim frm As New frmAppHelp
+        frm.Initialize(Context)
+        frm.Show()
+    End Sub
+
+    ''' <summary>
+    ''' When the invoice server cannot be reached, the user picks a server to go on with, or quits.
+    ''' </summary>
+    Private Sub SelectServer()
+        Using frm As New frmSelectServer
+            frm.Initialize(True)
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub ChangeCustomListProfile()
@@ -165,6 +186,8 @@ Public Class MasterControl_Invoices
         ' and enable garbage collector work.
         RemoveHandler SharedSession.Session.Documents.onBeforeUploadBatch, AddressOf ShowUploadProgress
         RemoveHandler SharedSession.Session.Invoices.OnTreeMenuChanged, AddressOf MenuChanged
+        RemoveHandler SharedSession.Session.AppHelp.HelpRequested, AddressOf ShowHelp
+        RemoveHandler SharedSession.Session.Configuration.onLostConnection, AddressOf SelectServer
 
         ' Then we remove links in the Invoices class
         RemoveHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache
