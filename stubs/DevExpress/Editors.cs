@@ -904,6 +904,9 @@ namespace DevExpress.XtraEditors
             DrawMode = DrawMode.OwnerDrawFixed;
             Appearance = new AppearanceObject(); DX.Hook(Appearance, this);
             IntegralHeight = false;
+            // A one-pixel frame, as the skin draws: under Mono a list whose client area is lower
+            // than one item scrolls past its last item on a click and throws.
+            base.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
         }
         public AppearanceObject Appearance { get; }
         public AppearanceObject AppearanceHighlight { get; } = new AppearanceObject();

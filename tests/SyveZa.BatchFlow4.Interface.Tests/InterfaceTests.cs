@@ -232,21 +232,26 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         [Fact]
         public void ClickOnACompanyOpensItAfterTheContextButtonDelay()
         {
-            var companies = new List<CustomerInfo>() { new CustomerInfo() { Id = Guid.NewGuid(), Name = "Org", DisplayName = "First" }, new CustomerInfo() { Id = Guid.NewGuid(), Name = "Org", DisplayName = "Second" } };
+            var company = new CustomerInfo() { Id = Guid.NewGuid(), Name = "Org", DisplayName = "First" };
             using (var host = new Form())
             {
-                var container = new CompaniesContainer() { companyName = "Org", companyLists = companies, Dock = DockStyle.Fill };
+                // Placed as the company page places it: one company gives a list one item high.
+                var container = new CompaniesContainer() { companyName = "Org", companyLists = new List<CustomerInfo>() { company }, Dock = DockStyle.Top };
                 container.initialize();
+                container.Size = new Size(-1, container.imageListSize);
                 host.Controls.Add(container);
                 host.Show();
                 CustomerInfo opened = null;
                 container.handleCompanyClicked += (s, e) => opened = e.customerInfo;
 
                 var list = Get<ImageListBoxControl>(container, "imageListBoxControl1");
-                Call(container, "imageListBoxControl1_MouseClick", list, new MouseEventArgs(MouseButtons.Left, 1, 5, list.ItemHeight + 5, 0));
+                var click = new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0);
+                Call(list, "OnMouseEnter", EventArgs.Empty);
+                Call(list, "OnMouseDown", click);
+                Call(list, "OnMouseClick", click);
                 Assert.Null(opened);
                 PumpUntil(() => opened != null);
-                Assert.Same(companies[1], opened);
+                Assert.Same(company, opened);
             }
         }
 
