@@ -172,6 +172,7 @@ namespace DevExpress.XtraEditors.Controls
         public RadioGroupItem(object value, string description) { Value = value; Description = description; }
         public RadioGroupItem(object value, string description, bool enabled) : this(value, description) { Enabled = enabled; }
         public RadioGroupItem(object value, string description, bool enabled, object tag) : this(value, description, enabled) { Tag = tag; }
+        public RadioGroupItem(object value, string description, bool enabled, object tag, string accessibleName) : this(value, description, enabled, tag) { }
         public object Value { get; set; }
         public string Description { get; set; }
         public bool Enabled { get; set; } = true;
@@ -389,7 +390,7 @@ namespace DevExpress.XtraEditors.Repository
             View.Columns.Clear();
             if (list is System.Data.DataView dv) foreach (System.Data.DataColumn c in dv.Table.Columns) View.Columns.AddVisible(c.ColumnName, c.Caption);
             else if (list is ITypedList tl) foreach (PropertyDescriptor p in tl.GetItemProperties(null)) View.Columns.AddVisible(p.Name, p.DisplayName);
-            else if (list != null && list.Count > 0) foreach (PropertyDescriptor p in TypeDescriptor.GetProperties(list[0])) View.Columns.AddVisible(p.Name, p.DisplayName);
+            else if (list != null) foreach (PropertyDescriptor p in System.Windows.Forms.ListBindingHelper.GetListItemProperties(list)) View.Columns.AddVisible(p.Name, p.DisplayName);
         }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new GridLookUpEdit());
     }
