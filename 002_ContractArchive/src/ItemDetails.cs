@@ -58,14 +58,15 @@ namespace ContractArchive
         }
 
         /// <summary>
-        /// Starts a new contract: a blank row with a new id and a column for each field.
+        /// Starts a new contract: a blank row with a new id and a column for each field, typed as
+        /// its editor's value so dates and amounts are sent as such.
         /// </summary>
         public void Create()
         {
             DataTable table = new DataTable(ViewName);
             table.Columns.Add("id", typeof(Guid));
-            foreach (InvoiceField field in _editors.Keys)
-                if (!table.Columns.Contains(field.ColumnName)) table.Columns.Add(field.ColumnName);
+            foreach (KeyValuePair<InvoiceField, Control> pair in _editors)
+                if (!table.Columns.Contains(pair.Key.ColumnName)) table.Columns.Add(pair.Key.ColumnName, ValueType(pair.Value));
             _row = table.NewRow();
             _row["id"] = Guid.NewGuid();
             table.Rows.Add(_row);
@@ -128,6 +129,14 @@ namespace ContractArchive
             else if (editor is UltraNumericEditor) ((UltraNumericEditor)editor).Value = value;
             else if (editor is UltraCheckEditor) ((UltraCheckEditor)editor).Checked = value.AsBoolean();
             else editor.Text = value.AsString();
+        }
+
+        private static Type ValueType(Control editor)
+        {
+            if (editor is UltraDateTimeEditor) return typeof(DateTime);
+            if (editor is UltraNumericEditor) return typeof(decimal);
+            if (editor is UltraCheckEditor) return typeof(bool);
+            return typeof(string);
         }
 
         /// <summary>

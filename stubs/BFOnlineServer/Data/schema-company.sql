@@ -83,13 +83,13 @@ CREATE TABLE MenuItems (
   Countable BIT NOT NULL DEFAULT 0
 );
 
--- Field definitions per view (p_GetEditColumns); ColumnType is a 004 enumColumnType name.
+-- Field definitions per view (p_GetEditColumns); ColumnType is the text 004 InvoiceField.ColumnType reads (TEXT, DATE, MONEY, NOTE, BIT, ...).
 CREATE TABLE EditColumns (
   Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY DEFAULT (newid()),
   ViewName NVARCHAR(100) COLLATE NOCASE,
   ColumnName NVARCHAR(100),
   Label NVARCHAR(200),
-  ColumnType NVARCHAR(50) DEFAULT 'TEXTFIELD',
+  ColumnType NVARCHAR(50) DEFAULT 'TEXT',
   ComboViewName NVARCHAR(100) DEFAULT '',
   IsReadonly BIT NOT NULL DEFAULT 0,
   SearchListName NVARCHAR(100) DEFAULT '',

@@ -1,0 +1,137 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using BFOnlineServer.Tests;
+using Infragistics.Win.Misc;
+using Infragistics.Win.UltraWinEditors;
+using Infragistics.Win.UltraWinGrid;
+using Syveza;
+using Xunit;
+
+namespace ContractArchive.Tests
+{
+    /// <summary>
+    /// Job 8: the contract archive company 20001, opened as the company selection opens it, against
+    /// the server stand-in with fresh data.
+    /// </summary>
+    public class ContractJobTests : IDisposable
+    {
+        static readonly Guid Cleaning = new Guid("88888888-0000-0000-0000-000000020001");
+        readonly ServerFixture _server = new ServerFixture();
+        readonly Form _form = new Form { ShowInTaskbar = false, Size = new Size(1200, 700) };
+        readonly MasterControl _master = new MasterControl();
+        readonly Session _session = SharedSession.Session;
+        readonly string _app = Path.Combine(Path.GetTempPath(), "bfonline-app-" + Guid.NewGuid().ToString("N"));
+
+        public ContractJobTests()
+        {
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("da-DK");
+            Directory.CreateDirectory(_app);
+            File.WriteAllText(Path.Combine(_app, "bfonlineserver.txt"), _server.Url + "\r\n1");
+            _session.Documents.LocalUserAppDataPath = _app;
+            _session.ApiClient.ApiUrl = _session.Configuration.GetConnectionString();
+            Assert.True(_session.ApiClient.ValidateUserLogin("<SYSTEM_USER>", "<SYSTEM_USER_PASSWORD>", "anna@nordlys.example", "Anna-2024!", "BatchFlow", true, ""));
+            var user = _session.Users.GetByLogin("anna@nordlys.example");
+            Assert.True(_session.ApiClient.ValidateCompanyLogin("20001"));
+            _session.Invoices.CurrentDatabase = _session.Invoices.GetDatabase("20001");
+            _session.Configuration.ClearCache();
+            _session.Translate.Language = "";
+            _session.Translate.Language = "UK";
+            _session.Users.CurrentUser = _session.Users.GetCompanyUserById(user.Id);
+            _session.Users.CurrentUser.UserInfo = user;
+            _session.Configuration.Check();
+            Assert.Equal("CONTRACTARCHIVE", _session.Configuration.GetKeyValue("DBTYPE"));
+
+            _master.Visible = false;
+            _master.Initialize();
+            _master.Dock = DockStyle.Fill;
+            _master.Visible = true;
+            _form.Controls.Add(_master);
+            _form.Show();
+            Application.DoEvents();
+        }
+
+        public void Dispose()
+        {
+            _form.Dispose();
+            _session.Invoices.ClearAllCache();
+            _server.Dispose();
+            Directory.Delete(_app, true);
+        }
+
+        static Control[] All(Control c) => c.Controls.Cast<Control>().SelectMany(x => new[] { x }.Concat(All(x))).ToArray();
+        T One<T>() where T : Control => All(_master).OfType<T>().Single();
+        ItemDetails Details => One<ItemDetails>();
+        TextBox[] Editors => All(Details).OfType<TextBox>().ToArray();   // in the fields' order
+        object[] ContractNumbers => One<UltraGrid>().Rows.Select(r => r.Cells["ContractNo"].Value).ToArray();
+        string[] Alarms => All(One<DesktopAlarmControl>()).OfType<AlarmItemControl>().Select(a => All(a).OfType<UltraGroupBox>().Single().Text).ToArray();
+
+        void Save()
+        {
+            ((Button)Details.Controls.Find("btnSave", true).Single()).PerformClick();
+            ((Button)Details.Controls.Find("btnClose", true).Single()).PerformClick();
+            Application.DoEvents();
+        }
+
+        [Fact]
+        public void TheListAndAlarmsShowAndAContractOpensFromTheListIsEditedAndSaved()
+        {
+            Assert.Equal(new object[] { "C-100", "C-101" }, ContractNumbers);
+            // Renegotiation in 20 and termination in 35 days; expiry (65) and the other contract are further off.
+            Assert.Equal(new[] { "C-100 - Rengoering Nord ApS", "C-100 - Rengoering Nord ApS" }, Alarms);
+
+            var grid = One<UltraGrid>();
+            typeof(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(grid, new object[] { new DataGridViewCellEventArgs(grid.Columns["ContractNo"].Index, 0) });
+            Assert.True(Details.Visible);
+            Assert.Equal("C-100", Editors[0].Text);
+            var expires = Assert.IsType<UltraDateTimeEditor>(Editors[4]);
+            Assert.Equal(DateTime.Today.AddDays(65), expires.Value);
+
+            Editors[0].Text = "C-100a";
+            expires.Value = DateTime.Today.AddDays(10);
+            Save();
+
+            DataRow saved = _session.Invoices.GetItemRowById(Cleaning);
+            Assert.Equal("C-100a", saved["ContractNo"]);
+            Assert.Equal(DateTime.Today.AddDays(10), saved["ExpireDate"]);
+            Assert.Equal("Rengoering Nord ApS", saved["VendorName"]);
+            Assert.Equal(new object[] { "C-100a", "C-101" }, ContractNumbers);
+            Assert.Equal(3, Alarms.Length);
+        }
+
+        [Fact]
+        public void ANewContractIsAddedWithItsTypedFields()
+        {
+            string caption = _session.Translate.GetText("CONTRACT_New");
+            All(_master).OfType<ToolStrip>().SelectMany(t => t.Items.Cast<ToolStripItem>()).Single(i => i.Text == caption).PerformClick();
+            Editors[0].Text = "C-102";
+            Editors[1].Text = "Lys og Lamper";
+            ((UltraDateTimeEditor)Editors[4]).Value = DateTime.Today.AddDays(30);
+            ((UltraNumericEditor)Editors[7]).Value = 1200.50m;
+            Save();
+
+            Assert.Equal(new object[] { "C-100", "C-101", "C-102" }, ContractNumbers);
+            Assert.Contains("C-102 - Lys og Lamper", Alarms);
+            DataRow row = ((DataRowView)One<UltraGrid>().Rows.Last().ListObject).Row;
+            Assert.Equal(DateTime.Today.AddDays(30), row["ExpireDate"]);
+            Assert.Equal(1200.50m, row["ContractValue"]);
+        }
+
+        [Fact]
+        public void ADiscardedAlarmLeavesTheListForGood()
+        {
+            var first = All(One<DesktopAlarmControl>()).OfType<AlarmItemControl>().First();
+            All(first).OfType<UltraCheckEditor>().Single().Checked = true;
+
+            Assert.Single(Alarms);
+            var fresh = new DesktopAlarmControl();
+            fresh.Initialize(_session);
+            Assert.Equal(1, fresh.AlarmCount);
+        }
+    }
+}
