@@ -1,0 +1,17 @@
+#!/usr/bin/env bash
+# Starts the program: builds it, starts the server stand-in on 127.0.0.1 (port BFONLINE_PORT, default 5080),
+# points the program at it through its own setting (bfonlineserver.txt in its user data folder) and runs it
+# under Mono on the display that DISPLAY names. The stand-in stops when the program ends.
+set -e
+cd "$(dirname "$0")"
+port=${BFONLINE_PORT:-5080}
+dotnet build BatchFlow.sln -nologo -v q -clp:ErrorsOnly
+dotnet stubs/BFOnlineServer/bin/Debug/net10.0/BFOnlineServer.dll --urls "http://127.0.0.1:$port" &
+server=$!
+trap 'kill $server' EXIT
+until curl -s -o /dev/null "http://127.0.0.1:$port/"; do sleep 0.5; done
+settings=~/.local/share/SyveZa.BatchFlow4.Interface/SyveZa.BatchFlow4.Interface/1.0.0
+mkdir -p "$settings"
+printf 'http://127.0.0.1:%s\r\n1\r\n' "$port" > "$settings/bfonlineserver.txt"
+cd 010_SyveZaBatchFlow4Interface/src/bin/Debug
+MONO_IOMAP=all mono SyveZa.BatchFlow4.Interface.exe
