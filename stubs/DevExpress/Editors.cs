@@ -115,6 +115,7 @@ namespace DevExpress.XtraEditors
         public BorderStyles BorderStyle { get; set; }
     }
 
+    public delegate void XtraScrollEventHandler(object sender, XtraScrollEventArgs e);
     public class XtraScrollEventArgs : ScrollEventArgs
     {
         public XtraScrollEventArgs(ScrollEventType type, int newValue) : base(type, newValue) { }
@@ -903,6 +904,9 @@ namespace DevExpress.XtraEditors
             DrawMode = DrawMode.OwnerDrawFixed;
             Appearance = new AppearanceObject(); DX.Hook(Appearance, this);
             IntegralHeight = false;
+            // A one-pixel frame, as the skin draws: under Mono a list whose client area is lower
+            // than one item scrolls past its last item on a click and throws.
+            base.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
         }
         public AppearanceObject Appearance { get; }
         public AppearanceObject AppearanceHighlight { get; } = new AppearanceObject();

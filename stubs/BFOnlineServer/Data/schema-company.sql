@@ -83,7 +83,7 @@ CREATE TABLE MenuItems (
   Countable BIT NOT NULL DEFAULT 0
 );
 
--- Field definitions per view (p_GetEditColumns); ColumnType is a 004 enumColumnType name.
+-- Field definitions per view (p_GetEditColumns); ColumnType is the text 004 InvoiceField.ColumnType reads (TEXT, DATE, MONEY, NOTE, BIT, ...).
 CREATE TABLE EditColumns (
   Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY DEFAULT (newid()),
   ViewName NVARCHAR(100) COLLATE NOCASE,
