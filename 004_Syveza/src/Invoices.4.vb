@@ -135,7 +135,9 @@ Partial Public Class Invoices
 	Private Sub AddFieldChangedHistory(ByVal Row As DataRow)
 		If _LoadedRow Is Nothing OrElse CurrentTreeItem Is Nothing OrElse Not Row.Table.Columns.Contains("Id") OrElse Not _LoadedRow("Id").Equals(Row("Id")) Then Return
 		For Each Field As InvoiceField In GetInvoiceEditFields(CurrentTreeItem.ViewName)
-			If Not Row.Table.Columns.Contains(Field.ColumnName) OrElse Row(Field.ColumnName).Equals(_LoadedRow(Field.ColumnName)) Then Continue For
+			If Not Row.Table.Columns.Contains(Field.ColumnName) Then Continue For
+			' An empty field left empty (no value, or an empty text) is no change.
+			If Row(Field.ColumnName).Equals(_LoadedRow(Field.ColumnName)) OrElse (Row(Field.ColumnName).ToString = "" AndAlso _LoadedRow(Field.ColumnName).ToString = "") Then Continue For
 			_session.Flow.AddHistoryEvent(CType(Row("Id"), Guid), HistoryEvent.FieldChanged, String.Format(Globalization.CultureInfo.CurrentCulture, "{0}: ""{1}"" → ""{2}"".",
 				_session.Translate.GetColumnText(Field.ColumnTranslatorProfile, Field.ColumnName, Field.Label), _LoadedRow(Field.ColumnName), Row(Field.ColumnName)))
 		Next
