@@ -66,7 +66,10 @@ namespace BFOnlineServer.Tests
 
         public void Dispose()
         {
-            try { if (!_process.HasExited) _process.Kill(); } catch (InvalidOperationException) { }
+            try { if (!_process.HasExited) { _process.Kill(); _process.WaitForExit(); } } catch (InvalidOperationException) { }
+            // The client's connections to the server close now; their timers settle before the test
+            // AppDomain unloads (Mono hangs unloading a domain while its timer thread reorders timers).
+            System.Threading.Thread.Sleep(250);
             _process.Dispose();
             try { Directory.Delete(_data, true); } catch (IOException) { }
         }

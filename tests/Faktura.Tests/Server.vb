@@ -43,6 +43,8 @@ Public Class Server
                 Threading.Thread.Sleep(200)
             End Try
         Loop
+        ' The runner unloads the test domain without a process exit there.
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e) Dispose()
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) Dispose()
         AddHandler SharedSession.Session.Exceptions.onError, Sub(m, ex) Errors.Add(m)
         SignIn()
@@ -70,9 +72,15 @@ Public Class Server
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
-            If Not _process.HasExited Then _process.Kill()
+            If Not _process.HasExited Then
+                _process.Kill()
+                _process.WaitForExit()
+            End If
         Catch ex As InvalidOperationException
         End Try
+        ' The client's connections to the server close now; their timers settle before the domain's
+        ' threads stop (Mono hangs unloading a domain while its timer thread reorders timers).
+        Threading.Thread.Sleep(250)
         Try
             Directory.Delete(_data, True)
         Catch ex As IOException

@@ -87,9 +87,15 @@ Public NotInheritable Class Server
         s.Invoices.Logout()
         s.Invoices.ClearAllCache()
         Try
-            If Not _process.HasExited Then _process.Kill()
+            If Not _process.HasExited Then
+                _process.Kill()
+                _process.WaitForExit()
+            End If
         Catch ex As InvalidOperationException
         End Try
+        ' The client's connections to the server close now; their timers settle before the test
+        ' AppDomain unloads (Mono hangs unloading a domain while its timer thread reorders timers).
+        Threading.Thread.Sleep(250)
         _process.Dispose()
         Try
             Directory.Delete(_data, True)
