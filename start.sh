@@ -8,7 +8,11 @@ port=${BFONLINE_PORT:-5080}
 dotnet build BatchFlow.sln -nologo -v q -clp:ErrorsOnly
 dotnet stubs/BFOnlineServer/bin/Debug/net10.0/BFOnlineServer.dll --urls "http://127.0.0.1:$port" &
 server=$!
-trap 'kill $server' EXIT
+# A desktop has a window manager, a bare X server (Xvfb) has none: without one no window gets a frame or
+# maximises. openbox, where installed, runs for the program's run; it exits at once if the display has one.
+wm=
+if command -v openbox >/dev/null; then openbox >/dev/null 2>&1 & wm=$!; fi
+trap 'kill $server $wm 2>/dev/null' EXIT
 until curl -s -o /dev/null "http://127.0.0.1:$port/"; do sleep 0.5; done
 settings=~/.local/share/SyveZa.BatchFlow4.Interface/SyveZa.BatchFlow4.Interface/1.0.0
 mkdir -p "$settings"

@@ -86,6 +86,13 @@ namespace DevExpress.XtraEditors
             if (IconOptions.Image != null && Icon == null) { }
             base.OnLoad(e);
         }
+        /// <summary>Windows moves the focus off a control taken from its form; under Mono the focus stays
+        /// on it and the form's keys (KeyPreview) go nowhere: the form takes it back.</summary>
+        protected override void OnControlRemoved(ControlEventArgs e)
+        {
+            base.OnControlRemoved(e);
+            if (e.Control.ContainsFocus) Focus();
+        }
     }
     public class FormIconOptions
     {
@@ -964,11 +971,20 @@ namespace DevExpress.XtraEditors
                 CustomizeContextItem?.Invoke(this, new ViewInfo.ListBoxControlContextButtonCustomizeEventArgs(ci, item, e.Index));
                 if (ci.Visibility == ContextItemVisibility.Hidden) continue;
                 var cap = ci.PlainCaption;
-                if (string.IsNullOrEmpty(cap)) continue;
-                var sz = TextRenderer.MeasureText(cap, Font);
+                // A button with an image and no caption is drawn as its image in a frame.
+                var img = ci.ImageOptionsCollection.ItemNormal;
+                bool imageOnly = string.IsNullOrEmpty(cap) && (img.SvgImage != null || img.Image != null);
+                if (string.IsNullOrEmpty(cap) && !imageOnly) continue;
+                int side = Math.Max(8, Math.Min(e.Bounds.Height - 4, img.SvgImageSize.Height > 0 ? img.SvgImageSize.Height : 16));
+                var sz = imageOnly ? new Size(side, side) : TextRenderer.MeasureText(cap, Font);
                 var r = new Rectangle(right - sz.Width, e.Bounds.Y + (e.Bounds.Height - sz.Height) / 2, sz.Width, sz.Height);
                 if (!ci.AppearanceNormal.BackColor.IsEmpty) using (var b = new SolidBrush(ci.AppearanceNormal.BackColor)) e.Graphics.FillRectangle(b, r);
-                TextRenderer.DrawText(e.Graphics, cap, Font, r, ci.AppearanceNormal.ForeColor.IsEmpty ? fore : ci.AppearanceNormal.ForeColor);
+                if (imageOnly)
+                {
+                    if (img.Image != null) e.Graphics.DrawImage(img.Image, r);
+                    using (var p = new Pen(fore)) e.Graphics.DrawRectangle(p, r.X, r.Y, r.Width - 1, r.Height - 1);
+                }
+                else TextRenderer.DrawText(e.Graphics, cap, Font, r, ci.AppearanceNormal.ForeColor.IsEmpty ? fore : ci.AppearanceNormal.ForeColor);
                 hotButtons.Add(new KeyValuePair<Rectangle, ContextItem>(r, ci)); hotIndex.Add(e.Index);
                 right = r.Left - 8;
             }

@@ -293,8 +293,9 @@ namespace DevExpress.XtraLayout
                 int x1 = i.design.Left + hs[i.design.Left], x2 = i.design.Right + hs[i.design.Right];
                 int y1 = i.design.Top + vs[i.design.Top], y2 = i.design.Bottom + vs[i.design.Bottom];
                 int w = Math.Max(1, x2 - x1), h = Math.Max(1, y2 - y1);
-                if (i.MaxSize.Width > 0 && w > i.MaxSize.Width && i.SizeConstraintsType == SizeConstraintsType.Custom) w = i.MaxSize.Width;
-                if (i.MaxSize.Height > 0 && h > i.MaxSize.Height && i.SizeConstraintsType == SizeConstraintsType.Custom) h = i.MaxSize.Height;
+                // A maximum size stops growth; it does not shrink an item below the designer's size.
+                if (i.MaxSize.Width > 0 && w > Math.Max(i.MaxSize.Width, i.design.Width) && i.SizeConstraintsType == SizeConstraintsType.Custom) w = Math.Max(i.MaxSize.Width, i.design.Width);
+                if (i.MaxSize.Height > 0 && h > Math.Max(i.MaxSize.Height, i.design.Height) && i.SizeConstraintsType == SizeConstraintsType.Custom) h = Math.Max(i.MaxSize.Height, i.design.Height);
                 int dx = offset.X + x1 - i.design.Left, dy = offset.Y + y1 - i.design.Top;
                 int dw = w - i.design.Width, dh = h - i.design.Height;
                 i.now = new Rectangle(i.design.X + dx, i.design.Y + dy, w, h);

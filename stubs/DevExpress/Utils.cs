@@ -8,6 +8,7 @@ using System.Collections.ObjectModel;
 using System.ComponentModel;
 using System.Drawing;
 using System.IO;
+using System.Linq;
 using System.Windows.Forms;
 
 namespace DevExpress.Utils
@@ -160,7 +161,7 @@ namespace DevExpress.Utils
         public bool Enabled { get; set; } = true;
         public ContextItemVisibility Visibility { get; set; }
         public ContextItemAlignmentOptions AlignmentOptions { get; } = new ContextItemAlignmentOptions();
-        public ContextItemImageOptionsCollection ImageOptionsCollection { get; } = new ContextItemImageOptionsCollection();
+        public ContextItemImageOptionsCollection ImageOptionsCollection { get; private set; } = new ContextItemImageOptionsCollection();
         public AppearanceObject AppearanceNormal { get; private set; } = new AppearanceObject();
         public AppearanceObject AppearanceHover { get; private set; } = new AppearanceObject();
         public Size Size { get; set; }
@@ -182,6 +183,9 @@ namespace DevExpress.Utils
             var c = (ContextItem)MemberwiseClone();
             c.AppearanceNormal = new AppearanceObject(); c.AppearanceNormal.Assign(AppearanceNormal);
             c.AppearanceHover = new AppearanceObject(); c.AppearanceHover.Assign(AppearanceHover);
+            var n = ImageOptionsCollection.ItemNormal;
+            c.ImageOptionsCollection = new ContextItemImageOptionsCollection();
+            c.ImageOptionsCollection.ItemNormal.SvgImage = n.SvgImage; c.ImageOptionsCollection.ItemNormal.SvgImageSize = n.SvgImageSize; c.ImageOptionsCollection.ItemNormal.Image = n.Image;
             return c;
         }
         internal string PlainCaption => System.Text.RegularExpressions.Regex.Replace(Caption ?? "", "<[^>]*>", "").Trim();
@@ -418,11 +422,23 @@ namespace DevExpress.Utils.Layout
             SuspendLayout();
             RowStyles.Clear(); ColumnStyles.Clear();
             RowCount = Math.Max(1, Rows.Count); ColumnCount = Math.Max(1, Columns.Count);
-            foreach (var r in Rows) RowStyles.Add(new RowStyle(r.SizeType, r.Visible ? (r.SizeType == SizeType.Percent ? r.Height * 100 : r.Height) : 0));
+            for (int i = 0; i < Rows.Count; i++)
+            {
+                var r = Rows[i];
+                // A row holding a control docked to its top or bottom takes that control's height.
+                var docked = r.SizeType == SizeType.Absolute ? Controls.Cast<Control>().FirstOrDefault(c => (c.Dock == DockStyle.Top || c.Dock == DockStyle.Bottom) && GetRow(c) == i) : null;
+                RowStyles.Add(new RowStyle(r.SizeType, !r.Visible ? 0 : docked != null ? docked.Height + docked.Margin.Vertical : r.SizeType == SizeType.Percent ? r.Height * 100 : r.Height));
+            }
             foreach (var c in Columns) ColumnStyles.Add(new ColumnStyle(c.SizeType, c.Visible ? (c.SizeType == SizeType.Percent ? c.Width * 100 : c.Width) : 0));
             ResumeLayout();
         }
-        public void SetRow(Control control, int row) { base.SetRow(control, row); }
+        public void SetRow(Control control, int row) { base.SetRow(control, row); Sync(); }
+        protected override void OnControlAdded(ControlEventArgs e)
+        {
+            base.OnControlAdded(e);
+            var c = e.Control;
+            c.SizeChanged += (s, a) => { if (c.Parent == this && (c.Dock == DockStyle.Top || c.Dock == DockStyle.Bottom) && RowStyles.Count > GetRow(c) && GetRow(c) >= 0 && RowStyles[GetRow(c)].Height != c.Height + c.Margin.Vertical) Sync(); };
+        }
         public void SetColumn(Control control, int column) { base.SetColumn(control, column); }
         public void BeginInit() { }
         public void EndInit() { Sync(); }

@@ -35,7 +35,8 @@ SELECT coalesce((SELECT Ad <> '' FROM Users WHERE Login = @email), 0);
 SELECT Id, Login, Name, Enabled, LanguageKey, eMail, Phone, ValidatedPhone, ServiceUser, Description, ChangePassword, Ad, MailNotifications, CanImpersonate
   FROM Users WHERE Login = @login;
 -- route GET User/getuserlist list server
-SELECT DISTINCT u.Id, u.Login, u.Name, u.Enabled, u.LanguageKey, u.eMail, u.Phone, u.Description, u.CanImpersonate
+SELECT DISTINCT u.Id, u.Login, u.Name, u.Enabled, u.LanguageKey, u.eMail, u.Phone, u.Description, u.CanImpersonate,
+       0 AS [OutOfOfficeInfo.Active:bit], 0 AS [OutOfOfficeInfo.Unlimited:bit], '[]' AS [OutOfOfficeInfo.companyDeputies:json]
   FROM Users u JOIN UserCompanies uc ON uc.UserId = u.Id
  WHERE uc.CustomerId IN (SELECT CustomerId FROM UserCompanies WHERE UserId = @CurrentUserId AND IsAdmin = 1) ORDER BY u.Name;
 -- route GET User/Getlanguages list server

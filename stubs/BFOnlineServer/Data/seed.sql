@@ -693,6 +693,16 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('YES', 'UK', 'Yes'),
 ('ZIPCODE', 'UK', 'Zipcode'),
 ('ZOOM', 'UK', 'Zoom');
+INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
+('LOGOUT', 'UK', 'Log out'),
+('LOGOUT_ARE_YOU_SURE', 'UK', 'Do you want to log out?'),
+('VERIFICATION_CODE', 'UK', 'Verification code'),
+('VERIFICATION_CODE_SENT', 'UK', 'A verification code was sent to the phone number ending in {0}.'),
+('VERIFICATION_CODE_EXPIRES', 'UK', 'The code expires in {0}.'),
+('VERIFICATION_CODE_EXPIRED', 'UK', 'The code has expired.'),
+('RESEND_VERIFICATION_CODE', 'UK', 'Send a new code'),
+('REMOVE_USER_DOCUMENTS_TO', 'UK', 'Move the user''s documents to'),
+('REMOVE_USER_REPLACE_WITH', 'UK', 'Replace the user in flows with');
 
 -- database: 10001
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('DBTYPE', 'INVOICE'), ('DefaultLanguage', 'UK'), ('FTPCONNECTION_ENGINE', '2'),
