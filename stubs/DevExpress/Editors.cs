@@ -423,7 +423,19 @@ namespace DevExpress.XtraEditors
             Box.BorderStyle = p.BorderStyle == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.FixedSingle;
             if (p.Appearance.TextOptions.HAlignment == HorzAlignment.Far) Box.TextAlign = HorizontalAlignment.Right;
             else if (p.Appearance.TextOptions.HAlignment == HorzAlignment.Center) Box.TextAlign = HorizontalAlignment.Center;
+            if (prompt == null && !string.IsNullOrEmpty(p.NullValuePrompt))
+            {
+                // The prompt shows in grey over an empty editor that has no focus; a click on it focuses the editor.
+                prompt = new Label { Dock = DockStyle.Top, ForeColor = SystemColors.GrayText, Cursor = Cursors.IBeam, TextAlign = ContentAlignment.MiddleLeft };
+                prompt.Click += (s, e) => Box.Focus();
+                Controls.Add(prompt);
+                prompt.BringToFront();
+                EventHandler update = (s, e) => prompt.Visible = Box.Text.Length == 0 && !Box.Focused;
+                Box.TextChanged += update; Box.GotFocus += update; Box.LostFocus += update;
+            }
+            if (prompt != null) { prompt.Text = p.NullValuePrompt; prompt.Font = Box.Font; prompt.Height = Box.Height; prompt.BackColor = Box.BackColor; prompt.Visible = Box.Text.Length == 0 && !Box.Focused; }
         }
+        Label prompt;
         protected override void ShowValue(object value)
         {
             if (Box == null) return;

@@ -273,7 +273,8 @@ namespace DevExpress.XtraEditors.Repository
         public int MaxLength { get { return maxLength; } set { maxLength = value; NotifyChanged(); } }
         public TextEditStyles TextEditStyle { get { return textEditStyle; } set { textEditStyle = value; NotifyChanged(); } }
         public CharacterCasing CharacterCasing { get; set; }
-        public string NullValuePrompt { get; set; }
+        string nullValuePrompt;
+        public string NullValuePrompt { get { return nullValuePrompt; } set { nullValuePrompt = value; NotifyChanged(); } }
         public bool ValidateOnEnterKey { get; set; }
         public Mask.MaskProperties Mask { get; } = new Mask.MaskProperties();
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new TextEdit());

@@ -399,7 +399,7 @@ namespace DevExpress.Utils.Layout
         protected override void ClearItems() { base.ClearItems(); owner.Sync(); }
         protected override void SetItem(int index, T item) { item.Owner = owner; base.SetItem(index, item); owner.Sync(); }
     }
-    /// <summary>A grid of rows and columns, laid out by a WinForms TableLayoutPanel.</summary>
+    /// <summary>A grid of rows and columns, laid out by a WinForms TableLayoutPanel; a row holding a docked control is sized by it.</summary>
     public class TablePanel : TableLayoutPanel, ISupportInitialize
     {
         public TablePanel()
@@ -425,19 +425,29 @@ namespace DevExpress.Utils.Layout
             for (int i = 0; i < Rows.Count; i++)
             {
                 var r = Rows[i];
-                // A row holding a control docked to its top or bottom takes that control's height.
-                var docked = r.SizeType == SizeType.Absolute ? Controls.Cast<Control>().FirstOrDefault(c => (c.Dock == DockStyle.Top || c.Dock == DockStyle.Bottom) && GetRow(c) == i) : null;
-                RowStyles.Add(new RowStyle(r.SizeType, !r.Visible ? 0 : docked != null ? docked.Height + docked.Margin.Vertical : r.SizeType == SizeType.Percent ? r.Height * 100 : r.Height));
+                // A row holding a docked control takes the height that control had when it was added
+                // (docked to its top or bottom) or the panel's height (docked to fill it).
+                var docked = r.SizeType == SizeType.Absolute ? Controls.Cast<Control>().FirstOrDefault(c => c.Dock != DockStyle.None && GetRow(c) == i && heights.ContainsKey(c)) : null;
+                float height = docked == null ? (r.SizeType == SizeType.Percent ? r.Height * 100 : r.Height) : (docked.Dock == DockStyle.Fill ? ClientSize.Height : heights[docked]) + docked.Margin.Vertical;
+                RowStyles.Add(new RowStyle(r.SizeType, r.Visible ? height : 0));
             }
             foreach (var c in Columns) ColumnStyles.Add(new ColumnStyle(c.SizeType, c.Visible ? (c.SizeType == SizeType.Percent ? c.Width * 100 : c.Width) : 0));
             ResumeLayout();
         }
         public void SetRow(Control control, int row) { base.SetRow(control, row); Sync(); }
-        protected override void OnControlAdded(ControlEventArgs e)
+        readonly Dictionary<Control, int> heights = new Dictionary<Control, int>();
+        protected override Control.ControlCollection CreateControlsInstance() => new Cells(this);
+        /// <summary>Notes each control's own height before the table first sizes it to its cell.</summary>
+        class Cells : TableLayoutControlCollection
         {
-            base.OnControlAdded(e);
-            var c = e.Control;
-            c.SizeChanged += (s, a) => { if (c.Parent == this && (c.Dock == DockStyle.Top || c.Dock == DockStyle.Bottom) && RowStyles.Count > GetRow(c) && GetRow(c) >= 0 && RowStyles[GetRow(c)].Height != c.Height + c.Margin.Vertical) Sync(); };
+            public Cells(TablePanel owner) : base(owner) { }
+            public override void Add(Control value)
+            {
+                var owner = (TablePanel)Container;
+                if (value != null) owner.heights[value] = value.Height;
+                base.Add(value);
+            }
+            public override void Remove(Control value) { ((TablePanel)Container).heights.Remove(value); base.Remove(value); }
         }
         public void SetColumn(Control control, int column) { base.SetColumn(control, column); }
         public void BeginInit() { }
