@@ -86,13 +86,6 @@ namespace DevExpress.XtraEditors
             if (IconOptions.Image != null && Icon == null) { }
             base.OnLoad(e);
         }
-        /// <summary>Windows moves the focus off a control taken from its form; under Mono the focus stays
-        /// on it and the form's keys (KeyPreview) go nowhere: the form takes it back.</summary>
-        protected override void OnControlRemoved(ControlEventArgs e)
-        {
-            base.OnControlRemoved(e);
-            if (e.Control.ContainsFocus) Focus();
-        }
     }
     public class FormIconOptions
     {
