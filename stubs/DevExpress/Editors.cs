@@ -416,7 +416,19 @@ namespace DevExpress.XtraEditors
             Box.BorderStyle = p.BorderStyle == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.FixedSingle;
             if (p.Appearance.TextOptions.HAlignment == HorzAlignment.Far) Box.TextAlign = HorizontalAlignment.Right;
             else if (p.Appearance.TextOptions.HAlignment == HorzAlignment.Center) Box.TextAlign = HorizontalAlignment.Center;
+            if (prompt == null && !string.IsNullOrEmpty(p.NullValuePrompt))
+            {
+                // The prompt shows in grey over an empty editor that has no focus; a click on it focuses the editor.
+                prompt = new Label { Dock = DockStyle.Top, ForeColor = SystemColors.GrayText, Cursor = Cursors.IBeam, TextAlign = ContentAlignment.MiddleLeft };
+                prompt.Click += (s, e) => Box.Focus();
+                Controls.Add(prompt);
+                prompt.BringToFront();
+                EventHandler update = (s, e) => prompt.Visible = Box.Text.Length == 0 && !Box.Focused;
+                Box.TextChanged += update; Box.GotFocus += update; Box.LostFocus += update;
+            }
+            if (prompt != null) { prompt.Text = p.NullValuePrompt; prompt.Font = Box.Font; prompt.Height = Box.Height; prompt.BackColor = Box.BackColor; prompt.Visible = Box.Text.Length == 0 && !Box.Focused; }
         }
+        Label prompt;
         protected override void ShowValue(object value)
         {
             if (Box == null) return;
@@ -964,11 +976,20 @@ namespace DevExpress.XtraEditors
                 CustomizeContextItem?.Invoke(this, new ViewInfo.ListBoxControlContextButtonCustomizeEventArgs(ci, item, e.Index));
                 if (ci.Visibility == ContextItemVisibility.Hidden) continue;
                 var cap = ci.PlainCaption;
-                if (string.IsNullOrEmpty(cap)) continue;
-                var sz = TextRenderer.MeasureText(cap, Font);
+                // A button with an image and no caption is drawn as its image in a frame.
+                var img = ci.ImageOptionsCollection.ItemNormal;
+                bool imageOnly = string.IsNullOrEmpty(cap) && (img.SvgImage != null || img.Image != null);
+                if (string.IsNullOrEmpty(cap) && !imageOnly) continue;
+                int side = Math.Max(8, Math.Min(e.Bounds.Height - 4, img.SvgImageSize.Height > 0 ? img.SvgImageSize.Height : 16));
+                var sz = imageOnly ? new Size(side, side) : TextRenderer.MeasureText(cap, Font);
                 var r = new Rectangle(right - sz.Width, e.Bounds.Y + (e.Bounds.Height - sz.Height) / 2, sz.Width, sz.Height);
                 if (!ci.AppearanceNormal.BackColor.IsEmpty) using (var b = new SolidBrush(ci.AppearanceNormal.BackColor)) e.Graphics.FillRectangle(b, r);
-                TextRenderer.DrawText(e.Graphics, cap, Font, r, ci.AppearanceNormal.ForeColor.IsEmpty ? fore : ci.AppearanceNormal.ForeColor);
+                if (imageOnly)
+                {
+                    if (img.Image != null) e.Graphics.DrawImage(img.Image, r);
+                    using (var p = new Pen(fore)) e.Graphics.DrawRectangle(p, r.X, r.Y, r.Width - 1, r.Height - 1);
+                }
+                else TextRenderer.DrawText(e.Graphics, cap, Font, r, ci.AppearanceNormal.ForeColor.IsEmpty ? fore : ci.AppearanceNormal.ForeColor);
                 hotButtons.Add(new KeyValuePair<Rectangle, ContextItem>(r, ci)); hotIndex.Add(e.Index);
                 right = r.Left - 8;
             }

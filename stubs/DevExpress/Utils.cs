@@ -8,6 +8,7 @@ using System.Collections.ObjectModel;
 using System.ComponentModel;
 using System.Drawing;
 using System.IO;
+using System.Linq;
 using System.Windows.Forms;
 
 namespace DevExpress.Utils
@@ -160,7 +161,7 @@ namespace DevExpress.Utils
         public bool Enabled { get; set; } = true;
         public ContextItemVisibility Visibility { get; set; }
         public ContextItemAlignmentOptions AlignmentOptions { get; } = new ContextItemAlignmentOptions();
-        public ContextItemImageOptionsCollection ImageOptionsCollection { get; } = new ContextItemImageOptionsCollection();
+        public ContextItemImageOptionsCollection ImageOptionsCollection { get; private set; } = new ContextItemImageOptionsCollection();
         public AppearanceObject AppearanceNormal { get; private set; } = new AppearanceObject();
         public AppearanceObject AppearanceHover { get; private set; } = new AppearanceObject();
         public Size Size { get; set; }
@@ -182,6 +183,9 @@ namespace DevExpress.Utils
             var c = (ContextItem)MemberwiseClone();
             c.AppearanceNormal = new AppearanceObject(); c.AppearanceNormal.Assign(AppearanceNormal);
             c.AppearanceHover = new AppearanceObject(); c.AppearanceHover.Assign(AppearanceHover);
+            var n = ImageOptionsCollection.ItemNormal;
+            c.ImageOptionsCollection = new ContextItemImageOptionsCollection();
+            c.ImageOptionsCollection.ItemNormal.SvgImage = n.SvgImage; c.ImageOptionsCollection.ItemNormal.SvgImageSize = n.SvgImageSize; c.ImageOptionsCollection.ItemNormal.Image = n.Image;
             return c;
         }
         internal string PlainCaption => System.Text.RegularExpressions.Regex.Replace(Caption ?? "", "<[^>]*>", "").Trim();
@@ -395,7 +399,7 @@ namespace DevExpress.Utils.Layout
         protected override void ClearItems() { base.ClearItems(); owner.Sync(); }
         protected override void SetItem(int index, T item) { item.Owner = owner; base.SetItem(index, item); owner.Sync(); }
     }
-    /// <summary>A grid of rows and columns, laid out by a WinForms TableLayoutPanel.</summary>
+    /// <summary>A grid of rows and columns, laid out by a WinForms TableLayoutPanel; a row holding a docked control is sized by it.</summary>
     public class TablePanel : TableLayoutPanel, ISupportInitialize
     {
         public TablePanel()
@@ -418,11 +422,33 @@ namespace DevExpress.Utils.Layout
             SuspendLayout();
             RowStyles.Clear(); ColumnStyles.Clear();
             RowCount = Math.Max(1, Rows.Count); ColumnCount = Math.Max(1, Columns.Count);
-            foreach (var r in Rows) RowStyles.Add(new RowStyle(r.SizeType, r.Visible ? (r.SizeType == SizeType.Percent ? r.Height * 100 : r.Height) : 0));
+            for (int i = 0; i < Rows.Count; i++)
+            {
+                var r = Rows[i];
+                // A row holding a docked control takes the height that control had when it was added
+                // (docked to its top or bottom) or the panel's height (docked to fill it).
+                var docked = r.SizeType == SizeType.Absolute ? Controls.Cast<Control>().FirstOrDefault(c => c.Dock != DockStyle.None && GetRow(c) == i && heights.ContainsKey(c)) : null;
+                float height = docked == null ? (r.SizeType == SizeType.Percent ? r.Height * 100 : r.Height) : (docked.Dock == DockStyle.Fill ? ClientSize.Height : heights[docked]) + docked.Margin.Vertical;
+                RowStyles.Add(new RowStyle(r.SizeType, r.Visible ? height : 0));
+            }
             foreach (var c in Columns) ColumnStyles.Add(new ColumnStyle(c.SizeType, c.Visible ? (c.SizeType == SizeType.Percent ? c.Width * 100 : c.Width) : 0));
             ResumeLayout();
         }
-        public void SetRow(Control control, int row) { base.SetRow(control, row); }
+        public void SetRow(Control control, int row) { base.SetRow(control, row); Sync(); }
+        readonly Dictionary<Control, int> heights = new Dictionary<Control, int>();
+        protected override Control.ControlCollection CreateControlsInstance() => new Cells(this);
+        /// <summary>Notes each control's own height before the table first sizes it to its cell.</summary>
+        class Cells : TableLayoutControlCollection
+        {
+            public Cells(TablePanel owner) : base(owner) { }
+            public override void Add(Control value)
+            {
+                var owner = (TablePanel)Container;
+                if (value != null) owner.heights[value] = value.Height;
+                base.Add(value);
+            }
+            public override void Remove(Control value) { ((TablePanel)Container).heights.Remove(value); base.Remove(value); }
+        }
         public void SetColumn(Control control, int column) { base.SetColumn(control, column); }
         public void BeginInit() { }
         public void EndInit() { Sync(); }
