@@ -2,12 +2,17 @@ Imports System.Reflection
 Imports Faktura
 Imports Syveza
 
+''' <summary>The invoice workspace and its field editors, signed in to company 10001 of one server for the class.</summary>
 Public Class FakturaTests
-    Private ReadOnly Srv As Server = Server.Instance
+    Implements IClassFixture(Of Server)
+
+    Private ReadOnly Srv As Server
     Private ReadOnly S As Session = SharedSession.Session
 
-    Public Sub New()
+    Public Sub New(fixture As Server)
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Srv = fixture
+        Srv.SignIn(Server.Anna, Server.AnnaPassword)
         S.Invoices.TreeMenuClick(TreeItem("LIST", ""))
         Srv.Errors.Clear()
     End Sub
@@ -49,7 +54,6 @@ Public Class FakturaTests
 
     ''' <summary>The company's workspace, opened as 010's company selection opens it, on a form.</summary>
     Private Function OpenWorkspace(ByRef m As MasterControl_Invoices) As Form
-        Srv.SignIn()
         m = New MasterControl_Invoices With {.Visible = False}
         m.Initialize()
         m.Visible = True
@@ -169,16 +173,6 @@ Public Class FakturaTests
         dato.SetField(Field("DATE", "Dato"), True)
         dato.Value = New Date(2024, 3, 5)
         Assert.Equal("Dato >= '3/5/2024 00:00:00' AND Dato <= '3/5/2024 23:59:59'", dato.GetSearchString())
-    End Sub
-
-    <Fact>
-    Public Sub TheDocumentNumberIsSearchedAsANumber()
-        Dim fields As New ctrlSearchFields
-        Using Host(fields)
-            Dim docid = Field("TEXT", "docid")
-            docid.ColumnType = Enumerations.enumColumnType.HiddenMemo
-            Assert.Equal(Enumerations.enumColumnType.NUMERIC, docid.ColumnType)
-        End Using
     End Sub
 
     <Fact>

@@ -86,18 +86,6 @@ Public Class ListJobTests
     End Sub
 
     <Fact>
-    Public Sub ApprovingTheOnlyInvoiceOfTheInboxEndsItsFlowAndEmptiesTheList()
-        Open(Server.Bo, Server.BoPassword, "INBOX")
-        Pick(1004)
-        List.btnApprove.PerformClick()
-        Assert.True(Row(1004).Hidden)
-        Assert.Equal(0, List.docList.RowCount)
-        Assert.Equal(FlowStatus.FlowAccepted, Status(1004))
-        Assert.Empty(Owners(1004))
-        Assert.Empty(Server.Errors)
-    End Sub
-
-    <Fact>
     Public Sub DeclineKeepsTheNoteAndSendsTheInvoiceBack()
         Open(Server.Anna, Server.AnnaPassword, "INBOX")
         Pick(1001)

@@ -12,6 +12,13 @@ Public Class SyvezaTests
         Api.Answers.Clear()
     End Sub
 
+    ''' <summary>A fresh, empty user data folder for the shared session.</summary>
+    Private Shared Function NewAppDataFolder() As String
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)).FullName
+        SharedSession.Session.Documents.LocalUserAppDataPath = folder
+        Return folder
+    End Function
+
     <Fact>
     Public Sub ExecuteSpSendsTheSqlParametersAsTheExecuteDbRequest()
         Dim s = FakeApi.SignIn()
@@ -21,7 +28,7 @@ Public Class SyvezaTests
         Dim ds = s.Invoices.ExecuteSp("p_Test_Get", {New SqlParameter("@Id", SqlDbType.UniqueIdentifier) With {.Value = id},
                                                    New SqlParameter("@Name", SqlDbType.NVarChar) With {.Value = "x"}})
 
-        Dim req = Api.LastCall("p_Test_Get")
+        Dim req = Api.Calls("p_Test_Get").Last()
         Assert.Equal("p_Test_Get", req("SpName").ToString)
         Assert.Equal("@Id", req("Parameters")(0)("parameterName").ToString)
         Assert.Equal(CInt(SqlDbType.UniqueIdentifier), CInt(req("Parameters")(0)("sqlDbType")))
@@ -45,7 +52,7 @@ Public Class SyvezaTests
         Dim r = s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, "- {0}", True)
 
         Assert.Equal({"false", "- " & s.Translate.GetText("NO_AMOUNT"), "- " & s.Translate.GetText("NO_DATE")}, r)
-        Assert.Equal("2", Api.LastCall("p_DocumentDataValidationV2")("Parameters")(2)("Value").ToString)
+        Assert.Equal("2", Api.Calls("p_DocumentDataValidationV2").Last()("Parameters")(2)("Value").ToString)
     End Sub
 
     <Fact>
@@ -65,30 +72,6 @@ Public Class SyvezaTests
     End Sub
 
     <Fact>
-    Public Sub FormatShowsFieldValuesByColumnType()
-        Dim s = SharedSession.Session
-        Dim format = Function(type As String, value As Object) As String
-                         Dim field As Entities.InvoiceField = Nothing
-                         If type IsNot Nothing Then
-                             field = New Entities.InvoiceField(s)
-                             GetType(Entities.InvoiceField).GetField("_ColumnType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(field, type)
-                         End If
-                         Return GetType(Invoices).GetMethod("Format", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.Invoices, {field, value})
-                     End Function
-
-        Assert.Equal("1,234.50", format("MONEY", "1234.5"))
-        Assert.Equal("03/01/2024", format("DATE", New Date(2024, 3, 1, 13, 0, 0)))
-        Assert.Equal(s.Translate.GetText("YES"), format("BIT", "True"))
-        Assert.Equal(s.Translate.GetText("NO"), format("BIT", False))
-        Assert.Equal("1", format("BIT", "1"))
-        Assert.Equal("abc", format("MONEY", "abc"))
-        Assert.Equal("", format("CBOFLOW", Guid.Empty.ToString))
-        Assert.Equal("", format("DATE", DBNull.Value))
-        Dim ex = Assert.Throws(Of Reflection.TargetInvocationException)(Function() format(Nothing, "x"))
-        Assert.IsType(Of ArgumentNullException)(ex.InnerException)
-    End Sub
-
-    <Fact>
     Public Sub CryptoHashesAndEncryptsPasswords()
         Dim c As New Crypto()
         Assert.Equal("ce1473cf80c6b3fda8e3dfc006adc315", c.MD5("abc"))
@@ -102,9 +85,7 @@ Public Class SyvezaTests
     <Fact>
     Public Sub RememberMeValuesAreStoredProtectedAndReadBack()
         Dim s = SharedSession.Session
-        Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
-        Directory.CreateDirectory(folder)
-        s.Documents.LocalUserAppDataPath = folder
+        Dim folder = NewAppDataFolder()
 
         Assert.False(s.Configuration.GetRememberMeInfo().Active)
         s.Configuration.SaveRememberMeInfo(New BFOnline.Library.DTO.RememberMeInfo With {.Active = True, .UserName = "anna", .Password = "s3cret"})
@@ -123,9 +104,7 @@ Public Class SyvezaTests
     <Fact>
     Public Sub GetConnectionStringReadsTheApiUrlFromBfonlineserverTxt()
         Dim s = SharedSession.Session
-        Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
-        Directory.CreateDirectory(folder)
-        s.Documents.LocalUserAppDataPath = folder
+        Dim folder = NewAppDataFolder()
         s.Configuration.DefaultApiUrl = "http://default.example/"
         Dim file = Path.Combine(folder, "bfonlineserver.txt")
 

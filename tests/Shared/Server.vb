@@ -1,6 +1,6 @@
-Imports System.Diagnostics
 Imports System.IO
 Imports System.Net
+Imports Syveza
 
 ''' <summary>
 ''' The server stand-in (stubs/BFOnlineServer) on a free loopback port with fresh seed data, and the
@@ -73,6 +73,7 @@ Public NotInheritable Class Server
         s.Configuration.Check()
         s.Configuration.DatabaseType = DatabaseType.INVOICES
         s.Exceptions.SuppressErrors = False
+        RemoveHandler s.Exceptions.onError, AddressOf Reported
         AddHandler s.Exceptions.onError, AddressOf Reported
         Return s
     End Function

@@ -3,15 +3,16 @@ Imports System.Net
 Imports System.Xml.Serialization
 
 ''' <summary>
-''' A stand-in for the web API on 127.0.0.1 for the tests: /token answers a token,
+''' A stand-in for the web API on 127.0.0.1 for the VB tests: /token answers a token,
 ''' Document/ExecuteDB and ExecuteServerDB answer the DataSet set for the procedure (none: a DataSet
-''' without tables), and every request body is kept.
+''' without tables), every request fails with FailWith while it is set, and every request body is kept.
 ''' </summary>
 Public Class FakeApi
     Public Shared ReadOnly Instance As New FakeApi()
     Public ReadOnly Url As String
     Public ReadOnly Bodies As New List(Of String)
     Public ReadOnly Answers As New Dictionary(Of String, DataSet)(StringComparer.OrdinalIgnoreCase)
+    Public FailWith As HttpStatusCode = 0
     Private ReadOnly _listener As New HttpListener()
 
     Private Sub New()
@@ -33,7 +34,9 @@ Public Class FakeApi
             End SyncLock
             Dim answer = ""
             Dim path = ctx.Request.Url.AbsolutePath
-            If path.EndsWith("/token") Then
+            If FailWith <> 0 Then
+                ctx.Response.StatusCode = FailWith
+            ElseIf path.EndsWith("/token") Then
                 answer = "{""access_token"":""t"",""token_type"":""bearer"",""userLogin"":""tester""}"
             ElseIf path.EndsWith("/Document/ExecuteDB") OrElse path.EndsWith("/Document/ExecuteServerDB") Then
                 Dim ds As DataSet = Nothing
@@ -77,7 +80,7 @@ Public Class FakeApi
         s.Invoices.CurrentDatabase = New Entities.ServerDatabase("S1", "Test", "", "", "", "INVOICE", s)
         s.Users.CurrentUser = New BFOnline.Library.DTO.CompanyUser With {.Id = Guid.NewGuid, .UserLogin = "tester",
             .UserInfo = New BFOnline.Library.DTO.User With {.Login = "tester", .Name = "Tester"}}
-        Dim r = New Entities.Database(s).Userlogin4("S1", "tester", "pw", Instance.Url)
+        Call New Entities.Database(s).Userlogin4("S1", "tester", "pw", Instance.Url)
         Return s
     End Function
 End Class
