@@ -1,9 +1,8 @@
 using System;
-using System.IO;
 using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
-using BFOnlineServer.Tests;
+using Syveza.Tests.Shared;
 using DevExpress.XtraGrid.Views.Grid;
 using Syveza;
 using Xunit;
@@ -17,26 +16,11 @@ namespace BFOnline.Creditor.Tests
     public class CreditorJobTests : IDisposable
     {
         readonly ServerFixture _server = new ServerFixture();
-        readonly Session _session = SharedSession.Session;
-        readonly string _app = Path.Combine(Path.GetTempPath(), "bfonline-app-" + Guid.NewGuid().ToString("N"));
+        readonly Session _session;
 
         public CreditorJobTests()
         {
-            // Log in and open the company as the login and company selection forms do.
-            _session.Invoices.ClearAllCache();
-            Directory.CreateDirectory(_app);
-            File.WriteAllText(Path.Combine(_app, "bfonlineserver.txt"), _server.Url + "\r\n1");
-            _session.UseApiCalls = false;
-            _session.Documents.LocalUserAppDataPath = _app;
-            _session.ApiClient.ApiUrl = _session.Configuration.GetConnectionString();
-            Assert.True(_session.ApiClient.ValidateUserLogin("<SYSTEM_USER>", "<SYSTEM_USER_PASSWORD>", "anna@nordlys.example", "Anna-2024!", "BatchFlow", true, ""));
-            var user = _session.Users.GetByLogin("anna@nordlys.example");
-            Assert.True(_session.ApiClient.ValidateCompanyLogin("10001"));
-            _session.Invoices.CurrentDatabase = _session.Invoices.GetDatabase("10001");
-            _session.Configuration.ClearCache();
-            _session.Users.CurrentUser = _session.Users.GetCompanyUserById(user.Id);
-            _session.Users.CurrentUser.UserInfo = user;
-            _session.Configuration.Check();
+            _session = _server.SignIn();
         }
 
         public void Dispose()
@@ -46,7 +30,6 @@ namespace BFOnline.Creditor.Tests
             _session.Users.CurrentUser = null;
             _session.Translate.Language = "";
             _server.Dispose();
-            Directory.Delete(_app, true);
         }
 
         [Fact]

@@ -1,11 +1,10 @@
 using System;
 using System.Data;
 using System.Drawing;
-using System.IO;
 using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
-using BFOnlineServer.Tests;
+using Syveza.Tests.Shared;
 using Infragistics.Win.Misc;
 using Infragistics.Win.UltraWinEditors;
 using Infragistics.Win.UltraWinGrid;
@@ -24,26 +23,12 @@ namespace ContractArchive.Tests
         readonly ServerFixture _server = new ServerFixture();
         readonly Form _form = new Form { ShowInTaskbar = false, Size = new Size(1200, 700) };
         readonly MasterControl _master = new MasterControl();
-        readonly Session _session = SharedSession.Session;
-        readonly string _app = Path.Combine(Path.GetTempPath(), "bfonline-app-" + Guid.NewGuid().ToString("N"));
+        readonly Session _session;
 
         public ContractJobTests()
         {
             System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("da-DK");
-            Directory.CreateDirectory(_app);
-            File.WriteAllText(Path.Combine(_app, "bfonlineserver.txt"), _server.Url + "\r\n1");
-            _session.Documents.LocalUserAppDataPath = _app;
-            _session.ApiClient.ApiUrl = _session.Configuration.GetConnectionString();
-            Assert.True(_session.ApiClient.ValidateUserLogin("<SYSTEM_USER>", "<SYSTEM_USER_PASSWORD>", "anna@nordlys.example", "Anna-2024!", "BatchFlow", true, ""));
-            var user = _session.Users.GetByLogin("anna@nordlys.example");
-            Assert.True(_session.ApiClient.ValidateCompanyLogin("20001"));
-            _session.Invoices.CurrentDatabase = _session.Invoices.GetDatabase("20001");
-            _session.Configuration.ClearCache();
-            _session.Translate.Language = "";
-            _session.Translate.Language = "UK";
-            _session.Users.CurrentUser = _session.Users.GetCompanyUserById(user.Id);
-            _session.Users.CurrentUser.UserInfo = user;
-            _session.Configuration.Check();
+            _session = _server.SignIn("20001");
             Assert.Equal("CONTRACTARCHIVE", _session.Configuration.GetKeyValue("DBTYPE"));
 
             _master.Visible = false;
@@ -60,7 +45,6 @@ namespace ContractArchive.Tests
             _form.Dispose();
             _session.Invoices.ClearAllCache();
             _server.Dispose();
-            Directory.Delete(_app, true);
         }
 
         static Control[] All(Control c) => c.Controls.Cast<Control>().SelectMany(x => new[] { x }.Concat(All(x))).ToArray();

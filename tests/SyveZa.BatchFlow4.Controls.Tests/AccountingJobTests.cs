@@ -2,12 +2,11 @@ using System;
 using System.Data;
 using System.Drawing;
 using System.Globalization;
-using System.IO;
 using System.Linq;
 using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
-using BFOnlineServer.Tests;
+using Syveza.Tests.Shared;
 using DevExpress.XtraGrid;
 using DevExpress.XtraGrid.Views.Grid;
 using Syveza;
@@ -17,36 +16,22 @@ using Xunit;
 namespace SyveZa.BatchFlow4.Controls.Tests
 {
     /// <summary>
-    /// Job 6: the accounting lines ("Kontering") of an invoice in ctrlCustomList, against the server
-    /// stand-in with fresh data, set up as the invoice workspace does when it shows an invoice.
+    /// Job 6: the accounting lines ("Kontering") of an invoice in ctrlCustomList, and the invoice's
+    /// fields as the export writes them, against the server stand-in with fresh data, set up as the
+    /// invoice workspace does when it shows an invoice.
     /// </summary>
     public class AccountingJobTests : IDisposable
     {
-        // The DevExpress stand-in raises InitNewRow when the new row is made, before an editor is
-        // open, so the list writes no defaults (the line's $NewId$ Id) and cannot save it.
         static readonly Guid Invoice = new Guid("88888888-0000-0000-0000-000000001002");
         readonly ServerFixture _server = new ServerFixture();
         readonly Form _form = new Form { ShowInTaskbar = false, Size = new Size(900, 400) };
         readonly ctrlCustomList _lines = new ctrlCustomList { Dock = DockStyle.Fill };
-        readonly Session _session = SharedSession.Session;
-        readonly string _app = Path.Combine(Path.GetTempPath(), "bfonline-app-" + Guid.NewGuid().ToString("N"));
+        readonly Session _session;
 
         public AccountingJobTests()
         {
             Thread.CurrentThread.CurrentCulture = new CultureInfo("da-DK");
-            // Log in and open the company as the login and company selection forms do.
-            Directory.CreateDirectory(_app);
-            File.WriteAllText(Path.Combine(_app, "bfonlineserver.txt"), _server.Url + "\r\n1");
-            _session.Documents.LocalUserAppDataPath = _app;
-            _session.ApiClient.ApiUrl = _session.Configuration.GetConnectionString();
-            Assert.True(_session.ApiClient.ValidateUserLogin("<SYSTEM_USER>", "<SYSTEM_USER_PASSWORD>", "anna@nordlys.example", "Anna-2024!", "BatchFlow", true, ""));
-            var user = _session.Users.GetByLogin("anna@nordlys.example");
-            Assert.True(_session.ApiClient.ValidateCompanyLogin("10001"));
-            _session.Invoices.CurrentDatabase = _session.Invoices.GetDatabase("10001");
-            _session.Configuration.ClearCache();
-            _session.Users.CurrentUser = _session.Users.GetCompanyUserById(user.Id);
-            _session.Users.CurrentUser.UserInfo = user;
-            _session.Configuration.Check();
+            _session = _server.SignIn();
 
             // The inbox is open and the invoice shown; the accounting pane gets the invoice.
             var inbox = _session.TreeMenuItems.Item(new Guid("55555555-0000-0000-0000-000000000001"));
@@ -67,7 +52,6 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             // Signed out, as the other tests of the assembly find the session: nothing reads the stopped server.
             _session.Users.CurrentUser = null;
             _server.Dispose();
-            Directory.Delete(_app, true);
         }
 
         GridView View => (GridView)typeof(ctrlCustomList).GetField("gridView1", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(_lines);
@@ -109,6 +93,25 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             AddLine("9999", "100", "Unknown");
             Assert.Empty(SavedLines());
             Assert.True(View.HasColumnErrors);
+        }
+
+        [Fact]
+        public void TheExportWritesTheInvoiceFieldsFormattedByTheirColumnType()
+        {
+            // The invoice's row of the list, as the list hands it to the export.
+            var list = new Infragistics.Win.UltraWinGrid.UltraGrid();
+            _form.Controls.Add(list);
+            list.DataSource = _session.Invoices.CurrentRow.Table;
+            var args = new object[] { list.Rows[0], null };
+            Assert.True((bool)typeof(Export.frmExport).GetMethod("TryGetFields", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, args));
+
+            var cells = (string[,])((Spire.Pdf.Tables.PdfTable)args[1]).DataSource;
+            var fields = Enumerable.Range(1, cells.GetLength(0) - 1).ToDictionary(i => cells[i, 0], i => cells[i, 1]);
+            Assert.Equal("1.002,00", fields["Doc. no."]);                                                  // NUMERIC
+            Assert.Equal(((DateTime)_session.Invoices.CurrentRow["InvoiceDate"]).ToString("d"), fields["Invoice date"]);  // DATE
+            Assert.Equal(_session.Translate.GetText("NO"), fields["Credit note"]);                        // BIT
+            Assert.Equal("77812", fields["Invoice no."]);
+            Assert.Equal("", fields["Note"]);                                                              // no value
         }
     }
 }

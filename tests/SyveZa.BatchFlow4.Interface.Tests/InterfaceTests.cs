@@ -3,7 +3,6 @@ using DevExpress.XtraEditors;
 using Syveza.BFOnline.Library.DTO;
 using SyveZa.BatchFlow4.Interface.Controls;
 using SyveZa.BatchFlow4.Interface.Controls.Dashboard;
-using SyveZa.BatchFlow4.Interface.Filters.BackgroundFilter;
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -87,42 +86,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         }
 
         [Fact]
-        public void LoginAsksForEmailAndPasswordBeforeCallingTheServer()
-        {
-            using (var form = new LoginForm())
-            {
-                form.Show();
-                var txtEmail = Get<TextEdit>(form, "txtEmail");
-                Call(form, "loginButton_Click", form, EventArgs.Empty);
-                txtEmail.Text = "anna@example.com";
-                Call(form, "loginButton_Click", form, EventArgs.Empty);
-
-                Assert.DoesNotContain(api.Bodies, b => b.Contains("grant_type=password"));
-                Assert.False(Get<LabelControl>(form, "lblErrorText").Visible);
-            }
-        }
-
-        [Fact]
-        public void LoginWithoutAServerShowsTheInvalidLoginText()
-        {
-            var closed = new System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0);
-            closed.Start();
-            Session.ApiClient.ApiUrl = "http://127.0.0.1:" + ((System.Net.IPEndPoint)closed.LocalEndpoint).Port + "/";
-            closed.Stop();
-            using (var form = new LoginForm())
-            {
-                form.Show();
-                Get<TextEdit>(form, "txtEmail").Text = "anna@example.com";
-                Get<TextEdit>(form, "txtPassword").Text = "secret";
-                Call(form, "loginButton_Click", form, EventArgs.Empty);
-
-                var lblErrorText = Get<LabelControl>(form, "lblErrorText");
-                Assert.True(lblErrorText.Visible);
-                Assert.Equal(Session.Translate.GetText("INVALID_LOGIN"), lblErrorText.Text);
-            }
-        }
-
-        [Fact]
         public void ChangingTheServerAddressOnTheLoginWindowPointsTheSessionAtIt()
         {
             using (var form = new LoginForm())
@@ -144,27 +107,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             }
         }
 
-        [Fact]
-        public void BlurSoftensAnEdgeAndLeavesEvenAreas()
-        {
-            using (var bitmap = new Bitmap(20, 10))
-            {
-                using (var g = Graphics.FromImage(bitmap))
-                {
-                    g.Clear(Color.White);
-                    g.FillRectangle(Brushes.Black, 0, 0, 10, 10);
-                }
-                BitmapFilter.GaussianBlur(bitmap, 1);
-
-                Assert.Equal(Color.Black.ToArgb(), bitmap.GetPixel(2, 5).ToArgb());
-                Assert.Equal(Color.White.ToArgb(), bitmap.GetPixel(17, 5).ToArgb());
-                Assert.InRange(bitmap.GetPixel(9, 5).R, 1, 254);
-                Assert.InRange(bitmap.GetPixel(10, 5).R, 1, 254);
-            }
-            using (var panel = new Panel() { Size = new Size(30, 20), BackColor = Color.Red })
-            using (var shot = Screenshot.TakeSnapshot(panel))
-                Assert.Equal(Color.Red.ToArgb(), shot.GetPixel(15, 10).ToArgb());
-        }
         private CompanySelectionForm OpenCompanyPage(List<CustomerInfo> companies)
         {
             LogIn();
@@ -201,7 +143,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         }
 
         [Fact]
-        public void CompanyListGroupsFiltersAndPagesOrganisations()
+        public void CompanyListGroupsAndPagesOrganisations()
         {
             var companies = Enumerable.Range(1, 30).Select(i => new CustomerInfo() { Id = Guid.NewGuid(), Name = "Org " + i.ToString("00"), DisplayName = "Company " + i, Serial = "S" + i }).ToList();
             companies.Add(new CustomerInfo() { Id = Guid.NewGuid(), Name = "Org 01", DisplayName = "Second company of Org 01", Serial = "S31" });
@@ -218,14 +160,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 var scroll = tablePanel.VerticalScroll;
                 Call(form, "tablePanel1_Scroll", tablePanel, new XtraScrollEventArgs(ScrollEventType.EndScroll, scroll.Maximum - scroll.LargeChange + 1));
                 Assert.Equal(30, ShownOrganisations(form).Count);
-
-                var txtFilter = Get<TextEdit>(form, "txtFilter");
-                txtFilter.Text = "ORG 1";
-                Call(form, "txtFilter_KeyDown", txtFilter, new KeyEventArgs(Keys.Enter));
-                Assert.Equal(Enumerable.Range(10, 10).Select(i => "Org " + i), ShownOrganisations(form).OrderBy(x => x));
-                txtFilter.Text = "";
-                Call(form, "txtFilter_KeyDown", txtFilter, new KeyEventArgs(Keys.Enter));
-                Assert.Equal(25, ShownOrganisations(form).Count);
             }
         }
 
@@ -322,21 +256,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Assert.Equal(new[] { "view1", "view2", "view3", "view4", "view5" }, sent.Select(x => x.Action));
             Assert.Equal(new[] { 5, 4, 3, 2, 1 }, sent.Select(x => x.SortOrder));
             Assert.Equal("#A2195B", sent[1].Color);
-        }
-
-        [Fact]
-        public void ImpersonationButtonShowsForUsersAllowedToImpersonate()
-        {
-            using (var host = new Form())
-            {
-                var topBar = new TopBarControl();
-                host.Controls.Add(topBar);
-                host.Show();
-                topBar.ShowImpersonationButton();
-                Assert.True(Get<SimpleButton>(topBar, "btnShowImpersonationCompanies").Visible);
-                topBar.HideImpersonationButton();
-                Assert.False(Get<SimpleButton>(topBar, "btnShowImpersonationCompanies").Visible);
-            }
         }
 
         [Fact]

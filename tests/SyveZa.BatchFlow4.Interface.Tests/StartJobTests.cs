@@ -1,4 +1,4 @@
-using BFOnlineServer.Tests;
+using Syveza.Tests.Shared;
 using DevExpress.Utils;
 using DevExpress.Utils.Layout;
 using DevExpress.XtraEditors;

@@ -32,14 +32,8 @@ namespace Syveza.BFOnline.Library.Tests
             Assert.Equal("old", change.ValA);
             Assert.Equal("new", change.ValB);
             Assert.Equal(id, change.objectId);
-        }
-
-        [Fact]
-        public void AuditTreatsEmptyStringsAndEmptyGuidsAsNoValue()
-        {
-            var before = new UserGroup { Id = Guid.Empty, Name = "" };
-            var after = new UserGroup { Id = Guid.Empty, Name = null };
-            Assert.Empty(before.GetDifferences(after));
+            // An empty string and an empty Guid count as no value.
+            Assert.Empty(new UserGroup { Id = Guid.Empty, Name = "" }.GetDifferences(new UserGroup { Id = Guid.Empty, Name = null }));
         }
     }
 }

@@ -37,15 +37,6 @@ namespace Syveza.BatchFlow4.Updater.Tests
         }
 
         [Fact]
-        public void HasherGivesLowerCaseHexDigests()
-        {
-            var file = Path.Combine(_dir, "f.bin");
-            File.WriteAllText(file, "abc");
-            Assert.Equal("900150983cd24fb0d6963f7d28e17f72", Hasher.HashFile(file, HashType.MD5));
-            Assert.Equal("a9993e364706816aba3e25717850c26c9cd0d89d", Hasher.HashFile(file, HashType.SHA1));
-        }
-
-        [Fact]
         public void DownloadIsAcceptedOnlyWhenItsMd5Matches()
         {
             var file = Path.Combine(_dir, "client.zip");

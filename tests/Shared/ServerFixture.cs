@@ -3,12 +3,13 @@ using System.Diagnostics;
 using System.IO;
 using System.Net;
 using System.Net.Sockets;
-using Syveza.BFOnline.Library;
+using Syveza;
 
-namespace BFOnlineServer.Tests
+namespace Syveza.Tests.Shared
 {
     /// <summary>
-    /// Starts the stand-in on a free loopback port with fresh seed data, and stops it afterwards.
+    /// Starts the server stand-in (stubs/BFOnlineServer) on a free loopback port with fresh seed data,
+    /// signs the shared session in to it, and stops it afterwards.
     /// </summary>
     public sealed class ServerFixture : IDisposable
     {
@@ -53,15 +54,32 @@ namespace BFOnlineServer.Tests
             }
         }
 
-        /// <summary>A client as the program makes it: pointed at the server, logged in when asked.</summary>
-        public WebApiClientClass Client(string user = null, string password = null, string serial = null)
+        /// <summary>
+        /// Logs Anna in and opens the company as the login and company selection forms do: the API
+        /// address from bfonlineserver.txt, the user token, the company token, the company's database,
+        /// its user and configuration.
+        /// </summary>
+        public Session SignIn(string serial = "10001")
         {
-            var api = new WebApiClientClass();
-            api.ApiUrl = Url;
-            if (user != null && !api.ValidateUserLogin("<CLIENT_ID>", "<CLIENT_SECRET>", user, password, "BatchFlow", true, ""))
+            var s = SharedSession.Session;
+            // A session starts logged out, as 010 leaves it: nothing cached from a test before.
+            s.Invoices.ClearAllCache();
+            s.UseApiCalls = false;
+            s.Documents.LocalUserAppDataPath = Directory.CreateDirectory(Path.Combine(_data, "app")).FullName;
+            File.WriteAllText(Path.Combine(s.Documents.LocalUserAppDataPath, "bfonlineserver.txt"), Url + "\r\n1");
+            s.ApiClient.ApiUrl = s.Configuration.GetConnectionString();
+            if (!s.ApiClient.ValidateUserLogin("<SYSTEM_USER>", "<SYSTEM_USER_PASSWORD>", "anna@nordlys.example", "Anna-2024!", "BatchFlow", true, ""))
                 throw new InvalidOperationException("login failed");
-            if (serial != null && !api.ValidateCompanyLogin(serial)) throw new InvalidOperationException("company login failed");
-            return api;
+            var user = s.Users.GetByLogin("anna@nordlys.example");
+            if (!s.ApiClient.ValidateCompanyLogin(serial)) throw new InvalidOperationException("company login failed");
+            s.Invoices.CurrentDatabase = s.Invoices.GetDatabase(serial);
+            s.Configuration.ClearCache();
+            s.Translate.Language = "";
+            s.Translate.Language = user.LanguageKey;
+            s.Users.CurrentUser = s.Users.GetCompanyUserById(user.Id);
+            s.Users.CurrentUser.UserInfo = user;
+            s.Configuration.Check();
+            return s;
         }
 
         public void Dispose()
