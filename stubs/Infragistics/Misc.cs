@@ -44,6 +44,18 @@ namespace Infragistics.Win.Misc
         public string StyleSetName { get; set; }
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
+
+        /// <summary>The frame and the caption as written: an "&amp;" in the caption shows, it marks no mnemonic.</summary>
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            const TextFormatFlags flags = TextFormatFlags.NoPrefix | TextFormatFlags.SingleLine;
+            var caption = new Rectangle(new Point(8, 0), TextRenderer.MeasureText(e.Graphics, Text, Font, Size.Empty, flags));
+            var state = e.Graphics.Save();
+            if (Text.Length > 0) e.Graphics.ExcludeClip(caption);
+            ControlPaint.DrawBorder3D(e.Graphics, new Rectangle(0, Font.Height / 2, Width, Height - Font.Height / 2), Border3DStyle.Etched);
+            e.Graphics.Restore(state);
+            TextRenderer.DrawText(e.Graphics, Text, Font, caption, Enabled ? ForeColor : SystemColors.GrayText, flags);
+        }
     }
 
     /// <summary>Group box that folds to its header: a click on the header toggles Expanded.</summary>
