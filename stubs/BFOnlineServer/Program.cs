@@ -8,8 +8,7 @@
 //        http://127.0.0.1:5080.
 // Data:  the SQLite files live in BFONLINE_DATA (or --data DIR); when that is not set every start
 //        gets a fresh temporary folder seeded from Data/seed.sql.
-// Billing: every company answers unpaid, with days left inside the program's warning window; only
-//        POST /stand-in/company/{serial}/paid, which the program never calls, sets one paid.
+// Billing: every company answers unpaid, with days left inside the program's warning window.
 using System.Collections.Concurrent;
 using System.Data;
 using System.Globalization;
@@ -66,16 +65,6 @@ app.Map("{**path}", async (HttpContext ctx) =>
             case "api/document/executedb":
             case "api/document/executeserverdb":
                 await ExecuteDb(ctx, body, session, path.EndsWith("ServerDB", StringComparison.OrdinalIgnoreCase)); return;
-        }
-
-        var paid = Regex.Match(path, @"^stand-in/company/([^/]+)/paid$", RegexOptions.IgnoreCase);
-        if (paid.Success && method == "POST")
-        {
-            // The tests' own switch: the program never calls it, and nothing else sets a company paid.
-            using var c = store.OpenServer();
-            store.Run(c, "UPDATE Customers SET Paid = 1 WHERE Serial = @serial", new Dictionary<string, object> { ["serial"] = paid.Groups[1].Value });
-            await ctx.Response.WriteAsync("true");
-            return;
         }
 
         var counts = Regex.Match(path, @"^api/User/GetDocumentCounts/([^/]+)$", RegexOptions.IgnoreCase);

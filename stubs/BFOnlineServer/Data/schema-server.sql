@@ -10,7 +10,7 @@ CREATE TABLE Customers (
   EAN NVARCHAR(20),
   Active BIT NOT NULL DEFAULT 1,
   DbType INT NOT NULL DEFAULT 0,             -- 016 DTO.DatabaseType: 0 INVOICE, 1 CONTRACTARCHIVE
-  Paid BIT NOT NULL DEFAULT 0,               -- set only by the tests' own route
+  Paid BIT NOT NULL DEFAULT 0,               -- the seed sets none paid
   MissingPaymentDate DATETIME,
   DeactivationDate DATETIME,
   MissingInvoices NVARCHAR(200)              -- JSON list of the unpaid billing invoice numbers
