@@ -51,7 +51,7 @@ namespace DevExpress.XtraBars.Navigation
     public enum ElementStyle { Group, Item }
     public enum HeaderElementType { Text, Image, HeaderControl, ContextButtons, CollapseButton }
     public enum HeaderElementAlignment { Default, Left, Right }
-    public enum ScrollBarMode { Default, Auto, AutoHide, Fluent, Hidden, Touch }
+    public enum ScrollBarMode { Default, Auto, AutoHide, Fluent, Hidden }
     public enum ShowFilterControl { Never, Always, Auto }
 
     public class HeaderElementInfo
@@ -438,7 +438,7 @@ namespace DevExpress.XtraBars.Alerter
 
 namespace DevExpress.XtraNavBar
 {
-    public enum NavBarGroupStyle { Default, SmallIconsText, LargeIconsText, SmallIconsList, LargeIconsList, ControlContainer }
+    public enum NavBarGroupStyle { Default, ControlContainer }
     public interface ICollectionItem { string ItemName { get; } }
 
     public class NavElement : Component, ICollectionItem
@@ -602,8 +602,6 @@ namespace DevExpress.XtraTab
     {
         public XtraTabPage() { Appearance = new AppearanceTabPage(); }
         public AppearanceTabPage Appearance { get; }
-        public bool PageVisible { get { return visible; } set { visible = value; (Parent as XtraTabControl)?.UpdatePages(); } }
-        bool visible = true;
         public string Tooltip { get; set; }
     }
     public class AppearanceTabPage { public AppearanceObject Header { get; } = new AppearanceObject(); }
@@ -641,7 +639,6 @@ namespace DevExpress.XtraTab
         public event TabPageChangedEventHandler SelectedPageChanged;
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public AppearanceObject Appearance { get; } = new AppearanceObject();
-        internal void UpdatePages() { }
         public void BeginInit() { }
         public void EndInit() { last = SelectedTabPage; }
     }
@@ -658,7 +655,6 @@ namespace DevExpress.XtraSplashScreen
     {
         public WaitForm() { FormBorderStyle = FormBorderStyle.None; StartPosition = FormStartPosition.CenterParent; ShowInTaskbar = false; TopMost = true; }
         public virtual void SetCaption(string caption) { }
-        public virtual void SetDescription(string description) { }
         public virtual void ProcessCommand(Enum cmd, object arg) { }
     }
     /// <summary>Shows the wait (or splash) form of the given type over its parent form, and closes it.</summary>

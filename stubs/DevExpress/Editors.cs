@@ -20,18 +20,18 @@ namespace DevExpress.XtraEditors
 {
     public enum ImageLocation { Default, TopCenter, TopLeft, TopRight, MiddleCenter, MiddleLeft, MiddleRight, BottomCenter, BottomLeft, BottomRight }
     public enum LabelAutoSizeMode { Default, None, Horizontal, Vertical }
-    public enum FormBorderEffect { Default, None, Shadow, Glow }
-    public enum FindMode { Default, Always, FindClick }
+    public enum FormBorderEffect { Default, None }
+    public enum FindMode { Default, Always }
     public enum PopupWidthMode { Default, ContentWidth, UseEditorWidth }
     public enum RadioGroupItemsLayout { Default, Column, Flow }
     public enum SvgImageSizeMode { Clip, Stretch, Zoom, Squeeze }
     public enum TileItemContentAlignment { Default, TopLeft, TopCenter, TopRight, MiddleLeft, MiddleCenter, MiddleRight, BottomLeft, BottomCenter, BottomRight, Manual }
-    public enum TileItemImageScaleMode { Default, NoScale, Stretch, ZoomInside, ZoomOutside, Squeeze }
+    public enum TileItemImageScaleMode { Default, Stretch, Squeeze }
     public enum TileControlImageToTextAlignment { None, Left, Top, Right, Bottom }
     public enum WaitAnimationOptions { Default, Panel, Indicator }
     public enum GridLookUpSearchMode { None, AutoComplete, AutoFilter, AutoSuggest, AutoSearch, StartsWithIgnoreCase }
     public class TimeSpanChartRangeControlClient : Component, ISupportInitialize { public void BeginInit() { } public void EndInit() { } }
-    public enum ShowDropDown { Never, SingleClick, DoubleClick }
+    public enum ShowDropDown { Never, DoubleClick }
 
     /// <summary>Helpers shared by the stand-in controls.</summary>
     internal static class DX
@@ -146,8 +146,8 @@ namespace DevExpress.XtraEditors
             return null;
         }
     }
-    public enum ImageAlignToText { None, LeftCenter, LeftTop, RightCenter, TopCenter, BottomCenter }
-    public enum SvgImageColorizationMode { Default, None, Full, CommonPalette }
+    public enum ImageAlignToText { None, TopCenter, BottomCenter }
+    public enum SvgImageColorizationMode { Default, None, Full }
     public class SimpleButtonImageOptions : BaseImageOptions { }
 
     public class LabelControl : Label
@@ -313,14 +313,12 @@ namespace DevExpress.XtraEditors
         }
         protected virtual RepositoryItem CreateRepositoryItem() => new RepositoryItem();
         protected virtual Control CreateInner() => null;
-        [Browsable(false)] public Control InnerControl => inner;
         public RepositoryItem Properties => properties;
         public virtual string EditorTypeName => GetType().Name;
         public object StyleController { get; set; }
         public UserLookAndFeel LookAndFeel => properties.LookAndFeel;
         public string ErrorText { get { return errorText; } set { errorText = value; ErrorProviderFor(this).SetError(this, value ?? ""); } }
         string errorText;
-        static readonly Dictionary<Form, ErrorProvider> providers = new Dictionary<Form, ErrorProvider>();
         static ErrorProvider shared;
         static ErrorProvider ErrorProviderFor(Control c) { return shared ?? (shared = new ErrorProvider { BlinkStyle = ErrorBlinkStyle.NeverBlink }); }
         public bool IsModified { get; set; }
@@ -375,7 +373,6 @@ namespace DevExpress.XtraEditors
         public override Font Font { get { return base.Font; } set { base.Font = value; if (inner != null) inner.Font = value; } }
         public override Color ForeColor { get { return base.ForeColor; } set { base.ForeColor = value; if (inner != null) inner.ForeColor = value; } }
         public override Color BackColor { get { return base.BackColor; } set { base.BackColor = value; if (inner != null && value.A == 255) inner.BackColor = value; } }
-        public bool IsEditorActive => inner != null && inner.Focused;
         public override bool Focused => base.Focused || (inner != null && inner.Focused);
         public new bool Focus() { return inner != null ? inner.Focus() : base.Focus(); }
         public virtual void SelectAll() { }
@@ -601,11 +598,6 @@ namespace DevExpress.XtraEditors
             finally { filling = was; }
         }
         public override string Text { get { return Combo.SelectedIndex >= 0 ? Combo.Text : (EditValue == null || EditValue == DBNull.Value ? Properties.NullText ?? "" : ""); } set { } }
-        public int ItemIndex
-        {
-            get { return Combo.SelectedIndex; }
-            set { if (value >= -1 && value < rows.Count) Combo.SelectedIndex = value; }
-        }
         public object GetSelectedDataRow() { int i = Combo.SelectedIndex; return i >= 0 && i < rows.Count ? rows[i] : null; }
         public object GetDataSourceRowByKeyValue(object key) => rows.FirstOrDefault(r => DX.SameValue(ValueOf(r), key));
         public object GetColumnValue(string fieldName) => DX.GetValue(GetSelectedDataRow(), fieldName);
@@ -898,7 +890,6 @@ namespace DevExpress.XtraEditors
         public object Value { get; }
         public int Index { get; }
     }
-    public delegate void CustomizeTemplatedItemEventHandler(object sender, CustomizeTemplatedItemEventArgs e);
 
     /// <summary>
     /// A list box over Items or DataSource. Each row shows the text of its template's fields (or
@@ -936,7 +927,6 @@ namespace DevExpress.XtraEditors
         public event ListBoxDrawItemEventHandler DrawItem;
         public event ContextItemClickEventHandler ContextButtonClick;
         public event ViewInfo.ListBoxControlContextButtonCustomizeEventHandler CustomizeContextItem;
-        public event CustomizeTemplatedItemEventHandler CustomizeItem;
         public override int ItemHeight { get { return base.ItemHeight; } set { base.ItemHeight = Math.Min(255, Math.Max(1, value)); } }
         public object GetItem(int index) => index >= 0 && index < Items.Count ? Items[index] : null;
         public new string GetItemText(object item)

@@ -27,7 +27,6 @@ namespace DevExpress.XtraGrid
     {
         public const int InvalidRowHandle = int.MinValue;
         public const int NewItemRowHandle = int.MinValue + 1;
-        public const int AutoFilterRowHandle = int.MinValue + 2;
         object dataSource; BaseView mainView;
         public GridControl()
         {
@@ -109,7 +108,7 @@ namespace DevExpress.XtraGrid.Controls
 
 namespace DevExpress.XtraGrid.Localization
 {
-    public enum GridStringId { ColumnViewExceptionMessage, CustomizationFormText, MenuColumnColumnCustomization, MenuColumnHideColumn, FindControlFindButton, FindControlClearButton }
+    public enum GridStringId { ColumnViewExceptionMessage, CustomizationFormText, MenuColumnColumnCustomization, MenuColumnHideColumn }
     /// <summary>Texts of the grid's own messages, which a program may replace by setting Active.</summary>
     public class GridLocalizer
     {
@@ -133,7 +132,6 @@ namespace DevExpress.XtraGrid.Columns
 {
     public class OptionsColumn
     {
-        internal Action Changed;
         bool allowEdit = true, readOnly, allowFocus = true;
         public bool AllowEdit { get { return allowEdit; } set { allowEdit = value; } }
         public bool ReadOnly { get { return readOnly; } set { readOnly = value; } }
@@ -184,7 +182,6 @@ namespace DevExpress.XtraGrid.Columns
         public Data.UnboundColumnType UnboundType { get; set; }
         public Type ColumnType { get { return view?.FieldType(fieldName) ?? typeof(object); } }
         public RepositoryItem ColumnEdit { get; set; }
-        public RepositoryItem RealColumnEdit => ColumnEdit;
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
         public AppearanceObject AppearanceCell { get; } = new AppearanceObject();
         public AppearanceObject AppearanceHeader { get; } = new AppearanceObject();
@@ -198,7 +195,7 @@ namespace DevExpress.XtraGrid.Columns
         public override string ToString() => Caption;
     }
     public enum FixedStyle { None, Left, Right }
-    public enum ShowButtonModeEnum { Default, ShowAlways, ShowForFocusedRow, ShowForFocusedCell, ShowOnlyInEditor }
+    public enum ShowButtonModeEnum { Default, ShowAlways }
 
     public class GridColumnCollection : Collection<GridColumn>
     {

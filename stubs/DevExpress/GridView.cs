@@ -36,7 +36,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public object DataSource => grid?.DataSource;
         public virtual bool PostEditor() => true;
         public virtual void Focus() { grid?.Focus(); }
-        public bool IsFocusedView => true;
         public object GetViewInfo() => new DevExpress.XtraGrid.Views.Grid.ViewInfo.GridViewInfo(this as DevExpress.XtraGrid.Views.Grid.GridView);
     }
 
@@ -114,7 +113,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public object Row { get; }
         public object Value { get; set; }
         public bool IsGetData { get; }
-        public bool IsSetData => !IsGetData;
     }
     public delegate void CustomColumnDataEventHandler(object sender, CustomColumnDataEventArgs e);
     public class ColumnEventArgs : EventArgs
@@ -198,7 +196,7 @@ namespace DevExpress.XtraGrid.Views.Grid
     public enum GroupDrawMode { Default, Standard, Office, Office2003 }
     public enum GridFindPanelLocation { Default, Panel, GroupPanel, Bottom }
     public enum GridBestFitMode { Default, Fast, Full }
-    public enum DrawFocusRectStyle { None, CellFocus, RowFocus, RowFullFocus }
+    public enum DrawFocusRectStyle { None, RowFullFocus }
     public enum ShowFilterPanelMode { Default, ShowAlways, Never }
     public enum GridMenuType { User, Summary, Column, Group, Row }
 
@@ -361,7 +359,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public BorderStyles BorderStyle { get; set; }
         public int RowHeight { get; set; } = -1;
         public string ViewCaption { get; set; }
-        public string ActiveFilterString { get { return (list as DataView)?.RowFilter ?? ""; } set { if (list is DataView dv) try { dv.RowFilter = value; } catch (Exception) { } } }
         public bool ActiveFilterEnabled { get; set; } = true;
         public string FindFilterText { get; private set; } = "";
         public Form CustomizationForm => null;
@@ -374,7 +371,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public object GetGroupRowValue(int rowHandle, GridColumn column) => null;
         public string GetGroupRowDisplayText(int rowHandle) => "";
         public event EventHandler ColumnChanged;
-        public int TopRowIndex { get { return GridControl?.FirstDisplayedScrollingRowIndex ?? 0; } set { if (GridControl != null && value >= 0 && value < GridControl.RowCount) GridControl.FirstDisplayedScrollingRowIndex = value; } }
 
         public event FocusedRowChangedEventHandler FocusedRowChanged;
         public event FocusedColumnChangedEventHandler FocusedColumnChanged;
@@ -400,7 +396,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public event CustomColumnDataEventHandler CustomUnboundColumnData;
         public event RowCellCustomDrawEventHandler CustomDrawCell;
         public event RowObjectCustomDrawEventHandler CustomDrawGroupRow;
-        public event RowObjectCustomDrawEventHandler CustomDrawRowIndicator;
         public event CancelEventHandler ShowingEditor;
         public event EventHandler ShownEditor;
         public event EventHandler HiddenEditor;
@@ -420,7 +415,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public event EventHandler HideCustomizationForm;
         public event EventHandler DataSourceChanged;
         public event EventHandler Layout;
-        public event EventHandler EndSorting;
 
         // ----- binding and columns -----
         protected override void OnGridControlChanged()
@@ -903,7 +897,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public override bool IsEditing => editor != null;
         public bool IsEditorFocused => editor != null && editor.Focused;
         public object EditingValue { get { return editor?.EditValue; } set { if (editor != null) editor.EditValue = value; } }
-        public bool EditingValueModified => editor != null && editor.IsModified;
         bool CanEdit(GridColumn col) => col != null && OptionsBehavior.Editable && !OptionsBehavior.ReadOnly && !col.ReadOnly && col.OptionsColumn.AllowFocus;
         RepositoryItem EditorFor(int handle, GridColumn col)
         {
@@ -1052,17 +1045,17 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (e.Button == MouseButtons.Left && e.Clicks == 1 && column != null && CanEdit(column) && FocusedRowHandle == handle) ShowEditor();
         }
     }
-    public enum ErrorType { None, Default, Information, Warning, Critical, User1, User2, User3, User4, User5, User6, User7, User8, User9 }
+    public enum ErrorType { None, Default, Information, Warning, User1, User2 }
 }
 
 namespace DevExpress.Utils
 {
-    public enum EditorShowMode { Default, MouseDown, MouseUp, Click, MouseDownFocused }
+    public enum EditorShowMode { Default, MouseDown, MouseUp, Click }
 }
 
 namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
 {
-    public enum GridHitTest { None, Column, ColumnEdge, ColumnFilterButton, Row, RowCell, RowIndicator, EmptyRow, GroupPanel, Footer }
+    public enum GridHitTest { None, Column, Row, RowCell, RowIndicator, EmptyRow, GroupPanel }
     public class GridHitInfo
     {
         public Point HitPoint { get; set; }
@@ -1071,10 +1064,6 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public GridHitTest HitTest { get; set; }
         public bool InRow => HitTest == GridHitTest.RowCell || HitTest == GridHitTest.Row || HitTest == GridHitTest.RowIndicator;
         public bool InRowCell => HitTest == GridHitTest.RowCell;
-        public bool InDataRow => InRow && RowHandle >= 0;
-        public bool InColumn => HitTest == GridHitTest.Column;
-        public bool InColumnPanel => HitTest == GridHitTest.Column;
-        public bool InGroupRow => false;
         public bool IsValid => HitTest != GridHitTest.None;
     }
     public class GridCellInfo
@@ -1122,7 +1111,6 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         readonly GridView view;
         public GridViewInfo(GridView view) { this.view = view; RowsInfo = new GridRowInfoCollection(view); }
         public GridRowInfoCollection RowsInfo { get; }
-        public GridColumnInfoCollection ColumnsInfo => new GridColumnInfoCollection();
         /// <summary>The height the view's rows need (header plus rows), at most the given bounds' height.</summary>
         public int CalcRealViewHeight(Rectangle bounds, bool onlyVisible)
         {
@@ -1131,8 +1119,6 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
             return Math.Min(bounds.Height, (g?.ColumnHeadersHeight ?? 22) + rowH * Math.Max(1, view?.RowCount ?? 1));
         }
     }
-    public class GridColumnInfoArgs { public Rectangle Bounds { get; set; } public Columns.GridColumn Column { get; set; } }
-    public class GridColumnInfoCollection { public GridColumnInfoArgs this[Columns.GridColumn column] => new GridColumnInfoArgs { Column = column }; }
 }
 
 namespace DevExpress.XtraGrid.Views.Grid.Drawing

@@ -18,7 +18,7 @@ using DevExpress.XtraLayout.Utils;
 
 namespace DevExpress.XtraLayout.Utils
 {
-    public enum LayoutVisibility { Always, Never, OnlyInCustomization, OnlyInRuntime }
+    public enum LayoutVisibility { Always, Never }
     public enum LayoutMode { Regular, Flow, Table }
     public struct Padding
     {
@@ -122,7 +122,6 @@ namespace DevExpress.XtraLayout
         public object Tag { get; set; }
         public LayoutControlGroup Parent { get; internal set; }
         public LayoutControl Owner => Parent?.Owner ?? (this as LayoutControlGroup)?.owner;
-        public bool IsHidden => visibility == LayoutVisibility.Never;
         public virtual LayoutVisibility Visibility
         {
             get { return visibility; }

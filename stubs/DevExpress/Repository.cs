@@ -15,14 +15,14 @@ using DevExpress.XtraEditors.Controls;
 
 namespace DevExpress.XtraEditors.Controls
 {
-    public enum ButtonPredefines { Glyph, Close, Right, Left, Up, Down, DropDown, Ellipsis, Undo, Redo, Delete, Plus, Minus, OK, Search, Clear, Combo, Separator, SpinUp, SpinDown }
+    public enum ButtonPredefines { Glyph, Close, Right, Left, Up, Down, DropDown, Ellipsis, Undo, Redo, Delete, Plus, Minus, OK, Search, Clear, Combo, Separator }
     public enum PaintStyles { Default, Light }
-    public enum BorderStyles { Default, NoBorder, Simple, Flat, HotFlat, UltraFlat, Style3D, Office2003 }
+    public enum BorderStyles { Default, NoBorder, Simple, Flat, UltraFlat, Style3D, Office2003 }
     public enum TextEditStyles { Standard, DisableTextEditor, HideTextEditor }
-    public enum SearchMode { None, OnlyInPopup, AutoComplete, AutoFilter, AutoSearch, AutoSuggest }
+    public enum SearchMode { None, AutoComplete, AutoFilter, AutoSearch, AutoSuggest }
     public enum BestFitMode { None, BestFit, BestFitResizePopup }
     public enum ExceptionMode { Default, DisplayError, ThrowException, NoAction, Ignore }
-    public enum PopupCloseMode { Normal, Cancel, Immediate, CloseUpKey, ButtonClick }
+    public enum PopupCloseMode { Normal, Cancel, Immediate, ButtonClick }
 
     public class EditorButtonImageOptions : BaseImageOptions { }
 
@@ -205,7 +205,7 @@ namespace DevExpress.XtraEditors.Mask
 
 namespace DevExpress.XtraEditors.Repository
 {
-    public enum CalendarView { Default, Classic, Vista, TouchUI, Fluent }
+    public enum CalendarView { Default, Classic, TouchUI, Fluent }
 
     /// <summary>Settings and events of an editor. The editor that owns it applies the settings when they change.</summary>
     public class RepositoryItem : Component, ISupportInitialize
@@ -213,7 +213,6 @@ namespace DevExpress.XtraEditors.Repository
         BaseEdit owner;
         bool readOnly; BorderStyles borderStyle;
         internal void SetOwner(BaseEdit edit) { owner = edit; }
-        [Browsable(false)] public BaseEdit OwnerEdit => owner;
         internal void NotifyChanged() { owner?.PropertiesChanged(); }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public AppearanceObject AppearanceFocused { get; } = new AppearanceObject();
@@ -313,7 +312,6 @@ namespace DevExpress.XtraEditors.Repository
         internal void RaiseQueryPopUp(object sender, CancelEventArgs e) { QueryPopUp?.Invoke(sender, e); }
         internal void RaiseCloseUp(object sender, CloseUpEventArgs e) { CloseUp?.Invoke(sender, e); }
         internal void RaiseClosed(object sender, ClosedEventArgs e) { Closed?.Invoke(sender, e); }
-        internal void RaiseQueryProcessKey(object sender, QueryProcessKeyEventArgs e) { QueryProcessKey?.Invoke(sender, e); }
     }
     public class RepositoryItemLookUpEditBase : RepositoryItemPopupBase
     {
@@ -341,9 +339,6 @@ namespace DevExpress.XtraEditors.Repository
         public LookUpColumnInfoCollection Columns { get; } = new LookUpColumnInfoCollection();
         public event LookUpEditAutoSearchCompleteEventHandler AutoSearchComplete;
         public event LookUpEditAutoSuggestCompleteEventHandler AutoSuggestComplete;
-        public event EventHandler ProcessNewValue;
-        internal void RaiseAutoSearchComplete(object sender, LookUpEditAutoSearchCompleteEventArgs e) { AutoSearchComplete?.Invoke(sender, e); }
-        internal void RaiseAutoSuggestComplete(object sender, LookUpEditAutoSuggestCompleteEventArgs e) { AutoSuggestComplete?.Invoke(sender, e); }
         /// <summary>The display text of a value: its row's DisplayMember, or NullText.</summary>
         public override string GetDisplayText(object editValue)
         {
@@ -358,11 +353,6 @@ namespace DevExpress.XtraEditors.Repository
             var list = DX.ToList(DataSource);
             if (list != null) foreach (var r in list) if (DX.SameValue(DX.GetValue(r, ValueMember), key)) return r;
             return null;
-        }
-        public object GetDataSourceValue(string fieldName, int rowIndex)
-        {
-            var list = DX.ToList(DataSource);
-            return list != null && rowIndex >= 0 && rowIndex < list.Count ? DX.GetValue(list[rowIndex], fieldName) : null;
         }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new LookUpEdit());
     }

@@ -242,12 +242,6 @@ namespace DevExpress.Utils
         public int AutoPopDelay { get; set; } = 5000;
         public bool AllowHtmlText { get; set; }
         public bool Rounded { get; set; }
-        internal ToolTipControlInfo RaiseGetActiveObjectInfo(Control c, object obj, Point p)
-        {
-            var e = new ToolTipControllerGetActiveObjectInfoEventArgs(c, obj, null, p);
-            GetActiveObjectInfo?.Invoke(this, e);
-            return e.Info;
-        }
     }
 }
 
@@ -335,7 +329,6 @@ namespace DevExpress.Utils.Menu
         }
     }
     public class ImageOptionsHolder { public Image Image { get; set; } public Svg.SvgImage SvgImage { get; set; } public Size SvgImageSize { get; set; } }
-    public class DXMenuCheckItem : DXMenuItem { public DXMenuCheckItem() { } public DXMenuCheckItem(string caption) : base(caption) { } public bool Checked { get; set; } }
     public class DXSubMenuItem : DXMenuItem
     {
         public DXSubMenuItem() { }
@@ -485,7 +478,6 @@ namespace DevExpress.LookAndFeel
         public bool UseDefaultLookAndFeel { get; set; } = true;
         public bool UseWindowsXPTheme { get; set; }
         public string SkinName { get; set; } = "";
-        public string ActiveSkinName => SkinName;
         public void SetSkinStyle(string skinName) { SkinName = skinName; }
         public void SetSkinStyle(string skinName, string paletteName) { SkinName = skinName; }
         public void SetStyle(LookAndFeelStyle style, bool useWindowsXPTheme, bool useDefaultLookAndFeel) { Style = style; UseWindowsXPTheme = useWindowsXPTheme; UseDefaultLookAndFeel = useDefaultLookAndFeel; }
@@ -522,7 +514,7 @@ namespace DevExpress.UserSkins
 
 namespace DevExpress.ExpressApp
 {
-    public enum FrameworkSettingsCompatibilityMode { Latest, v20_1, v20_2, v21_1, v21_2, v22_1 }
+    public enum FrameworkSettingsCompatibilityMode { Latest, v20_1 }
     public static class FrameworkSettings
     {
         public static FrameworkSettingsCompatibilityMode DefaultSettingsCompatibilityMode { get; set; }

@@ -22,7 +22,7 @@ namespace GdPicture14
     public enum Barcode1DReaderScanMode { BestSpeed, BestQuality }
 
     /// <summary>Values are the TIFF compression tag's.</summary>
-    public enum TiffCompression { TiffCompressionNONE = 1, TiffCompressionCCITT3 = 3, TiffCompressionCCITT4 = 4, TiffCompressionLZW = 5, TiffCompressionJPEG = 7, TiffCompressionPACKBITS = 32773 }
+    public enum TiffCompression { TiffCompressionCCITT3 = 3, TiffCompressionCCITT4 = 4 }
 
     public class LicenseManager
     {

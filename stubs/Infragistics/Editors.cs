@@ -33,7 +33,7 @@ namespace Infragistics.Win.UltraWinMaskedEdit
 {
     public enum AutoFillDate { None, Month, MonthAndYear, Year }
     public enum MaskedEditTabNavigation { NextControl, NextSection }
-    public enum MaskMode { Raw, IncludeLiterals, IncludePromptChars, IncludeBoth }
+    public enum MaskMode { Raw, IncludeLiterals }
     public enum EditAsType { UseSpecifiedMask, String, Integer, Double, Currency, Date, Time, DateTime }
 
     /// <summary>A masked text field; the mask is kept, the text is free.</summary>

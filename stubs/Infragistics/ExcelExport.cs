@@ -10,7 +10,7 @@ using MiniExcelLibs;
 
 namespace Infragistics.Documents.Excel
 {
-    public enum WorkbookFormat { Excel97To2003, Excel2007, Excel2007MacroEnabled, Excel2007Template, Excel2007MacroEnabledTemplate }
+    public enum WorkbookFormat { Excel97To2003, Excel2007 }
 }
 
 namespace Infragistics.Win.UltraWinGrid.ExcelExport

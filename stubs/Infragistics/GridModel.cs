@@ -15,19 +15,19 @@ using System.Windows.Forms;
 namespace Infragistics.Win.UltraWinGrid
 {
     public enum AutoFitStyle { None, ResizeAllColumns, ExtendLastColumn }
-    public enum ViewStyle { SingleBand, MultiBand }
+    public enum ViewStyle { SingleBand }
     public enum ViewStyleBand { Vertical, Horizontal, OutlookGroupBy }
     public enum ScrollBounds { ScrollToLastItem, ScrollToFill }
     public enum ScrollStyle { Deferred, Immediate }
-    public enum TabNavigation { NextCell, NextControl, NextControlOnLastCell }
+    public enum TabNavigation { NextCell, NextControl }
     public enum CellClickAction { Default, Edit, RowSelect, CellSelect, EditAndSelectText, ActivateOnly }
     public enum Activation { AllowEdit, ActivateOnly, NoEdit, Disabled }
-    public enum SelectType { Default, None, Single, Extended, SingleAutoDrag, ExtendedAutoDrag }
-    public enum HeaderClickAction { Default, Select, SortSingle, SortMulti, ExternalSortSingle, ExternalSortMulti }
+    public enum SelectType { Default, None, Single, Extended }
+    public enum HeaderClickAction { Default, Select, SortSingle, SortMulti }
     public enum SortIndicator { None, Ascending, Descending, Disabled }
-    public enum AllowAddNew { Default, No, Yes, TemplateOnBottom, TemplateOnTop, TemplateOnTopWithTabRepeat, FixedAddRowOnTop, FixedAddRowOnBottom }
-    [Flags] public enum AllowMultiCellOperation { Default = 0, None = 1, Copy = 2, CopyWithHeaders = 4, Cut = 8, Delete = 16, Paste = 32, Undo = 64, Redo = 128, All = 254 }
-    public enum RowSelectorHeaderStyle { Default, None, ExtendFirstColumn, SeparateElement, ColumnChooserButton, ColumnChooserButtonFixedSize }
+    public enum AllowAddNew { Default, No, Yes }
+    [Flags] public enum AllowMultiCellOperation { Default = 0, None = 1, Copy = 2, Cut = 8, Delete = 16, Undo = 64, Redo = 128, All = 254 }
+    public enum RowSelectorHeaderStyle { Default, None, ColumnChooserButtonFixedSize }
     public enum TipStyle { Default, Show, Hide }
     public enum ColumnAutoSizeMode { Default, None, VisibleRows, SiblingRowsOnly, AllRowsInBand }
     public enum RowConnectorStyle { Default, None, Dotted, Dashed, Solid, Inset, Raised }
@@ -35,9 +35,9 @@ namespace Infragistics.Win.UltraWinGrid
     public enum PerformAutoSizeType { None, VisibleRows, AllRowsInBand }
     public enum ExcludeFromColumnChooser { Default, Yes, No }
     public enum RowFilterMode { Default, AllRowsInBand, SiblingRowsOnly }
-    public enum FilterComparisionOperator { Equals, NotEquals, LessThan, LessThanOrEqualTo, GreaterThan, GreaterThanOrEqualTo, Like, NotLike, Match, DoesNotMatch, StartsWith, DoesNotStartWith, EndsWith, DoesNotEndWith, Contains, DoesNotContain, Custom }
+    public enum FilterComparisionOperator { Equals, NotEquals, Like, Match, StartsWith, EndsWith, Contains, DoesNotContain, Custom }
     public enum FilterLogicalOperator { And, Or }
-    public enum UltraGridAction { CommitRow, ExitEditMode, EnterEditMode, NextRow, PrevRow, FirstRowInBand, LastRowInBand, DeleteRows, UndoRow, UndoCell }
+    public enum UltraGridAction { CommitRow, ExitEditMode, NextRow }
     public enum PosChanged { Moved, Sized, HiddenStateChanged, Swapped }
 
     /// <summary>What the model asks of the control that shows it.</summary>
@@ -352,7 +352,6 @@ namespace Infragistics.Win.UltraWinGrid
         internal PropertyDescriptor Descriptor { get; set; }
         internal bool HasWidth => _width > 0;
         internal void SetWidthFromView(int width) { _width = width; }
-        internal void SetHiddenFromView(bool hidden) { _hidden = hidden; }
         internal void Changed() { Band?.Host?.ColumnChanged(this); }
 
         internal object GetValue(object item)

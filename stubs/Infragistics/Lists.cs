@@ -10,7 +10,7 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinListView
 {
-    public enum UltraListViewStyle { List, Details, Icons, Thumbnails, Tiles }
+    public enum UltraListViewStyle { List, Details, Icons, Tiles }
 
     public class UltraListViewSubItemColumn
     {
@@ -152,8 +152,8 @@ namespace Infragistics.Win.UltraWinListView
 
 namespace Infragistics.Win.UltraWinExplorerBar
 {
-    public enum UltraExplorerBarStyle { ExplorerBar, Listbar, OutlookNavigationPane, Toolbox, VisualStudio2005Toolbox }
-    public enum GroupStyle { Default, LargeImagesWithText, SmallImagesWithText, ControlContainer }
+    public enum UltraExplorerBarStyle { ExplorerBar, OutlookNavigationPane }
+    public enum GroupStyle { Default, ControlContainer }
 
     public class UltraExplorerBarGroup
     {
@@ -201,7 +201,7 @@ namespace Infragistics.Win.UltraWinExplorerBar
 namespace Infragistics.Win.UltraWinDock
 {
     public enum DockAreaLayoutStyle { FillContainer, Free }
-    public enum WindowStyle { Default, Office2000, OfficeXP, VisualStudio2005, Windows, WindowsXP, VisualStudio2008, Office2007 }
+    public enum WindowStyle { Default, Office2000, VisualStudio2005, Windows, WindowsXP, Office2007 }
 
     /// <summary>Holds the dock layout of a host; nothing is docked through it here.</summary>
     public class UltraDockManager : Component, ISupportInitialize

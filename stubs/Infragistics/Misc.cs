@@ -7,11 +7,11 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.Misc
 {
-    public enum GroupBoxBorderStyle { Default, None, Rectangular3D, RectangularInset, RectangularRaised, RectangularSolid, RectangularDotted, RectangularDashed, HeaderDoubleSolid, HeaderSolid, Office2007Ribbon }
-    public enum GroupBoxHeaderPosition { Default, TopInsideBorder, TopOnBorder, TopOutsideBorder, BottomInsideBorder, BottomOnBorder, BottomOutsideBorder, LeftInsideBorder, LeftOnBorder, LeftOutsideBorder, RightInsideBorder, RightOnBorder, RightOutsideBorder }
+    public enum GroupBoxBorderStyle { Default, None, Office2007Ribbon }
+    public enum GroupBoxHeaderPosition { Default, TopOutsideBorder }
     public enum GroupBoxCaptionAlignment { Default, Near, Center, Far }
     public enum GroupBoxExpansionIndicator { Default, None, Near, Far }
-    public enum GroupBoxViewStyle { Default, Standard, XP, Office2000, Office2003, Office2007, VisualStudio2005 }
+    public enum GroupBoxViewStyle { Default, Standard, Office2000, Office2003, Office2007, VisualStudio2005 }
 
     public class UltraButton : Button { }
 

@@ -11,8 +11,8 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinToolbars
 {
-    public enum DockedPosition { Top, Bottom, Left, Right, Floating }
-    public enum ToolDisplayStyle { Default, ImageOnlyOnToolbars, TextOnlyInMenus, DefaultForToolType, ImageAndText, TextOnlyAlways }
+    public enum DockedPosition { Top, Bottom, Left, Right }
+    public enum ToolDisplayStyle { Default, ImageAndText, TextOnlyAlways }
 
     public class AppearancesHolder
     {

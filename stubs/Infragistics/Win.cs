@@ -10,14 +10,14 @@ using System.Windows.Forms;
 namespace Infragistics.Win
 {
     public enum DefaultableBoolean { Default, True, False }
-    public enum GradientStyle { Default, None, Vertical, Horizontal, BackwardDiagonal, ForwardDiagonal, Elliptical, Rectangular, Circular, GlassTop37, GlassTop50 }
+    public enum GradientStyle { Default, None, Vertical, Horizontal, Elliptical }
     public enum GradientAlignment { Default, Element, Client, Form }
-    public enum UIElementBorderStyle { Default, None, Dotted, Dashed, Solid, Inset, Raised, InsetSoft, RaisedSoft, Rounded1, Rounded4, TwoColor, WindowsVista }
+    public enum UIElementBorderStyle { Default, None, Dotted, Dashed, Solid, Inset, Raised, WindowsVista }
     public enum HAlign { Default, Left, Center, Right }
     public enum TextTrimming { Default, None, Character, Word, EllipsisCharacter, EllipsisWord, EllipsisPath }
-    public enum HeaderStyle { Default, Standard, WindowsXPCommand, XPThemed, WindowsVista }
+    public enum HeaderStyle { Default, Standard, WindowsXPCommand, WindowsVista }
     public enum AutoCompleteMode { Default, None, Append, Suggest, SuggestAppend }
-    public enum Alpha { Default, Opaque, Transparent, UseAlphaLevel }
+    public enum Alpha { Default, Opaque, Transparent }
     public enum DropDownStyle { Default, DropDown, DropDownList }
 
     /// <summary>Styling of an element: a plain holder that tells its owner when it changes.</summary>

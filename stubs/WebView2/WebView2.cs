@@ -24,7 +24,6 @@ namespace Microsoft.Web.WebView2.Core
     public class CoreWebView2InitializationCompletedEventArgs : EventArgs
     {
         public bool IsSuccess { get { return true; } }
-        public Exception InitializationException { get { return null; } }
     }
 
     public class CoreWebView2NavigationCompletedEventArgs : EventArgs
