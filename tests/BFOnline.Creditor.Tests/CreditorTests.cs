@@ -8,6 +8,7 @@ using Newtonsoft.Json;
 using Syveza;
 using Syveza.BFOnline.Library.DTO;
 using Syveza.Tests.Shared;
+using static Syveza.Tests.Shared.Ui;
 using Xunit;
 
 namespace BFOnline.Creditor.Tests
@@ -46,34 +47,6 @@ namespace BFOnline.Creditor.Tests
         private void Creditors(params CreditorInfo[] list)
         {
             Api.Json["Creditor/GetCreditors"] = JsonConvert.SerializeObject(list);
-        }
-
-        private static T Get<T>(object o, string name)
-        {
-            return (T)o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance).GetValue(o);
-        }
-
-        /// <summary>Runs act, closing each modal dialog it opens; returns each dialog's type and caption.</summary>
-        private static List<string> Dialogs(Action act)
-        {
-            var seen = new List<string>();
-            var t = new Timer { Interval = 50 };
-            t.Tick += (s, e) =>
-            {
-                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList())
-                {
-                    seen.Add(f.GetType().Name + ": " + f.Text);
-                    f.DialogResult = DialogResult.Cancel;
-                }
-            };
-            t.Start();
-            try { act(); } finally { t.Dispose(); }
-            return seen.Distinct().ToList();
-        }
-
-        private static void Raise(Control c, string method, EventArgs e)
-        {
-            c.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(c, new object[] { e });
         }
 
         private CreditorControl Open(CreditorForm form, CreditorInfo cred)

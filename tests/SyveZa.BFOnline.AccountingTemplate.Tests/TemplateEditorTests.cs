@@ -6,6 +6,7 @@ using System.Reflection;
 using System.Windows.Forms;
 using Syveza;
 using Syveza.Tests.Shared;
+using static Syveza.Tests.Shared.Ui;
 using Xunit;
 using AccountingTemplateEntity = Syveza.Entities.AccountingTemplate;
 
@@ -33,34 +34,6 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
         {
             return new object[] { Guid.NewGuid().ToString(), DBNull.Value, name, vendor, "Vendor", "100", DBNull.Value, "False",
                 DateTime.Today.AddDays(startDays).ToString("s"), DateTime.Today.AddDays(endDays).ToString("s"), "False", DBNull.Value, active.ToString(), "tester", "False" };
-        }
-
-        private static T Get<T>(object o, string name)
-        {
-            return (T)o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance).GetValue(o);
-        }
-
-        private static void Raise(Control c, string method, EventArgs e)
-        {
-            c.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(c, new object[] { e });
-        }
-
-        /// <summary>Runs act, closing each modal dialog it opens; returns each dialog's type and caption.</summary>
-        private static List<string> Dialogs(Action act)
-        {
-            var seen = new List<string>();
-            var t = new Timer { Interval = 50 };
-            t.Tick += (s, e) =>
-            {
-                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList())
-                {
-                    seen.Add(f.GetType().Name + ": " + f.Text);
-                    f.DialogResult = DialogResult.Cancel;
-                }
-            };
-            t.Start();
-            try { act(); } finally { t.Dispose(); }
-            return seen.Distinct().ToList();
         }
 
         [Fact]
