@@ -23,7 +23,7 @@ Public NotInheritable Class Server
         probe.Start()
         Url = "http://127.0.0.1:" & CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim dir As String = Path.GetDirectoryName(GetType(Server).Assembly.Location)
         While Not Directory.Exists(Path.Combine(dir, "stubs", "BFOnlineServer"))
             dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
         End While
@@ -94,9 +94,6 @@ Public NotInheritable Class Server
             End If
         Catch ex As InvalidOperationException
         End Try
-        ' The client's connections to the server close now; their timers settle before the test
-        ' AppDomain unloads (Mono hangs unloading a domain while its timer thread reorders timers).
-        Threading.Thread.Sleep(250)
         _process.Dispose()
         Try
             Directory.Delete(_data, True)

@@ -26,7 +26,7 @@ namespace Syveza.Tests.Shared
             listener.Stop();
             Url = "http://127.0.0.1:" + port;
 
-            string dir = AppDomain.CurrentDomain.BaseDirectory;
+            string dir = Path.GetDirectoryName(typeof(ServerFixture).Assembly.Location);
             while (!Directory.Exists(Path.Combine(dir, "stubs", "BFOnlineServer"))) dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar));
             string dll = Path.Combine(dir, "stubs", "BFOnlineServer", "bin", "Debug", "net10.0", "BFOnlineServer.dll");
 
@@ -85,9 +85,6 @@ namespace Syveza.Tests.Shared
         public void Dispose()
         {
             try { if (!_process.HasExited) { _process.Kill(); _process.WaitForExit(); } } catch (InvalidOperationException) { }
-            // The client's connections to the server close now; their timers settle before the test
-            // AppDomain unloads (Mono hangs unloading a domain while its timer thread reorders timers).
-            System.Threading.Thread.Sleep(250);
             _process.Dispose();
             try { Directory.Delete(_data, true); } catch (IOException) { }
         }
