@@ -525,11 +525,13 @@ namespace DevExpress.XtraEditors
     /// <summary>
     /// A drop-down list hosted in a ComboBox. Items come from Properties.DataSource (DataTable,
     /// DataView, list or binding source): ValueMember gives EditValue, DisplayMember the text.
+    /// With a search mode and the text editor shown, typed text finds the first row whose display
+    /// text starts with it and completes it (the completion selected, so typing goes on over it).
     /// </summary>
     public class LookUpEditBase : PopupBaseEdit
     {
         internal readonly List<object> rows = new List<object>();
-        bool filling;
+        bool filling, picked, erasing;
         protected ComboBox Combo => (ComboBox)inner;
         public LookUpEditBase()
         {
@@ -540,20 +542,58 @@ namespace DevExpress.XtraEditors
                 int i = Combo.SelectedIndex;
                 SetValueFromInner(i >= 0 && i < rows.Count ? ValueOf(rows[i]) : null);
             };
+            Combo.TextChanged += (s, e) => { if (!filling && Combo.DropDownStyle == ComboBoxStyle.DropDown) Search(); };
+            Combo.KeyDown += (s, e) => erasing = e.KeyCode == Keys.Back || e.KeyCode == Keys.Delete;
+            Combo.SelectionChangeCommitted += (s, e) => picked = true;
             Combo.DropDown += (s, e) =>
             {
                 var c = new CancelEventArgs();
                 Properties.RaiseQueryPopUp(this, c);
                 if (c.Cancel) { BeginInvoke((Action)(() => Combo.DroppedDown = false)); return; }
                 IsPopupOpen = true;
+                picked = false;
                 Properties.RaisePopup(this);
             };
             Combo.DropDownClosed += (s, e) =>
             {
                 IsPopupOpen = false;
-                Properties.RaiseCloseUp(this, new CloseUpEventArgs(EditValue, true));
-                Properties.RaiseClosed(this, new ClosedEventArgs(PopupCloseMode.Normal));
+                // A row picked from the list closes it normally; otherwise it was cancelled. Closed
+                // comes once the list is gone, so a handler may move on and end this editor.
+                var mode = picked ? PopupCloseMode.Normal : PopupCloseMode.Cancel;
+                Properties.RaiseCloseUp(this, new CloseUpEventArgs(EditValue, picked));
+                BeginInvoke((Action)(() => { if (!IsDisposed) Properties.RaiseClosed(this, new ClosedEventArgs(mode)); }));
             };
+        }
+        /// <summary>
+        /// Completes the typed text with the first row whose display text starts with it. After
+        /// Backspace or Delete only a row shown exactly is chosen. Text that no row starts with is
+        /// refused (the last typed text comes back), unless the editor keeps typed text as its value.
+        /// </summary>
+        void Search()
+        {
+            string text = Combo.Text;
+            bool erased = erasing; erasing = false;
+            Func<string, int> find = t => t.Length == 0 ? -1 : rows.FindIndex(r => erased ? string.Equals(DisplayOf(r), t, StringComparison.CurrentCultureIgnoreCase) : DisplayOf(r).StartsWith(t, StringComparison.CurrentCultureIgnoreCase));
+            int i = find(text);
+            if (i < 0 && text.Length > 0 && !erased && !Properties.KeepsTypedText) i = find(text = typed);
+            filling = true;
+            try
+            {
+                if (i >= 0) { if (Combo.SelectedIndex != i) Combo.SelectedIndex = i; Combo.Text = DisplayOf(rows[i]); Combo.Select(text.Length, Combo.Text.Length - text.Length); }
+                else { if (Combo.SelectedIndex >= 0) Combo.SelectedIndex = -1; if (Combo.Text != text) Combo.Text = text; Combo.Select(text.Length, 0); }
+            }
+            finally { filling = false; }
+            typed = text;
+            SetValueFromInner(i >= 0 ? ValueOf(rows[i]) : text.Length > 0 && Properties.KeepsTypedText ? text : null);
+        }
+        string typed = "";
+        /// <summary>A key that opened this editor in a grid cell: typed into the text, or finds a row by its first letter.</summary>
+        public override void SendKey(object message, KeyPressEventArgs e)
+        {
+            if (char.IsControl(e.KeyChar)) return;
+            if (Combo.DropDownStyle == ComboBoxStyle.DropDown) { Combo.Text = e.KeyChar.ToString(); if (Combo.SelectionLength == 0) Combo.SelectionStart = Combo.Text.Length; return; }
+            int i = rows.FindIndex(r => DisplayOf(r).StartsWith(e.KeyChar.ToString(), StringComparison.CurrentCultureIgnoreCase));
+            if (i >= 0) Combo.SelectedIndex = i;
         }
         object filledFrom; int filledCount = -1; string filledMembers;
         protected override void OnPropertiesChanged()
@@ -570,7 +610,12 @@ namespace DevExpress.XtraEditors
         protected override Control CreateInner() => new ComboBox { FlatStyle = FlatStyle.Flat };
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemLookUpEditBase();
         public new RepositoryItemLookUpEditBase Properties => (RepositoryItemLookUpEditBase)base.Properties;
-        protected override void ApplyProperties() { Combo.Enabled = !Properties.ReadOnly; }
+        protected override void ApplyProperties()
+        {
+            Combo.Enabled = !Properties.ReadOnly;
+            var style = Properties.SearchesTypedText ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList;
+            if (Combo.DropDownStyle != style) { filling = true; try { Combo.DropDownStyle = style; } finally { filling = false; } ShowValue(EditValue); }
+        }
         internal object ValueOf(object row) => DX.GetValue(row, Properties.ValueMember);
         internal string DisplayOf(object row)
         {
@@ -597,10 +642,13 @@ namespace DevExpress.XtraEditors
             {
                 int idx = rows.FindIndex(r => DX.SameValue(ValueOf(r), value));
                 if (Combo.SelectedIndex != idx) Combo.SelectedIndex = idx;
+                // Typed text kept as the value shows as it is.
+                if (Combo.DropDownStyle == ComboBoxStyle.DropDown && idx < 0) Combo.Text = value == null || value == DBNull.Value ? "" : Convert.ToString(value);
+                typed = Combo.Text;
             }
             finally { filling = was; }
         }
-        public override string Text { get { return Combo.SelectedIndex >= 0 ? Combo.Text : (EditValue == null || EditValue == DBNull.Value ? Properties.NullText ?? "" : ""); } set { } }
+        public override string Text { get { return Combo.SelectedIndex >= 0 || Combo.DropDownStyle == ComboBoxStyle.DropDown ? Combo.Text : (EditValue == null || EditValue == DBNull.Value ? Properties.NullText ?? "" : ""); } set { } }
         public int ItemIndex
         {
             get { return Combo.SelectedIndex; }

@@ -340,6 +340,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         int lastRow = GridControl.InvalidRowHandle;
         GridColumn lastColumn;
         BaseEdit editor; int editRow; GridColumn editColumn; bool closing;
+        /// <summary>The editor that the grid's last key down opened: its key press is typed into it.</summary>
+        BaseEdit keyEditor;
         DataRowView pendingNew;
         /// <summary>A new item row: InitNewRow waits until its first editor opens, as the grid does.</summary>
         bool pendingInit;
@@ -432,7 +434,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.CellMouseDown += (s, e) => { if (editor != null && !(e.RowIndex == RowIndex(editRow) && e.ColumnIndex == editColumn?.dgv?.Index)) CloseEditor(); };
             g.DoubleClick += (s, e) => DoubleClick?.Invoke(this, e is MouseEventArgs m ? DXMouseEventArgs.GetMouseArgs(m) : e);
             g.Click += (s, e) => Click?.Invoke(this, e);
-            g.KeyDown += (s, e) => KeyDown?.Invoke(this, e);
+            g.KeyDown += (s, e) => { bool had = editor != null; KeyDown?.Invoke(this, e); keyEditor = had ? null : editor; };
             g.KeyUp += (s, e) => KeyUp?.Invoke(this, e);
             g.KeyPress += OnGridKeyPress;
             g.MouseDown += (s, e) => { MouseDown?.Invoke(this, DXMouseEventArgs.GetMouseArgs(e)); if (e.Button == MouseButtons.Right) ShowMenu(e.Location); };
@@ -446,10 +448,17 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.ColumnDisplayIndexChanged += (s, e) => { var c = ColumnOf(e.Column); if (updating == 0 && !syncing && c != null) ColumnPositionChanged?.Invoke(c, EventArgs.Empty); };
             g.Scroll += (s, e) => CloseEditor();
             g.DataError += (s, e) => e.ThrowException = false;
+            // The empty area below the rows stands for the new item row: a click there adds a row,
+            // focuses the cell of the column above the click and opens its editor, as a click on a
+            // cell does.
             g.MouseClick += (s, e) =>
             {
                 var hit = g.HitTest(e.X, e.Y);
-                if (hit.Type == DataGridViewHitTestType.None && e.Button == MouseButtons.Left && CanAddRows) AddNewRow();
+                if (hit.Type != DataGridViewHitTestType.None || e.Button != MouseButtons.Left || !CanAddRows) return;
+                g.Focus();
+                var column = VisibleColumns.FirstOrDefault(c => c.dgv != null && c.OptionsColumn.AllowFocus && g.GetColumnDisplayRectangle(c.dgv.Index, false) is Rectangle r && r.Left <= e.X && e.X < r.Right);
+                AddNewRow(column);
+                if (FocusedRowHandle == GridControl.NewItemRowHandle && column != null && CanEdit(column)) ShowEditor();
             };
             Bind();
         }
@@ -495,7 +504,9 @@ namespace DevExpress.XtraGrid.Views.Grid
                     bool bound = c.UnboundType == Data.UnboundColumnType.Bound && type != null;
                     c.dgv.DataPropertyName = bound ? c.FieldName : "";
                     c.dgv.Name = c.FieldName;
-                    c.dgv.HeaderText = c.Caption;
+                    c.dgv.HeaderText = c.OptionsColumn.ShowCaption ? c.Caption : "";
+                    // A column whose minimum and maximum widths meet keeps that width (a button column).
+                    if (c.MaxWidth > 0 && c.MaxWidth <= c.MinWidth) { c.dgv.AutoSizeMode = DataGridViewAutoSizeColumnMode.None; c.dgv.Resizable = DataGridViewTriState.False; c.dgv.MinimumWidth = Math.Max(2, c.MaxWidth); c.dgv.Width = c.MaxWidth; }
                     c.dgv.Visible = c.Visible;
                     c.dgv.ReadOnly = true;
                     c.dgv.ToolTipText = c.ToolTip ?? "";
@@ -507,12 +518,15 @@ namespace DevExpress.XtraGrid.Views.Grid
                     else if (type != null && !(c.ColumnEdit is RepositoryItemLookUpEditBase) && (type == typeof(decimal) || type == typeof(double) || type == typeof(int) || type == typeof(float) || type == typeof(long))) c.dgv.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
                 }
                 int order = 0;
-                foreach (var c in Columns.Where(c => c.Visible).OrderBy(c => c.VisibleIndex < 0 ? int.MaxValue : c.VisibleIndex).ThenBy(c => Columns.IndexOf(c)))
+                // Columns fixed to the left come first, those fixed to the right last.
+                foreach (var c in Columns.Where(c => c.Visible).OrderBy(c => c.Fixed == FixedStyle.Left ? 0 : c.Fixed == FixedStyle.Right ? 2 : 1).ThenBy(c => c.VisibleIndex < 0 ? int.MaxValue : c.VisibleIndex).ThenBy(c => Columns.IndexOf(c)))
                     if (c.dgv.DisplayIndex != order) c.dgv.DisplayIndex = Math.Min(order++, g.Columns.Count - 1); else order++;
                 g.ColumnHeadersVisible = OptionsView.ShowColumnHeaders;
                 ShowFindPanel(g);
                 g.MultiSelect = OptionsSelection.MultiSelect;
                 g.AutoSizeColumnsMode = OptionsView.ColumnAutoWidth ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None;
+                // Columns fitted to the width scroll no sideways (Mono's fill can leave a pixel over).
+                g.ScrollBars = OptionsView.ColumnAutoWidth ? ScrollBars.Vertical : ScrollBars.Both;
                 if (!Appearance.FocusedRow.BackColor.IsEmpty) g.DefaultCellStyle.SelectionBackColor = Appearance.FocusedRow.BackColor;
                 if (!Appearance.FocusedRow.ForeColor.IsEmpty) g.DefaultCellStyle.SelectionForeColor = Appearance.FocusedRow.ForeColor;
                 if (!Appearance.Row.BackColor.IsEmpty) g.DefaultCellStyle.BackColor = Appearance.Row.BackColor;
@@ -579,23 +593,40 @@ namespace DevExpress.XtraGrid.Views.Grid
                 if (g == null) return;
                 int i = RowIndex(value);
                 if (i < 0 || i >= g.Rows.Count) return;
-                var col = (FocusedColumn?.dgv != null && FocusedColumn.dgv.Visible) ? FocusedColumn.dgv.Index : FirstVisibleColumnIndex();
+                var focus = nextColumn ?? FocusedColumn; nextColumn = null;
+                var col = (focus?.dgv != null && focus.dgv.Visible) ? focus.dgv.Index : FirstVisibleColumnIndex();
                 if (col < 0) return;
                 try { g.CurrentCell = g.Rows[i].Cells[col]; } catch (InvalidOperationException) { }
+                Unscroll();
                 if (!OptionsSelection.MultiSelect) { g.ClearSelection(); g.Rows[i].Selected = true; }
             }
         }
+        /// <summary>Columns fitted to the width scroll no sideways (Mono's fill may leave a pixel over, and a focused cell scrolls into view).</summary>
+        void Unscroll()
+        {
+            var g = GridControl;
+            int first = FirstVisibleColumnIndex();
+            if (!OptionsView.ColumnAutoWidth || first < 0) return;
+            if (g.FirstDisplayedScrollingColumnIndex != first) g.FirstDisplayedScrollingColumnIndex = first;
+            if (g.HorizontalScrollingOffset != 0) g.HorizontalScrollingOffset = 0;
+        }
+        /// <summary>The column that the next row focus goes to (a click below the rows).</summary>
+        GridColumn nextColumn;
         int FirstVisibleColumnIndex() => GridControl.Columns.Cast<DataGridViewColumn>().Where(c => c.Visible).OrderBy(c => c.DisplayIndex).Select(c => c.Index).DefaultIfEmpty(-1).First();
         public new GridColumn FocusedColumn
         {
             get { var g = GridControl; return g?.CurrentCell != null ? ColumnOf(g.Columns[g.CurrentCell.ColumnIndex]) ?? base.FocusedColumn : base.FocusedColumn; }
             set
             {
+                // A column that takes no focus is not focused; the open editor closes first (its value
+                // is posted while its own column is still the focused one), and stays open if it is invalid.
+                if (value != null && !value.OptionsColumn.AllowFocus) return;
+                if (editor != null && editColumn != value && !CloseEditor()) return;
                 base.FocusedColumn = value;
                 var g = GridControl;
                 if (g == null || value?.dgv == null || !value.dgv.Visible || g.CurrentCell == null) return;
-                if (editor != null) CloseEditor();
                 try { g.CurrentCell = g.Rows[g.CurrentCell.RowIndex].Cells[value.dgv.Index]; } catch (InvalidOperationException) { }
+                Unscroll();
             }
         }
         void OnCurrentCellChanged()
@@ -740,15 +771,18 @@ namespace DevExpress.XtraGrid.Views.Grid
 
         // ----- adding and deleting rows -----
         /// <summary>Adds a pending row at the end of the list and focuses it (the new item row).</summary>
-        public void AddNewRow()
+        public void AddNewRow() { AddNewRow(null); }
+        void AddNewRow(GridColumn column)
         {
-            if (pendingNew != null) { FocusedRowHandle = GridControl.NewItemRowHandle; return; }
-            if (!(list is IBindingList bl) || !bl.AllowNew) return;
+            nextColumn = column;
+            if (pendingNew != null) { FocusedRowHandle = GridControl.NewItemRowHandle; nextColumn = null; return; }
+            if (!(list is IBindingList bl) || !bl.AllowNew) { nextColumn = null; return; }
             CloseEditor();
             var item = bl.AddNew();
             pendingNew = item as DataRowView;
             if (pendingNew == null) { FocusedRowHandle = list.IndexOf(item); InitNewRow?.Invoke(this, new InitNewRowEventArgs(FocusedRowHandle)); return; }
             FocusedRowHandle = GridControl.NewItemRowHandle;
+            nextColumn = null;
             lastRow = GridControl.NewItemRowHandle;
             pendingInit = true;
         }
@@ -1026,7 +1060,15 @@ namespace DevExpress.XtraGrid.Views.Grid
         internal bool HandleGridKey(Keys keyData)
         {
             var key = keyData & Keys.KeyCode;
-            if (editor != null) return false;
+            if (editor != null)
+            {
+                // Keys the open editor passes on (Tab, Enter, Escape; an open drop-down list takes its own)
+                // end the edit here, before the grid moves on by itself.
+                if (editor is PopupBaseEdit p && p.IsPopupOpen) return false;
+                if (key == Keys.Escape) { HideEditor(); return true; }
+                if (key == Keys.Enter || (key == Keys.Tab && OptionsNavigation.UseTabKey)) { if (CloseEditor()) Step(key == Keys.Tab || OptionsNavigation.EnterMoveNextColumn, (keyData & Keys.Shift) != 0); return true; }
+                return false;
+            }
             if (key == Keys.F2 || (key == Keys.Enter && (keyData & Keys.Modifiers) == 0 && OptionsBehavior.Editable && CanEdit(FocusedColumn))) { ShowEditor(); return editor != null || key == Keys.F2; }
             if (key == Keys.Down && FocusedRowHandle == RowCount - 1 && CanAddRows) { AddNewRow(); return true; }
             if (key == Keys.Tab && OptionsNavigation.UseTabKey) { Step(true, (keyData & Keys.Shift) != 0); return true; }
@@ -1035,7 +1077,9 @@ namespace DevExpress.XtraGrid.Views.Grid
         void OnGridKeyPress(object sender, KeyPressEventArgs e)
         {
             KeyPress?.Invoke(this, e);
-            if (e.Handled || editor != null || char.IsControl(e.KeyChar)) return;
+            var opened = keyEditor; keyEditor = null;
+            if (e.Handled || char.IsControl(e.KeyChar) || (editor != null && editor != opened)) return;
+            // The typed key opens the editor (unless the key down already did) and goes into it.
             ShowEditor();
             if (editor != null) { editor.SendKey(null, e); e.Handled = true; }
         }

@@ -342,6 +342,10 @@ namespace DevExpress.XtraEditors.Repository
         public event LookUpEditAutoSearchCompleteEventHandler AutoSearchComplete;
         public event LookUpEditAutoSuggestCompleteEventHandler AutoSuggestComplete;
         public event EventHandler ProcessNewValue;
+        /// <summary>Typed text searches the list (a search mode is set and the text editor shown).</summary>
+        internal virtual bool SearchesTypedText => false;
+        /// <summary>Typed text that no row's display text starts with stays as the value.</summary>
+        internal virtual bool KeepsTypedText => false;
         internal void RaiseAutoSearchComplete(object sender, LookUpEditAutoSearchCompleteEventArgs e) { AutoSearchComplete?.Invoke(sender, e); }
         internal void RaiseAutoSuggestComplete(object sender, LookUpEditAutoSuggestCompleteEventArgs e) { AutoSuggestComplete?.Invoke(sender, e); }
         /// <summary>The display text of a value: its row's DisplayMember, or NullText.</summary>
@@ -371,6 +375,8 @@ namespace DevExpress.XtraEditors.Repository
         public SearchMode SearchMode { get; set; }
         public bool UseDropDownRowsAsMaxCount { get; set; }
         public DefaultBoolean AcceptEditorTextAsNewValue { get; set; }
+        internal override bool SearchesTypedText => SearchMode != SearchMode.None && SearchMode != SearchMode.OnlyInPopup && TextEditStyle == TextEditStyles.Standard;
+        internal override bool KeepsTypedText => SearchMode == SearchMode.AutoSuggest || AcceptEditorTextAsNewValue == DefaultBoolean.True;
         /// <summary>A column for each property of the data source's rows.</summary>
         public void PopulateColumns()
         {
@@ -384,6 +390,8 @@ namespace DevExpress.XtraEditors.Repository
     {
         public XtraGrid.Views.Grid.GridView View { get; set; } = new XtraGrid.Views.Grid.GridView();
         public GridLookUpSearchMode SearchMode { get; set; }
+        internal override bool SearchesTypedText => SearchMode != GridLookUpSearchMode.None && TextEditStyle == TextEditStyles.Standard;
+        internal override bool KeepsTypedText => SearchMode == GridLookUpSearchMode.AutoSuggest;
         public FindMode FindMode { get; set; }
         public void PopulateViewColumns()
         {

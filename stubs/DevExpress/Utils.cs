@@ -426,8 +426,9 @@ namespace DevExpress.Utils.Layout
             {
                 var r = Rows[i];
                 // A row holding a docked control takes the height that control had when it was added
-                // (docked to its top or bottom) or the panel's height (docked to fill it).
-                var docked = r.SizeType == SizeType.Absolute ? Controls.Cast<Control>().FirstOrDefault(c => c.Dock != DockStyle.None && GetRow(c) == i && heights.ContainsKey(c)) : null;
+                // (docked to its top or bottom) or the panel's height (the panel's only control, docked
+                // to fill it); a control filling one cell among others keeps the row's own height.
+                var docked = r.SizeType == SizeType.Absolute ? Controls.Cast<Control>().FirstOrDefault(c => c.Dock != DockStyle.None && GetRow(c) == i && heights.ContainsKey(c) && (c.Dock != DockStyle.Fill || Controls.Count == 1)) : null;
                 float height = docked == null ? (r.SizeType == SizeType.Percent ? r.Height * 100 : r.Height) : (docked.Dock == DockStyle.Fill ? ClientSize.Height : heights[docked]) + docked.Margin.Vertical;
                 RowStyles.Add(new RowStyle(r.SizeType, r.Visible ? height : 0));
             }
