@@ -1150,8 +1150,7 @@ namespace SyveZa.BatchFlow4.Interface
                                 }
                             }
 
-                            // In this branch the missing-payment window reuses the deactivation
-                            // text, filled in with MissingPaymentDaysLeft.
+                            // The missing-payment window shows the unpaid invoice text, as for an invoice company.
                             if (Convert.ToInt32(Syveza.SharedSession.Session.ApiClient.Token.MissingPaymentDaysLeft) <= 5 &&
                                 Convert.ToInt32(Syveza.SharedSession.Session.ApiClient.Token.MissingPaymentDaysLeft) > -1)
                             {
@@ -1160,8 +1159,8 @@ namespace SyveZa.BatchFlow4.Interface
                                     Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("ADMIN").Execute
                                     )
                                 {
-                                    DialogControl dialog = OpenDialog(Syveza.SharedSession.Session.Translate.GetText("WARNING"),
-                                        Syveza.SharedSession.Session.Translate.GetText("BATCHWEB_LBL_DEACTIVATION_DAYS_LEFT").Replace("{0}",
+                                    DialogControl dialog = OpenDialog(Syveza.SharedSession.Session.Translate.GetText("UNPAID_INVOICE_HEADER"),
+                                        Syveza.SharedSession.Session.Translate.GetText("UNPAID_INVOICE_COMPANY_MESSAGE").Replace("{0}",
                                         Syveza.SharedSession.Session.ApiClient.Token.MissingPaymentDaysLeft),
                                         null, null);
                                     dialog.BringToFront();
