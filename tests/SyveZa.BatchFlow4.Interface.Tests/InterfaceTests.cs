@@ -3,6 +3,7 @@ using DevExpress.XtraEditors;
 using Syveza.BFOnline.Library.DTO;
 using SyveZa.BatchFlow4.Interface.Controls;
 using SyveZa.BatchFlow4.Interface.Controls.Dashboard;
+using SyveZa.BatchFlow4.Interface.Filters.BackgroundFilter;
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -104,6 +105,45 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 // The blur layer is gone for good: under Mono a removed picture box still paints.
                 Assert.True(blur.IsDisposed);
                 Assert.True(Get<Control>(form, "layoutControl1").Enabled);
+            }
+        }
+
+        [Fact]
+        public void LoginWithoutAServerShowsTheInvalidLoginText()
+        {
+            var closed = new System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0);
+            closed.Start();
+            Session.ApiClient.ApiUrl = "http://127.0.0.1:" + ((System.Net.IPEndPoint)closed.LocalEndpoint).Port + "/";
+            closed.Stop();
+            using (var form = new LoginForm())
+            {
+                form.Show();
+                Get<TextEdit>(form, "txtEmail").Text = "anna@example.com";
+                Get<TextEdit>(form, "txtPassword").Text = "secret";
+                Call(form, "loginButton_Click", form, EventArgs.Empty);
+
+                var lblErrorText = Get<LabelControl>(form, "lblErrorText");
+                Assert.True(lblErrorText.Visible);
+                Assert.Equal(Session.Translate.GetText("INVALID_LOGIN"), lblErrorText.Text);
+            }
+        }
+
+        [Fact]
+        public void BlurSoftensAnEdgeAndLeavesEvenAreas()
+        {
+            using (var bitmap = new Bitmap(20, 10))
+            {
+                using (var g = Graphics.FromImage(bitmap))
+                {
+                    g.Clear(Color.White);
+                    g.FillRectangle(Brushes.Black, 0, 0, 10, 10);
+                }
+                BitmapFilter.GaussianBlur(bitmap, 1);
+
+                Assert.Equal(Color.Black.ToArgb(), bitmap.GetPixel(2, 5).ToArgb());
+                Assert.Equal(Color.White.ToArgb(), bitmap.GetPixel(17, 5).ToArgb());
+                Assert.InRange(bitmap.GetPixel(9, 5).R, 1, 254);
+                Assert.InRange(bitmap.GetPixel(10, 5).R, 1, 254);
             }
         }
 
