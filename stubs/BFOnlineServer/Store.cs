@@ -1,5 +1,5 @@
 // Stand-in for the BFOnline SQL Server databases: the server database and one database per company,
-// kept as SQLite files. Procedures are SQL text from Data/procs.sql; every answer is built as a
+// kept as SQLite files. Procedures are SQL text from Data/procs.sql (and procs.AREA.sql); every answer is built as a
 // DataSet whose column types come from the declared SQL Server types of the tables.
 using System.Data;
 using System.Globalization;
@@ -41,10 +41,14 @@ sealed class Store
         _scripts = scriptDir;
         _data = dataDir;
         Directory.CreateDirectory(_data);
-        LoadProcs(File.ReadAllText(Path.Combine(_scripts, "procs.sql")));
-        LoadRoutes(File.ReadAllText(Path.Combine(_scripts, "routes.sql")));
+        LoadProcs(Script("procs"));
+        LoadRoutes(Script("routes"));
         if (!File.Exists(ServerFile)) Seed();
     }
+
+    /// <summary>NAME.sql, then each area's NAME.AREA.sql in name order, as one text.</summary>
+    string Script(string name) => string.Join("\n", new[] { Path.Combine(_scripts, name + ".sql") }
+        .Concat(Directory.GetFiles(_scripts, name + ".*.sql").OrderBy(f => f, StringComparer.Ordinal)).Select(File.ReadAllText));
 
     string ServerFile => Path.Combine(_data, "server.db");
     string CompanyFile(string serial) => Path.Combine(_data, "company-" + Regex.Replace(serial ?? "", "[^A-Za-z0-9_-]", "") + ".db");
@@ -96,20 +100,20 @@ sealed class Store
 
     // ---------------------------------------------------------------- seed
 
-    /// <summary>Builds server.db and one file per company from schema-*.sql and seed.sql.</summary>
+    /// <summary>Builds server.db and one file per company from schema-*.sql and seed.sql (with their areas' files).</summary>
     void Seed()
     {
         var sections = new Dictionary<string, StringBuilder>(StringComparer.OrdinalIgnoreCase);
         string current = null;
-        foreach (var line in File.ReadAllLines(Path.Combine(_scripts, "seed.sql")))
+        foreach (var line in Script("seed").Split('\n'))
         {
             var m = Regex.Match(line, @"^--\s*database:\s*(\S+)");
-            if (m.Success) { current = m.Groups[1].Value; sections[current] = new StringBuilder(); continue; }
+            if (m.Success) { current = m.Groups[1].Value; if (!sections.ContainsKey(current)) sections[current] = new StringBuilder(); continue; }
             if (current != null) sections[current].AppendLine(line);
         }
         using (var s = OpenServer())
         {
-            Exec(s, File.ReadAllText(Path.Combine(_scripts, "schema-server.sql")));
+            Exec(s, Script("schema-server"));
             Exec(s, sections["server"].ToString());
         }
         List<string> serials;
@@ -121,7 +125,7 @@ sealed class Store
             using var r = cmd.ExecuteReader();
             while (r.Read()) serials.Add(r.GetString(0));
         }
-        var companySchema = File.ReadAllText(Path.Combine(_scripts, "schema-company.sql"));
+        var companySchema = Script("schema-company");
         foreach (var serial in serials)
         {
             using var c = Open(CompanyFile(serial), ServerFile);
