@@ -106,7 +106,8 @@ CREATE TABLE EditColumns (
   SearchEditColumn NVARCHAR(100)
 );
 
--- Invoices (and, in a contract archive, contracts).
+-- Invoices (and, in a contract archive, contracts). The order matters: 012 ctrlFrontpageFields reads
+-- the flow status as column 16 of the invoice row.
 CREATE TABLE Items (
   Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY,
   DocId INT UNIQUE,
@@ -116,17 +117,18 @@ CREATE TABLE Items (
   InvoiceNo NVARCHAR(50),
   InvoiceDate DATETIME,
   PaymentDate DATETIME,
+  Forfalds_dato DATETIME,                             -- due date (012 CtrlField.SetCreditor)
   Belob DECIMAL(18,2),
   CurrencyCode NVARCHAR(5) DEFAULT 'DKK',
   IsCreditNote BIT NOT NULL DEFAULT 0,
   ERP_Export BIT NOT NULL DEFAULT 0,
   Owner NVARCHAR(200),
-  FlowStatus INT NOT NULL DEFAULT 0,
   DocumentType INT NOT NULL DEFAULT 0,                -- DocumentTypes.Id
+  Note NVARCHAR(2000) DEFAULT '',
+  FlowStatus INT NOT NULL DEFAULT 0,
   FlowId UNIQUEIDENTIFIER COLLATE NOCASE,
   CurrentFlowId UNIQUEIDENTIFIER COLLATE NOCASE,
   AccountingStatus INT,
-  Note NVARCHAR(2000) DEFAULT '',
   LockedBy NVARCHAR(200),
   LockedDate DATETIME,
   PaperflowId NVARCHAR(50) NOT NULL DEFAULT '',

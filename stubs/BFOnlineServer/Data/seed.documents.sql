@@ -1,0 +1,17 @@
+-- database: 10001
+-- Quick search above the invoice list: "#" is the term typed (011 ctrlDataList TextBox_QuickSearch).
+INSERT INTO Configuration (KeyName, KeyValue) VALUES
+  ('LISTFILTER_STRING_V2', 'Kreditor LIKE ''%#%'' OR KreditorNo LIKE ''%#%'' OR InvoiceNo LIKE ''%#%'' OR Note LIKE ''%#%'''),
+  ('LISTFILTER_NUMBER', 'DocId = # OR Belob = # OR InvoiceNo = ''#'' OR KreditorNo = ''#''');
+-- A creditor picked in the fields fills these invoice columns.
+INSERT INTO ColumnMappings (Name, oioPropertyName, ItemColumnName) VALUES
+  ('CRED', 'Name', 'Kreditor'), ('CRED', 'CreditorNumber', 'KreditorNo'), ('CRED', 'CurrencyCode', 'CurrencyCode');
+INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
+  SELECT column1, 'Forfalds_dato', 'Due date', 'DATE', 0, 11, 0, 'LEFT' FROM (VALUES ('INBOX'), ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
+UPDATE Items SET Forfalds_dato = PaymentDate;
+INSERT INTO FlowStatuses (Id, FlowStatusName) VALUES (0, 'Not in flow'), (1, 'In flow'), (2, 'Flow cancelled'), (3, 'Declined'), (4, 'Accepted'),
+  (5, 'Waiting'), (6, 'Deleted'), (7, 'Exported'), (8, 'Paid'), (9, 'Archived'), (10, 'Ready for export'), (11, 'Export failed');
+INSERT INTO DubParams (ColumnName, SortOrder) VALUES ('DocumentType', 1), ('InvoiceDate', 2), ('Belob', 3);
+-- A creditor invoicing in euro, for the creditor picked in the fields.
+INSERT INTO Creditors (Id, CreditorNumber, CVR, Name, Address1, ZipCode, City, Country, CountryCode, PaymentDays, CurrencyCode, DefaultAccount) VALUES
+  ('77777777-0000-0000-0000-000000005004', '5004', '', 'Hanse Papier GmbH', 'Speicherstadt 7', '20457', 'Hamburg', 'Germany', 'DE', 45, 'EUR', '2200');
