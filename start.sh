@@ -14,8 +14,8 @@ wm=
 if command -v openbox >/dev/null; then openbox >/dev/null 2>&1 & wm=$!; fi
 trap 'kill $server $wm 2>/dev/null' EXIT
 until curl -s -o /dev/null "http://127.0.0.1:$port/"; do sleep 0.5; done
-settings=~/.local/share/SyveZa.BatchFlow4.Interface/SyveZa.BatchFlow4.Interface/1.0.0
+settings=~/.local/share/BFOnline/BFOnline/1.0.0
 mkdir -p "$settings"
 printf 'http://127.0.0.1:%s\r\n1\r\n' "$port" > "$settings/bfonlineserver.txt"
 cd 010_SyveZaBatchFlow4Interface/src/bin/Debug
-MONO_IOMAP=all mono SyveZa.BatchFlow4.Interface.exe
+MONO_IOMAP=all mono BFOnline.exe
