@@ -243,7 +243,7 @@ Partial Public Class ctrlMainMenu
         frm.ShowDialog(Me)
     End Sub
 
-    Private Sub DetatchToolStripMenuItem_Click(ByVal Sender As Object, ByVal Argument As System.EventArgs) Handles btnDetatchDocument.Click
+    Private Sub DetatchToolStripMenuItem_Click(ByVal Sender As Object, ByVal Argument As System.EventArgs)
         ' A Static local in an instance method keeps one detached window per menu instance. Each
         ' click reinitialises and reshows that same window instead of opening a new one.
         Static Done As New frmDetatchedDocument
@@ -642,81 +642,7 @@ Partial Public Class ctrlMainMenu
         frm.ShowDialog()
     End Sub
 
-#Region "Documents menu"
-    ''' <summary>
-    ''' The Documents menu acts on the invoice shown, as the list's buttons do on the selected rows.
-    ''' </summary>
-    Private Sub btnApprove_Click(sender As Object, e As EventArgs) Handles btnApprove.Click
-        Session.Flow.ApproveDocument(Session.Invoices.CurrentRowId)
-        DocumentChanged()
-    End Sub
-
-    Private Sub btnDecline_Click(sender As Object, e As EventArgs) Handles btnDecline.Click
-        Session.Flow.DeclineDocument(Session.Invoices.CurrentRowId)
-        DocumentChanged()
-    End Sub
-
-    Private Sub btnAssign_Click(sender As Object, e As EventArgs) Handles btnAssign.Click
-        Using frm As New Syveza.BFOnline.Controls.frmSelectUser
-            If frm.ShowDialog(Me) <> DialogResult.Yes OrElse frm.SelectedUser Is Nothing Then Return
-            Session.Flow.FlowTo(frm.SelectedUser.login, Session.Invoices.CurrentRowId, Syveza.FlowToUserMethod.OnlyOneOwner)
-        End Using
-        DocumentChanged()
-    End Sub
-
-    ''' <summary>
-    ''' Exports the invoice shown as CSV, laid out by the export profile named as the folder's view
-    ''' profile.
-    ''' </summary>
-    Private Sub ExportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportToolStripMenuItem.Click
-        Dim row As DataRow = Session.Invoices.CurrentRow
-        If row Is Nothing Then Return
-        Dim data As New DataSet
-        data.Tables.Add(row.Table.Clone())
-        data.Tables(0).ImportRow(row)
-        Using frm As New Form With {.Text = ExportToolStripMenuItem.Text, .Size = New Size(800, 400)}
-            Dim ct As New ctrlCSVExport With {.Dock = DockStyle.Fill}
-            frm.Controls.Add(ct)
-            ct.Initialize(Session.Invoices.CurrentTreeItem.ViewProfileName, data)
-            AddHandler ct.onExported, AddressOf frm.Close
-            frm.ShowDialog(Me)
-        End Using
-        DocumentChanged()
-    End Sub
-
-    Private Sub btnArchive_Click(sender As Object, e As EventArgs) Handles btnArchive.Click
-        Session.Flow.SetItemFlowStatus(Session.Invoices.CurrentRowId, Syveza.FlowStatus.Archived)
-        DocumentChanged()
-    End Sub
-
-    Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
-        Session.Flow.SetItemFlowStatus(Session.Invoices.CurrentRowId, Syveza.FlowStatus.Deleted)
-        Session.Flow.AddHistoryEvent(Session.Invoices.CurrentRowId, Syveza.HistoryEvent.Deleted, "")
-        DocumentChanged()
-    End Sub
-
-    Private Sub FilterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FilterToolStripMenuItem.Click
-        OpenSearchWindow(Me)
-    End Sub
-
-    Private Sub PropertiesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PropertiesToolStripMenuItem.Click
-        Using frm As New Syveza.BFOnline.Controls.frmFileProperties
-            frm.Initialize(Session.Invoices.CurrentRowId)
-            frm.ShowDialog(Me)
-        End Using
-    End Sub
-
-    Private Sub DocumentChanged()
-        Session.Invoices.ReloadTreeMenuRowCounts()
-        Session.Invoices.FireonReloadCurrentList()
-    End Sub
-#End Region
-
 #Region "Administration lists"
-    Private Sub btnNotifications_Click(sender As Object, e As EventArgs) Handles btnNotifications.Click
-        ShowList("p_NotificationHeaders_Get")
-    End Sub
-
     Private Sub SpListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SpListToolStripMenuItem.Click
         ShowList("p_SpLists_Get")
     End Sub

@@ -19,7 +19,7 @@ using DevExpress.XtraGrid.Views.Grid.ViewInfo;
 using System.Drawing;
 using static Syveza.SharedSession;
 using SyveZa.BatchFlow4.Interface.DTO;
-using SyveZa.BatchFlow4.Interface.Custom;
+using SyveZa.BatchFlow4.Controls.Controls;
 using DevExpress.XtraEditors;
 
 namespace SyveZa.BatchFlow4.Interface.Controls
