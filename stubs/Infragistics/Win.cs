@@ -125,6 +125,8 @@ namespace Infragistics.Shared
         private readonly Dictionary<string, string> _strings = new Dictionary<string, string>();
 
         public void SetCustomizedString(string name, string value) { _strings[name] = value; }
+        /// <summary>The string set under the name, else the grid's own.</summary>
+        internal string Text(string name, string own) { return _strings.TryGetValue(name, out var s) && !string.IsNullOrEmpty(s) ? s : own; }
     }
 }
 

@@ -17,7 +17,7 @@ namespace ContractArchive.Tests
     /// Job 8: the contract archive company 20001, opened as the company selection opens it, against
     /// the server stand-in with fresh data.
     /// </summary>
-    public class ContractJobTests : IDisposable
+    public partial class ContractJobTests : IDisposable
     {
         static readonly Guid Cleaning = new Guid("88888888-0000-0000-0000-000000020001");
         readonly ServerFixture _server = new ServerFixture();
