@@ -2,9 +2,9 @@ Imports System.Data.SqlClient
 Imports Syveza.Invoices
 
 ''' <summary>
-''' Holds the creditors for one session. Without deprecated, loading, saving and cache clearing only
-''' raise events for handlers to do the work. With deprecated, creditors are fetched from the
-''' service into _Items and turned into a DataSet here.
+''' Holds the creditors for one session. Without deprecated, loading, saving and cache clearing
+''' raise events for handlers to do the work, and _Items is made from what the handlers loaded. With
+''' deprecated, creditors are fetched from the service into _Items and turned into a DataSet here.
 ''' </summary>
 Public Class Creditors
 
@@ -280,8 +280,8 @@ Public Class Creditors
     Public Function Item(ByVal id As Guid, Optional ByVal deprecated As Boolean = False) As Syveza.Entities.Creditor
         Try
 
-            ' With deprecated False, this only raises LoadDataEvent and then searches whatever
-            ' _Items already holds. An id not in the list returns Nothing.
+            ' With deprecated False, this raises LoadDataEvent and searches the creditors its
+            ' handlers loaded. An id not in the list returns Nothing.
             LoadItems(deprecated)
             For Each cred As Syveza.Entities.Creditor In _Items
                 If cred.id = id Then
@@ -308,8 +308,10 @@ Public Class Creditors
     Public Sub LoadItems(Optional ByVal deprecated As Boolean = False)
 
         If Not deprecated Then
+            ' The handlers load the creditors into CachedItems; the list is made from those below.
             RaiseEvent LoadDataEvent()
-        Else
+            _Items = Nothing
+        End If
             Try
 
                 ' Fetching happens only while _Items is Nothing. The list is created before
@@ -320,7 +322,7 @@ Public Class Creditors
 
                     Dim Creditors As List(Of BFOnline.Library.DTO.CreditorInfo)
 
-                    Creditors = _session.ApiClient.GetCreditors(Nothing)
+                    Creditors = If(deprecated, _session.ApiClient.GetCreditors(Nothing), CachedItems)
 
                     For Each dsRow As BFOnline.Library.DTO.CreditorInfo In Creditors
 
@@ -541,7 +543,6 @@ Public Class Creditors
                 ' stay in _Items.
                 _session.Exceptions.Report("Creditors.LoadItems():" & ex.Message, ex)
             End Try
-        End If
     End Sub
 
     Public Function GetByNumber(ByVal number As String) As BFOnline.Library.DTO.CreditorInfo
@@ -616,9 +617,9 @@ Public Class Creditors
             ' Only the first matching row is used when several creditors match.
             Row = ds.Tables(0).Rows.Item(0)
             oCreditorID = Row("id")
-            ' This resolves through the session's Creditors with deprecated False, which only
-            ' raises LoadDataEvent before searching. A non-Guid or DBNull id lands in the Catch
-            ' and returns Nothing.
+            ' This resolves through the session's Creditors with deprecated False, which raises
+            ' LoadDataEvent before searching. A non-Guid or DBNull id lands in the Catch and
+            ' returns Nothing.
             oCreditor = _session.Creditors.Item(oCreditorID, False)
             Return oCreditor
 

@@ -26,6 +26,9 @@ namespace SyveZa.BatchFlow4.Interface
             // the server named there is where the login window logs in.
             Syveza.SharedSession.Session.Documents.LocalUserAppDataPath = Application.LocalUserAppDataPath;
             Syveza.SharedSession.Session.ApiClient.ApiUrl = Syveza.SharedSession.Session.Configuration.GetConnectionString();
+            // An exception a handler leaves shows .NET's dialog and the program carries on; Mono, which
+            // counts no session as interactive, would end the program instead.
+            Application.ThreadException += (sender, e) => new ThreadExceptionDialog(e.Exception).ShowDialog();
             Application.Run(new LoginForm());
         }
     }

@@ -70,6 +70,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
         var counts = Regex.Match(path, @"^api/User/GetDocumentCounts/([^/]+)$", RegexOptions.IgnoreCase);
         if (counts.Success && session != null) { await DocumentCounts(ctx, session, counts.Groups[1].Value); return; }
 
+        if (await Tools.TryAnswer(ctx, path, values, store, session?.Serial)) return;
         if (session?.Serial != null && await CustomLists.TryAnswer(ctx, path, values, store, session.Serial)) return;
 
         var apiPath = path.StartsWith("api/", StringComparison.OrdinalIgnoreCase) ? path[4..] : path;

@@ -9,10 +9,6 @@
 -- answer one empty table.
 
 -- ============================================================ configuration, language, users
--- proc p_Getconfiguration
-SELECT KeyName AS keyname, KeyValue AS keyvalue FROM Configuration;
--- proc p_GetconfigurationUserEditable
-SELECT KeyName AS keyname, KeyValue AS keyvalue FROM Configuration WHERE UserEditable = 1;
 -- proc p_SetKeyValue(@KeyName nvarchar, @KeyValue nvarchar)
 INSERT INTO Configuration (KeyName, KeyValue) VALUES (@KeyName, @KeyValue)
   ON CONFLICT (KeyName) DO UPDATE SET KeyValue = excluded.KeyValue;
@@ -323,8 +319,6 @@ DELETE FROM Creditors WHERE Id = @id;
 SELECT i.Id, i.DocId, i.InvoiceNo, i.InvoiceDate, i.Belob, i.FlowStatus FROM Items i JOIN Creditors c ON c.CreditorNumber = i.KreditorNo WHERE c.Id = @id ORDER BY i.DocId DESC;
 -- proc p_Creditor_GetByInvoiceEmail(@Email nvarchar)
 SELECT Id AS id FROM Creditors WHERE InvoiceEmail = @Email COLLATE NOCASE;
--- proc p_InterCompanyAccounts_Get
-SELECT '' AS Account, '' AS Name WHERE 0;
 
 -- ============================================================ contract archive
 -- proc p_Contract_Get_DesktopAlarms
@@ -346,7 +340,7 @@ INSERT INTO DesktopAlarms (ItemId, AlarmType, Discarded) VALUES (@Item, @AlarmTy
 -- proc p_Configuration_Get(@KeyName nvarchar) server
 SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @KeyName;
 -- proc p_Customers_Get_Connection(@SerialNumber nvarchar) server
-SELECT 0 AS [UsesInvoiceSplit:bit], 0 AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
+SELECT 0 AS [UsesInvoiceSplit:bit], UsesNovemberFirst AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
 -- proc p_getDatabase(@Serialnumber nvarchar) server
 SELECT '127.0.0.1' AS server, 0 AS port, DisplayName AS displayname, Name AS Customername FROM Customers WHERE Serial = @Serialnumber;
 -- proc p_GetCurrencyRates server

@@ -72,7 +72,7 @@ SELECT 1 WHERE 0;
 -- route POST Message/{messageId}/UpdateUserStatus/{status} ok server
 SELECT 1;
 -- route GET Configuration/{key} scalar server
-SELECT coalesce((SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @key), '');
+SELECT coalesce((SELECT replace(KeyValue, '{ServerUrl}', @ServerUrl) FROM ServerConfiguration WHERE KeyName = @key), '');
 -- route GET OutOfOffice/GetAll object server
 SELECT 0 AS [Active:bit], 0 AS [Unlimited:bit], '[]' AS [companyDeputies:json];
 
@@ -185,8 +185,6 @@ SELECT lc.Id, lc.ListProfileId, lc.Columnname AS ColumnName, lc.DefaultValue, lc
   FROM ListColumns lc JOIN ListProfiles p ON p.Id = lc.ListProfileId WHERE p.Name = @name COLLATE NOCASE ORDER BY lc.DisplayIndex;
 -- route POST match/ResetInvoiceMatch/{ItemId} ok company
 SELECT 1;
--- route GET NovemberFirst/ApproveUrlGet scalar company
-SELECT '';
 
 -- ============================================================ approval flow
 -- Start a flow: the profile's first approver owns the invoice.

@@ -22,7 +22,7 @@ INSERT INTO FolderCountActions (UserId, CompanyId, SortOrder, Color, Action) VAL
 ('22222222-0000-0000-0000-000000000001', '11111111-0000-0000-0000-000000010001', 2, '#2E7D32', 'INBOX'), ('22222222-0000-0000-0000-000000000001', '11111111-0000-0000-0000-000000010001', 1, '#1565C0', 'ALL'), ('22222222-0000-0000-0000-000000000002', '11111111-0000-0000-0000-000000010001', 1, '#2E7D32', 'INBOX');
 INSERT INTO Languages (Id, Description, Culture) VALUES ('UK', 'English', 'en'), ('DK', 'Dansk', 'da');
 INSERT INTO ServerConfiguration (KeyName, KeyValue) VALUES ('ApiUrl', ''), ('AllwaysMasterApi', '0'), ('HUB_CONNECTION_URL', ''),
-  ('NEWSLETTER_LINK', ''), ('SURVEY_LINK_DK', ''), ('SURVEY_LINK_EN', ''), ('SUPPORT_LINK', ''), ('UpdateUrl', '');
+  ('NEWSLETTER_LINK', ''), ('SURVEY_LINK_DK', ''), ('UpdateUrl', '');
 INSERT INTO CountryCodes (Code, Country) VALUES ('DK', 'Denmark'), ('SE', 'Sweden'), ('NO', 'Norway'), ('DE', 'Germany'), ('GB', 'United Kingdom');
 INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('ACCEPTED', 'UK', 'Accepted'),

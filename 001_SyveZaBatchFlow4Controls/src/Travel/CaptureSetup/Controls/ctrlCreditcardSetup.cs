@@ -235,6 +235,7 @@ namespace SyveZa.BatchFlow4.Controls.Travel.CaptureSetup.Controls
 			this.cboVendor.Name = "cboVendor";
 			this.cboVendor.Size = new Size(201, 22);
 			this.cboVendor.TabIndex = 31;
+			this.cboVendor.Leave += new EventHandler(this.CboVendor_Leave);
 			base.AutoScaleDimensions = new SizeF(6f, 13f);
 			base.AutoScaleMode = AutoScaleMode.Font;
 			base.Controls.Add(this.tableLayoutPanel1);

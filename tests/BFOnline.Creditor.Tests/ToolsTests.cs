@@ -1,0 +1,66 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Windows.Forms;
+using Infragistics.Win.UltraWinGrid;
+using Syveza;
+using Syveza.Tests.Shared;
+using SyveZa.BatchFlow4.Controls.Travel.CaptureSetup.Controls;
+using SyveZa.BatchFlow4.Controls.Travel.CaptureSetup.Forms;
+using static Syveza.Tests.Shared.Ui;
+using Xunit;
+
+namespace BFOnline.Creditor.Tests
+{
+    /// <summary>
+    /// Tools ▸ Travel capture setup (001 frmCaptureSetup) as 012's menu opens it in the invoice workspace,
+    /// whose creditor service (019 Creditors) loads the session's creditors, against the server stand-in.
+    /// </summary>
+    public class ToolsTests : IDisposable
+    {
+        readonly ServerFixture _server = new ServerFixture();
+        readonly Session _session;
+
+        public ToolsTests()
+        {
+            _session = _server.SignIn();
+            new Creditors(_session);
+        }
+
+        public void Dispose()
+        {
+            _session.Invoices.ClearAllCache();
+            _session.Users.CurrentUser = null;
+            _session.Translate.Language = "";
+            _server.Dispose();
+        }
+
+        static UltraCombo Vendor(frmCaptureSetup setup) => Get<UltraCombo>(Get<ctrlCreditcardSetup>(setup, "_creditcardSetup"), "cboVendor");
+
+        [Fact]
+        public void TravelSetupListsTheCreditorsAndKeepsTheChosenCardVendor()
+        {
+            using (var setup = new frmCaptureSetup())
+            {
+                setup.Show();
+                var vendor = Vendor(setup);
+                Assert.Equal(new[] { "", "Elvaerket ApS", "Kontorland A/S", "Papirhuset I/S" }, ((Dictionary<string, string>)vendor.DataSource).Values);
+
+                // A name that no creditor's name holds is cleared when the field is left.
+                vendor.Text = "Kontorhuset";
+                Raise(vendor, "OnLeave", EventArgs.Empty);
+                Assert.Equal("", vendor.Text);
+
+                vendor.Text = "Kontorland A/S";
+                ((Button)setup.AcceptButton).PerformClick();
+            }
+            _session.Configuration.ClearCache();
+            Assert.Equal("5001", _session.Configuration.GetKeyValue("TRAVEL_DEFAULT_CREDITCARD_VENDOR"));
+            using (var again = new frmCaptureSetup())
+            {
+                again.Show();
+                Assert.Equal("Kontorland A/S", Vendor(again).Text);
+            }
+        }
+    }
+}
