@@ -120,7 +120,7 @@ Public Class ctrlCreditors
         dg.Columns("CVR").DisplayIndex = 3
         dg.Columns("CreditorNumber").DisplayIndex = 2
         dg.Columns("Name").DisplayIndex = 1
-        dg.Columns("Id").DisplayIndex = 0
+        dg.Columns("id").DisplayIndex = 0
         dg.ResumeLayout()
 
     End Sub

@@ -431,6 +431,8 @@ namespace BFOnline.Creditor
             if (Save())
             {
                 ctDocument.ClearCache();
+                // The host reads OK as "saved" (CreditorsControl.BtnAdd_Click searches the new name).
+                ParentForm.DialogResult = DialogResult.OK;
                 // onClose is raised without a null check, so the host must subscribe before OK or
                 // Cancel can be used. The preview cache is cleared first.
                 onClose(this, new EventArgs());

@@ -51,6 +51,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
             values["CurrentLogin"] = session.Login;
             values["CurrentSerial"] = session.Serial;
         }
+        if (session?.Serial != null && await Creditors.TryAnswer(ctx, path, body, store, session.Serial, dataDir)) return;
 
         switch (path.ToLowerInvariant())
         {

@@ -468,6 +468,8 @@ namespace DevExpress.XtraGrid.Views.Grid
             source = list;
             if (Columns.Count == 0 && OptionsBehavior.AutoPopulateColumns && list != null) PopulateColumns();
             g.AutoGenerateColumns = false;
+            // The real grid rebinds even to the same list (rows added to it show); DataGridView ignores an unchanged source.
+            ((DataGridView)g).DataSource = null;
             ((DataGridView)g).DataSource = list;
             SyncColumns();
             if (FindFilterText.Length > 0) ApplyFindFilter(FindFilterText);

@@ -319,8 +319,6 @@ ON CONFLICT (Id) DO UPDATE SET CreditorNumber = excluded.CreditorNumber, CVR = e
        AccountNumber = excluded.AccountNumber, SWIFT_BIC = excluded.SWIFT_BIC, Modified = excluded.Modified;
 -- proc p_Creditors_delete(@id uniqueidentifier)
 DELETE FROM Creditors WHERE Id = @id;
--- proc p_Creditors_GetInvoices(@id uniqueidentifier)
-SELECT i.Id, i.DocId, i.InvoiceNo, i.InvoiceDate, i.Belob, i.FlowStatus FROM Items i JOIN Creditors c ON c.CreditorNumber = i.KreditorNo WHERE c.Id = @id ORDER BY i.DocId DESC;
 -- proc p_Creditor_GetByInvoiceEmail(@Email nvarchar)
 SELECT Id AS id FROM Creditors WHERE InvoiceEmail = @Email COLLATE NOCASE;
 -- proc p_InterCompanyAccounts_Get
@@ -346,7 +344,7 @@ INSERT INTO DesktopAlarms (ItemId, AlarmType, Discarded) VALUES (@Item, @AlarmTy
 -- proc p_Configuration_Get(@KeyName nvarchar) server
 SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @KeyName;
 -- proc p_Customers_Get_Connection(@SerialNumber nvarchar) server
-SELECT 0 AS [UsesInvoiceSplit:bit], 0 AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
+SELECT UsesInvoiceSplit, 0 AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
 -- proc p_getDatabase(@Serialnumber nvarchar) server
 SELECT '127.0.0.1' AS server, 0 AS port, DisplayName AS displayname, Name AS Customername FROM Customers WHERE Serial = @Serialnumber;
 -- proc p_GetCurrencyRates server

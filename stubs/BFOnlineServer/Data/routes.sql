@@ -165,10 +165,6 @@ INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visi
 SELECT 1 WHERE 0;
 -- route GET Permission/GetByObjectAndGroup/{objectId}/{groupId} list company
 SELECT 1 WHERE 0;
--- route GET Vendor/GetCustomFields list company
-SELECT 1 WHERE 0;
--- route GET Vendor/{id}/GetCustomData list company
-SELECT 1 WHERE 0;
 -- Custom lists (the accounting lines): profiles and their columns. The lines themselves, their
 -- look-up lists, validation and saving are answered by CustomLists.cs from these rows.
 -- route GET CustomList/GetProfiles list company
