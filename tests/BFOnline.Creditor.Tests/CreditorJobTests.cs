@@ -41,7 +41,7 @@ namespace BFOnline.Creditor.Tests
                 list.Show();
                 var creds = (CreditorsControl)list.Controls.Find("Creds", true).Single();
                 var view = (GridView)typeof(CreditorsControl).GetField("gridView1", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(creds);
-                Assert.Equal(3, view.RowCount);
+                Assert.Equal(4, view.RowCount);
                 view.ApplyFindFilter("kontor");
                 Assert.Equal("Kontorland A/S", view.GetRowCellValue(Assert.Single(view.GetSelectedRows()), "Name"));
 
