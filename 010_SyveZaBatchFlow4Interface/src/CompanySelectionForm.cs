@@ -879,7 +879,7 @@ namespace SyveZa.BatchFlow4.Interface
         {
             // Document counts depend on the database type. Contract archives get a warning
             // instead.
-            string DbType = Syveza.SharedSession.Session.ApiClient.GetInvoiceConfigurationValueBySerialAndKey("DBTYPE", e.customerInfo.Serial);
+            string DbType = Syveza.SharedSession.Session.ApiClient.GetInvoiceConfigurationValueBySerialAndKey(e.customerInfo.Serial, "DBTYPE");
             switch (DbType)
             {
                 case "CONTRACTARCHIVE":
@@ -1251,6 +1251,7 @@ namespace SyveZa.BatchFlow4.Interface
             Syveza.SharedSession.Session.Invoices.onLogout -= Invoices_onLogout;
 
             mainWindow.Visible = true;
+            Focus();
 
             CleanUp();
         }

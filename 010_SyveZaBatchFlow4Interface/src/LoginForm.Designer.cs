@@ -166,7 +166,7 @@ namespace SyveZa.BatchFlow4.Interface
             this.lblForgotPassword.TabIndex = 10;
             this.lblForgotPassword.TabStop = true;
             this.lblForgotPassword.Text = "Forgot your password?";
-            this.lblForgotPassword.TextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            this.lblForgotPassword.TextAlign = System.Drawing.ContentAlignment.MiddleLeft;
             this.lblForgotPassword.LinkClicked += new System.Windows.Forms.LinkLabelLinkClickedEventHandler(this.lblForgotPassword_LinkClicked);
             // 
             // pictureBox1

@@ -52,6 +52,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
             values["CurrentSerial"] = session.Serial;
         }
 
+        if (await Account.TryAnswer(ctx, path, values, store, dataDir)) return;
         switch (path.ToLowerInvariant())
         {
             case "token": await Token(ctx, values, null); return;
@@ -61,7 +62,6 @@ app.Map("{**path}", async (HttpContext ctx) =>
             case "token/impersonate":
                 if (session == null || !CanImpersonate(session.UserId)) { ctx.Response.StatusCode = 401; return; }
                 await Token(ctx, values, session, impersonate: true); return;
-            case "token/resendverificationtoken": await ctx.Response.WriteAsync("false"); return;
             case "api/document/executedb":
             case "api/document/executeserverdb":
                 await ExecuteDb(ctx, body, session, path.EndsWith("ServerDB", StringComparison.OrdinalIgnoreCase)); return;
@@ -218,7 +218,7 @@ async Task Token(HttpContext ctx, Dictionary<string, object> values, Session fro
         ActiveDaysLeft = activeDays,
         MissingPaymentDaysLeft = paymentDays,
         changePassword = (bool)user["ChangePassword"],
-        validatePhone = false,
+        validatePhone = Account.MustValidatePhone(store, (Guid)user["Id"]),
         TravelModule = false,
     }, json));
 }

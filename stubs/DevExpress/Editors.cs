@@ -1047,6 +1047,13 @@ namespace DevExpress.XtraEditors
             base.OnMouseClick(e);
         }
         protected override void OnDataSourceChanged(EventArgs e) { hotButtons.Clear(); hotIndex.Clear(); base.OnDataSourceChanged(e); }
+        // HotTrackItems selects the item under the mouse, as the real control's default hot-track mode does.
+        protected override void OnMouseMove(MouseEventArgs e)
+        {
+            int i = HotTrackItems && SelectionMode != SelectionMode.None ? IndexFromPoint(e.Location) : -1;
+            if (i >= 0 && i != SelectedIndex) SelectedIndex = i;
+            base.OnMouseMove(e);
+        }
     }
     public class ImageListBoxControl : BaseListBoxControl
     {

@@ -50,7 +50,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
                     txt.Properties.UseSystemPasswordChar = true;
                     AddRow(txt);
                 }
-                AddErrorLine();
+                AddErrorLine(100);
                 AddOkButton(Session.Translate.GetText("PASSWORD_SAVE"), (s, e) => save());
             }
 

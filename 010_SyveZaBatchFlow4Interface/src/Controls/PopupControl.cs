@@ -81,9 +81,9 @@ namespace SyveZa.BatchFlow4.Interface.Controls
         /// <summary>
         /// Adds the error line above the buttons; call it before the buttons.
         /// </summary>
-        protected void AddErrorLine()
+        protected void AddErrorLine(int height = 20)
         {
-            AddRow(lblError, 20);
+            AddRow(lblError, height);
         }
 
         protected void ShowError(string text)

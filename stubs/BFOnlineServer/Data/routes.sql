@@ -34,11 +34,6 @@ SELECT coalesce((SELECT Ad <> '' FROM Users WHERE Login = @email), 0);
 -- route GET User/{login}/getuserbylogin object server
 SELECT Id, Login, Name, Enabled, LanguageKey, eMail, Phone, ValidatedPhone, ServiceUser, Description, ChangePassword, Ad, MailNotifications, CanImpersonate
   FROM Users WHERE Login = @login;
--- route GET User/getuserlist list server
-SELECT DISTINCT u.Id, u.Login, u.Name, u.Enabled, u.LanguageKey, u.eMail, u.Phone, u.Description, u.CanImpersonate,
-       0 AS [OutOfOfficeInfo.Active:bit], 0 AS [OutOfOfficeInfo.Unlimited:bit], '[]' AS [OutOfOfficeInfo.companyDeputies:json]
-  FROM Users u JOIN UserCompanies uc ON uc.UserId = u.Id
- WHERE uc.CustomerId IN (SELECT CustomerId FROM UserCompanies WHERE UserId = @CurrentUserId AND IsAdmin = 1) ORDER BY u.Name;
 -- route GET User/Getlanguages list server
 SELECT l.Id, l.Description, l.Id = u.LanguageKey AS [Selected:bit], (SELECT count(*) FROM Translations t WHERE t.LanguageKey = l.Id) AS TranslatedCount,
        (SELECT count(DISTINCT KeyName) FROM Translations) AS TotalCount
@@ -51,12 +46,8 @@ UPDATE Users SET Name = coalesce(@Name, Name), eMail = coalesce(@eMail, eMail), 
 UPDATE Users SET PasswordHash = hashpassword(@newPassword), ChangePassword = 0
  WHERE Id = @CurrentUserId AND verifypassword(@oldPassword, PasswordHash) AND length(coalesce(@newPassword, '')) >= 8;
 SELECT changes() > 0;
--- route GET User/UsesTwoFactor check server
-SELECT 0;
 -- route GET User/UsesAdLogin check server
 SELECT coalesce((SELECT Ad <> '' FROM Users WHERE Id = @CurrentUserId), 0);
--- route GET User/UserHasMilage check server
-SELECT 0;
 -- route POST Audit/LoginLog scalar server
 INSERT INTO LoginLog (UserId, Created, OperatingSystem, ClientVersion) VALUES (@CurrentUserId, getdate(), @OperatingSystem, @ClientVersion);
 SELECT 1 AS [Result:bit];
@@ -73,8 +64,6 @@ SELECT 1 WHERE 0;
 SELECT 1;
 -- route GET Configuration/{key} scalar server
 SELECT coalesce((SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @key), '');
--- route GET OutOfOffice/GetAll object server
-SELECT 0 AS [Active:bit], 0 AS [Unlimited:bit], '[]' AS [companyDeputies:json];
 
 -- ============================================================ the company list
 -- Unpaid companies carry the payment info; the program asks for it per company as well.
