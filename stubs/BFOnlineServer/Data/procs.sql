@@ -106,10 +106,10 @@ SELECT i.*, (SELECT count(*) FROM Owners o WHERE o.DocumentId = i.Id) AS Antal F
 -- The invoice fields the program edits; each parameter is filled from the row column of its name.
 -- A contract's fields too; a contract made in the archive's editor (002 ItemDetails.Create)
 -- comes with a new id and is added, with the next document and contract numbers.
--- proc p_SaveItemRow(@Id uniqueidentifier, @Kreditor nvarchar, @KreditorNo nvarchar, @InvoiceNo nvarchar, @InvoiceDate datetime, @PaymentDate datetime, @Belob decimal, @CurrencyCode nvarchar, @IsCreditNote bit, @Note nvarchar, @DocumentType int, @ContractNo nvarchar, @VendorName nvarchar, @Description nvarchar, @StartDate datetime, @ExpireDate datetime, @RenegotiationDate datetime, @TerminationDate datetime, @ContractValue decimal)
+-- proc p_SaveItemRow(@Id uniqueidentifier, @Kreditor nvarchar, @KreditorNo nvarchar, @InvoiceNo nvarchar, @InvoiceDate datetime, @PaymentDate datetime, @Forfalds_dato datetime, @Belob decimal, @CurrencyCode nvarchar, @IsCreditNote bit, @Note nvarchar, @DocumentType int, @ContractNo nvarchar, @VendorName nvarchar, @Description nvarchar, @StartDate datetime, @ExpireDate datetime, @RenegotiationDate datetime, @TerminationDate datetime, @ContractValue decimal)
 INSERT OR IGNORE INTO Items (Id, DocId, Created, ContractId)
   SELECT @Id, coalesce(max(DocId), 0) + 1, getdate(), CASE WHEN @ContractNo IS NOT NULL THEN coalesce(max(ContractId), 0) + 1 END FROM Items HAVING @Id IS NOT NULL;
-UPDATE Items SET Kreditor = @Kreditor, KreditorNo = @KreditorNo, InvoiceNo = @InvoiceNo, InvoiceDate = @InvoiceDate, PaymentDate = @PaymentDate,
+UPDATE Items SET Kreditor = @Kreditor, KreditorNo = @KreditorNo, InvoiceNo = @InvoiceNo, InvoiceDate = @InvoiceDate, PaymentDate = @PaymentDate, Forfalds_dato = @Forfalds_dato,
        Belob = @Belob, CurrencyCode = @CurrencyCode, IsCreditNote = coalesce(@IsCreditNote, 0), Note = @Note, DocumentType = coalesce(@DocumentType, 0)
  WHERE Id = @Id;
 UPDATE Items SET ContractNo = @ContractNo, VendorName = @VendorName, Description = @Description, StartDate = @StartDate, ExpireDate = @ExpireDate,
@@ -315,8 +315,6 @@ ON CONFLICT (Id) DO UPDATE SET CreditorNumber = excluded.CreditorNumber, CVR = e
        AccountNumber = excluded.AccountNumber, SWIFT_BIC = excluded.SWIFT_BIC, Modified = excluded.Modified;
 -- proc p_Creditors_delete(@id uniqueidentifier)
 DELETE FROM Creditors WHERE Id = @id;
--- proc p_Creditors_GetInvoices(@id uniqueidentifier)
-SELECT i.Id, i.DocId, i.InvoiceNo, i.InvoiceDate, i.Belob, i.FlowStatus FROM Items i JOIN Creditors c ON c.CreditorNumber = i.KreditorNo WHERE c.Id = @id ORDER BY i.DocId DESC;
 -- proc p_Creditor_GetByInvoiceEmail(@Email nvarchar)
 SELECT Id AS id FROM Creditors WHERE InvoiceEmail = @Email COLLATE NOCASE;
 
@@ -340,7 +338,7 @@ INSERT INTO DesktopAlarms (ItemId, AlarmType, Discarded) VALUES (@Item, @AlarmTy
 -- proc p_Configuration_Get(@KeyName nvarchar) server
 SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @KeyName;
 -- proc p_Customers_Get_Connection(@SerialNumber nvarchar) server
-SELECT 0 AS [UsesInvoiceSplit:bit], UsesNovemberFirst AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
+SELECT UsesInvoiceSplit, UsesNovemberFirst AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
 -- proc p_getDatabase(@Serialnumber nvarchar) server
 SELECT '127.0.0.1' AS server, 0 AS port, DisplayName AS displayname, Name AS Customername FROM Customers WHERE Serial = @Serialnumber;
 -- proc p_GetCurrencyRates server
