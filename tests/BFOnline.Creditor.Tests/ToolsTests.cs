@@ -44,7 +44,8 @@ namespace BFOnline.Creditor.Tests
             {
                 setup.Show();
                 var vendor = Vendor(setup);
-                Assert.Equal(new[] { "", "Elvaerket ApS", "Kontorland A/S", "Papirhuset I/S" }, ((Dictionary<string, string>)vendor.DataSource).Values);
+                var names = _session.ApiClient.GetCreditors(null).Select(c => c.Name).OrderBy(n => n);
+                Assert.Equal(new[] { "" }.Concat(names), ((Dictionary<string, string>)vendor.DataSource).Values);
 
                 // A name that no creditor's name holds is cleared when the field is left.
                 vendor.Text = "Kontorhuset";
