@@ -26,9 +26,12 @@ namespace SyveZa.BatchFlow4.Interface
             // the server named there is where the login window logs in.
             Syveza.SharedSession.Session.Documents.LocalUserAppDataPath = Application.LocalUserAppDataPath;
             Syveza.SharedSession.Session.ApiClient.ApiUrl = Syveza.SharedSession.Session.Configuration.GetConnectionString();
-            // An exception a handler leaves shows .NET's dialog and the program carries on; Mono, which
-            // counts no session as interactive, would end the program instead.
-            Application.ThreadException += (sender, e) => new ThreadExceptionDialog(e.Exception).ShowDialog();
+            // An exception a handler leaves shows .NET's dialog, and the program carries on unless the user
+            // aborts; Mono, which counts no session as interactive, would end the program instead.
+            Application.ThreadException += (sender, e) =>
+            {
+                if (new ThreadExceptionDialog(e.Exception).ShowDialog() == DialogResult.Abort) Application.Exit();
+            };
             Application.Run(new LoginForm());
         }
     }
