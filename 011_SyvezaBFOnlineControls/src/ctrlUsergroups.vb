@@ -54,12 +54,10 @@ Public Class ctrlUsergroups
             dr("description") = Gr.Description
         Next
         dg.DataSource = ds.Tables(0)
-        ' Column names here differ in case from CreateDS, because DataGridView looks up columns by
-        ' name regardless of case.
-        dg.Columns("id").Visible = False
-        dg.Columns("name").HeaderText = SharedSession.Session.Translate.GetText("NAME")
-        dg.Columns("members").HeaderText = SharedSession.Session.Translate.GetText("MEMBERS")
-        dg.Columns("description").HeaderText = SharedSession.Session.Translate.GetText("DESCRIPTION")
+        dg.Columns("Id").Visible = False
+        dg.Columns("Name").HeaderText = SharedSession.Session.Translate.GetText("NAME")
+        dg.Columns("Members").HeaderText = SharedSession.Session.Translate.GetText("MEMBERS")
+        dg.Columns("Description").HeaderText = SharedSession.Session.Translate.GetText("DESCRIPTION")
     End Sub
     Private Sub SetCaptions()
         btnNew.Text = SharedSession.Session.Translate.GetText("ADD")

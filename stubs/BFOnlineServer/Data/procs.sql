@@ -18,12 +18,8 @@ INSERT INTO Configuration (KeyName, KeyValue) VALUES (@KeyName, @KeyValue)
   ON CONFLICT (KeyName) DO UPDATE SET KeyValue = excluded.KeyValue;
 -- proc p_GetLanguages
 SELECT Id AS LanguageKey, Description AS Name FROM srv.Languages;
--- proc p_GetAllLanguages
-SELECT Id AS id, 1 AS [isactive:bit], Description AS name FROM srv.Languages;
 -- proc p_GetLanguage(@LanguageKey nvarchar)
 SELECT Text AS TEXT, KeyName AS KEYNAME FROM srv.Translations WHERE LanguageKey = @LanguageKey;
--- proc p_GetColumnTranslations(@LanguageKey nvarchar)
-SELECT '' AS TableName, '' AS ColumnName, '' AS Text WHERE 0;
 -- proc p_users_get8
 SELECT u.Id AS id, u.UserLogin AS userlogin, u.DisplayName AS displayname, u.Email AS email, u.Enabled AS enabled,
        u.MaxApprove AS maxapprove, u.NextApprove, u.CurrencyCode AS currencycode, u.Description AS description,
@@ -58,10 +54,6 @@ SELECT gs.FeatureId, f.KeyValue AS Keyvalue, f.FeatureType AS featuretype, gs.Se
 SELECT Id, Name, Description AS description, NoSelectivAccounting FROM UserGroups ORDER BY Name;
 -- proc p_UserGroups_GetMembers(@GroupId uniqueidentifier)
 SELECT UserId FROM UserGroupMembers WHERE GroupId = @GroupId;
--- proc p_Access_BoardFolders_Get(@UserId uniqueidentifier)
-SELECT NULL AS [folderid:uniqueidentifier], 0 AS [denyaccess:bit] WHERE 0;
--- proc p_TreeItemSecurity_Get
-SELECT NULL AS [Id:uniqueidentifier], '' AS treename, NULL AS [FolderId:uniqueidentifier], NULL AS [UserGroupId:uniqueidentifier], 0 AS [DenyAccess:bit] WHERE 0;
 -- proc p_UserColumnSettings_Save(@ObjectId uniqueidentifier, @UserId uniqueidentifier, @ColumnName nvarchar, @DisplayIndex int, @Visible bit, @Width int)
 DELETE FROM UserColumnSettings WHERE ObjectId = @ObjectId AND UserId = @UserId AND ColumnName = @ColumnName COLLATE NOCASE;
 INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visible, Width) VALUES (@ObjectId, @UserId, @ColumnName, @DisplayIndex, @Visible, @Width);
