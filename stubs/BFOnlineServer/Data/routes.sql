@@ -163,8 +163,6 @@ INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visi
     FROM json_each(@body);
 -- route GET Integration/GetExportStatusForItem/{id} list company
 SELECT 1 WHERE 0;
--- route GET Permission/GetByObjectAndGroup/{objectId}/{groupId} list company
-SELECT 1 WHERE 0;
 -- route GET Vendor/GetCustomFields list company
 SELECT 1 WHERE 0;
 -- route GET Vendor/{id}/GetCustomData list company

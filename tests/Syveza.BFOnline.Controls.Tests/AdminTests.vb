@@ -1,0 +1,129 @@
+Imports Syveza.BFOnline.Controls
+Imports Syveza.Entities
+Imports SyveZa.BatchFlow4.Controls.AdminLog
+
+''' <summary>
+''' Issue 19 jobs 1-5 (Administration menu): users, groups, folder security, translations, reports
+''' and jobs, against the server stand-in (fresh data for each test), signed in as Anna, the
+''' administrator.
+''' </summary>
+Public Class AdminTests
+    Implements IDisposable
+
+    Private ReadOnly Server As New Server
+    Private ReadOnly BoId As New Guid("33333333-0000-0000-0000-000000000002")
+    Private ReadOnly ApproversId As New Guid("44444444-0000-0000-0000-000000000002")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Server.Dispose()
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(parent As Control) As T
+        For Each c As Control In parent.Controls
+            If TypeOf c Is T Then Return DirectCast(c, T)
+            Dim inner = Find(Of T)(c)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub UsersListTheirFlowsAndAnEditedUserIsKept()
+        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Using frm As New frmUsers With {.ShowInTaskbar = False}
+            frm.Show()
+            Application.DoEvents()
+            Dim bo = Find(Of ListView)(frm).Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = Server.Bo)
+            Assert.Equal("Director, Standard", bo.SubItems(4).Text)
+        End Using
+
+        Dim user = s.Users.GetById(BoId)
+        user.Phone = "+4520000099"
+        user.MaxApprove = 250000
+        user.Save()
+        s.Users.Add(New User(s) With {.login = "carl@nordlys.example"})
+        s.Users.ClearCache()
+        Assert.Equal("+4520000099", s.Users.GetById(BoId).Phone)
+        Assert.Equal(250000, s.Users.GetById(BoId).MaxApprove)
+        Assert.True(s.Users.LoginExists("carl@nordlys.example"))
+        Assert.Empty(Server.Errors)
+    End Sub
+
+    <Fact>
+    Public Sub GroupsListAndAnAddedGroupKeepsItsMembers()
+        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Using frm As New frmEditUserGroups With {.ShowInTaskbar = False}
+            frm.Initialize()
+            frm.Show()
+            Application.DoEvents()
+            Assert.Contains("Approvers", Find(Of DataGridView)(frm).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Name").Value.ToString))
+        End Using
+
+        Assert.Null(s.AccessControl.Usergroups.Add("   "))
+        s.AccessControl.Usergroups.Add("Bookkeepers").AddMember(BoId)
+        s.Invoices.ClearAllCache()
+        Dim group = s.AccessControl.Usergroups.GetGroup("Bookkeepers")
+        Assert.True(group.IsMember(BoId))
+        Dim log As New SyveZa.BatchFlow4.Controls.AdminLog.Controls.ctrlAdminLog
+        log.InitializeData(AdminLogActionType.Group, False)
+        Assert.Contains(CType(Find(Of DataGridView)(log).DataSource, DataTable).Rows.Cast(Of DataRow), Function(r) r("ContextIdentifier").ToString = group.Id.ToString)
+    End Sub
+
+    <Fact>
+    Public Sub FolderRightsShowPerGroupAndADeniedFolderIsClosedToTheGroupsMembers()
+        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Dim allInvoices As New Guid("55555555-0000-0000-0000-000000000002")
+        Dim view = s.ApiClient.Permissions_GetByObjectAndGroup(allInvoices, ApproversId).Single(Function(p) p.Read)
+        Assert.True(view.Execute)
+
+        Dim folder As New TreeItem(s) With {.Id = Guid.NewGuid, .Name = "Board", .TreeName = "BOARDDOCUMENTS", .ParentId = Guid.Empty, .ImageKey = "folder"}
+        s.TreeItems.Add(folder)
+        Dim rule = s.TreeItemSecurities.GetItemByFolderGroup(folder, s.AccessControl.Usergroups.GetGroup(ApproversId))
+        rule.DenyAccess = True
+        rule.Save()
+        Assert.True(s.TreeItemSecurities.CanUserAccessFolder(folder))
+
+        s = Server.SignIn(Server.Bo, Server.BoPassword)
+        Assert.False(s.TreeItemSecurities.CanUserAccessFolder(folder))
+    End Sub
+
+    <Fact>
+    Public Sub AChangedTextShowsAtTheNextLoginAndATakenLanguageKeyIsRefused()
+        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        s.Translate.SyncronizeLanguageKeys()
+        Dim row = s.Translate.GetAllTranslations().Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("keyname").ToString = "ADMINISTRATION" AndAlso r("languagekey").ToString = "UK")
+        s.Translate.SaveAppTranslation(CType(row("id"), Guid), "Admin centre")
+        s.Translate.SaveColumnTranslation(Guid.NewGuid, "INVOICES", "KREDITOR", "UK", "Supplier")
+        Assert.False(s.Translate.AddLanguage("uk", "English again"))
+        Assert.True(s.Translate.AddLanguage("SE", "Svenska"))
+
+        s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Assert.Equal("Admin centre", s.Translate.GetText("ADMINISTRATION"))
+        Assert.Equal("Supplier", s.Translate.GetColumnText("Invoices", "Kreditor", "Creditor"))
+        Assert.Contains(s.Translate.GetAllLanguages().Tables(0).Rows.Cast(Of DataRow), Function(r) r("languagekey").ToString = "SE")
+    End Sub
+
+    <Fact>
+    Public Sub ReportsAndJobsAreKept()
+        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        s.Reports.Save(New Report With {.Id = Guid.NewGuid, .KeyName = "MONTHLY_TOTALS", .Description = "Invoices per creditor"})
+        Dim job As New Job(s) With {.Id = Guid.NewGuid, .Name = "Nightly export", .Active = True, .Rundate = Date.Today, .RunEvery = 6, .RunStep = SchedulInterval.Hour}
+        s.Jobs.Add(job)
+        Dim email As New Tasks.EmailReport(s) With {.Id = Guid.NewGuid, .Name = "Mail the totals", .Active = True}
+        email.Save()
+        job.TaskList.JobId = job.Id
+        job.TaskList.Save(New TaskListItem(s) With {.Id = Guid.NewGuid, .TaskId = email.Id, .TaskType = TaskType.EmailReport})
+
+        s.Invoices.ClearAllCache()
+        s.Reports.ClearCache()
+        s.Jobs.ClearCache()
+        Assert.Equal("Invoices per creditor", s.Reports.Item("monthly_totals").Description)
+        Dim kept = s.Jobs.Items().Single()
+        Assert.Equal(6, kept.RunEvery)
+        kept.TaskList.JobId = kept.Id
+        Assert.Equal("Mail the totals", kept.TaskList.Items().Single().Displayname)
+        s.Jobs.Remove(kept)
+        s.Jobs.ClearCache()
+        Assert.Empty(s.Jobs.Items())
+    End Sub
+End Class
