@@ -51,7 +51,9 @@ app.Map("{**path}", async (HttpContext ctx) =>
             values["CurrentLogin"] = session.Login;
             values["CurrentSerial"] = session.Serial;
         }
+        if (session?.Serial != null && await Creditors.TryAnswer(ctx, path, body, store, session.Serial, dataDir)) return;
 
+        if (await Account.TryAnswer(ctx, path, values, store, dataDir)) return;
         switch (path.ToLowerInvariant())
         {
             case "token": await Token(ctx, values, null); return;
@@ -61,7 +63,6 @@ app.Map("{**path}", async (HttpContext ctx) =>
             case "token/impersonate":
                 if (session == null || !CanImpersonate(session.UserId)) { ctx.Response.StatusCode = 401; return; }
                 await Token(ctx, values, session, impersonate: true); return;
-            case "token/resendverificationtoken": await ctx.Response.WriteAsync("false"); return;
             case "api/document/executedb":
             case "api/document/executeserverdb":
                 await ExecuteDb(ctx, body, session, path.EndsWith("ServerDB", StringComparison.OrdinalIgnoreCase)); return;
@@ -70,6 +71,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
         var counts = Regex.Match(path, @"^api/User/GetDocumentCounts/([^/]+)$", RegexOptions.IgnoreCase);
         if (counts.Success && session != null) { await DocumentCounts(ctx, session, counts.Groups[1].Value); return; }
 
+        if (await Tools.TryAnswer(ctx, path, values, store, session?.Serial)) return;
         if (session?.Serial != null && await CustomLists.TryAnswer(ctx, path, values, store, session.Serial)) return;
 
         var apiPath = path.StartsWith("api/", StringComparison.OrdinalIgnoreCase) ? path[4..] : path;
@@ -218,7 +220,7 @@ async Task Token(HttpContext ctx, Dictionary<string, object> values, Session fro
         ActiveDaysLeft = activeDays,
         MissingPaymentDaysLeft = paymentDays,
         changePassword = (bool)user["ChangePassword"],
-        validatePhone = false,
+        validatePhone = Account.MustValidatePhone(store, (Guid)user["Id"]),
         TravelModule = false,
     }, json));
 }

@@ -9,21 +9,13 @@
 -- answer one empty table.
 
 -- ============================================================ configuration, language, users
--- proc p_Getconfiguration
-SELECT KeyName AS keyname, KeyValue AS keyvalue FROM Configuration;
--- proc p_GetconfigurationUserEditable
-SELECT KeyName AS keyname, KeyValue AS keyvalue FROM Configuration WHERE UserEditable = 1;
 -- proc p_SetKeyValue(@KeyName nvarchar, @KeyValue nvarchar)
 INSERT INTO Configuration (KeyName, KeyValue) VALUES (@KeyName, @KeyValue)
   ON CONFLICT (KeyName) DO UPDATE SET KeyValue = excluded.KeyValue;
 -- proc p_GetLanguages
 SELECT Id AS LanguageKey, Description AS Name FROM srv.Languages;
--- proc p_GetAllLanguages
-SELECT Id AS id, 1 AS [isactive:bit], Description AS name FROM srv.Languages;
 -- proc p_GetLanguage(@LanguageKey nvarchar)
 SELECT Text AS TEXT, KeyName AS KEYNAME FROM srv.Translations WHERE LanguageKey = @LanguageKey;
--- proc p_GetColumnTranslations(@LanguageKey nvarchar)
-SELECT '' AS TableName, '' AS ColumnName, '' AS Text WHERE 0;
 -- proc p_users_get8
 SELECT u.Id AS id, u.UserLogin AS userlogin, u.DisplayName AS displayname, u.Email AS email, u.Enabled AS enabled,
        u.MaxApprove AS maxapprove, u.NextApprove, u.CurrencyCode AS currencycode, u.Description AS description,
@@ -58,10 +50,6 @@ SELECT gs.FeatureId, f.KeyValue AS Keyvalue, f.FeatureType AS featuretype, gs.Se
 SELECT Id, Name, Description AS description, NoSelectivAccounting FROM UserGroups ORDER BY Name;
 -- proc p_UserGroups_GetMembers(@GroupId uniqueidentifier)
 SELECT UserId FROM UserGroupMembers WHERE GroupId = @GroupId;
--- proc p_Access_BoardFolders_Get(@UserId uniqueidentifier)
-SELECT NULL AS [folderid:uniqueidentifier], 0 AS [denyaccess:bit] WHERE 0;
--- proc p_TreeItemSecurity_Get
-SELECT NULL AS [Id:uniqueidentifier], '' AS treename, NULL AS [FolderId:uniqueidentifier], NULL AS [UserGroupId:uniqueidentifier], 0 AS [DenyAccess:bit] WHERE 0;
 -- proc p_UserColumnSettings_Save(@ObjectId uniqueidentifier, @UserId uniqueidentifier, @ColumnName nvarchar, @DisplayIndex int, @Visible bit, @Width int)
 DELETE FROM UserColumnSettings WHERE ObjectId = @ObjectId AND UserId = @UserId AND ColumnName = @ColumnName COLLATE NOCASE;
 INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visible, Width) VALUES (@ObjectId, @UserId, @ColumnName, @DisplayIndex, @Visible, @Width);
@@ -319,12 +307,8 @@ ON CONFLICT (Id) DO UPDATE SET CreditorNumber = excluded.CreditorNumber, CVR = e
        AccountNumber = excluded.AccountNumber, SWIFT_BIC = excluded.SWIFT_BIC, Modified = excluded.Modified;
 -- proc p_Creditors_delete(@id uniqueidentifier)
 DELETE FROM Creditors WHERE Id = @id;
--- proc p_Creditors_GetInvoices(@id uniqueidentifier)
-SELECT i.Id, i.DocId, i.InvoiceNo, i.InvoiceDate, i.Belob, i.FlowStatus FROM Items i JOIN Creditors c ON c.CreditorNumber = i.KreditorNo WHERE c.Id = @id ORDER BY i.DocId DESC;
 -- proc p_Creditor_GetByInvoiceEmail(@Email nvarchar)
 SELECT Id AS id FROM Creditors WHERE InvoiceEmail = @Email COLLATE NOCASE;
--- proc p_InterCompanyAccounts_Get
-SELECT '' AS Account, '' AS Name WHERE 0;
 
 -- ============================================================ contract archive
 -- proc p_Contract_Get_DesktopAlarms
@@ -346,7 +330,7 @@ INSERT INTO DesktopAlarms (ItemId, AlarmType, Discarded) VALUES (@Item, @AlarmTy
 -- proc p_Configuration_Get(@KeyName nvarchar) server
 SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @KeyName;
 -- proc p_Customers_Get_Connection(@SerialNumber nvarchar) server
-SELECT 0 AS [UsesInvoiceSplit:bit], 0 AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
+SELECT UsesInvoiceSplit, UsesNovemberFirst AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
 -- proc p_getDatabase(@Serialnumber nvarchar) server
 SELECT '127.0.0.1' AS server, 0 AS port, DisplayName AS displayname, Name AS Customername FROM Customers WHERE Serial = @Serialnumber;
 -- proc p_GetCurrencyRates server

@@ -34,11 +34,6 @@ SELECT coalesce((SELECT Ad <> '' FROM Users WHERE Login = @email), 0);
 -- route GET User/{login}/getuserbylogin object server
 SELECT Id, Login, Name, Enabled, LanguageKey, eMail, Phone, ValidatedPhone, ServiceUser, Description, ChangePassword, Ad, MailNotifications, CanImpersonate
   FROM Users WHERE Login = @login;
--- route GET User/getuserlist list server
-SELECT DISTINCT u.Id, u.Login, u.Name, u.Enabled, u.LanguageKey, u.eMail, u.Phone, u.Description, u.CanImpersonate,
-       0 AS [OutOfOfficeInfo.Active:bit], 0 AS [OutOfOfficeInfo.Unlimited:bit], '[]' AS [OutOfOfficeInfo.companyDeputies:json]
-  FROM Users u JOIN UserCompanies uc ON uc.UserId = u.Id
- WHERE uc.CustomerId IN (SELECT CustomerId FROM UserCompanies WHERE UserId = @CurrentUserId AND IsAdmin = 1) ORDER BY u.Name;
 -- route GET User/Getlanguages list server
 SELECT l.Id, l.Description, l.Id = u.LanguageKey AS [Selected:bit], (SELECT count(*) FROM Translations t WHERE t.LanguageKey = l.Id) AS TranslatedCount,
        (SELECT count(DISTINCT KeyName) FROM Translations) AS TotalCount
@@ -51,12 +46,8 @@ UPDATE Users SET Name = coalesce(@Name, Name), eMail = coalesce(@eMail, eMail), 
 UPDATE Users SET PasswordHash = hashpassword(@newPassword), ChangePassword = 0
  WHERE Id = @CurrentUserId AND verifypassword(@oldPassword, PasswordHash) AND length(coalesce(@newPassword, '')) >= 8;
 SELECT changes() > 0;
--- route GET User/UsesTwoFactor check server
-SELECT 0;
 -- route GET User/UsesAdLogin check server
 SELECT coalesce((SELECT Ad <> '' FROM Users WHERE Id = @CurrentUserId), 0);
--- route GET User/UserHasMilage check server
-SELECT 0;
 -- route POST Audit/LoginLog scalar server
 INSERT INTO LoginLog (UserId, Created, OperatingSystem, ClientVersion) VALUES (@CurrentUserId, getdate(), @OperatingSystem, @ClientVersion);
 SELECT 1 AS [Result:bit];
@@ -72,9 +63,7 @@ SELECT 1 WHERE 0;
 -- route POST Message/{messageId}/UpdateUserStatus/{status} ok server
 SELECT 1;
 -- route GET Configuration/{key} scalar server
-SELECT coalesce((SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @key), '');
--- route GET OutOfOffice/GetAll object server
-SELECT 0 AS [Active:bit], 0 AS [Unlimited:bit], '[]' AS [companyDeputies:json];
+SELECT coalesce((SELECT replace(KeyValue, '{ServerUrl}', @ServerUrl) FROM ServerConfiguration WHERE KeyName = @key), '');
 
 -- ============================================================ the company list
 -- Unpaid companies carry the payment info; the program asks for it per company as well.
@@ -163,12 +152,6 @@ INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visi
     FROM json_each(@body);
 -- route GET Integration/GetExportStatusForItem/{id} list company
 SELECT 1 WHERE 0;
--- route GET Permission/GetByObjectAndGroup/{objectId}/{groupId} list company
-SELECT 1 WHERE 0;
--- route GET Vendor/GetCustomFields list company
-SELECT 1 WHERE 0;
--- route GET Vendor/{id}/GetCustomData list company
-SELECT 1 WHERE 0;
 -- Custom lists (the accounting lines): profiles and their columns. The lines themselves, their
 -- look-up lists, validation and saving are answered by CustomLists.cs from these rows.
 -- route GET CustomList/GetProfiles list company
@@ -185,8 +168,6 @@ SELECT lc.Id, lc.ListProfileId, lc.Columnname AS ColumnName, lc.DefaultValue, lc
   FROM ListColumns lc JOIN ListProfiles p ON p.Id = lc.ListProfileId WHERE p.Name = @name COLLATE NOCASE ORDER BY lc.DisplayIndex;
 -- route POST match/ResetInvoiceMatch/{ItemId} ok company
 SELECT 1;
--- route GET NovemberFirst/ApproveUrlGet scalar company
-SELECT '';
 
 -- ============================================================ approval flow
 -- Start a flow: the profile's first approver owns the invoice.
