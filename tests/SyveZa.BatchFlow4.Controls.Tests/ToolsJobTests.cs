@@ -7,14 +7,17 @@ using System.Text;
 using System.Windows.Forms;
 using Syveza;
 using Syveza.Tests.Shared;
+using Infragistics.Win.UltraWinGrid;
 using SyveZa.BatchFlow4.Controls.CustomerInformation.Forms;
+using SyveZa.BatchFlow4.Controls.NovemberFirst.Controls;
+using SyveZa.BatchFlow4.Controls.NovemberFirst.Forms;
 using Xunit;
 
 namespace SyveZa.BatchFlow4.Controls.Tests
 {
     /// <summary>
-    /// The tools area's screens of this part as 012's menus open them (customer information, Pleo upload),
-    /// against the server stand-in with fresh data.
+    /// The tools area's screens of this part as 012's menus open them (customer information, Pleo upload,
+    /// NovemberFirst payments and administration), against the server stand-in with fresh data.
     /// </summary>
     public class ToolsJobTests : IDisposable
     {
@@ -76,6 +79,76 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             Assert.Equal("pleo-dec.zip", row["FileName"]);
             Assert.Equal(1, Convert.ToInt32(row["Entries"]));
             Assert.Equal("anna@nordlys.example", row["UserLogin"]);
+        }
+    
+        static Guid Invoice(int docId) => new Guid("88888888-0000-0000-0000-00000000" + docId);
+
+        int FlowStatus(int docId) => Convert.ToInt32(_session.Invoices.GetItemRowById(Invoice(docId))["FlowStatus"]);
+
+        /// <summary>Runs act and answers OK to each message box it shows.</summary>
+        static void AnsweringOk(Action act)
+        {
+            var t = new Timer { Interval = 50 };
+            t.Tick += (s, e) =>
+            {
+                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList()) f.DialogResult = DialogResult.OK;
+            };
+            t.Start();
+            try { act(); } finally { t.Dispose(); }
+        }
+
+        [Fact]
+        public void AnApprovedInvoiceSentToPaymentIsListedAndCancellingItDeletesThePaymentAtTheBank()
+        {
+            // The invoice list's "send to payment" (003 DocListControl.doSendToPayment): the bank makes no
+            // payment for an invoice still in its approval flow, nor in a currency it does not pay out.
+            Assert.False(_session.ApiClient.ReCreatePayment(Invoice(1001)));
+            _session.Invoices.GetListByQuery("UPDATE Items SET CurrencyCode = 'USD' WHERE DocId = 1005");
+            Assert.False(_session.ApiClient.ReCreatePayment(Invoice(1005)));
+            _session.Invoices.GetListByQuery("UPDATE Items SET CurrencyCode = 'DKK' WHERE DocId = 1005");
+            Assert.True(_session.ApiClient.ReCreatePayment(Invoice(1005)));
+
+            using (var form = new frmPayments())
+            {
+                form.Show();
+                var payments = form.Controls.OfType<ctrlPayments>().Single();
+                var grid = Ui.Get<UltraGrid>(payments, "Grid_Payments");
+                var row = Assert.Single(grid.Rows);
+                Assert.Equal("9920", row.Cells["InvoiceNo"].Value);
+                Assert.Equal(_session.Invoices.GetItemRowById(Invoice(1005))["Forfalds_dato"], row.Cells["Forfalds_Dato"].Value);
+                Assert.Equal(1240m, Convert.ToDecimal(row.Cells["Belob"].Value));
+
+                AnsweringOk(() => Ui.Get<ToolStripButton>(payments, "btnCancelSelected").PerformClick());
+                Assert.Empty(grid.Rows);
+            }
+            Assert.Equal(4, FlowStatus(1005));
+            Assert.False(_session.ApiClient.DeletePayment(Invoice(1005)));
+        }
+
+        [Fact]
+        public void NovemberFirstAdministrationOffersTheLedgerAccountsAndKeepsTheChosenOnes()
+        {
+            using (var form = new frmNovemberFirstAdministration())
+            {
+                form.Show();
+                var admin = form.Controls.OfType<ctrlNovemberFirstAdministration>().Single();
+                var account = Ui.Get<UltraCombo>(admin, "cboAccount");
+                Assert.Contains("5910 Bank, NovemberFirst", account.Items.Cast<object>().Select(i => i.ToString()));
+                account.Value = "5910";
+                Ui.Get<UltraCombo>(admin, "cboFeeAccount").Value = "7220";
+                Ui.Get<UltraCombo>(admin, "cboExchangeDifferenceAccount").Value = "7240";
+                Ui.Get<Infragistics.Win.UltraWinMaskedEdit.UltraMaskedEdit>(admin, "txtSenderBankAccount").Value = " DK5000400440116243 ";
+                ((Button)form.AcceptButton).PerformClick();
+            }
+            _session.Configuration.ClearCache();
+            using (var again = new frmNovemberFirstAdministration())
+            {
+                again.Show();
+                var admin = again.Controls.OfType<ctrlNovemberFirstAdministration>().Single();
+                Assert.Equal("5910 Bank, NovemberFirst", Ui.Get<UltraCombo>(admin, "cboAccount").Text);
+                Assert.Equal("7220 Bank fees", Ui.Get<UltraCombo>(admin, "cboFeeAccount").Text);
+                Assert.Equal("DK5000400440116243", _session.Configuration.GetKeyValue("NovemberFirst_SenderBankAccount"));
+            }
         }
     }
 }

@@ -22,3 +22,13 @@ VALUES (@CustomerId, @Street1, @Street2, @ZipCode, @Town, @Country, @CountryCode
 -- The chart's accounts; the combos take Id as the value, show DisplayName and caption columns 0 and 1.
 -- proc p_InterCompanyAccounts_Get
 SELECT AccountNo AS Id, AccountName AS Name, AccountNo || ' ' || AccountName AS DisplayName FROM Accounts ORDER BY AccountNo;
+
+-- ============================================================ page statistics (Administration > Pagestats)
+-- The open invoices (not deleted, paid or archived) per due date: those due before today, and those due
+-- from today on.
+-- proc p_Graph_HistoryDue
+SELECT date(Forfalds_dato) AS [Due:datetime], count(*) AS Invoices, sum(Belob) AS [Amount:decimal] FROM Items
+ WHERE Forfalds_dato < date('now') AND FlowStatus NOT IN (6, 8, 9) GROUP BY date(Forfalds_dato) ORDER BY 1;
+-- proc p_Graph_FutureDue
+SELECT date(Forfalds_dato) AS [Due:datetime], count(*) AS Invoices, sum(Belob) AS [Amount:decimal] FROM Items
+ WHERE Forfalds_dato >= date('now') AND FlowStatus NOT IN (6, 8, 9) GROUP BY date(Forfalds_dato) ORDER BY 1;

@@ -16,6 +16,7 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
   ('PLEO_UPLOAD_SUCCESS', 'UK', 'The Pleo file was uploaded.'),
   ('PLEO_UPLOAD_NOT_A_ZIP', 'UK', 'The file is not a zipped Pleo export.'),
   ('NOVEMBERFIRST_ACCOUNT_NUMBER', 'UK', 'Account number');
+UPDATE Translations SET Text = 'Send to payment' WHERE KeyName = 'RETRYPAYMENT' AND LanguageKey = 'UK';
 
 -- database: 10001
 INSERT INTO Configuration (KeyName, KeyValue, UserEditable, Description, Category) VALUES
