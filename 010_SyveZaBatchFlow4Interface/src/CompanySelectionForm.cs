@@ -53,6 +53,8 @@ namespace SyveZa.BatchFlow4.Interface
         private int _loadedOrganizations = 25;
         private HubConnection hubConnection;
         private IHubProxy notificationHub;
+        // The handler joined to the connection's Error, kept so that it can be taken off again.
+        private Action<Exception> hubErrorHandler;
 
         List<MessageBox> _messageBoxes = new List<MessageBox>();
 
@@ -146,7 +148,7 @@ namespace SyveZa.BatchFlow4.Interface
             // stays live and failures while stopping are ignored.
             if(hubConnection != null)
             {
-                hubConnection.Error -= (e) => ReEstablishHubConnection(e, null);
+                hubConnection.Error -= hubErrorHandler;
                 try
                 {
                     hubConnection.Stop(new TimeSpan(1000));
@@ -168,7 +170,8 @@ namespace SyveZa.BatchFlow4.Interface
             {
                 loadMessages(false);
             });
-            hubConnection.Error += (e) => ReEstablishHubConnection(e, null);
+            hubErrorHandler = (e) => ReEstablishHubConnection(e, null);
+            hubConnection.Error += hubErrorHandler;
 
             try
             {
@@ -189,7 +192,7 @@ namespace SyveZa.BatchFlow4.Interface
         private async Task EstablishHubConnection(string serial)
         {
             if (hubConnection != null) {
-                hubConnection.Error -= (Exception e) => ReEstablishHubConnection(e, serial);
+                hubConnection.Error -= hubErrorHandler;
                 try {
                     hubConnection.Stop(new TimeSpan(1000));
                 } catch (Exception ex) {
@@ -244,7 +247,8 @@ namespace SyveZa.BatchFlow4.Interface
 
             // On a connection error the hub is rebuilt with the same serial, so the company scope
             // survives a reconnect.
-            hubConnection.Error += (Exception e) => ReEstablishHubConnection(e, serial);
+            hubErrorHandler = (Exception e) => ReEstablishHubConnection(e, serial);
+            hubConnection.Error += hubErrorHandler;
 
             try {
                 await hubConnection.Start().ConfigureAwait(false);
@@ -420,6 +424,8 @@ namespace SyveZa.BatchFlow4.Interface
 
         private void invokeShowMessageBox(MessageDTO message)
         {
+            // A reload (the hub's push) brings the banners already open again.
+            if (_messageBoxes.Any(x => x.Message.Id == message.Id)) return;
             MessageBox MessageBox = new MessageBox();
             int diffFromTop = 90;
             int diffFromLeft = this.Width - 35 - MessageBox.Width;

@@ -52,6 +52,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
             values["CurrentSerial"] = session.Serial;
         }
 
+        if (await Hub.TryAnswer(ctx, path, values)) return;
         switch (path.ToLowerInvariant())
         {
             case "token": await Token(ctx, values, null); return;

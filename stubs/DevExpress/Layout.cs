@@ -249,6 +249,12 @@ namespace DevExpress.XtraLayout
             if (!snapped) Snapshot();
             Arrange(root, Point.Empty, ClientSize.Width - designSize.Width, ClientSize.Height - designSize.Height);
         }
+        /// <summary>With AutoSize the control wants its designed size, taller by what its items' minimum heights ask beyond their designed heights.</summary>
+        public override Size GetPreferredSize(Size proposedSize)
+        {
+            if (!AutoSize || root == null || !snapped) return base.GetPreferredSize(proposedSize);
+            return new Size(designSize.Width, designSize.Height + root.AllItems().Select(i => i.MinSize.Height - i.design.Height).DefaultIfEmpty(0).Max(h => Math.Max(0, h)));
+        }
         static bool GrowsVertically(BaseLayoutItem i)
         {
             if (i is LayoutControlItem ci && ci.Control != null)

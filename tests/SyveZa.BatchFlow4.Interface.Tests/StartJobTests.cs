@@ -20,11 +20,12 @@ namespace SyveZa.BatchFlow4.Interface.Tests
     /// Jobs 1, 2, 3 and 9 from the start: the login window, the company page and the workspace it
     /// hosts, against the server stand-in with fresh seed data.
     /// </summary>
-    public class StartJobTests : IDisposable
+    public partial class StartJobTests : IDisposable
     {
         readonly ServerFixture _server = new ServerFixture();
         readonly string _app = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "bf010-start-" + Guid.NewGuid().ToString("N"))).FullName;
         readonly LoginForm _login;
+        readonly List<CompanySelectionForm> _pages = new List<CompanySelectionForm>();
 
         public StartJobTests()
         {
@@ -45,6 +46,8 @@ namespace SyveZa.BatchFlow4.Interface.Tests
 
         public void Dispose()
         {
+            // The pages' hub connections end before their server does (a lost hub is built again from the server).
+            foreach (var p in _pages) Get<Microsoft.AspNet.SignalR.Client.HubConnection>(p, "hubConnection")?.Stop();
             var page = Page;
             if (page != null) page.Dispose();
             _login.Dispose();
@@ -91,6 +94,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         {
             TypeLogin("anna@nordlys.example", "Anna-2024!");
             PumpUntil(() => Page != null && !_login.Visible);
+            _pages.Add(Page);
             return Page;
         }
 

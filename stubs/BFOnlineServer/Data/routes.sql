@@ -63,16 +63,8 @@ SELECT 1 AS [Result:bit];
 -- route POST Audit/CreateAudit scalar server
 INSERT INTO Audit (UserId, Serial, Created, Body) VALUES (@CurrentUserId, @CurrentSerial, getdate(), @body);
 SELECT 1 AS [Result:bit];
--- route GET Message/GetAllPublished list server
-SELECT 1 WHERE 0;
--- route GET Message/{messageType}/GetAllPublished/{showMessageType} list server
-SELECT 1 WHERE 0;
--- route GET Message/GetMessageHistory/{showMessageType} list server
-SELECT 1 WHERE 0;
--- route POST Message/{messageId}/UpdateUserStatus/{status} ok server
-SELECT 1;
 -- route GET Configuration/{key} scalar server
-SELECT coalesce((SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @key), '');
+SELECT coalesce((SELECT replace(KeyValue, '{ServerUrl}', @ServerUrl) FROM ServerConfiguration WHERE KeyName = @key), '');
 -- route GET OutOfOffice/GetAll object server
 SELECT 0 AS [Active:bit], 0 AS [Unlimited:bit], '[]' AS [companyDeputies:json];
 

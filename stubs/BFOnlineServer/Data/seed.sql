@@ -21,7 +21,8 @@ INSERT INTO UserCompanies (UserId, CustomerId, IsAdmin, IsFavorite) VALUES
 INSERT INTO FolderCountActions (UserId, CompanyId, SortOrder, Color, Action) VALUES
 ('22222222-0000-0000-0000-000000000001', '11111111-0000-0000-0000-000000010001', 2, '#2E7D32', 'INBOX'), ('22222222-0000-0000-0000-000000000001', '11111111-0000-0000-0000-000000010001', 1, '#1565C0', 'ALL'), ('22222222-0000-0000-0000-000000000002', '11111111-0000-0000-0000-000000010001', 1, '#2E7D32', 'INBOX');
 INSERT INTO Languages (Id, Description, Culture) VALUES ('UK', 'English', 'en'), ('DK', 'Dansk', 'da');
-INSERT INTO ServerConfiguration (KeyName, KeyValue) VALUES ('ApiUrl', ''), ('AllwaysMasterApi', '0'), ('HUB_CONNECTION_URL', ''),
+-- {ServerUrl} in a value is this server's own address (its port from BFONLINE_PORT): the notification hub is served here (Hub.cs).
+INSERT INTO ServerConfiguration (KeyName, KeyValue) VALUES ('ApiUrl', ''), ('AllwaysMasterApi', '0'), ('HUB_CONNECTION_URL', '{ServerUrl}'),
   ('NEWSLETTER_LINK', ''), ('SURVEY_LINK_DK', ''), ('SURVEY_LINK_EN', ''), ('SUPPORT_LINK', ''), ('UpdateUrl', '');
 INSERT INTO CountryCodes (Code, Country) VALUES ('DK', 'Denmark'), ('SE', 'Sweden'), ('NO', 'Norway'), ('DE', 'Germany'), ('GB', 'United Kingdom');
 INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
@@ -582,7 +583,7 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('SHK_TREE', 'UK', 'Shk tree'),
 ('SHOWALL', 'UK', 'Showall'),
 ('SHOWDOC', 'UK', 'Showdoc'),
-('SHOWING_USERS', 'UK', 'Showing users'),
+('SHOWING_USERS', 'UK', 'Showing {0} of {1} users'),
 ('SHOW_ALL', 'UK', 'Show all'),
 ('SHOW_ATTACHMENTS', 'UK', 'Show attachments'),
 ('SHOW_DUBLICATES', 'UK', 'Show dublicates'),
