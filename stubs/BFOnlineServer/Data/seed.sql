@@ -23,7 +23,7 @@ INSERT INTO FolderCountActions (UserId, CompanyId, SortOrder, Color, Action) VAL
 INSERT INTO Languages (Id, Description, Culture) VALUES ('UK', 'English', 'en'), ('DK', 'Dansk', 'da');
 -- {ServerUrl} in a value is this server's own address (its port from BFONLINE_PORT): the notification hub is served here (Hub.cs).
 INSERT INTO ServerConfiguration (KeyName, KeyValue) VALUES ('ApiUrl', ''), ('AllwaysMasterApi', '0'), ('HUB_CONNECTION_URL', '{ServerUrl}'),
-  ('NEWSLETTER_LINK', ''), ('SURVEY_LINK_DK', ''), ('SURVEY_LINK_EN', ''), ('SUPPORT_LINK', ''), ('UpdateUrl', '');
+  ('NEWSLETTER_LINK', ''), ('SURVEY_LINK_DK', ''), ('UpdateUrl', '');
 INSERT INTO CountryCodes (Code, Country) VALUES ('DK', 'Denmark'), ('SE', 'Sweden'), ('NO', 'Norway'), ('DE', 'Germany'), ('GB', 'United Kingdom');
 INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('ACCEPTED', 'UK', 'Accepted'),
