@@ -179,7 +179,7 @@ static class Account
         store.Run(c, sql, values);
     }
 
-    static void Write(string dataDir, string folder, string name, string text)
+    internal static void Write(string dataDir, string folder, string name, string text)
     {
         var dir = Directory.CreateDirectory(Path.Combine(dataDir, folder)).FullName;
         File.WriteAllText(Path.Combine(dir, DateTime.Now.ToString("yyyyMMdd-HHmmss-fff", CultureInfo.InvariantCulture) + "-" + name), text);

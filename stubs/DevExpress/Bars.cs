@@ -304,6 +304,8 @@ namespace DevExpress.XtraBars.Navigation
             foreach (Control c in Controls.Cast<Control>().ToList()) if (c is AccordionContentContainer) Controls.Remove(c);
             int y = AutoScrollPosition.Y;
             int width = ClientSize.Width;
+            // The filter control stands above the rows, across the top.
+            if (FilterControl != null && FilterControl.Parent == this && ShowFilterControl != ShowFilterControl.Never) { FilterControl.Bounds = new Rectangle(0, y, width, FilterControl.Height); FilterControl.Anchor = AnchorStyles.Left | AnchorStyles.Right | AnchorStyles.Top; y += FilterControl.Height; }
             foreach (var e in Elements) Place(e, ref y, width);
             ResumeLayout();
         }

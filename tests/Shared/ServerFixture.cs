@@ -18,6 +18,9 @@ namespace Syveza.Tests.Shared
 
         public string Url { get; }
 
+        /// <summary>The stand-in's data folder (its databases, and the mails it sends in mail/).</summary>
+        public string Data => _data;
+
         public ServerFixture()
         {
             var listener = new TcpListener(IPAddress.Loopback, 0);

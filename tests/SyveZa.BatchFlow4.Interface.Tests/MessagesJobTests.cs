@@ -1,7 +1,11 @@
 using DevExpress.XtraEditors;
 using Microsoft.AspNet.SignalR.Client;
 using SyveZa.BatchFlow4.Interface.Controls;
+using Syveza.BFOnline.Library;
+using Syveza.BFOnline.Library.DTO;
+using SyveZa.BatchFlow4.Interface.Controls.Dashboard;
 using System;
+using System.IO;
 using System.Linq;
 using System.Net;
 using System.Windows.Forms;
@@ -11,8 +15,8 @@ using MessageBox = SyveZa.BatchFlow4.Interface.Controls.Messages.MessageBox;
 namespace SyveZa.BatchFlow4.Interface.Tests
 {
     /// <summary>
-    /// Messages on the company page and the hub's live push, against the server stand-in's seeded
-    /// banner and popup.
+    /// Messages on the company page and the hub's live push, the administrator's dashboard and user
+    /// administration, against the server stand-in's seeded messages, invoices and role templates.
     /// </summary>
     public partial class StartJobTests
     {
@@ -59,6 +63,55 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             PumpUntil(() => Banners(page).Length == 2);
             // The banner already open is not shown a second time.
             Assert.Equal(new[] { "New approval rules", "Server maintenance tonight" }, Banners(page).Select(b => b.Message.Header).OrderBy(h => h));
+        }
+
+        [Fact]
+        public void DashboardCountsTheStoredInvoicesPerCreditorOfTheCheckedCompanies()
+        {
+            var page = LogIn();
+            Call(page, "loadDashboardPage");
+            var dashboard = Get<DevExpress.Utils.Layout.TablePanel>(page, "tablePanel1").Controls.OfType<MainDashboardControl>().Single();
+            var grid = Get<DataGridView>(dashboard, "gridCreditors");
+            Func<string[]> rows = () => grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells["creditor_name"].Value + " " + r.Cells["amount"].Value + " " + r.Cells["percent_of_total"].Value).ToArray();
+            // Nordlys and the closed Gammel Handel: Kontorland 2 + 2, Elvaerket 1 + 1 (an e-invoice), Papirhuset 2 + 0; the deleted invoice left out.
+            Assert.Equal(new[] { "Kontorland A/S 4 50 %", "Elvaerket ApS 2 25 %", "Papirhuset I/S 2 25 %" }, rows().Take(1).Concat(rows().Skip(1).OrderBy(x => x)));
+
+            var companies = Get<CheckedListBox>(dashboard, "lstCompanies");
+            companies.SetItemChecked(companies.Items.Cast<CustomerInfo>().ToList().FindIndex(c => c.Serial == "30001"), false);
+            dashboard.RefreshData();
+            Assert.Equal(new[] { "Kontorland A/S 2 40 %", "Papirhuset I/S 2 40 %", "Elvaerket ApS 1 20 %" }, rows());
+        }
+
+        [Fact]
+        public void AdministratorCreatesAUserFromARoleTemplateWhoLogsInUntilTheCompanyIsRemoved()
+        {
+            var page = LogIn();
+            Call(page, "loadUsersSettingsPage");
+            page.OpenCreateUserPopup();
+            var create = page.Controls.OfType<CreateUserControl>().Single();
+            Get<TextEdit>(create, "txtFullName").Text = "Carl Dahl";
+            Get<TextEdit>(create, "txtEmail").Text = "carl@nordlys.example";
+            var nordlys = Get<AttachCompaniesControl>(create, "attachCompaniesControl1").userAttachments.Single(a => a.companyName == "Nordlys A/S - Invoices");
+            nordlys.isChecked = true;
+            nordlys.selectedRole = nordlys.roles.Single(r => r.Name == "Approver").Id;
+            Call(create, "btnCreateUser_Click", create, EventArgs.Empty);
+            var settings = Get<DevExpress.Utils.Layout.TablePanel>(page, "tablePanel1").Controls.OfType<UsersSettings>().Single();
+            var carl = settings.users.Single(u => u.Login == "carl@nordlys.example");
+
+            // The new user's mail links to a password, with which they log in and find the company.
+            var mail = File.ReadAllLines(System.IO.Directory.GetFiles(Path.Combine(_server.Data, "mail"), "*createuser.eml").Single());
+            string password;
+            using (var client = new WebClient()) password = client.DownloadString(mail.Single(l => l.Contains("/resetpassword/"))).Split('\n')[0].Split(' ').Last();
+            var api = new WebApiClientClass() { ApiUrl = _server.Url };
+            Assert.True(api.ValidateUserLogin("<CLIENT_ID>", "<CLIENT_SECRET>", "carl@nordlys.example", password, "BatchFlow", true));
+            Assert.Equal(new[] { "10001" }, api.GetCompanies().Select(c => c.Serial));
+
+            // Carl has no documents and no place in a flow: the administrator is asked, and the company goes.
+            var company = settings.getCompanies(carl).Single(c => c.SerialNumber == "10001");
+            Call(settings, "UserAccordionContent_HandleRemoveCompany", settings, new CompanyActionEventArgs() { CompanyUserSetting = company, SelectedUser = carl });
+            var confirm = page.Controls.OfType<DialogControl>().Single(d => Get<DevExpress.XtraLayout.SimpleLabelItem>(d, "lblMessage").Text == "Remove user are you sure");
+            Get<SimpleButton>(confirm, "btnOkModal").PerformClick();
+            Assert.Empty(api.GetCompanies());
         }
     }
 }

@@ -47,7 +47,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         public void Dispose()
         {
             // The pages' hub connections end before their server does (a lost hub is built again from the server).
-            foreach (var p in _pages) Get<Microsoft.AspNet.SignalR.Client.HubConnection>(p, "hubConnection")?.Stop();
+            foreach (var p in _pages) Get<Microsoft.AspNet.SignalR.Client.HubConnection>(p, "hubConnection")?.Stop(TimeSpan.FromSeconds(2));
             var page = Page;
             if (page != null) page.Dispose();
             _login.Dispose();

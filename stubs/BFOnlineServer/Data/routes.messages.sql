@@ -35,3 +35,78 @@ INSERT INTO Messages (Id, MessageType, ShowMessageType, Header, Body, ReadMoreUr
   SELECT newid(), coalesce(@MessageType, 0), coalesce(@ShowMessageType, 0), @Header, @Body, @ReadMoreUrl, @ReadMoreLabel, 1, getdate()
    WHERE coalesce(@Header, '') <> '' AND CAST(coalesce(@MessageType, 0) AS INT) IN (0, 1);
 SELECT changes() > 0;
+
+-- ============================================================ user administration (Settings)
+-- An administrator of a company works on its users; the routes that span several companies
+-- (User/CreateUser, PrepareUserRemovalForAll, RemoveUserFromAll) are in AcrossCompanies.cs.
+-- route GET User/{companyId}/getcompanyusers list companyid:companyId
+SELECT u.Id, u.Enabled, u.UserLogin, u.MaxApprove, u.NextApprove, u.NextApproveFlowProfile, u.ServiceUser, u.CurrencyCode, u.Description,
+       u.RecallProfile, u.VendorNo, u.UserId, u.EmployeeId, g.Id AS [UserInfo.Id], g.Login AS [UserInfo.Login], g.Name AS [UserInfo.Name],
+       g.Enabled AS [UserInfo.Enabled], g.LanguageKey AS [UserInfo.LanguageKey], g.eMail AS [UserInfo.eMail], g.ServiceUser AS [UserInfo.ServiceUser]
+  FROM Users u JOIN srv.Users g ON g.Id = u.UserId JOIN srv.UserCompanies uc ON uc.UserId = u.UserId AND uc.CustomerId = @companyId
+ WHERE EXISTS (SELECT 1 FROM srv.UserCompanies me WHERE me.UserId = @CurrentUserId AND me.CustomerId = @companyId)
+ ORDER BY g.Name;
+-- route GET UserCreateTemplate/{companyId}/ListByCompany list companyid:companyId
+SELECT Id, @companyId AS [CompanyId:uniqueidentifier], Name FROM UserCreateTemplates
+ WHERE EXISTS (SELECT 1 FROM srv.UserCompanies WHERE UserId = @CurrentUserId AND CustomerId = @companyId AND IsAdmin = 1)
+ ORDER BY Name;
+-- A new template, or a new name for one (the same Id).
+-- route POST UserCreateTemplate/{companyId}/Add check companyid:companyId
+INSERT INTO UserCreateTemplates (Id, Name) SELECT idornew(@Id), trim(@Name)
+ WHERE trim(coalesce(@Name, '')) <> '' AND EXISTS (SELECT 1 FROM srv.UserCompanies WHERE UserId = @CurrentUserId AND CustomerId = @companyId AND IsAdmin = 1)
+    ON CONFLICT (Id) DO UPDATE SET Name = excluded.Name;
+SELECT changes() > 0;
+-- What stands in the way of taking the user out of the company: documents in their inbox, a place in a flow profile.
+-- route POST User/{userId}/PrepareUserRemoval object companyid:companyId
+SELECT @companyId AS [CompanyId:uniqueidentifier], (SELECT DisplayName FROM srv.Customers WHERE Id = @companyId) AS CompanyName,
+       EXISTS (SELECT 1 FROM StepFlowProfileUsers p JOIN Users u ON u.UserLogin = p.UserLogin WHERE u.UserId = @userId) AS [userInFlowProfile:bit],
+       EXISTS (SELECT 1 FROM Owners o JOIN Items i ON i.Id = o.DocumentId JOIN Users u ON u.UserLogin = o.UserLogin
+                WHERE u.UserId = @userId AND i.FlowStatus IN (0, 1, 3)) AS [hasDocumentsInFlow:bit];
+-- The user leaves the company: no longer a member, the company user disabled and out of its groups.
+-- route POST User/{userId}/RemoveUser check companyid:companyId
+DROP TABLE IF EXISTS temp.Removed;
+CREATE TEMP TABLE Removed AS SELECT u.Id, u.UserId FROM Users u JOIN srv.UserCompanies uc ON uc.UserId = u.UserId AND uc.CustomerId = @companyId
+ WHERE u.UserId = @userId AND EXISTS (SELECT 1 FROM srv.UserCompanies WHERE UserId = @CurrentUserId AND CustomerId = @companyId AND IsAdmin = 1);
+DELETE FROM srv.UserCompanies WHERE CustomerId = @companyId AND UserId IN (SELECT UserId FROM temp.Removed);
+DELETE FROM srv.FolderCountActions WHERE CompanyId = @companyId AND UserId IN (SELECT UserId FROM temp.Removed);
+DELETE FROM UserGroupMembers WHERE UserId IN (SELECT Id FROM temp.Removed);
+UPDATE Users SET Enabled = 0 WHERE Id IN (SELECT Id FROM temp.Removed);
+SELECT EXISTS (SELECT 1 FROM temp.Removed);
+-- The same, after the user's inbox documents go to another user (DocumentUser) or to the first user
+-- of a flow profile (DocumentFlow), and another user (ReplacementUser) takes their place in the flow profiles.
+-- route POST User/{userId}/RemoveAndReplaceUser check companyid:companyId
+DROP TABLE IF EXISTS temp.Removed;
+CREATE TEMP TABLE Removed AS SELECT u.Id, u.UserId, u.UserLogin,
+       coalesce((SELECT UserLogin FROM Users WHERE Id = @DocumentUser AND Enabled = 1),
+                (SELECT UserLogin FROM StepFlowProfileUsers WHERE StepFlowProfileId = @DocumentFlow ORDER BY FlowIndex LIMIT 1)) AS DocumentsTo,
+       (SELECT UserLogin FROM Users WHERE Id = @ReplacementUser AND Enabled = 1) AS ReplacedBy
+  FROM Users u JOIN srv.UserCompanies uc ON uc.UserId = u.UserId AND uc.CustomerId = @companyId
+ WHERE u.UserId = @userId AND EXISTS (SELECT 1 FROM srv.UserCompanies WHERE UserId = @CurrentUserId AND CustomerId = @companyId AND IsAdmin = 1);
+DELETE FROM temp.Removed WHERE DocumentsTo IS NULL AND EXISTS (SELECT 1 FROM Owners o JOIN Items i ON i.Id = o.DocumentId
+  WHERE o.UserLogin = temp.Removed.UserLogin AND i.FlowStatus IN (0, 1, 3));
+DROP TABLE IF EXISTS temp.Moved;
+CREATE TEMP TABLE Moved AS SELECT o.DocumentId, r.UserLogin, r.DocumentsTo FROM Owners o JOIN Items i ON i.Id = o.DocumentId JOIN temp.Removed r ON r.UserLogin = o.UserLogin
+ WHERE i.FlowStatus IN (0, 1, 3);
+DELETE FROM Owners WHERE EXISTS (SELECT 1 FROM temp.Moved m WHERE m.DocumentId = Owners.DocumentId AND m.UserLogin = Owners.UserLogin);
+INSERT OR IGNORE INTO Owners (DocumentId, UserLogin) SELECT DocumentId, DocumentsTo FROM temp.Moved;
+UPDATE Items SET Owner = (SELECT DocumentsTo FROM temp.Moved m WHERE m.DocumentId = Items.Id) WHERE Id IN (SELECT DocumentId FROM temp.Moved);
+INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) SELECT DocumentId, getdate(), 37, DocumentsTo, UserLogin FROM temp.Moved;
+UPDATE StepFlowProfileUsers SET UserLogin = (SELECT ReplacedBy FROM temp.Removed)
+ WHERE UserLogin IN (SELECT UserLogin FROM temp.Removed WHERE ReplacedBy IS NOT NULL);
+DELETE FROM StepFlowProfileUsers WHERE UserLogin IN (SELECT UserLogin FROM temp.Removed);
+DELETE FROM srv.UserCompanies WHERE CustomerId = @companyId AND UserId IN (SELECT UserId FROM temp.Removed);
+DELETE FROM srv.FolderCountActions WHERE CompanyId = @companyId AND UserId IN (SELECT UserId FROM temp.Removed);
+DELETE FROM UserGroupMembers WHERE UserId IN (SELECT Id FROM temp.Removed);
+UPDATE Users SET Enabled = 0 WHERE Id IN (SELECT Id FROM temp.Removed);
+SELECT EXISTS (SELECT 1 FROM temp.Removed);
+-- Whether the user gets mails from the program; the user themself or an administrator of one of their companies.
+-- route POST User/{id}/SaveUserMailNotification check server
+UPDATE Users SET MailNotifications = CASE WHEN lower(@sendNotifications) IN ('true', '1') THEN 1 ELSE 0 END
+ WHERE Id = @id AND (Id = @CurrentUserId OR Id IN (SELECT uc.UserId FROM UserCompanies uc JOIN UserCompanies me ON me.CustomerId = uc.CustomerId
+                                                    WHERE me.UserId = @CurrentUserId AND me.IsAdmin = 1));
+SELECT changes() > 0;
+-- The logged-in user's own e-mail address, for the program and for the company.
+-- route POST user/updateEmail scalar company
+UPDATE srv.Users SET eMail = @emailAddress WHERE Id = @CurrentUserId AND coalesce(@emailAddress, '') <> '';
+UPDATE Users SET Email = @emailAddress WHERE UserId = @CurrentUserId AND changes() > 0;
+SELECT changes() > 0 AS [Result:bit];

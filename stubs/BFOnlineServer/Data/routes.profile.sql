@@ -28,7 +28,7 @@ SELECT EXISTS (SELECT 1 FROM temp.CountCompany);
 -- ============================================================ out of office
 -- The users an administrator sees, each with the out-of-office setting the user list shows.
 -- route GET User/getuserlist list server
-SELECT DISTINCT u.Id, u.Login, u.Name, u.Enabled, u.LanguageKey, u.eMail, u.Phone, u.Description, u.CanImpersonate,
+SELECT DISTINCT u.Id, u.Login, u.Name, u.Enabled, u.LanguageKey, u.eMail, u.Phone, u.Description, u.CanImpersonate, u.MailNotifications,
        coalesce(o.Active, 0) AS [OutOfOfficeInfo.Active:bit], coalesce(o.Unlimited, 0) AS [OutOfOfficeInfo.Unlimited:bit],
        o.StartDate AS [OutOfOfficeInfo.StartDate], o.EndDate AS [OutOfOfficeInfo.EndDate],
        (SELECT json_group_array(json_object('CompanyId', d.CompanyId, 'DeputyUser', d.DeputyUser, 'DeputyFlow', d.DeputyFlow))
