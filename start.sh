@@ -12,10 +12,16 @@ server=$!
 # maximises. openbox, where installed, runs for the program's run; it exits at once if the display has one.
 wm=
 if command -v openbox >/dev/null; then openbox >/dev/null 2>&1 & wm=$!; fi
-trap 'kill $server $wm 2>/dev/null' EXIT
+program=
+trap 'kill $server $wm 2>/dev/null; [ -z "$program" ] || kill -- -$program 2>/dev/null' EXIT
 until curl -s -o /dev/null "http://127.0.0.1:$port/"; do sleep 0.5; done
-settings=~/.local/share/BFOnline/BFOnline/1.0.0
+settings=~/.local/share/BFOnline/BFOnline/1.0.0.0
 mkdir -p "$settings"
 printf 'http://127.0.0.1:%s\r\n1\r\n' "$port" > "$settings/bfonlineserver.txt"
 cd 010_SyveZaBatchFlow4Interface/src/bin/Debug
-MONO_IOMAP=all mono BFOnline.exe
+# The program runs in a process group of its own; after an update (Help > Update) it starts itself again
+# in that group, so the stand-in keeps running until the group's last process ends.
+MONO_IOMAP=all setsid mono BFOnline.exe &
+program=$!
+wait $program || true
+while kill -0 -- -$program 2>/dev/null; do sleep 1; done

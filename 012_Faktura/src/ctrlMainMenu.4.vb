@@ -24,7 +24,7 @@ Partial Public Class ctrlMainMenu
     Private Sub ToolStripMenuItem_Updates_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_Updates.Click
         Dim UpdateXml As AppUpdateXml = AppUpdater.UpdateExistsOnServer(UpdateXmlLocation, Reflection.Assembly.GetExecutingAssembly)
         Dim AcceptResult As DialogResult = New AppUpdateAcceptForm(Me, UpdateXml).ShowDialog(Context)
-        If AcceptResult = DialogResult.Yes Then AppUpdater.DownloadUpdate(UpdateXml, ApplicationAssembly, ApplicationIcon)
+        If AcceptResult = DialogResult.Yes Then AppUpdater.DownloadUpdate(UpdateXml, Reflection.Assembly.GetEntryAssembly(), ApplicationIcon)
     End Sub
 
 #End Region

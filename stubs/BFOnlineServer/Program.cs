@@ -99,6 +99,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
     }
 });
 
+Update.Use(app, store, dataDir, urls);
 app.Run();
 
 // ------------------------------------------------------------------ requests

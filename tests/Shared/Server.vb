@@ -14,6 +14,8 @@ Public NotInheritable Class Server
     Public Const Bo As String = "bo@nordlys.example", BoPassword As String = "Bo-2024!"
     Private ReadOnly _process As Process
     Private ReadOnly _data As String = Path.Combine(Path.GetTempPath(), "bfonline-tests-" & Guid.NewGuid.ToString("N"))
+    ''' <summary>The stand-in's data folder.</summary>
+    Public ReadOnly Property DataFolder As String = _data
     Public ReadOnly Url As String
     ''' <summary>What the program reported through Exceptions.Report while signed in.</summary>
     Public ReadOnly Errors As New List(Of String)
