@@ -110,16 +110,17 @@ Partial Public Class Invoices
 
     ''' <summary>
     ''' Records a file that ImportNewFiles is about to move into the archive: the document row
-    ''' (p_AddNewDocument, or p_AddNewDocumentAsAttachment when no item is to be created) gets
-    ''' the archive name "DocumentId.extension". No OIO work order is read from the file, so the
-    ''' result is Nothing.
+    ''' (p_AddNewDocument, or p_AddNewDocumentAsAttachment under parentFolder when no item is to be
+    ''' created) gets the archive name "DocumentId.extension". No OIO work order is read from the
+    ''' file, so the result is Nothing.
     ''' </summary>
-    Public Function TransferNewFile(ByVal path As String, ByVal documentId As Guid, ByVal createItem As Boolean) As Entities.OIOInvoice
+    Public Function TransferNewFile(ByVal path As String, ByVal documentId As Guid, ByVal createItem As Boolean, ByVal parentFolder As Guid) As Entities.OIOInvoice
         Dim arParams As New List(Of Entities.QueryParameter)
         arParams.Add(New Entities.QueryParameter("@Id", DbType.Guid, documentId))
         arParams.Add(New Entities.QueryParameter("@Filename", DbType.String, documentId.ToString() & IO.Path.GetExtension(path)))
         arParams.Add(New Entities.QueryParameter("@OrgFilename", DbType.String, IO.Path.GetFileName(path)))
         arParams.Add(New Entities.QueryParameter("@Uploader", DbType.String, _session.Users.CurrentUser.Id.ToString()))
+        If Not createItem Then arParams.Add(New Entities.QueryParameter("@ParentFolder", DbType.Guid, parentFolder))
         Dim result As New Entities.DataResult(If(createItem, "p_AddNewDocument", "p_AddNewDocumentAsAttachment"), arParams, Entities.QueryDestination.Local, _session)
         Return Nothing
     End Function
@@ -235,7 +236,7 @@ Partial Public Class Invoices
                                                     Dim DocId As Guid = Guid.NewGuid()
 
                                                     ' Last parameter is true to create item while creating new document
-                                                    workOrder = _session.Invoices.TransferNewFile(FileName, DocId, CreateItem)
+                                                    workOrder = _session.Invoices.TransferNewFile(FileName, DocId, CreateItem, ParentFolder)
 
                                                     Dim targetPath As String = String.Format( _
                                                         "{0}/{1}", _session.Configuration.BaseFolder, "archive")
@@ -265,8 +266,6 @@ Partial Public Class Invoices
                                                     End Select
                                                     'Now that the work order is created and the files have been transfered
                                                     If Not ParentFolder = Guid.Empty Then
-                                                        ' In this overload ParentFolder only feeds this log
-                                                        ' line.
                                                         DebugMessage("Invoices.ImportNewFiles", "CreateItem:" & CreateItem & " ParentFolder:" & ParentFolder.ToString())
                                                     End If
 

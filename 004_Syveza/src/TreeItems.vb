@@ -143,6 +143,7 @@ Public Class TreeItems
     ''' Matches the Id in any tree and returns the first hit.
     ''' </summary>
     Public Function GetItem(Id As Guid) As Entities.TreeItem
+        loadItems()
         For Each tI As Entities.TreeItem In _Items
             If tI.Id.Equals(Id) Then
                 Return tI

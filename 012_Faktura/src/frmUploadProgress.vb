@@ -148,6 +148,17 @@ Public Class frmUploadProgress
         End If
     End Sub
 
+    ''' <summary>
+    ''' A closed window stops listening, so the next batch's events reach only its own window.
+    ''' </summary>
+    Private Sub frmUploadProgress_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler Session.Documents.onFileUpload, AddressOf onEvent
+        RemoveHandler Session.Documents.onUploadComplete, AddressOf onUploadComplete
+        RemoveHandler Session.Documents.onBytesUploaded, AddressOf BytesUploaded
+        RemoveHandler Session.Documents.FilenameUploading, AddressOf fileuploading
+        RemoveHandler Session.Documents.BeforeuploadFile, AddressOf BeforeUploadFile
+    End Sub
+
     Private Sub frmUploadProgress_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F1 Then
             ' Works while any child control has focus because KeyPreview is True.

@@ -25,6 +25,7 @@ builder.Logging.SetMinimumLevel(LogLevel.Warning);
 var keptDir = builder.Configuration["data"] ?? Environment.GetEnvironmentVariable("BFONLINE_DATA");
 var dataDir = keptDir ?? Path.Combine(Path.GetTempPath(), "bfonline-" + Guid.NewGuid().ToString("N"));
 var store = new Store(Path.Combine(AppContext.BaseDirectory, "Data"), dataDir);
+DocumentFolder.Serve(store, dataDir);
 var sessions = new ConcurrentDictionary<string, Session>();
 bool verbose = Environment.GetEnvironmentVariable("BFONLINE_LOG") == "1";
 var json = new JsonSerializerOptions { PropertyNamingPolicy = null };

@@ -34,13 +34,7 @@ namespace EnterpriseDT.Net.Ftp
     /// <summary>Connect opens the control connection; Login signs in; Get/Put move files in the current directory.</summary>
     public class FTPClient
     {
-        private sealed class Client : FtpClient
-        {
-            public Client(string host) : base(host) { }
-            public void LogIn(string user, string password) => Authenticate(user, password, null);
-        }
-
-        private Client _ftp;
+        private FtpClient _ftp;
 
         public string RemoteHost { get; set; }
         /// <summary>Milliseconds to wait for the server.</summary>
@@ -56,16 +50,17 @@ namespace EnterpriseDT.Net.Ftp
             var port = 21;
             var colon = host.LastIndexOf(':');
             if (colon > 0 && int.TryParse(host.Substring(colon + 1), out var p)) { port = p; host = host.Substring(0, colon); }
-            _ftp = new Client(host) { Port = port };
+            _ftp = new FtpClient(host) { Port = port };
             if (Timeout > 0)
                 _ftp.Config.ConnectTimeout = _ftp.Config.ReadTimeout = _ftp.Config.DataConnectionConnectTimeout = _ftp.Config.DataConnectionReadTimeout = Timeout;
-            try { _ftp.Connect(); }
+            // FluentFTP signs in as it connects, so its session opens in Login; here the server is only reached.
+            try { using (var probe = new System.Net.Sockets.TcpClient()) if (!probe.ConnectAsync(host, port).Wait(Timeout > 0 ? Timeout : -1)) throw new TimeoutException("No answer from " + RemoteHost); }
             catch (Exception ex) { throw new FTPException(ex.Message, ex); }
         }
 
         public void Login(string user, string password)
         {
-            try { _ftp.LogIn(user, password); }
+            try { _ftp.Credentials = new NetworkCredential(user, password); _ftp.Connect(); }
             catch (Exception ex) { throw new FTPException(ex.Message, ex); }
         }
 

@@ -22,3 +22,26 @@ SELECT i.*, coalesce(s.FlowStatusName, '#CUSTOM ' || i.FlowStatus) AS FlowStatus
   FROM Items a JOIN Items i ON i.KreditorNo = a.KreditorNo AND i.InvoiceNo = a.InvoiceNo LEFT JOIN FlowStatuses s ON s.Id = i.FlowStatus
  WHERE a.Id = @Id AND (i.FlowStatus <> 6 OR i.Id = a.Id)
  ORDER BY i.DocId;
+
+-- ============================================================ documents imported (the file itself goes to the FTP folder, Documents.cs)
+-- A new invoice with its document, in the uploader's inbox (@Uploader: the company user's id).
+-- proc p_AddNewDocument(@Id uniqueidentifier, @Filename nvarchar, @OrgFilename nvarchar, @Uploader nvarchar)
+INSERT INTO Items (Id, DocId, Created, Owner, FlowStatus)
+  SELECT newid(), coalesce(max(DocId), 0) + 1, getdate(), (SELECT UserLogin FROM Users WHERE Id = @Uploader), 0 FROM Items;
+INSERT INTO Documents (Id, ItemId, Created, Filename, OrgFilename, Uploader)
+  SELECT @Id, Id, Created, @Filename, @OrgFilename, Owner FROM Items WHERE DocId = (SELECT max(DocId) FROM Items);
+INSERT INTO Owners (DocumentId, UserLogin) SELECT ItemId, Uploader FROM Documents WHERE Id = @Id AND Uploader IS NOT NULL;
+INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) SELECT ItemId, Created, 2, Uploader, '' FROM Documents WHERE Id = @Id;
+-- A file attached to an invoice: it lies in the invoice's folder (@ParentFolder) and is no invoice's own document.
+-- proc p_AddNewDocumentAsAttachment(@Id uniqueidentifier, @Filename nvarchar, @OrgFilename nvarchar, @Uploader nvarchar, @ParentFolder uniqueidentifier)
+INSERT INTO Documents (Id, ItemId, Created, Filename, OrgFilename, Uploader, ParentFolderId)
+  VALUES (@Id, '00000000-0000-0000-0000-000000000000', getdate(), @Filename, @OrgFilename, (SELECT UserLogin FROM Users WHERE Id = @Uploader), @ParentFolder);
+-- proc p_Documents_GetFolder(@FolderId uniqueidentifier)
+SELECT Id AS id FROM Documents WHERE ParentFolderId = @FolderId ORDER BY Created;
+-- proc p_GetDocumentByFileName(@OrgFilename nvarchar, @FolderId uniqueidentifier)
+SELECT Id FROM Documents WHERE OrgFilename = @OrgFilename AND coalesce(ParentFolderId, '00000000-0000-0000-0000-000000000000') = @FolderId ORDER BY Created;
+-- A folder (or version parent) of Guid.Empty is none.
+-- proc p_SetDocumentFolder(@DocumentId uniqueidentifier, @FolderId uniqueidentifier, @Version int, @BoardFlowId uniqueidentifier, @BoardFlowStatus int)
+UPDATE Documents SET ParentFolderId = nullif(@FolderId, '00000000-0000-0000-0000-000000000000'), DocVersion = coalesce(@Version, DocVersion),
+       BoardFlowId = nullif(@BoardFlowId, '00000000-0000-0000-0000-000000000000')
+ WHERE Id = @DocumentId;

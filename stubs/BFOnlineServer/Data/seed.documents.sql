@@ -1,4 +1,8 @@
 -- database: 10001
+-- Documents go to and come from the stand-in's FTP folder (DocumentFolder.cs sets FTPAddress and BaseFolder);
+-- the program stores them in the FTP root.
+UPDATE Configuration SET KeyValue = '0' WHERE KeyName IN ('FTPCONNECTION_ENGINE', 'USE_API_FILETRANSFER');
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('FTPAddress', ''), ('BASESUBFOLDER', '/'), ('BaseFolderUid', 'nordlys'), ('BaseFolderPwd', 'Ftp-2024!');
 -- Quick search above the invoice list: "#" is the term typed (011 ctrlDataList TextBox_QuickSearch).
 INSERT INTO Configuration (KeyName, KeyValue) VALUES
   ('LISTFILTER_STRING_V2', 'Kreditor LIKE ''%#%'' OR KreditorNo LIKE ''%#%'' OR InvoiceNo LIKE ''%#%'' OR Note LIKE ''%#%'''),

@@ -1,0 +1,60 @@
+Imports System.IO
+
+''' <summary>The invoice documents and their checks through the session's services, against the server stand-in (fresh data for each test).</summary>
+Public Class DocumentsTests
+    Implements IDisposable
+
+    Private ReadOnly Srv As New Server
+    Private ReadOnly S As Session
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        S = Srv.SignIn(Server.Anna, Server.AnnaPassword)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Srv.Dispose()
+    End Sub
+
+    Private Shared Function Id(docId As Integer) As Guid
+        Return New Guid("88888888-0000-0000-0000-00000000" & docId)
+    End Function
+
+    ''' <summary>A file of the given name and text in a folder of its own, as the user picks it.</summary>
+    Private Shared Function UserFile(name As String, text As String) As String
+        Dim file = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName, name)
+        IO.File.WriteAllText(file, text)
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Issue 16 job 3: an uploaded file becomes a new invoice in the uploader's inbox whose document
+    ''' comes back from the archive; a file attached to an invoice is listed in its folder and comes back too.
+    ''' </summary>
+    <Fact>
+    Public Sub AnUploadedFileBecomesAnInboxInvoiceAndAnAttachedFileIsListedWithTheInvoice()
+        Dim uploaded As Entities.Document = Nothing
+        Dim handler As Documents.onFileUploadEventHandler = Sub(e) uploaded = e.Document
+        AddHandler S.Documents.onFileUpload, handler
+        Dim invoice = UserFile("hanse-4711.pdf", "INVOICE 4711")
+        S.Documents.UploadFiles({invoice}, Guid.Empty)
+        RemoveHandler S.Documents.onFileUpload, handler
+
+        Assert.False(File.Exists(invoice))
+        Dim row = S.Invoices.GetItemRow(uploaded.ItemId)
+        Assert.Equal({Server.Anna, "0"}, {row("Owner").ToString, row("FlowStatus").ToString})
+        Assert.Equal({Server.Anna}, S.Flow.GetItemOwners(uploaded.ItemId).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("UserLogin").ToString))
+        Dim document = S.Invoices.GetDocumentList(uploaded.ItemId).Single()
+        Assert.Equal("hanse-4711.pdf", document.OrgFilename)
+        document.EnsureDownload()
+        Assert.Equal("INVOICE 4711", File.ReadAllText(document.LocalReadonlyFilePath))
+
+        S.Invoices.ImportNewFiles({UserFile("delivery-note.pdf", "DELIVERY NOTE 118")}, False, Id(1003))
+        Dim attached = S.Documents.GetDocumentsInFolder(Id(1003), True).Single()
+        Assert.Equal("delivery-note.pdf", attached.OrgFilename)
+        attached.EnsureDownload()
+        Assert.Equal("DELIVERY NOTE 118", File.ReadAllText(attached.LocalReadonlyFilePath))
+        Assert.Equal(1, S.Invoices.GetDocumentList(Id(1003)).Count)
+        Assert.Empty(Srv.Errors)
+    End Sub
+End Class
