@@ -631,8 +631,17 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (row != lastRow)
             {
                 int prev = lastRow; lastRow = row;
-                if (prev == GridControl.NewItemRowHandle && pendingNew != null) { CommitNewRow(); if (pendingNew != null) return; }
-                FocusedRowChanged?.Invoke(this, new FocusedRowChangedEventArgs(prev, FocusedRowHandle));
+                // Leaving the new row commits it once the grid has ended the click or key that moved on (the
+                // binding has ended its edit by then); one that nothing was typed into is dropped.
+                if (prev == GridControl.NewItemRowHandle && pendingNew != null)
+                    GridControl.BeginInvoke(new MethodInvoker(() =>
+                    {
+                        if (pendingNew == null) return;
+                        if (!pendingInit) CommitNewRow();
+                        else { if (pendingNew.Row.RowState == DataRowState.Added) pendingNew.Row.Table.Rows.Remove(pendingNew.Row); CancelUpdateCurrentRow(); }
+                        if (pendingNew == null) FocusedRowChanged?.Invoke(this, new FocusedRowChangedEventArgs(prev, FocusedRowHandle));
+                    }));
+                else FocusedRowChanged?.Invoke(this, new FocusedRowChangedEventArgs(prev, FocusedRowHandle));
             }
             var col = FocusedColumn;
             if (col != lastColumn) { var prev = lastColumn; lastColumn = col; FocusedColumnChanged?.Invoke(this, new FocusedColumnChangedEventArgs(prev, col)); }

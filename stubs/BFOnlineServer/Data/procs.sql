@@ -268,11 +268,12 @@ SELECT Id, Columnname, caption, DataType, DisplayIndex, Visible, Readonly, manda
   FROM ListColumns WHERE ListProfileId = @ListProfileId ORDER BY DisplayIndex;
 -- proc p_ListColumnMappings_get(@ListColumnId uniqueidentifier)
 SELECT Id, SourceColumn, DestinationColumn, GetValueColumn, GetValueSQL, ExecuteSubEvents FROM ListColumnMappings WHERE ListColumnId = @ListColumnId;
--- proc p_Accounting_Upsert(@Id uniqueidentifier, @ItemId uniqueidentifier, @LineNo int, @Account nvarchar, @Amount decimal, @Text nvarchar)
+-- proc p_Accounting_Upsert(@Id uniqueidentifier, @ItemId uniqueidentifier, @LineNo int, @Account nvarchar, @Amount decimal, @Text nvarchar, @OwnerName nvarchar)
 -- An account missing from the chart is refused: the statement fails and the caller gets no DataSet.
+-- The line keeps the owner it was made by.
 SELECT CASE WHEN EXISTS (SELECT 1 FROM Accounts WHERE AccountNo = @Account) THEN 1 ELSE raiseerror('Unknown account ' || coalesce(@Account, '')) END AS Checked;
-INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text)
-VALUES (idornew(@Id), @ItemId, coalesce(@LineNo, (SELECT coalesce(max(LineNo), 0) + 1 FROM Accounting WHERE ItemId = @ItemId)), @Account, @Amount, coalesce(@Text, ''))
+INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text, OwnerName)
+VALUES (idornew(@Id), @ItemId, coalesce(@LineNo, (SELECT coalesce(max(LineNo), 0) + 1 FROM Accounting WHERE ItemId = @ItemId)), @Account, @Amount, coalesce(@Text, ''), coalesce(@OwnerName, ''))
   ON CONFLICT (Id) DO UPDATE SET Account = excluded.Account, Amount = excluded.Amount, Text = excluded.Text, LineNo = excluded.LineNo;
 SELECT 1 AS Result;
 -- proc p_Accounting_Delete(@Id uniqueidentifier)

@@ -817,7 +817,7 @@ INSERT INTO DocumentTypes (Id, Name, Label, DefaultListProfile) VALUES (0, 'INVO
 -- Accounting lines ("Kontering"): $ObjectId$ is the invoice; an account must be in the chart.
 INSERT INTO ListProfiles (Id, Name, UpSertProc, DeleteProc, ValidateProc, SelectSQL) VALUES
   ('cccccccc-0000-0000-0000-000000000001', 'Kontering', 'p_Accounting_Upsert', 'p_Accounting_Delete', '',
-   'SELECT Id, ItemId, LineNo, Account, Amount, Text FROM Accounting WHERE ItemId = ''$ObjectId$'' ORDER BY LineNo');
+   'SELECT Id, ItemId, LineNo, Account, Amount, Text, OwnerName FROM Accounting WHERE ItemId = ''$ObjectId$'' ORDER BY LineNo');
 INSERT INTO ListColumns (Id, ListProfileId, Columnname, caption, DataType, DisplayIndex, Visible, Readonly, mandatory, DefaultValue, LookupListSQL, LookupListReturnColumnName, LookupListSearchColumns, ValidateSQL) VALUES
   ('cccccccc-0000-0000-0000-000000000011', 'cccccccc-0000-0000-0000-000000000001', 'Id', 'Id', 3, 0, 0, 1, 0, '$NewId$', '', '', '', ''),
   ('cccccccc-0000-0000-0000-000000000012', 'cccccccc-0000-0000-0000-000000000001', 'ItemId', 'Invoice', 3, 1, 0, 1, 0, '$ObjectId$', '', '', '', ''),

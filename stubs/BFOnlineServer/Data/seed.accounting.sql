@@ -1,0 +1,7 @@
+-- database: 10001
+-- Seed rows of the accounting area (same form as seed.sql).
+
+-- The accounting lines' owner: hidden, filled with the user who types the line.
+INSERT INTO ListColumns (Id, ListProfileId, Columnname, caption, DataType, DisplayIndex, Visible, Readonly, mandatory, DefaultValue) VALUES
+  ('cccccccc-0000-0000-0000-000000000017', 'cccccccc-0000-0000-0000-000000000001', 'OwnerName', 'Owner', 2, 6, 0, 1, 0, '$User$');
+UPDATE Accounting SET OwnerName = 'anna@nordlys.example';

@@ -1,0 +1,133 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.Globalization;
+using System.Linq;
+using System.Threading;
+using System.Windows.Forms;
+using DevExpress.XtraEditors;
+using DevExpress.XtraGrid;
+using DevExpress.XtraGrid.Views.Grid;
+using Syveza;
+using Syveza.Tests.Shared;
+using SyveZa.BatchFlow4.Controls.CustomList;
+using Xunit;
+
+namespace SyveZa.BatchFlow4.Controls.Tests
+{
+    /// <summary>
+    /// Correcting and deleting the accounting lines ("Kontering") of invoice 1001 in ctrlCustomList,
+    /// against the server stand-in with fresh data, set up as the invoice workspace does.
+    /// </summary>
+    public class AccountingLineTests : IDisposable
+    {
+        static readonly Guid Invoice = new Guid("88888888-0000-0000-0000-000000001001");
+        readonly ServerFixture _server = new ServerFixture();
+        readonly Form _form = new Form { ShowInTaskbar = false, Size = new Size(900, 400) };
+        readonly ctrlCustomList _lines = new ctrlCustomList { Dock = DockStyle.Fill };
+        readonly Session _session;
+
+        public AccountingLineTests()
+        {
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("da-DK");
+            _session = _server.SignIn();
+            var inbox = _session.TreeMenuItems.Item(new Guid("55555555-0000-0000-0000-000000000001"));
+            _session.AccessControl.SecurityContext = inbox.Id;
+            _session.Invoices.TreeMenuClick(inbox);
+            _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(Invoice);
+            _form.Controls.Add(_lines);
+            _form.Show();
+            _lines.Initialize(_session, (string[])null);
+            _lines.Item = Invoice;
+            Application.DoEvents();
+        }
+
+        public void Dispose()
+        {
+            // The list sums its lines on a thread that hands back to the screen: let it end first.
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); Thread.Sleep(20); }
+            _form.Dispose();
+            _session.Invoices.ClearAllCache();
+            _session.Users.CurrentUser = null;
+            _server.Dispose();
+        }
+
+        GridView View => Ui.Get<GridView>(_lines, "gridView1");
+        GridControl Grid => Ui.Get<GridControl>(_lines, "gridControl1");
+
+        DataRow[] SavedLines() => _session.ApiClient.GetCustomListLines(Invoice, "Kontering").Tables[0].Rows.Cast<DataRow>().ToArray();
+
+        /// <summary>Types the value into the focused row's cell of the column, as the user does.</summary>
+        void Type(string column, string value)
+        {
+            var view = View;
+            view.FocusedColumn = view.Columns[column];
+            view.ShowEditor();
+            if (view.ActiveEditor == null) view.ShowEditor();
+            view.ActiveEditor.EditValue = value;
+            view.ActiveEditor.IsModified = true;
+        }
+
+        /// <summary>A left click on the cell, as the mouse gives it to the grid.</summary>
+        void Click(int row, string column)
+        {
+            var r = Grid.GetCellDisplayRectangle(Grid.Columns.Cast<DataGridViewColumn>().Single(c => c.DataPropertyName == column).Index, row, false);
+            var e = new MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0);
+            foreach (var m in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" }) Ui.Raise(Grid, m, e);
+            Application.DoEvents();
+        }
+
+        /// <summary>Answers the next message box the program shows with the given button.</summary>
+        static void Answer(DialogResult result)
+        {
+            var t = new System.Windows.Forms.Timer { Interval = 50 };
+            t.Tick += (s, e) =>
+            {
+                var box = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.Modal);
+                if (box == null) return;
+                t.Dispose();
+                box.DialogResult = result;
+            };
+            t.Start();
+        }
+
+        [Fact]
+        public void TheDeleteButtonOfALineDeletesItOnceTheUserSaysYes()
+        {
+            var view = View;
+            view.FocusedRowHandle = 0;
+            view.FocusedColumn = view.Columns.Single(c => c.FieldName == "DeleteRow");
+            view.ShowEditor();
+            var button = (ButtonEdit)view.ActiveEditor;
+
+            Answer(DialogResult.No);
+            button.PerformClick(button.Properties.Buttons[0]);
+            Assert.Single(SavedLines());
+
+            Answer(DialogResult.Yes);
+            button.PerformClick(button.Properties.Buttons[0]);
+            Assert.Empty(SavedLines());
+            Assert.Equal(0, view.RowCount);
+        }
+
+        [Fact]
+        public void ARefusedLineCorrectedIsSavedWhenAnotherLineIsClicked()
+        {
+            var view = View;
+            view.AddNewRow();
+            foreach (var (column, value) in new[] { ("account", "9999"), ("amount", "250"), ("text", "Fees") })
+            {
+                Type(column, value);
+                Assert.True(view.CloseEditor());
+            }
+            Assert.False(view.UpdateCurrentRow());
+            Assert.True(view.HasColumnErrors);
+
+            Type("account", "2750");
+            Click(0, "text");
+
+            Assert.Equal(new[] { "2200", "2750" }, SavedLines().Select(l => (string)l["account"]).OrderBy(a => a));
+            Assert.False(view.HasColumnErrors);
+        }
+    }
+}
