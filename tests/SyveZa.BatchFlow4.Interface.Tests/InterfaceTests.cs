@@ -176,8 +176,9 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 Assert.Equal("Maintenance tonight", Assert.Single(form.Controls.OfType<MessageBox>()).Message.Header);
                 Assert.Empty(form.Controls.OfType<PopupMessageControl>());
 
+                // The banner already open is not shown twice.
                 Call(form, "loadMessages", true);
-                Assert.Equal(2, form.Controls.OfType<MessageBox>().Count());
+                Assert.Single(form.Controls.OfType<MessageBox>());
                 Assert.Single(form.Controls.OfType<PopupMessageControl>());
             }
         }
