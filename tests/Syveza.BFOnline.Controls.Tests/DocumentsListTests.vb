@@ -31,6 +31,23 @@ Public Class DocumentsListTests
         Server.Dispose()
     End Sub
 
+    Private Shared Function Id(docId As Integer) As Guid
+        Return New Guid("88888888-0000-0000-0000-00000000" & docId)
+    End Function
+
+    Private Shared Function Owners(docId As Integer) As String()
+        Return SharedSession.Session.Flow.GetItemOwners(Id(docId)).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("UserLogin").ToString).ToArray
+    End Function
+
+    ''' <summary>Makes the invoice's row the active and only selected one, as a click does.</summary>
+    Private Sub Pick(docId As Integer)
+        Dim grid = List.docList.Grid
+        grid.ActiveRow = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = docId)
+        grid.Selected.Rows.Clear()
+        grid.ActiveRow.Selected = True
+        Application.DoEvents()
+    End Sub
+
     Private Function Listed() As Integer()
         Return List.docList.Grid.Rows.Where(Function(r) Not r.Hidden).Select(Function(r) CInt(r.Cells("DocId").Value)).ToArray()
     End Function
@@ -53,6 +70,44 @@ Public Class DocumentsListTests
         Assert.Equal({1002}, Listed())
         QuickSearch("'%")
         Assert.Equal({1003, 1002, 1001}, Listed())
+        Assert.Empty(Server.Errors)
+    End Sub
+
+    ''' <summary>Issue 16 job 9: Forward hands the invoice to the user picked, who takes the current user's place; OK with no user picked keeps the dialog open.</summary>
+    <Fact>
+    Public Sub ForwardHandsTheInvoiceToTheUserPicked()
+        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Pick(1002)
+        Dim keptOpen As Boolean
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.OfType(Of SyveZa.BatchFlow4.Controls.Flow.FrmFlowToUser).FirstOrDefault(Function(x) x.Visible)
+                               If f Is Nothing Then Return
+                               t.Dispose()
+                               Dim ok = CType(f.AcceptButton, Button)
+                               ok.PerformClick()
+                               Application.DoEvents()
+                               keptOpen = f.Visible
+                               CallByName(f.Controls.Find("lueUsers", True).Single(), "EditValue", CallType.Set, Server.Bo)
+                               CallByName(f.Controls.Find("rgFlowType", True).Single(), "SelectedIndex", CallType.Set, 0)
+                               ok.PerformClick()
+                           End Sub
+        t.Start()
+        List.btnFlowToUser.PerformClick()
+        Assert.True(keptOpen)
+        Assert.Equal({Server.Bo}, Owners(1002))
+        Assert.Empty(Server.Errors)
+    End Sub
+
+    ''' <summary>Issue 16 job 10: Startflow on an invoice with no flow starts its creditor's flow, whose first approver gets it.</summary>
+    <Fact>
+    Public Sub StartflowStartsTheCreditorsFlowOnAnInvoiceWithNone()
+        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Pick(1003)
+        List.btnStartFlow.PerformClick()
+        Assert.True(SharedSession.Session.Flow.DocumentIsInFlow(Id(1003)))
+        Assert.Equal({Server.Bo}, Owners(1003))
+        Assert.Equal(New Guid("66666666-0000-0000-0000-000000000002"), SharedSession.Session.Flow.GetStepFlowProfileByItemId(Id(1003)).Id)
         Assert.Empty(Server.Errors)
     End Sub
 End Class

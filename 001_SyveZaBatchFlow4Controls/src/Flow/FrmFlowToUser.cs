@@ -24,10 +24,11 @@ namespace SyveZa.BatchFlow4.Controls.Flow
         {
             Host(_flowToUser, "BATCHWEB_FORWARD");
             AddButton("CANCEL", DialogResult.Cancel);
-            AddButton("OK", DialogResult.OK, (sender, e) =>
+            // The result is set only once a user is chosen: Mono closes a dialog as soon as a button sets it.
+            AcceptButton = AddButton("OK", DialogResult.None, (sender, e) =>
             {
-                if (!_flowToUser.ValidateResult())
-                    DialogResult = DialogResult.None;
+                if (_flowToUser.ValidateResult())
+                    DialogResult = DialogResult.OK;
             });
         }
 

@@ -45,3 +45,10 @@ SELECT Id FROM Documents WHERE OrgFilename = @OrgFilename AND coalesce(ParentFol
 UPDATE Documents SET ParentFolderId = nullif(@FolderId, '00000000-0000-0000-0000-000000000000'), DocVersion = coalesce(@Version, DocVersion),
        BoardFlowId = nullif(@BoardFlowId, '00000000-0000-0000-0000-000000000000')
  WHERE Id = @DocumentId;
+
+-- ============================================================ flow
+-- The profile a flow starts with: the one the invoice names, else its creditor's, else its last flow's.
+-- proc p_GetFlowProfileIdByItemId(@DocumentId uniqueidentifier)
+SELECT coalesce(i.FlowProfileId, c.FlowProfileId, f.FlowProfileId) AS [FlowProfileId:uniqueidentifier]
+  FROM Items i LEFT JOIN Creditors c ON c.CreditorNumber = i.KreditorNo LEFT JOIN Flows f ON f.Id = i.CurrentFlowId
+ WHERE i.Id = @DocumentId;

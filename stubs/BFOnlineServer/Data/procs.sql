@@ -191,8 +191,6 @@ SELECT CASE WHEN EXISTS (SELECT 1 FROM Items WHERE Id = @ItemId AND FlowStatus I
 SELECT (SELECT f.Id FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @ItemId AND f.Ended IS NULL) AS [FlowId:uniqueidentifier];
 -- proc p_GetLastFlowByItemId(@ItemId uniqueidentifier)
 SELECT Id AS FlowId FROM Flows WHERE DocumentId = @ItemId ORDER BY Created DESC LIMIT 1;
--- proc p_GetFlowProfileIdByItemId(@DocumentId uniqueidentifier)
-SELECT f.FlowProfileId FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @DocumentId;
 -- proc p_GetActiveFlowProfileIdByItemId(@DocumentId uniqueidentifier)
 SELECT f.FlowProfileId, f.Id AS CurrentFlowId FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @DocumentId AND f.Ended IS NULL;
 -- proc p_GetFlow(@FlowId uniqueidentifier)

@@ -242,18 +242,6 @@ UPDATE Flows SET Ended = getdate(), EndResult = 2 WHERE Id = (SELECT CurrentFlow
 UPDATE Items SET FlowStatus = 2 WHERE Id = @documentId AND FlowStatus = 1;
 INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), 8, @CurrentLogin, '');
 
--- Hand the invoice on: replace the current user with another, or add another beside them.
--- route POST Flow/{documentId}/ReplaceUserInActiveFlow/{currentUser}/{nextUser} scalar company
-DELETE FROM Owners WHERE DocumentId = @documentId AND UserLogin = @currentUser;
-INSERT OR IGNORE INTO Owners (DocumentId, UserLogin) VALUES (@documentId, @nextUser);
-UPDATE Items SET Owner = @nextUser WHERE Id = @documentId;
-INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), 37, @nextUser, @currentUser);
-SELECT 1 AS [Result:bit];
--- route POST Flow/{documentId}/InjectUserInActiveFlow/{currentUser}/{nextUser} scalar company
-INSERT OR IGNORE INTO Owners (DocumentId, UserLogin) VALUES (@documentId, @nextUser);
-INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), 1, @nextUser, '');
-SELECT 1 AS [Result:bit];
-
 -- ============================================================ creditors
 -- route GET Creditor/GetCreditors list company
 SELECT * FROM Creditors WHERE @fromDate IS NULL OR Modified >= @fromDate ORDER BY Name;

@@ -19,3 +19,8 @@ INSERT INTO DubParams (ColumnName, SortOrder) VALUES ('DocumentType', 1), ('Invo
 -- A creditor invoicing in euro, for the creditor picked in the fields.
 INSERT INTO Creditors (Id, CreditorNumber, CVR, Name, Address1, ZipCode, City, Country, CountryCode, PaymentDays, CurrencyCode, DefaultAccount) VALUES
   ('77777777-0000-0000-0000-000000005004', '5004', '', 'Hanse Papier GmbH', 'Speicherstadt 7', '20457', 'Hamburg', 'Germany', 'DE', 45, 'EUR', '2200');
+-- Folder rights of the administrators: start a flow, hand an invoice on to a user.
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, column1, 3 FROM (VALUES ('FORWARD_DOCUMENT'));
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m
+   WHERE f.KeyValue IN ('STARTFLOW', 'FORWARD_DOCUMENT');
