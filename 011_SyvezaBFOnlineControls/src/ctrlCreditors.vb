@@ -122,6 +122,8 @@ Public Class ctrlCreditors
         dg.Columns("Name").DisplayIndex = 1
         dg.Columns("id").DisplayIndex = 0
         dg.ResumeLayout()
+        ' Mono's grid shares the width among the visible Fill columns only on layout, not when a column is hidden.
+        dg.PerformLayout()
 
     End Sub
 
@@ -259,6 +261,9 @@ Public Class ctrlCreditors
         ds = Session.Creditors.ItemsAsDataset(deprecated)
         ' The list is used only for its count. With no creditors, Edit is disabled.
         Dim lst = Session.Creditors.Items(deprecated)
+        ' Mono's grid regenerates its columns when its handle is created, which would undo SetColumns
+        ' in a form not shown yet; the handle is made before binding.
+        Dim handle As IntPtr = dg.Handle
         ' The grid binds through bs so that the search filter applies to it.
         bs.DataSource = ds.Tables(0)
         dg.DataSource = bs

@@ -426,7 +426,9 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.CurrentCellChanged += (s, e) => OnCurrentCellChanged();
             g.CellMouseClick += OnCellMouseClick;
             g.CellMouseDown += (s, e) => { if (editor != null && !(e.RowIndex == RowIndex(editRow) && e.ColumnIndex == editColumn?.dgv?.Index)) CloseEditor(); };
-            g.DoubleClick += (s, e) => DoubleClick?.Invoke(this, e is MouseEventArgs m ? DXMouseEventArgs.GetMouseArgs(m) : e);
+            // Raised from the grid's MouseDoubleClick, which follows its DoubleClick: after that event Mono's grid hit-tests
+            // through its window handle, which throws when a dialog the handler opened ended the program.
+            g.MouseDoubleClick += (s, e) => DoubleClick?.Invoke(this, DXMouseEventArgs.GetMouseArgs(e));
             g.Click += (s, e) => Click?.Invoke(this, e);
             g.KeyDown += (s, e) => { bool had = editor != null; KeyDown?.Invoke(this, e); keyEditor = had ? null : editor; };
             g.KeyUp += (s, e) => KeyUp?.Invoke(this, e);
