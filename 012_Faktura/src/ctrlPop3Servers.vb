@@ -6,9 +6,9 @@ Public Class ctrlPop3Servers
     Public Sub Initialize()
         bs.DataSource = SharedSession.Session.POP3Servers.Items
         dg.DataSource = bs
-        ' The bound items must expose an id property, or Columns returns Nothing and this line
+        ' The bound items must expose an Id property, or Columns returns Nothing and this line
         ' throws.
-        dg.Columns("id").Visible = False
+        dg.Columns("Id").Visible = False
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
@@ -21,7 +21,7 @@ Public Class ctrlPop3Servers
 
     Private Sub dg_DefaultValuesNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles dg.DefaultValuesNeeded
         ' Each new row gets a fresh Guid so added servers have an id before saving.
-        e.Row.Cells("id").Value = Guid.NewGuid
+        e.Row.Cells("Id").Value = Guid.NewGuid
     End Sub
 
     Private Sub btnReload_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnReload.Click

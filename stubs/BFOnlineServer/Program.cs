@@ -55,6 +55,8 @@ app.Map("{**path}", async (HttpContext ctx) =>
 
         if (await Hub.TryAnswer(ctx, path, values)) return;
         if (await Account.TryAnswer(ctx, path, values, store, dataDir)) return;
+        if (await Tools.TryAnswer(ctx, path, values, store, session?.Serial)) return;
+
         switch (path.ToLowerInvariant())
         {
             case "token": await Token(ctx, values, null); return;
@@ -72,7 +74,6 @@ app.Map("{**path}", async (HttpContext ctx) =>
         var counts = Regex.Match(path, @"^api/User/GetDocumentCounts/([^/]+)$", RegexOptions.IgnoreCase);
         if (counts.Success && session != null) { await DocumentCounts(ctx, session, counts.Groups[1].Value); return; }
 
-        if (await Tools.TryAnswer(ctx, path, values, store, session?.Serial)) return;
         if (session?.Serial != null && await CustomLists.TryAnswer(ctx, path, values, store, session.Serial)) return;
 
         var apiPath = path.StartsWith("api/", StringComparison.OrdinalIgnoreCase) ? path[4..] : path;

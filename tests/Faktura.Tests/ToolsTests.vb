@@ -1,15 +1,18 @@
+Imports System.IO
 Imports Faktura
 Imports Syveza
 
 ''' <summary>
-''' The tools area's items of the workspace's main menu (Administration, Tools, Help and the support
-''' menus, these from behind their gate) against the server stand-in, fresh data for each test.
+''' The tools area's items of the workspace's main menu (Administration, Help and the support menus, these
+''' opened from behind their gate as their menu items open them) against the server stand-in, fresh data
+''' for each test.
 ''' </summary>
 Public Class ToolsTests
     Implements IDisposable
 
     Private ReadOnly Srv As New Server
     Private ReadOnly S As Session
+    Private Screen As Form
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
@@ -17,8 +20,49 @@ Public Class ToolsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Screen?.Dispose()
         Srv.Dispose()
     End Sub
+
+    ''' <summary>The company's workspace, opened as 010's company selection opens it, on a form.</summary>
+    Private Function Workspace() As MasterControl_Invoices
+        Dim m As New MasterControl_Invoices With {.Visible = False}
+        m.Initialize()
+        m.Visible = True
+        m.MenuTree.SelectDefaultNode()
+        Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1200, 800)}
+        m.Dock = DockStyle.Fill
+        Screen.Controls.Add(m)
+        Screen.Show()
+        Application.DoEvents()
+        Return m
+    End Function
+
+    ''' <summary>The main menu's item of that name.</summary>
+    Private Shared Function Item(m As MasterControl_Invoices, name As String) As ToolStripItem
+        Dim all = Function(items As ToolStripItemCollection) items.OfType(Of ToolStripMenuItem)()
+        Dim found = all(m.MainMenu.MenuStrip1.Items).SelectMany(Function(i) all(i.DropDownItems).Concat({i})).Where(Function(i) i.Name = name)
+        Return found.Single()
+    End Function
+
+    ''' <summary>Runs act, giving each modal window it opens the result; returns the windows' captions.</summary>
+    Private Shared Function Answering(result As DialogResult, act As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                   seen.Add(f.Text)
+                                   f.DialogResult = result
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Dispose()
+        End Try
+        Return seen.Distinct().ToList()
+    End Function
 
     Private Shared Function Page(frm As frmInvoicesFakturaer, caption As String) As DataTable
         Dim tab = frm.Tabs.TabPages.Cast(Of TabPage)().Single(Function(p) p.Text = caption)
@@ -37,5 +81,128 @@ Public Class ToolsTests
             Assert.Contains(12500D, coming)
             Assert.DoesNotContain(3480.5D, coming)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub HelpStartsTheRemoteSupportToolFromTheLinkAndHandsTheOtherLinksToTheShell()
+        Dim m = Workspace()
+        Dim tool = Path.Combine(Path.GetTempPath(), "SyveZa Remote Support.exe")
+        If File.Exists(tool) Then File.Delete(tool)
+        Assert.Single(Answering(DialogResult.Yes, Sub() Item(m, "ToolStripMenuItem_RemoteSupport").PerformClick()))
+        Assert.Empty(Srv.Errors)
+        Dim stubs = Path.GetDirectoryName(GetType(ToolsTests).Assembly.Location)
+        While Not Directory.Exists(Path.Combine(stubs, "stubs"))
+            stubs = Path.GetDirectoryName(stubs)
+        End While
+        Assert.Equal(File.ReadAllBytes(Path.Combine(stubs, "stubs", "SupportTool", "bin", "Debug", "SupportTool.exe")), File.ReadAllBytes(tool))
+        ' The tool started is this process's child and waits for its message to be closed.
+        Dim started = 0
+        For Each proc In Directory.GetDirectories("/proc").Where(Function(d) IsNumeric(Path.GetFileName(d)))
+            Try
+                If File.ReadAllText(Path.Combine(proc, "cmdline")).Contains(tool) AndAlso
+                   File.ReadAllText(Path.Combine(proc, "stat")).Split(" "c)(3) = Process.GetCurrentProcess().Id.ToString() Then
+                    Process.GetProcessById(CInt(Path.GetFileName(proc))).Kill()
+                    started += 1
+                End If
+            Catch ex As IOException
+            End Try
+        Next
+        Assert.Equal(1, started)
+
+        ' Manuals and Feedback hand the seeded address to the shell, which cannot open an address under
+        ' Mono here (a known limit); without an address the shell would refuse the empty file name instead.
+        Item(m, "ToolStripMenuItem_Manuals").PerformClick()
+        Assert.StartsWith("MainMenu.ToolStripMenuItem_Manuals_Click: ", Assert.Single(Srv.Errors))
+        Assert.DoesNotContain("file name has not been provided", Srv.Errors(0))
+        Assert.Throws(Of ComponentModel.Win32Exception)(Sub() m.MainMenu.FeedbackToolStripMenuItem.PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub SupportConfigurationShowsTheUserEditableSettingsAndKeepsAnEditedValue()
+        Using frm As New frmEditConfiguration
+            frm.Initialize(False)
+            frm.Show()
+            Dim dg = frm.ctlConfig.dg
+            Assert.Equal({"Id", "KeyName", "KeyValue", "UserEditable", "Description", "Category"}, dg.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name))
+            Assert.True(dg.Rows.Cast(Of DataGridViewRow)().All(Function(r) CBool(r.Cells("UserEditable").Value)))
+            dg.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("KeyName").Value.ToString() = "treeitem_rowcount").Cells("KeyValue").Value = "50"
+        End Using
+        S.Configuration.ClearCache()
+        Assert.Equal("50", S.Configuration.GetKeyValue("treeitem_rowcount"))
+        Using all As New frmEditConfiguration
+            all.Initialize(True)
+            all.Show()
+            Assert.Contains("DBTYPE", all.ctlConfig.dg.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("KeyName").Value.ToString()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SupportScreensListTheStoredRowsAndKeepTheirEdits()
+        ' pop3: the mailbox is listed, an edited server is saved and reloaded.
+        Using frm As New frmPop3Servers
+            frm.Initialize()
+            frm.Show()
+            Dim mailbox = Assert.Single(S.POP3Servers.Items)
+            Assert.Equal("pop3.nordlys.example", mailbox.Server)
+            mailbox.Server = "mail.nordlys.example"
+            frm.ctPop3.btnSave.PerformClick()
+            frm.ctPop3.btnReload.PerformClick()
+            Assert.Equal("mail.nordlys.example", Assert.Single(S.POP3Servers.Items).Server)
+        End Using
+        ' Edit Column Profiles: a profile added is stored, one removed is gone.
+        Using frm As New frmEditcolumnsProfiles
+            frm.Initialize()
+            frm.Show()
+            frm.ct.btnAdd.PerformClick()
+            S.EditColumnsProfiles.ClearCache()
+            Dim added = S.EditColumnsProfiles.Items.Single(Function(p) p.ProfileName = "NEW ITEM")
+            S.EditColumnsProfiles.Remove(added)
+            S.EditColumnsProfiles.ClearCache()
+            Assert.DoesNotContain(S.EditColumnsProfiles.Items, Function(p) p.ProfileName = "NEW ITEM")
+        End Using
+        ' Db Explorer: the database's tables with their columns, and the procedures.
+        Using frm As New frmDbExplorer
+            frm.Initialize()
+            Dim root = frm.ct.Tree.Nodes(0)
+            Dim items = root.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Items")
+            Assert.Contains("Forfalds_dato (datetime)", items.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Contains("p_pop3Server_Get", root.Nodes(2).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SupportMenuSendsAMessageAndListsTheSpLists()
+        Dim m = Workspace()
+        m.MainMenu.SendMessageToolStripMenuItem.PerformClick()
+        Dim sent = S.Invoices.GetListByQuery("SELECT b.Subject, h.RecipientId FROM MessageBodies b JOIN MessageHeaders h ON h.MessageId = b.Id").Tables(0)
+        Assert.Equal(S.Users.CurrentUser.Id, CType(Assert.Single(sent.Rows.Cast(Of DataRow)())("RecipientId"), Guid))
+        m.MainMenu.SpListToolStripMenuItem.PerformClick()
+        Using grid = Application.OpenForms.OfType(Of frmDbExplorerShowGrid)().Single()
+            Assert.Equal("Cost centres", grid.ct.dg.Rows(0).Cells("name").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GlobalUserAddKeepsANewUserAndRefusesATakenLoginOrTwoPasswords()
+        Dim add = Function(login As String, email As String, pwd2 As String) As List(Of String)
+                      Using frm As New Syveza.BFOnline.Controls.frmGlobalUserAdd
+                          frm.Show()
+                          Dim ctrl = frm.Controls.Find("CtrlGlobalUserAdd1", True).Cast(Of Syveza.BFOnline.Controls.ctrlGlobalUserAdd)().Single()
+                          Dim boxes = ctrl.Controls.OfType(Of TableLayoutPanel)().Single().Controls.OfType(Of TextBox)().ToArray()
+                          boxes(0).Text = login
+                          boxes(1).Text = "Kasper Lund"
+                          boxes(2).Text = email
+                          boxes(3).Text = "Secret-24"
+                          boxes(4).Text = pwd2
+                          Dim ok = ctrl.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = S.Translate.GetText("OK"))
+                          Return Answering(DialogResult.OK, Sub() ok.PerformClick())
+                      End Using
+                  End Function
+        Assert.Single(add("kasper", "kasper@nordlys.example", "Secret-25"))
+        Assert.False(S.GlobalUsers.Exists("kasper"))
+        Assert.Empty(add("kasper", "kasper@nordlys.example", "Secret-24"))
+        Assert.True(S.GlobalUsers.Exists("kasper"))
+        Assert.Single(add("kasper", "lund@nordlys.example", "Secret-24"))
+        Assert.False(S.GlobalUsers.EmailExists("lund@nordlys.example"))
     End Sub
 End Class

@@ -32,3 +32,39 @@ SELECT date(Forfalds_dato) AS [Due:datetime], count(*) AS Invoices, sum(Belob) A
 -- proc p_Graph_FutureDue
 SELECT date(Forfalds_dato) AS [Due:datetime], count(*) AS Invoices, sum(Belob) AS [Amount:decimal] FROM Items
  WHERE Forfalds_dato >= date('now') AND FlowStatus NOT IN (6, 8, 9) GROUP BY date(Forfalds_dato) ORDER BY 1;
+
+-- ============================================================ the support menus' screens
+-- proc p_pop3Server_Get
+SELECT Id, Name AS name, Description, Server, Username AS usename, Password AS password, FolderId, Enabled, KeepOnServer AS Keeponserver
+  FROM Pop3Servers ORDER BY Name;
+-- proc p_pop3Server_Save(@Id uniqueidentifier, @Name nvarchar, @Description nvarchar, @Server nvarchar, @Username nvarchar, @Password nvarchar, @FolderId uniqueidentifier, @Enabled bit, @KeepOnServer bit)
+INSERT INTO Pop3Servers (Id, Name, Description, Server, Username, Password, FolderId, Enabled, KeepOnServer)
+VALUES (@Id, @Name, @Description, @Server, @Username, @Password, @FolderId, coalesce(@Enabled, 0), coalesce(@KeepOnServer, 1))
+  ON CONFLICT (Id) DO UPDATE SET Name = excluded.Name, Description = excluded.Description, Server = excluded.Server, Username = excluded.Username,
+     Password = excluded.Password, FolderId = excluded.FolderId, Enabled = excluded.Enabled, KeepOnServer = excluded.KeepOnServer;
+-- proc p_MessageBody_Save(@Id uniqueidentifier, @SenderId uniqueidentifier, @Subject nvarchar, @Body nvarchar, @ToAll bit)
+INSERT INTO MessageBodies (Id, SenderId, Subject, Body, ToAll, Created) VALUES (@Id, @SenderId, @Subject, @Body, coalesce(@ToAll, 0), getdate())
+  ON CONFLICT (Id) DO UPDATE SET Subject = excluded.Subject, Body = excluded.Body, ToAll = excluded.ToAll;
+-- proc p_MessageHeaders_Save(@Id uniqueidentifier, @RecipientId uniqueidentifier, @MessageId uniqueidentifier, @FolderId uniqueidentifier, @IsRead bit)
+INSERT INTO MessageHeaders (Id, RecipientId, MessageId, FolderId, IsRead) VALUES (@Id, @RecipientId, @MessageId, @FolderId, coalesce(@IsRead, 0))
+  ON CONFLICT (Id) DO UPDATE SET FolderId = excluded.FolderId, IsRead = excluded.IsRead;
+-- proc p_SpLists_Get
+SELECT Id, ParentId, CreatedById, Name AS name, Description, Created FROM SpLists ORDER BY Name;
+-- proc p_EditColumnsProfiles_Get
+SELECT Id AS id, ViewName AS Viewname, ProfileName AS Profilename, ColumnTranslator, Query, CountQuery FROM EditColumnsProfiles ORDER BY ViewName, ProfileName;
+-- proc p_EditColumnsProfiles_Save(@Id uniqueidentifier, @ViewName nvarchar, @Profilename nvarchar, @ColumnTranslator nvarchar, @Query nvarchar, @CountQuery nvarchar)
+INSERT INTO EditColumnsProfiles (Id, ViewName, ProfileName, ColumnTranslator, Query, CountQuery) VALUES (@Id, @ViewName, @Profilename, @ColumnTranslator, @Query, @CountQuery)
+  ON CONFLICT (Id) DO UPDATE SET ViewName = excluded.ViewName, ProfileName = excluded.ProfileName, ColumnTranslator = excluded.ColumnTranslator,
+     Query = excluded.Query, CountQuery = excluded.CountQuery;
+-- proc p_EditColumnsProfiles_Delete(@Id uniqueidentifier)
+DELETE FROM EditColumnsProfiles WHERE Id = @Id;
+-- A new global user; Result is false when the login or the e-mail is taken.
+-- proc p_GlobalUser_Add(@Id uniqueidentifier, @login nvarchar, @password nvarchar, @displayname nvarchar, @email nvarchar) server
+INSERT INTO GlobalUsers (Id, Login, Password, Displayname, Email, Created)
+  SELECT @Id, @login, @password, @displayname, @email, getdate()
+   WHERE NOT EXISTS (SELECT 1 FROM GlobalUsers WHERE Login = @login OR Email = @email COLLATE NOCASE);
+SELECT changes() > 0 AS [Result:bit];
+-- proc p_GlobalUser_Exists(@Login nvarchar) server
+SELECT Id FROM GlobalUsers WHERE Login = @Login;
+-- proc p_GlobalUser_emailExists(@Email nvarchar) server
+SELECT Id FROM GlobalUsers WHERE Email = @Email COLLATE NOCASE;

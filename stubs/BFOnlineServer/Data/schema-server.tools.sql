@@ -20,3 +20,6 @@ CREATE TABLE NovemberFirstPayments (
 
 -- Direction: FROM (the payer's account currency) or TO (the payee's).
 CREATE TABLE NovemberFirstCurrencies (CountryCode NVARCHAR(5), Direction NVARCHAR(4), CurrencyCode NVARCHAR(5));
+
+-- Global users (the support menu's GlobalUser Add); the password is kept as the MD5 hash the program sends.
+CREATE TABLE GlobalUsers (Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY, Login NVARCHAR(200) COLLATE NOCASE UNIQUE, Password NVARCHAR(100), Displayname NVARCHAR(200), Email NVARCHAR(200) COLLATE NOCASE, Created DATETIME);

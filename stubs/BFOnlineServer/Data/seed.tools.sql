@@ -12,11 +12,14 @@ INSERT INTO CustomerAddresses (CustomerId, Street1, Street2, ZipCode, Town, Coun
 -- The bank takes Danish kroner and euro from a Danish account and pays out in these currencies.
 INSERT INTO NovemberFirstCurrencies (CountryCode, Direction, CurrencyCode) VALUES
   ('DK', 'FROM', 'DKK'), ('DK', 'FROM', 'EUR'), ('DK', 'TO', 'DKK'), ('DK', 'TO', 'EUR'), ('DK', 'TO', 'SEK'), ('DK', 'TO', 'NOK'), ('DK', 'TO', 'GBP');
-INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
+INSERT OR IGNORE INTO Translations (KeyName, LanguageKey, Text) VALUES
   ('PLEO_UPLOAD_SUCCESS', 'UK', 'The Pleo file was uploaded.'),
   ('PLEO_UPLOAD_NOT_A_ZIP', 'UK', 'The file is not a zipped Pleo export.'),
   ('NOVEMBERFIRST_ACCOUNT_NUMBER', 'UK', 'Account number');
 UPDATE Translations SET Text = 'Send to payment' WHERE KeyName = 'RETRYPAYMENT' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'The two passwords differ.' WHERE KeyName = 'PWD_IDENTICAL' AND LanguageKey = 'UK';
+INSERT OR IGNORE INTO Translations (KeyName, LanguageKey, Text) VALUES ('MUST_FILL', 'UK', 'Fill in every field.'),
+  ('USERLOGIN_EXISTS', 'UK', 'A user with this login exists.'), ('EMAIL_EXISTS', 'UK', 'A user with this e-mail address exists.');
 
 -- database: 10001
 INSERT INTO Configuration (KeyName, KeyValue, UserEditable, Description, Category) VALUES
@@ -40,3 +43,12 @@ INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, Secu
 INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'RETRYPAYMENT', 'RETRYPAYMENT', 3);
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', Id, '55555555-0000-0000-0000-000000000003', 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'RETRYPAYMENT';
+-- The folder views' column profiles, a POP3 mailbox, an SP list and the integration log of the last export.
+INSERT INTO EditColumnsProfiles (Id, ViewName, ProfileName, ColumnTranslator, Query, CountQuery)
+  SELECT newid(), action, 'Standard', columntranslator, Query, CountQuery FROM MenuItems WHERE menutype = 'LIST';
+INSERT INTO Pop3Servers (Id, Name, Description, Server, Username, Password, FolderId, Enabled, KeepOnServer) VALUES
+  ('dddddddd-0000-0000-0000-000000000001', 'Invoices', 'Invoices mailed to faktura@nordlys.example', 'pop3.nordlys.example', 'faktura', 'Pop-2024', '55555555-0000-0000-0000-000000000001', 1, 1);
+INSERT INTO SpLists (Id, ParentId, CreatedById, Name, Description, Created) VALUES
+  ('dddddddd-0000-0000-0000-000000000002', NULL, '33333333-0000-0000-0000-000000000001', 'Cost centres', 'Cost centres for the accounting lines', datetime('now', '-30 days'));
+INSERT INTO IntegrationLog (Created, DocumentId, Integration, Message) VALUES
+  (datetime('now', '-18 days'), '88888888-0000-0000-0000-000000001005', 'ERP', 'Invoice 1005 ready for export');
