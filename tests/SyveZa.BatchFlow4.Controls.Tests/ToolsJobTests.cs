@@ -17,7 +17,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
 {
     /// <summary>
     /// The tools area's screens of this part as 012's menus open them (customer information, Pleo upload,
-    /// NovemberFirst payments and administration), against the server stand-in with fresh data.
+    /// NovemberFirst payments and administration, cloud storage), against the server stand-in with fresh data.
     /// </summary>
     public class ToolsJobTests : IDisposable
     {
@@ -149,6 +149,25 @@ namespace SyveZa.BatchFlow4.Controls.Tests
                 Assert.Equal("7220 Bank fees", Ui.Get<UltraCombo>(admin, "cboFeeAccount").Text);
                 Assert.Equal("DK5000400440116243", _session.Configuration.GetKeyValue("NovemberFirst_SenderBankAccount"));
             }
+        }
+
+        [Fact]
+        public void CloudStorageListsTheWaitingExpensesAndAttachesTheChosenOneToTheInvoiceShown()
+        {
+            _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(Invoice(1001));
+            using (var form = new Travel.frmCloudStorage())
+            {
+                Assert.True(form.Init());
+                form.Show();
+                var expenses = form.Controls.OfType<DataGridView>().Single();
+                Assert.Equal(2, expenses.Rows.Count);
+                expenses.ClearSelection();
+                expenses.Rows[0].Selected = true;
+                ((Button)form.AcceptButton).PerformClick();
+            }
+            Assert.Equal("Parking, Aarhus", Assert.Single(_session.ApiClient.GetExpenses()).Description);
+            var attached = _session.Invoices.GetListByQuery("SELECT Description, ItemId FROM Expenses WHERE Transfered = 1").Tables[0];
+            Assert.Equal(Invoice(1001), (Guid)Assert.Single(attached.Rows.Cast<DataRow>())["ItemId"]);
         }
     }
 }

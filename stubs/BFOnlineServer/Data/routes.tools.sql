@@ -24,3 +24,13 @@ SELECT (SELECT json_group_array(CurrencyCode) FROM srv.NovemberFirstCurrencies W
 -- The bank's page where a payment is approved; the program puts its customer number in for <customerno>.
 -- route GET NovemberFirst/ApproveUrlGet scalar company
 SELECT coalesce((SELECT KeyValue FROM srv.ServerConfiguration WHERE KeyName = 'NovemberFirstApproveUrl'), '');
+
+-- ============================================================ cloud storage (travel expenses)
+-- The expenses not yet attached to an invoice; attaching one moves it onto the invoice.
+-- route GET cloudstorage/getlist list company
+SELECT Id, ExpenseNumber, Owner, OwnerName, Created, Changed, DateOfPurchase, PurchaseAmount, Currency, ExpenseType, Description, Note,
+       CostCenter, CostType, Participants, DateOfTransfer, Transfered, Tag
+  FROM Expenses WHERE Transfered = 0 ORDER BY DateOfPurchase;
+-- route POST cloudstorage/{id}/attachtoinvoice ok company
+UPDATE Expenses SET Transfered = 1, DateOfTransfer = getdate(), Changed = getdate(), ItemId = @itemId
+ WHERE Id = @id AND Transfered = 0 AND EXISTS (SELECT 1 FROM Items WHERE Id = @itemId);

@@ -52,3 +52,6 @@ INSERT INTO SpLists (Id, ParentId, CreatedById, Name, Description, Created) VALU
   ('dddddddd-0000-0000-0000-000000000002', NULL, '33333333-0000-0000-0000-000000000001', 'Cost centres', 'Cost centres for the accounting lines', datetime('now', '-30 days'));
 INSERT INTO IntegrationLog (Created, DocumentId, Integration, Message) VALUES
   (datetime('now', '-18 days'), '88888888-0000-0000-0000-000000001005', 'ERP', 'Invoice 1005 ready for export');
+INSERT INTO Expenses (Id, ExpenseNumber, Owner, OwnerName, Created, Changed, DateOfPurchase, PurchaseAmount, Currency, Description, CostCenter) VALUES
+  ('eeeeeeee-0000-0000-0000-000000000001', 1, '33333333-0000-0000-0000-000000000001', 'Anna Berg', datetime('now', '-3 days'), datetime('now', '-3 days'), date('now', '-3 days'), 245.00, 'DKK', 'Taxi to Kontorland', 'SALES'),
+  ('eeeeeeee-0000-0000-0000-000000000002', 2, '33333333-0000-0000-0000-000000000001', 'Anna Berg', datetime('now', '-2 days'), datetime('now', '-2 days'), date('now', '-2 days'), 89.50, 'DKK', 'Parking, Aarhus', 'SALES');
