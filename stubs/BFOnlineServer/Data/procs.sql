@@ -191,8 +191,6 @@ SELECT CASE WHEN EXISTS (SELECT 1 FROM Items WHERE Id = @ItemId AND FlowStatus I
 SELECT (SELECT f.Id FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @ItemId AND f.Ended IS NULL) AS [FlowId:uniqueidentifier];
 -- proc p_GetLastFlowByItemId(@ItemId uniqueidentifier)
 SELECT Id AS FlowId FROM Flows WHERE DocumentId = @ItemId ORDER BY Created DESC LIMIT 1;
--- proc p_GetFlowProfileIdByItemId(@DocumentId uniqueidentifier)
-SELECT f.FlowProfileId FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @DocumentId;
 -- proc p_GetActiveFlowProfileIdByItemId(@DocumentId uniqueidentifier)
 SELECT f.FlowProfileId, f.Id AS CurrentFlowId FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @DocumentId AND f.Ended IS NULL;
 -- proc p_GetFlow(@FlowId uniqueidentifier)
@@ -256,11 +254,12 @@ SELECT Id, Columnname, caption, DataType, DisplayIndex, Visible, Readonly, manda
   FROM ListColumns WHERE ListProfileId = @ListProfileId ORDER BY DisplayIndex;
 -- proc p_ListColumnMappings_get(@ListColumnId uniqueidentifier)
 SELECT Id, SourceColumn, DestinationColumn, GetValueColumn, GetValueSQL, ExecuteSubEvents FROM ListColumnMappings WHERE ListColumnId = @ListColumnId;
--- proc p_Accounting_Upsert(@Id uniqueidentifier, @ItemId uniqueidentifier, @LineNo int, @Account nvarchar, @Amount decimal, @Text nvarchar)
+-- proc p_Accounting_Upsert(@Id uniqueidentifier, @ItemId uniqueidentifier, @LineNo int, @Account nvarchar, @Amount decimal, @Text nvarchar, @OwnerName nvarchar)
 -- An account missing from the chart is refused: the statement fails and the caller gets no DataSet.
+-- The line keeps the owner it was made by.
 SELECT CASE WHEN EXISTS (SELECT 1 FROM Accounts WHERE AccountNo = @Account) THEN 1 ELSE raiseerror('Unknown account ' || coalesce(@Account, '')) END AS Checked;
-INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text)
-VALUES (idornew(@Id), @ItemId, coalesce(@LineNo, (SELECT coalesce(max(LineNo), 0) + 1 FROM Accounting WHERE ItemId = @ItemId)), @Account, @Amount, coalesce(@Text, ''))
+INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text, OwnerName)
+VALUES (idornew(@Id), @ItemId, coalesce(@LineNo, (SELECT coalesce(max(LineNo), 0) + 1 FROM Accounting WHERE ItemId = @ItemId)), @Account, @Amount, coalesce(@Text, ''), coalesce(@OwnerName, ''))
   ON CONFLICT (Id) DO UPDATE SET Account = excluded.Account, Amount = excluded.Amount, Text = excluded.Text, LineNo = excluded.LineNo;
 SELECT 1 AS Result;
 -- proc p_Accounting_Delete(@Id uniqueidentifier)
