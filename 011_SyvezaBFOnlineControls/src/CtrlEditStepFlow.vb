@@ -130,6 +130,8 @@ Public Class CtrlEditStepFlow
                 lw.SelectedItems.Clear()
                 Item.Selected = True
                 EditCurrentProfile()
+                ' The editor reloads the list; Mono's item collection goes on over the new items.
+                Exit For
             End If
         Next
     End Sub

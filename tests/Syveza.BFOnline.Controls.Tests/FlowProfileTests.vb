@@ -1,0 +1,85 @@
+Imports Syveza.BFOnline.Controls
+
+''' <summary>
+''' The approval-flow profiles editor (Administration ▸ Stepflow editor, CtrlEditStepFlow) against the
+''' server stand-in, with fresh data for each test.
+''' </summary>
+Public Class FlowProfileTests
+    Implements IDisposable
+
+    Private ReadOnly Server As New Server
+    Private ReadOnly Screen As New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(800, 500)}
+    Private ReadOnly Editor As New CtrlEditStepFlow With {.Dock = DockStyle.Fill}
+
+    Public Sub New()
+        Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Screen.Controls.Add(Editor)
+        Screen.Show()
+        Editor.Initialize()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Screen.Dispose()
+        Server.Dispose()
+    End Sub
+
+    ''' <summary>Runs act on the profile dialog once it is shown.</summary>
+    Private Shared Sub OnProfileDialog(act As Action(Of ctrlStepFlowProfileAdd))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of frmAddStepFlowProfile).FirstOrDefault(Function(x) x.Visible)
+                                   If f Is Nothing Then Return
+                                   timer.Dispose()
+                                   act(f.ctProfile)
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Private Shared Sub Pick(list As ListView, name As String)
+        list.SelectedItems.Clear()
+        list.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = name).Selected = True
+    End Sub
+
+    Private Shared Function Steps(name As String) As String()
+        Dim profile = SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.ForceReload).Single(Function(p) p.Name = name)
+        Return SharedSession.Session.Flow.GetStepFlowProfileUsers(profile.Id).OrderBy(Function(u) u.FlowIndex).Select(Function(u) u.User.login).ToArray
+    End Function
+
+    <Fact>
+    Public Sub AProfileAddedWithTwoStepsIsStoredRefusedWithoutANameAndDeleted()
+        OnProfileDialog(Sub(c)
+                            c.btnOk.PerformClick()
+                            Assert.Equal(Drawing.Color.MistyRose, c.txtName.BackColor)
+                            c.txtName.Text = "Purchasing"
+                            c.MyTab.SelectedIndex = 1
+                            Application.DoEvents()
+                            Pick(c.lwAllUsers, "Bo Holm")
+                            c.btnAdd.PerformClick()
+                            Pick(c.lwAllUsers, "Anna Berg")
+                            c.btnAdd.PerformClick()
+                            c.btnOk.PerformClick()
+                        End Sub)
+        Editor.btnAdd.PerformClick()
+
+        Assert.Empty(Server.Errors)
+        Assert.Equal({Server.Bo, Server.Anna}, Steps("Purchasing"))
+        Assert.Contains("Purchasing", Editor.lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        ' The users list names each user's flows.
+        Dim flows = SharedSession.Session.Flow.GetFlowprofilesWithUsers().Tables(0)
+        Assert.Single(flows.Select("UserLogin='" & Server.Bo & "' AND Name='Purchasing'"))
+
+        Pick(Editor.lw, "Purchasing")
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                               If box Is Nothing Then Return
+                               t.Dispose()
+                               box.DialogResult = DialogResult.Yes
+                           End Sub
+        t.Start()
+        Editor.btnDelete.PerformClick()
+        Assert.DoesNotContain("Purchasing", Editor.lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Assert.DoesNotContain(SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.ForceReload), Function(p) p.Name = "Purchasing")
+    End Sub
+End Class
