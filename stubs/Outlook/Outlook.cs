@@ -1,6 +1,6 @@
 // Stand-in for Microsoft.Office.Interop.Outlook. Outlook is a host program and is not rebuilt here:
-// a mail that the program would show in Outlook is written as an .eml file in the user's
-// Documents/Outlook folder, where a mail program can open it. Only the members the program calls.
+// a mail that the program would show in Outlook is written as an .eml file in the Outlook folder of the
+// user's personal folder (~/Outlook under Mono), where a mail program can open it. Only the members the program calls.
 using System;
 using System.Collections;
 using System.Collections.Generic;
