@@ -426,7 +426,9 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.CurrentCellChanged += (s, e) => OnCurrentCellChanged();
             g.CellMouseClick += OnCellMouseClick;
             g.CellMouseDown += (s, e) => { if (editor != null && !(e.RowIndex == RowIndex(editRow) && e.ColumnIndex == editColumn?.dgv?.Index)) CloseEditor(); };
-            g.DoubleClick += (s, e) => DoubleClick?.Invoke(this, e is MouseEventArgs m ? DXMouseEventArgs.GetMouseArgs(m) : e);
+            // Raised from the grid's MouseDoubleClick, which follows its DoubleClick: after that event Mono's grid hit-tests
+            // through its window handle, which throws when a dialog the handler opened ended the program.
+            g.MouseDoubleClick += (s, e) => DoubleClick?.Invoke(this, DXMouseEventArgs.GetMouseArgs(e));
             g.Click += (s, e) => Click?.Invoke(this, e);
             g.KeyDown += (s, e) => { bool had = editor != null; KeyDown?.Invoke(this, e); keyEditor = had ? null : editor; };
             g.KeyUp += (s, e) => KeyUp?.Invoke(this, e);
@@ -633,8 +635,17 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (row != lastRow)
             {
                 int prev = lastRow; lastRow = row;
-                if (prev == GridControl.NewItemRowHandle && pendingNew != null) { CommitNewRow(); if (pendingNew != null) return; }
-                FocusedRowChanged?.Invoke(this, new FocusedRowChangedEventArgs(prev, FocusedRowHandle));
+                // Leaving the new row commits it once the grid has ended the click or key that moved on (the
+                // binding has ended its edit by then); one that nothing was typed into is dropped.
+                if (prev == GridControl.NewItemRowHandle && pendingNew != null)
+                    GridControl.BeginInvoke(new MethodInvoker(() =>
+                    {
+                        if (pendingNew == null) return;
+                        if (!pendingInit) CommitNewRow();
+                        else { if (pendingNew.Row.RowState == DataRowState.Added) pendingNew.Row.Table.Rows.Remove(pendingNew.Row); CancelUpdateCurrentRow(); }
+                        if (pendingNew == null) FocusedRowChanged?.Invoke(this, new FocusedRowChangedEventArgs(prev, FocusedRowHandle));
+                    }));
+                else FocusedRowChanged?.Invoke(this, new FocusedRowChangedEventArgs(prev, FocusedRowHandle));
             }
             var col = FocusedColumn;
             if (col != lastColumn) { var prev = lastColumn; lastColumn = col; FocusedColumnChanged?.Invoke(this, new FocusedColumnChangedEventArgs(prev, col)); }
