@@ -1,0 +1,63 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using Infragistics.Win.UltraWinGrid;
+using Syveza;
+using Syveza.Tests.Shared;
+using SyveZa.BatchFlow4.Controls.Export;
+using Xunit;
+
+namespace SyveZa.BatchFlow4.Controls.Tests
+{
+    /// <summary>Issue 18, creditors area: the export of an invoice, against the server stand-in with fresh data.</summary>
+    public class CreditorsAreaTests : IDisposable
+    {
+        readonly ServerFixture _server = new ServerFixture();
+        readonly Session _session;
+
+        public CreditorsAreaTests()
+        {
+            _session = _server.SignIn();
+        }
+
+        public void Dispose()
+        {
+            _session.Invoices.ClearAllCache();
+            _server.Dispose();
+        }
+
+        [Fact]
+        public void TheSavedPdfHoldsTheInvoicesHtmlSpecification()
+        {
+            // Invoice 1005's row of the list, handed to the export as the list's Save hands the selected rows.
+            using (var form = new Form { ShowInTaskbar = false })
+            {
+                var list = new UltraGrid();
+                form.Controls.Add(list);
+                form.Show();
+                list.DataSource = _session.Invoices.GetItemRowById(new Guid("88888888-0000-0000-0000-000000001005")).Table;
+                using (var export = new frmExport("Save?", "Save", new[] { list.Rows[0] }, false, true))
+                {
+                    export.Shown += (s, e) => Ui.Get<Button>(export, "Button_OK").PerformClick();
+                    using (var answer = new Timer { Interval = 50 })
+                    {
+                        // A conversion warning waits for the user: it is closed (the page is then missing).
+                        answer.Tick += (s, e) => Application.OpenForms.Cast<Form>().Where(f => f.Modal && f != export).ToList().ForEach(f => f.Close());
+                        answer.Start();
+                        Assert.Equal(DialogResult.OK, export.ShowDialog());
+                    }
+                    Assert.False(export.ExportToZIP);
+                    var saved = new MemoryStream();
+                    export.Result.SaveToStream(saved);
+                    using (var pdf = UglyToad.PdfPig.PdfDocument.Open(saved.ToArray()))
+                    {
+                        string text = string.Join(" ", pdf.GetPages().SelectMany(p => p.GetWords()).Select(w => w.Text));
+                        Assert.Contains("Specification of invoice 9920", text);
+                        Assert.Contains("Total DKK 1,240.00", text);
+                    }
+                }
+            }
+        }
+    }
+}

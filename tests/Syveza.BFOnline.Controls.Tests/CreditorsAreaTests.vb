@@ -1,0 +1,87 @@
+Imports System.IO
+Imports System.IO.Compression
+Imports System.Reflection
+Imports Syveza.BFOnline.Controls
+
+''' <summary>
+''' Issue 18, creditors area: 011's creditor picker and the Excel report order, against the server
+''' stand-in with fresh data.
+''' </summary>
+Public Class CreditorsAreaTests
+    Implements IDisposable
+
+    Private ReadOnly Server As New Server
+
+    Public Sub New()
+        Server.SignIn(Server.Anna, Server.AnnaPassword)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Server.Dispose()
+    End Sub
+
+    ''' <summary>Clicks the button, closing each message it shows; returns the messages' captions.</summary>
+    Private Shared Function Click(button As Control) As List(Of String)
+        Dim seen As New List(Of String)
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                           seen.Add(f.Text)
+                                           f.DialogResult = DialogResult.Cancel
+                                       Next
+                                   End Sub
+            timer.Start()
+            CType(button, Button).PerformClick()
+        End Using
+        Return seen
+    End Function
+
+    <Fact>
+    Public Sub ThePickerShowsItsColumnsAcrossTheGridAndHandsOnTheCreditorSearchedFor()
+        ' The invoice workspace joins the creditor service to the session; the picker is opened as the
+        ' search folder's button next to Kreditor opens it.
+        Dim service As New Global.BFOnline.Creditor.Creditors(SharedSession.Session)
+        Using picker As New frmCreditors
+            picker.Initialize(True, "", True)
+            picker.Show()
+            Application.DoEvents()
+            Dim dg = CType(picker.Controls.Find("dg", True).Single(), DataGridView)
+            Dim shown = dg.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+            Assert.Equal({"Name", "CreditorNumber", "CVR", "Address1", "ZipCode", "City", "PhoneNumber", "PaymentDays", "CurrencyCode",
+                          "SplitInvoice_Use", "SplitInvoice_FinanceAccount", "Country", "CountryCode", "Risk"}, shown.Select(Function(c) c.Name))
+            Assert.True(shown.Sum(Function(c) c.Width) > dg.ClientSize.Width * 0.9)
+
+            ' Typed into the search box, the row clicked and Enter.
+            picker.Controls.Find("txtSearch", True).Single().Text = "5002"
+            dg.CurrentCell = dg.Rows(0).Cells("Name")
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dg, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(DialogResult.OK, picker.DialogResult)
+            Assert.Equal("Elvaerket ApS", picker.SelectedCreditor.Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnOrderedExcelReportIsStoredAndMadeFromTheInvoicesAndASecondOrderForTheDayIsRefused()
+        Dim session = SharedSession.Session
+        ' As the Tools menu's report item hands its name to the order form.
+        Dim report = session.ExcelReports.getExcelReportByName("Open invoices")
+        Dim captions As New List(Of String)
+        For Each attempt In {1, 2}
+            Using order As New frmCreateExcelReport(report)
+                order.Show()
+                order.Controls.Find("EmailText", True).Single().Text = "bogholder@nordlys.example"
+                captions.AddRange(Click(order.Controls.Find("OKBtn", True).Single()))
+                Assert.Equal(attempt = 2, order.Visible)
+            End Using
+        Next
+        Assert.Equal({session.Translate.GetText("INFO"), session.Translate.GetText("ERRORS")}, captions)
+
+        Dim stored = session.Invoices.ExecuteSQL("SELECT Email, Receive_Date, FileData FROM ExcelReportOrders").Tables(0).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("bogholder@nordlys.example", stored("Email"))
+        Assert.Equal(Date.Today.AddDays(1), CDate(stored("Receive_Date")).Date)
+        Using xlsx As New ZipArchive(New MemoryStream(CType(stored("FileData"), Byte())))
+            Dim sheet = New StreamReader(xlsx.Entries.First(Function(e) e.FullName.StartsWith("xl/worksheets/")).Open()).ReadToEnd()
+            Assert.Contains("77812", sheet)
+        End Using
+    End Sub
+End Class
