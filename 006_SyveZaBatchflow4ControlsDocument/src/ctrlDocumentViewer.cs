@@ -275,7 +275,8 @@ namespace SyveZa.Batchflow4.Controls.DocumentViewer
         {
             try
             {
-                Image img = Image.FromFile(path);
+                // Read through the managed file API, which maps the program's "\" paths under Mono (libgdiplus does not).
+                Image img = Image.FromStream(new MemoryStream(File.ReadAllBytes(path)));
                 Image[] imgs = SplitTiffImagesToArray<Image>(img, ImageFormat.Png).ToArray();
 
                 PdfDocument output = PdfDocument.CreateNew();

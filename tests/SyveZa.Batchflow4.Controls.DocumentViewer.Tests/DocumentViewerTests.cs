@@ -78,7 +78,8 @@ namespace SyveZa.Batchflow4.Controls.DocumentViewer.Tests
                 png.Save(file, System.Drawing.Imaging.ImageFormat.Png);
             }
 
-            _viewer.ShowDocument(file);
+            // The cache path as 004 Document joins it, with "\" (issue 16 job 2).
+            _viewer.ShowDocument(_dir + @"\scan.png");
 
             Assert.Equal(1, _viewer.PageCount);
             var blue = Middle();

@@ -12,6 +12,13 @@ INSERT INTO ColumnMappings (Name, oioPropertyName, ItemColumnName) VALUES
   ('CRED', 'Name', 'Kreditor'), ('CRED', 'CreditorNumber', 'KreditorNo'), ('CRED', 'CurrencyCode', 'CurrencyCode');
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
   SELECT column1, 'Forfalds_dato', 'Due date', 'DATE', 0, 11, 0, 'LEFT' FROM (VALUES ('INBOX'), ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
+-- An invoice whose document is an image (PNG), in Bo's inbox.
+INSERT INTO Items (Id, DocId, Created, Kreditor, KreditorNo, InvoiceNo, InvoiceDate, PaymentDate, Belob, CurrencyCode, Owner, FlowStatus) VALUES
+  ('88888888-0000-0000-0000-000000001006', 1006, datetime('now', '-2 days'), 'Hanse Papier GmbH', '5004', '4650', date('now', '-2 days'), date('now', '+43 days'), 412.00, 'EUR', 'bo@nordlys.example', 0);
+INSERT INTO Owners (DocumentId, UserLogin) VALUES ('88888888-0000-0000-0000-000000001006', 'bo@nordlys.example');
+INSERT INTO Documents (Id, ItemId, Created, Filename, OrgFilename, Uploader, OcrText, FileData) VALUES
+  ('aaaaaaaa-0000-0000-0000-000000001006', '88888888-0000-0000-0000-000000001006', datetime('now', '-2 days'), 'invoice-1006.png', 'invoice-1006.png', 'scanner', '', readfile('invoice-1006.png'));
+INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES ('88888888-0000-0000-0000-000000001006', datetime('now', '-2 days'), 2, 'scanner', '');
 UPDATE Items SET Forfalds_dato = PaymentDate;
 INSERT INTO FlowStatuses (Id, FlowStatusName) VALUES (0, 'Not in flow'), (1, 'In flow'), (2, 'Flow cancelled'), (3, 'Declined'), (4, 'Accepted'),
   (5, 'Waiting'), (6, 'Deleted'), (7, 'Exported'), (8, 'Paid'), (9, 'Archived'), (10, 'Ready for export'), (11, 'Export failed');
