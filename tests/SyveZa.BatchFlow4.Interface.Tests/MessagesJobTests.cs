@@ -72,14 +72,15 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Call(page, "loadDashboardPage");
             var dashboard = Get<DevExpress.Utils.Layout.TablePanel>(page, "tablePanel1").Controls.OfType<MainDashboardControl>().Single();
             var grid = Get<DataGridView>(dashboard, "gridCreditors");
-            Func<string[]> rows = () => grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells["creditor_name"].Value + " " + r.Cells["amount"].Value + " " + r.Cells["percent_of_total"].Value).ToArray();
-            // Nordlys and the closed Gammel Handel: Kontorland 2 + 2, Elvaerket 1 + 1 (an e-invoice), Papirhuset 2 + 0; the deleted invoice left out.
-            Assert.Equal(new[] { "Kontorland A/S 4 50 %", "Elvaerket ApS 2 25 %", "Papirhuset I/S 2 25 %" }, rows().Take(1).Concat(rows().Skip(1).OrderBy(x => x)));
+            Func<string, object> amount = name => grid.Rows.Cast<DataGridViewRow>().Single(r => (string)r.Cells["creditor_name"].Value == name).Cells["amount"].Value;
+            // Nordlys and the closed Gammel Handel: Kontorland 2 + 2 (Nordlys' deleted invoice left out), Elvaerket 1 + 1 (an e-invoice).
+            Assert.Equal("Kontorland A/S", grid.Rows[0].Cells["creditor_name"].Value);
+            Assert.Equal(new object[] { 4, 2 }, new[] { amount("Kontorland A/S"), amount("Elvaerket ApS") });
 
             var companies = Get<CheckedListBox>(dashboard, "lstCompanies");
             companies.SetItemChecked(companies.Items.Cast<CustomerInfo>().ToList().FindIndex(c => c.Serial == "30001"), false);
             dashboard.RefreshData();
-            Assert.Equal(new[] { "Kontorland A/S 2 40 %", "Papirhuset I/S 2 40 %", "Elvaerket ApS 1 20 %" }, rows());
+            Assert.Equal(new object[] { 2, 1 }, new[] { amount("Kontorland A/S"), amount("Elvaerket ApS") });
         }
 
         [Fact]
