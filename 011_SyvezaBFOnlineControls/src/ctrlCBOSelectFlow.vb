@@ -56,16 +56,19 @@ Public Class ctrlCBOSelectFlow
     End Sub
     Private Sub CboFlow_DropDown(sender As System.Object, e As System.EventArgs) Handles CboFlow.DropDown
         If SharedSession.Session.Configuration.GetKeyValue("FlowProfileTree") = "1" Then
+            ' The list closes and the tree opens once the combo has ended the click (under Mono a
+            ' dialog shown inside this event leaves the combo handling the click on a stale list).
+            CboFlow.DroppedDown = False
+            BeginInvoke(New MethodInvoker(AddressOf ShowFlowTree))
+        End If
+    End Sub
 
-            CboFlow.DropDownStyle = ComboBoxStyle.Simple
-            Dim flowtree As New frmStepflowprofilesTree
-            flowtree.Initialize()
-            If flowtree.ShowDialog(Me) = DialogResult.OK Then
-                ' SetSelectedById ignores the choice when there is no current invoice row.
-                SetSelectedById(flowtree.Selected.Id)
-            End If
-            ' The style is restored whether or not the dialog returned OK.
-            CboFlow.DropDownStyle = ComboBoxStyle.DropDown
+    Private Sub ShowFlowTree()
+        Dim flowtree As New frmStepflowprofilesTree
+        flowtree.Initialize()
+        If flowtree.ShowDialog(Me) = DialogResult.OK Then
+            ' SetSelectedById ignores the choice when there is no current invoice row.
+            SetSelectedById(flowtree.Selected.Id)
         End If
     End Sub
 

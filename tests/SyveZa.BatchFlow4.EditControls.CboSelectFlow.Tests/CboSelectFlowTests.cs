@@ -1,3 +1,4 @@
+using System;
 using System.Linq;
 using Syveza.Entities;
 using Syveza.Tests.Shared;
@@ -11,20 +12,23 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow.Tests
         [Fact]
         public void TheListHoldsTheBlankEntryAndTheActiveVisibleProfilesOfTheChosenGroup()
         {
-            FakeApi.SignIn();
-            FakeApi.Instance.Answers["p_GetStepFlowProfilesV2"] = FakeApi.Table(
-                new[] { "Id", "Name", "Description", "IsActive", "usercount", "FlowType", "groupname", "visible" },
-                new object[] { "11111111-1111-1111-1111-111111111111", "Sales A", "", "True", "1", "0", "Sales", "True" },
-                new object[] { "22222222-2222-2222-2222-222222222222", "Sales off", "", "False", "1", "0", "Sales", "True" },
-                new object[] { "33333333-3333-3333-3333-333333333333", "Sales hidden", "", "True", "1", "0", "Sales", "False" },
-                new object[] { "44444444-4444-4444-4444-444444444444", "Buying", "", "True", "1", "0", "Buying", null });
-            var ctrl = new ctrlCBOSelectFlow();
-            ctrl.LoadProfiles(CollectionLoadOption.ForceReload);
-            Assert.Equal(new[] { "", "Sales A", "Buying" }, ctrl.CboFlow.Items.Cast<StepflowProfile>().Select(p => p.Name));
+            using (var server = new ServerFixture())
+            {
+                var session = server.SignIn();
+                // Beside the stored Director and Standard: profiles stored as the profiles editor does.
+                foreach (var (name, group, active, visible) in new[] { ("Sales A", "Sales", true, true), ("Sales off", "Sales", false, true), ("Sales hidden", "Sales", true, false) })
+                {
+                    var profile = new StepflowProfile(ref session) { Name = name, GroupName = group, Active = active, Visible = visible };
+                    session.Flow.SaveStepFlowProfile(ref profile);
+                }
+                var ctrl = new ctrlCBOSelectFlow();
+                ctrl.LoadProfiles(CollectionLoadOption.ForceReload);
+                Assert.Equal(new[] { "", "Director", "Sales A", "Standard" }, ctrl.CboFlow.Items.Cast<StepflowProfile>().Select(p => p.Name));
 
-            ctrl.cboFlowGroup.Items.AddRange(new object[] { "", "sales " });
-            ctrl.cboFlowGroup.SelectedIndex = 1;
-            Assert.Equal(new[] { "", "Sales A" }, ctrl.CboFlow.Items.Cast<StepflowProfile>().Select(p => p.Name));
+                ctrl.cboFlowGroup.Items.AddRange(new object[] { "", "sales " });
+                ctrl.cboFlowGroup.SelectedIndex = 1;
+                Assert.Equal(new[] { "", "Sales A" }, ctrl.CboFlow.Items.Cast<StepflowProfile>().Select(p => p.Name));
+            }
         }
     }
 }

@@ -82,4 +82,36 @@ Public Class FlowProfileTests
         Assert.DoesNotContain("Purchasing", Editor.lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Assert.DoesNotContain(SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.ForceReload), Function(p) p.Name = "Purchasing")
     End Sub
+
+    <Fact>
+    Public Sub AProfileChosenFromTheTreeGoesIntoTheComboAndTheInvoice()
+        Dim session = SharedSession.Session
+        session.Invoices.CurrentRow = session.Invoices.GetItemRow(New Guid("88888888-0000-0000-0000-000000001002"))
+        Dim combo As New ctrlCBOSelectFlow
+        Screen.Controls.Add(combo)
+        combo.Initialize()
+        Dim director = session.Flow.GetStepFlowProfiles().Single(Function(p) p.Name = "Director")
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of frmStepflowprofilesTree).FirstOrDefault(Function(x) x.Visible)
+                                   If f Is Nothing Then Return
+                                   timer.Dispose()
+                                   ' Ok on the root names no profile: the tree stays open.
+                                   f.ctTree.tree.SelectedNode = f.ctTree.tree.Nodes(0)
+                                   f.btnOk.PerformClick()
+                                   If Not f.Visible Then Return
+                                   f.ctTree.tree.SelectedNode = f.ctTree.tree.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "Director")
+                                   f.btnOk.PerformClick()
+                               End Sub
+        timer.Start()
+        GetType(ComboBox).GetMethod("OnDropDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo.CboFlow, {EventArgs.Empty})
+        For i = 1 To 40
+            Application.DoEvents()
+            Threading.Thread.Sleep(25)
+        Next
+
+        Assert.False(combo.CboFlow.DroppedDown)
+        Assert.Equal(director.Id, combo.SelectedId)
+        Assert.Equal(director.Id, session.Invoices.CurrentRow("FlowProfileId"))
+    End Sub
 End Class

@@ -5,3 +5,6 @@
 INSERT INTO ListColumns (Id, ListProfileId, Columnname, caption, DataType, DisplayIndex, Visible, Readonly, mandatory, DefaultValue) VALUES
   ('cccccccc-0000-0000-0000-000000000017', 'cccccccc-0000-0000-0000-000000000001', 'OwnerName', 'Owner', 2, 6, 0, 1, 0, '$User$');
 UPDATE Accounting SET OwnerName = 'anna@nordlys.example';
+
+-- Flow profiles are picked from their tree (011 ctrlCBOSelectFlow).
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('FlowProfileTree', '1');
