@@ -1,3 +1,4 @@
+Imports Syveza.BFOnline.Library.Enums
 Imports System.IO
 
 ''' <summary>The invoice documents and their checks through the session's services, against the server stand-in (fresh data for each test).</summary>
@@ -55,6 +56,27 @@ Public Class DocumentsTests
         attached.EnsureDownload()
         Assert.Equal("DELIVERY NOTE 118", File.ReadAllText(attached.LocalReadonlyFilePath))
         Assert.Equal(1, S.Invoices.GetDocumentList(Id(1003)).Count)
+        Assert.Empty(Srv.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Issue 16 job 7: the seeded data rules refuse an invoice without a number in a flow, with the verdict
+    ''' first and one formatted, translated line per failed rule; without Force they run only in the contexts
+    ''' the DOCUMENT_VALIDATION setting names (6: flow and export), and bad arguments are refused.
+    ''' </summary>
+    <Fact>
+    Public Sub ValidationRefusesAnInvoiceWithoutANumberInTheContextsTheSettingNames()
+        Dim row = S.Invoices.GetItemRow(Id(1003))
+        row("InvoiceNo") = ""
+        S.Invoices.RowChanged = True
+        S.Invoices.SaveItemRow(row)
+
+        Assert.Equal({"false", "- The invoice number is missing."}, S.Validation.Validate(Id(1003), ValidationContext.Flow, "- {0}", False))
+        Assert.Empty(S.Validation.Validate(Id(1003), ValidationContext.Approve, "{0}", False))
+        Assert.Empty(S.Validation.Validate(Id(1002), ValidationContext.Export, "{0}", False))
+        Assert.Equal({"False", "The invoice number is missing."}, S.ApiClient.DocumentValidation(Id(1003), ValidationContext.Export))
+        Assert.Throws(Of ArgumentOutOfRangeException)(Function() S.Validation.Validate(Id(1003), CType(3, ValidationContext), "{0}", True))
+        Assert.Throws(Of ArgumentNullException)(Function() S.Validation.Validate(Id(1003), ValidationContext.Flow, Nothing, True))
         Assert.Empty(Srv.Errors)
     End Sub
 End Class

@@ -45,33 +45,6 @@ Public Class SyvezaTests
     End Sub
 
     <Fact>
-    Public Sub ValidateReturnsTheVerdictThenOneFormattedLinePerMessage()
-        Dim s = FakeApi.SignIn()
-        Api.Answers("p_DocumentDataValidationV2") = FakeApi.Table({"Message", "Result"}, {"NO_AMOUNT", "false"}, {"NO_DATE", "false"})
-
-        Dim r = s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, "- {0}", True)
-
-        Assert.Equal({"false", "- " & s.Translate.GetText("NO_AMOUNT"), "- " & s.Translate.GetText("NO_DATE")}, r)
-        Assert.Equal("2", Api.Calls("p_DocumentDataValidationV2").Last()("Parameters")(2)("Value").ToString)
-    End Sub
-
-    <Fact>
-    Public Sub ValidateRunsOnlyForContextsInTheSettingAndRejectsBadInput()
-        Dim s = FakeApi.SignIn()
-        Api.Answers("p_Getconfiguration") = FakeApi.Table({"keyname", "keyvalue"}, {"DOCUMENT_VALIDATION", "6"})
-        Api.Answers("p_DocumentDataValidationV2") = FakeApi.Table({"Message"}, {"NO_AMOUNT"})
-        s.Configuration.ClearCache()
-
-        Assert.Empty(s.Validation.Validate(Guid.NewGuid, ValidationContext.Approve, "{0}", False))
-        Assert.Equal("false", s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, "{0}", False)(0))
-        Assert.Throws(Of ArgumentOutOfRangeException)(Function() s.Validation.Validate(Guid.NewGuid, CType(3, ValidationContext), "{0}", True))
-        Assert.Throws(Of ArgumentNullException)(Function() s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, Nothing, True))
-        Api.Answers("p_DocumentDataValidationV2").Tables.Add("Second")
-        Assert.Throws(Of InvalidOperationException)(Function() s.Validation.Validate(Guid.NewGuid, ValidationContext.Flow, "{0}", True))
-        s.Configuration.ClearCache()
-    End Sub
-
-    <Fact>
     Public Sub CryptoHashesAndEncryptsPasswords()
         Dim c As New Crypto()
         Assert.Equal("ce1473cf80c6b3fda8e3dfc006adc315", c.MD5("abc"))

@@ -52,3 +52,8 @@ UPDATE Documents SET ParentFolderId = nullif(@FolderId, '00000000-0000-0000-0000
 SELECT coalesce(i.FlowProfileId, c.FlowProfileId, f.FlowProfileId) AS [FlowProfileId:uniqueidentifier]
   FROM Items i LEFT JOIN Creditors c ON c.CreditorNumber = i.KreditorNo LEFT JOIN Flows f ON f.Id = i.CurrentFlowId
  WHERE i.Id = @DocumentId;
+
+-- ============================================================ validation of a document's data
+-- One row per rule the document fails in the context @Type: the message key, and the verdict.
+-- proc p_DocumentDataValidationV2(@ItemId uniqueidentifier, @UserId uniqueidentifier, @Type int)
+SELECT MessageKey AS Message, 'false' AS Result FROM FailedValidations WHERE ItemId = @ItemId AND (Contexts & @Type) <> 0 ORDER BY RuleNo;

@@ -13,3 +13,13 @@ SELECT changes() > 0 AS [Result:bit];
 INSERT OR IGNORE INTO Owners (DocumentId, UserLogin) SELECT @documentId, UserLogin FROM Users WHERE Id = @nextUser;
 INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) SELECT @documentId, getdate(), 1, UserLogin, '' FROM Users WHERE Id = @nextUser;
 SELECT changes() > 0 AS [Result:bit];
+
+-- The rules the document fails in ?context: "False", then each rule's text in the user's language; nothing when it passes.
+-- route GET Document/{id}/Validation strings company
+SELECT Text FROM (
+  SELECT 'False' AS Text, 0 AS RuleNo FROM FailedValidations WHERE ItemId = @id AND (Contexts & @context) <> 0 GROUP BY ItemId
+  UNION ALL
+  SELECT coalesce((SELECT t.Text FROM srv.Translations t JOIN srv.Users u ON u.LanguageKey = t.LanguageKey
+                    WHERE u.Id = @CurrentUserId AND t.KeyName = f.MessageKey), f.MessageKey), f.RuleNo
+    FROM FailedValidations f WHERE f.ItemId = @id AND (f.Contexts & @context) <> 0)
+ ORDER BY RuleNo;

@@ -133,8 +133,6 @@ SELECT Id, ItemId, Created, Filename, OcrDone, ParentFolderId, OrgFilename AS Or
 SELECT 0 AS [Result:bit];
 -- route GET Document/{id}/ValidatePaymentFlowProfile list company
 SELECT 1 WHERE 0;
--- route GET Document/{id}/Validation strings company
-SELECT 1 WHERE 0;
 -- route POST Document/SaveUserColumnSettings ok company
 DELETE FROM UserColumnSettings WHERE UserId = (SELECT Id FROM Users WHERE UserId = @CurrentUserId)
    AND ObjectId IN (SELECT json_extract(value, '$.ObjectID') FROM json_each(@body));

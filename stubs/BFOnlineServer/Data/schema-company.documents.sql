@@ -6,3 +6,11 @@ CREATE TABLE FlowStatuses (Id INT PRIMARY KEY, FlowStatusName NVARCHAR(100));
 -- The invoice columns the duplicate list shows beside its fixed ones (p_GetDubParamsAsHeaders); the
 -- first must be DocumentType.
 CREATE TABLE DubParams (ColumnName NVARCHAR(100), SortOrder INT);
+-- Rules a document's data must meet (p_DocumentDataValidationV2, Document/{id}/Validation): the column must hold a
+-- value (an amount other than 0) in the contexts of the bit mask Contexts (016 ValidationContext); MessageKey is the
+-- text shown.
+CREATE TABLE ValidationRules (RuleNo INTEGER PRIMARY KEY, ColumnName NVARCHAR(100), MessageKey NVARCHAR(200), Contexts INT NOT NULL);
+CREATE VIEW FailedValidations AS
+  SELECT i.Id AS ItemId, r.RuleNo, r.MessageKey, r.Contexts FROM Items i JOIN ValidationRules r
+   WHERE coalesce(CASE r.ColumnName WHEN 'InvoiceNo' THEN i.InvoiceNo WHEN 'KreditorNo' THEN i.KreditorNo WHEN 'Kreditor' THEN i.Kreditor
+                  WHEN 'InvoiceDate' THEN i.InvoiceDate WHEN 'Belob' THEN nullif(i.Belob, 0) END, '') = '';

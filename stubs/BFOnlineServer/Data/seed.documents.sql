@@ -31,3 +31,16 @@ INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, 
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m
    WHERE f.KeyValue IN ('STARTFLOW', 'FORWARD_DOCUMENT');
+-- Data rules: an invoice is sent into a flow or exported only with its number and creditor, and exported only with an amount.
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('DOCUMENT_VALIDATION', '6');
+INSERT INTO ValidationRules (ColumnName, MessageKey, Contexts) VALUES
+  ('InvoiceNo', 'VALIDATION_INVOICENO_MISSING', 6), ('KreditorNo', 'VALIDATION_CREDITOR_MISSING', 6), ('Belob', 'VALIDATION_AMOUNT_MISSING', 4);
+-- Folder rights of the administrators: export to the ERP system.
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'ERPEXPORT';
+
+-- database: server
+INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
+  ('VALIDATION_INVOICENO_MISSING', 'UK', 'The invoice number is missing.'),
+  ('VALIDATION_CREDITOR_MISSING', 'UK', 'No creditor is chosen.'),
+  ('VALIDATION_AMOUNT_MISSING', 'UK', 'The amount is missing.');
