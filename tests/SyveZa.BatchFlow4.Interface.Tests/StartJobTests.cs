@@ -213,9 +213,14 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Open(page, "20001");
             PumpUntil(() => page.Controls.OfType<ContractArchive.MasterControl>().Any());
             // The workspace's "change company" hands back to the company page.
+            var hub = Get<Microsoft.AspNet.SignalR.Client.HubConnection>(page, "hubConnection");
             Session.Invoices.Logout();
             Assert.Empty(page.Controls.OfType<ContractArchive.MasterControl>());
             Assert.True(Get<Control>(page, "mainWindow").Visible);
+            // The hub goes back to a connection without the company.
+            PumpUntil(() => Get<Microsoft.AspNet.SignalR.Client.HubConnection>(page, "hubConnection") != hub
+                && Get<Microsoft.AspNet.SignalR.Client.HubConnection>(page, "hubConnection").State == Microsoft.AspNet.SignalR.Client.ConnectionState.Connected);
+            Assert.DoesNotContain(Get<Microsoft.AspNet.SignalR.Client.HubConnection>(page, "hubConnection").Headers.Keys, k => k == "Serial");
 
             Call(page, "TopBarControl1_LogoutButtonClicked", page, EventArgs.Empty);
             var prompt = page.Controls.OfType<LogoutControl>().Single();
