@@ -110,4 +110,34 @@ Public Class DocumentsListTests
         Assert.Equal(New Guid("66666666-0000-0000-0000-000000000002"), SharedSession.Session.Flow.GetStepFlowProfileByItemId(Id(1003)).Id)
         Assert.Empty(Server.Errors)
     End Sub
+
+    ''' <summary>Clicks the row with Ctrl held, as the user does; Ctrl is set in the keyboard state of Mono's X11 driver, which Control.ModifierKeys reads.</summary>
+    Private Sub CtrlClick(docId As Integer)
+        Dim grid = List.docList.Grid
+        Dim row = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = docId)
+        Dim keys = CType(GetType(Control).Assembly.GetType("System.Windows.Forms.X11Keyboard").GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(
+            GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)), Byte())
+        Dim cell = grid.GetCellDisplayRectangle(1, row.Index, False)
+        keys(&H11) = &H80
+        Try
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 2, cell.Y + 2, 0)})
+        Finally
+            keys(&H11) = 0
+        End Try
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Issue 16 job 12: Ctrl+click adds a row to the selection (a second Ctrl+click takes it out again), and the list's actions act on every row selected.</summary>
+    <Fact>
+    Public Sub CtrlClickAddsARowToTheSelectionThatTheActionsActOn()
+        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Pick(1002)
+        CtrlClick(1001)
+        CtrlClick(1003)
+        CtrlClick(1002)
+        Assert.Equal({1003, 1001}, List.docList.GetSelectedRows().Select(Function(g) CInt(SharedSession.Session.Invoices.GetItemRow(g)("DocId"))).OrderByDescending(Function(n) n).ToArray())
+        List.btnArchive.PerformClick()
+        Assert.Equal({1002}, Listed())
+        Assert.Empty(Server.Errors)
+    End Sub
 End Class
