@@ -142,7 +142,7 @@ static class Account
     static async Task ForgotPassword(HttpContext ctx, string login, Dictionary<string, object> values, Store store, string dataDir)
     {
         var u = Row(store, "SELECT Id, Login, Name, eMail FROM Users WHERE Login = @login COLLATE NOCASE AND Enabled = 1", new() { ["login"] = login });
-        if (u == null) { await Json(ctx, 400, $"No user has the e-mail address {login}."); return; }
+        if (u == null) { await Json(ctx, 400, "No user has this e-mail address."); return; }
         var token = Convert.ToHexString(RandomNumberGenerator.GetBytes(20));
         Run(store, "INSERT INTO PasswordResets (Token, UserId, Created) VALUES (@token, @user, getdate())", new() { ["token"] = token, ["user"] = u["Id"].ToString() });
         var to = u["eMail"] as string is { Length: > 0 } mail ? mail : (string)u["Login"];

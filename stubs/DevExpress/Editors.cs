@@ -734,7 +734,8 @@ namespace DevExpress.XtraEditors
         public DateEdit()
         {
             Picker.Format = DateTimePickerFormat.Short;
-            Picker.ValueChanged += (s, e) => { if (!showing) { ShowBlank(false); SetValueFromInner(Picker.Value); DateTimeChanged?.Invoke(this, EventArgs.Empty); } };
+            // A date before Properties.MinValue is refused: the editor keeps its value.
+            Picker.ValueChanged += (s, e) => { if (!showing && Picker.Value.Date < Properties.MinValue.Date) ShowValue(EditValue); else if (!showing) { ShowBlank(false); SetValueFromInner(Picker.Value); DateTimeChanged?.Invoke(this, EventArgs.Empty); } };
             ShowBlank(true);
         }
         protected override Control CreateInner() => new DateTimePicker();

@@ -2,7 +2,7 @@
 --   cecilie@nordlys.example / Cecilie-2024!  must change the password at the next login (Nordlys)
 --   dan@nordlys.example     / Dan-2024!      two-factor: logs in with a code sent by SMS to +4520000004 (Nordlys)
 --   eva@nordlys.example     / Eva-2024!      two-factor, phone not verified yet: asked to verify one at login (Fjord)
--- Nordlys uses mileage and out of office; its approvers see who is out of office (Tools > Out of office).
+-- Nordlys uses mileage and out of office, and has six folders to count; its approvers see who is out of office (Tools > Out of office).
 -- The password rules PWD_RULE1 states are the ones user/ValidatePasswordComplexity checks (Account.cs).
 
 -- database: server
@@ -18,9 +18,13 @@ UPDATE Customers SET UsesMilage = 1 WHERE Serial = '10001';
 UPDATE ServerConfiguration SET KeyValue = 'https://www.example.com/newsletter' WHERE KeyName = 'NEWSLETTER_LINK';
 UPDATE Translations SET Text = '8+ characters with upper and lower case and a digit.' WHERE KeyName = 'PWD_RULE1' AND LanguageKey = 'UK';
 UPDATE Translations SET Text = 'A link to a new password was sent to your e-mail.' WHERE KeyName = 'BATCHWEB_LBL_FORGOT_PWD_SUCCESS' AND LanguageKey = 'UK';
+INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES ('COMPANY_NAME', 'UK', 'Company'), ('DEPUTY', 'UK', 'Deputy'),
+  ('DEPUTY_TYPE', 'UK', 'Deputy type'), ('DEPUTY_NAME', 'UK', 'Deputy'), ('DEPUTY_TYPE_USER', 'UK', 'User'), ('DEPUTY_TYPE_FLOW', 'UK', 'Flow');
 
 -- database: 10001
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('OUTOFOFFICE_USE', '1');
+-- Six folders can be counted on the company page, which shows at most five.
+UPDATE MenuItems SET Countable = 1 WHERE action IN ('PAID', 'ARCHIVE', 'DELETED');
 INSERT INTO Users (Id, UserId, UserLogin, DisplayName, Email, MaxApprove) VALUES
   ('33333333-0000-0000-0000-000000000021', '22222222-0000-0000-0000-000000000021', 'cecilie@nordlys.example', 'Cecilie Dahl', 'cecilie@nordlys.example', 10000),
   ('33333333-0000-0000-0000-000000000022', '22222222-0000-0000-0000-000000000022', 'dan@nordlys.example', 'Dan Krogh', 'dan@nordlys.example', 100000);

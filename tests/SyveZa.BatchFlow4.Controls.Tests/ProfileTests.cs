@@ -1,0 +1,53 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using Syveza.Tests.Shared;
+using Syveza;
+using Syveza.BFOnline.Library.DTO;
+using SyveZa.BatchFlow4.Controls.OutOfOffice.Forms;
+using Xunit;
+
+namespace SyveZa.BatchFlow4.Controls.Tests
+{
+    /// <summary>
+    /// Tools ▸ Out of office: the company's users who are away, against the server stand-in with
+    /// fresh data, signed in to Nordlys as its administrator.
+    /// </summary>
+    public class ProfileTests : IDisposable
+    {
+        static readonly Guid Nordlys = new Guid("11111111-0000-0000-0000-000000010001");
+        readonly ServerFixture _server = new ServerFixture();
+        readonly Session _session;
+
+        public ProfileTests()
+        {
+            _session = _server.SignIn();
+        }
+
+        public void Dispose()
+        {
+            _session.Invoices.ClearAllCache();
+            _session.Users.CurrentUser = null;
+            _server.Dispose();
+        }
+
+        [Fact]
+        public void OutOfOfficeOverviewListsWhoIsAwayTodayWithTheDeputyAndTheirDocuments()
+        {
+            var bo = _session.Users.GetByLogin("bo@nordlys.example");
+            var anna = _session.Users.CurrentUser;
+            var deputy = new List<CompanyDeputyInfo> { new CompanyDeputyInfo { CompanyId = Nordlys, DeputyUser = anna.Id } };
+            // Bo is away from yesterday for a week, Anna only from tomorrow.
+            Assert.True(_session.ApiClient.OutOfOfficeInfo_Save(new OutOfOfficeInfo { Active = true, StartDate = DateTime.Today.AddDays(-1), EndDate = DateTime.Today.AddDays(6), companyDeputies = deputy }, bo.Id));
+            Assert.True(_session.ApiClient.OutOfOfficeInfo_Save(new OutOfOfficeInfo { Active = true, StartDate = DateTime.Today.AddDays(1), EndDate = DateTime.Today.AddDays(6) }));
+
+            using (var overview = new frmOutOfOfficeUserOverview())
+            {
+                var rows = ((DataGridView)typeof(frmOutOfOfficeUserOverview).GetField("_users", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(overview)).Rows.Cast<DataGridViewRow>().Select(r => string.Join("|", r.Cells.Cast<DataGridViewCell>().Select(c => c.Value))).ToList();
+                Assert.Equal(new[] { "Bo Holm|Anna Berg|1" }, rows);
+            }
+        }
+    }
+}
