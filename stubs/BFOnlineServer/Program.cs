@@ -53,6 +53,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
         }
         if (session?.Serial != null && await Creditors.TryAnswer(ctx, path, body, store, session.Serial, dataDir)) return;
 
+        if (await Hub.TryAnswer(ctx, path, values)) return;
         if (await Account.TryAnswer(ctx, path, values, store, dataDir)) return;
         switch (path.ToLowerInvariant())
         {
@@ -71,6 +72,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
         var counts = Regex.Match(path, @"^api/User/GetDocumentCounts/([^/]+)$", RegexOptions.IgnoreCase);
         if (counts.Success && session != null) { await DocumentCounts(ctx, session, counts.Groups[1].Value); return; }
 
+        if (await Tools.TryAnswer(ctx, path, values, store, session?.Serial)) return;
         if (session?.Serial != null && await CustomLists.TryAnswer(ctx, path, values, store, session.Serial)) return;
 
         var apiPath = path.StartsWith("api/", StringComparison.OrdinalIgnoreCase) ? path[4..] : path;

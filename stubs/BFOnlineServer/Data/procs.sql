@@ -9,10 +9,6 @@
 -- answer one empty table.
 
 -- ============================================================ configuration, language, users
--- proc p_Getconfiguration
-SELECT KeyName AS keyname, KeyValue AS keyvalue FROM Configuration;
--- proc p_GetconfigurationUserEditable
-SELECT KeyName AS keyname, KeyValue AS keyvalue FROM Configuration WHERE UserEditable = 1;
 -- proc p_SetKeyValue(@KeyName nvarchar, @KeyValue nvarchar)
 INSERT INTO Configuration (KeyName, KeyValue) VALUES (@KeyName, @KeyValue)
   ON CONFLICT (KeyName) DO UPDATE SET KeyValue = excluded.KeyValue;
@@ -260,11 +256,12 @@ SELECT Id, Columnname, caption, DataType, DisplayIndex, Visible, Readonly, manda
   FROM ListColumns WHERE ListProfileId = @ListProfileId ORDER BY DisplayIndex;
 -- proc p_ListColumnMappings_get(@ListColumnId uniqueidentifier)
 SELECT Id, SourceColumn, DestinationColumn, GetValueColumn, GetValueSQL, ExecuteSubEvents FROM ListColumnMappings WHERE ListColumnId = @ListColumnId;
--- proc p_Accounting_Upsert(@Id uniqueidentifier, @ItemId uniqueidentifier, @LineNo int, @Account nvarchar, @Amount decimal, @Text nvarchar)
+-- proc p_Accounting_Upsert(@Id uniqueidentifier, @ItemId uniqueidentifier, @LineNo int, @Account nvarchar, @Amount decimal, @Text nvarchar, @OwnerName nvarchar)
 -- An account missing from the chart is refused: the statement fails and the caller gets no DataSet.
+-- The line keeps the owner it was made by.
 SELECT CASE WHEN EXISTS (SELECT 1 FROM Accounts WHERE AccountNo = @Account) THEN 1 ELSE raiseerror('Unknown account ' || coalesce(@Account, '')) END AS Checked;
-INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text)
-VALUES (idornew(@Id), @ItemId, coalesce(@LineNo, (SELECT coalesce(max(LineNo), 0) + 1 FROM Accounting WHERE ItemId = @ItemId)), @Account, @Amount, coalesce(@Text, ''))
+INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text, OwnerName)
+VALUES (idornew(@Id), @ItemId, coalesce(@LineNo, (SELECT coalesce(max(LineNo), 0) + 1 FROM Accounting WHERE ItemId = @ItemId)), @Account, @Amount, coalesce(@Text, ''), coalesce(@OwnerName, ''))
   ON CONFLICT (Id) DO UPDATE SET Account = excluded.Account, Amount = excluded.Amount, Text = excluded.Text, LineNo = excluded.LineNo;
 SELECT 1 AS Result;
 -- proc p_Accounting_Delete(@Id uniqueidentifier)
@@ -313,8 +310,6 @@ ON CONFLICT (Id) DO UPDATE SET CreditorNumber = excluded.CreditorNumber, CVR = e
 DELETE FROM Creditors WHERE Id = @id;
 -- proc p_Creditor_GetByInvoiceEmail(@Email nvarchar)
 SELECT Id AS id FROM Creditors WHERE InvoiceEmail = @Email COLLATE NOCASE;
--- proc p_InterCompanyAccounts_Get
-SELECT '' AS Account, '' AS Name WHERE 0;
 
 -- ============================================================ contract archive
 -- proc p_Contract_Get_DesktopAlarms
@@ -336,7 +331,7 @@ INSERT INTO DesktopAlarms (ItemId, AlarmType, Discarded) VALUES (@Item, @AlarmTy
 -- proc p_Configuration_Get(@KeyName nvarchar) server
 SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @KeyName;
 -- proc p_Customers_Get_Connection(@SerialNumber nvarchar) server
-SELECT UsesInvoiceSplit, 0 AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
+SELECT UsesInvoiceSplit, UsesNovemberFirst AS [UsesNovemberFirst:bit], '' AS OcrFolder FROM Customers WHERE Serial = @SerialNumber;
 -- proc p_getDatabase(@Serialnumber nvarchar) server
 SELECT '127.0.0.1' AS server, 0 AS port, DisplayName AS displayname, Name AS Customername FROM Customers WHERE Serial = @Serialnumber;
 -- proc p_GetCurrencyRates server

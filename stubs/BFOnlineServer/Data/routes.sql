@@ -54,16 +54,8 @@ SELECT 1 AS [Result:bit];
 -- route POST Audit/CreateAudit scalar server
 INSERT INTO Audit (UserId, Serial, Created, Body) VALUES (@CurrentUserId, @CurrentSerial, getdate(), @body);
 SELECT 1 AS [Result:bit];
--- route GET Message/GetAllPublished list server
-SELECT 1 WHERE 0;
--- route GET Message/{messageType}/GetAllPublished/{showMessageType} list server
-SELECT 1 WHERE 0;
--- route GET Message/GetMessageHistory/{showMessageType} list server
-SELECT 1 WHERE 0;
--- route POST Message/{messageId}/UpdateUserStatus/{status} ok server
-SELECT 1;
 -- route GET Configuration/{key} scalar server
-SELECT coalesce((SELECT KeyValue FROM ServerConfiguration WHERE KeyName = @key), '');
+SELECT coalesce((SELECT replace(KeyValue, '{ServerUrl}', @ServerUrl) FROM ServerConfiguration WHERE KeyName = @key), '');
 
 -- ============================================================ the company list
 -- Unpaid companies carry the payment info; the program asks for it per company as well.
@@ -168,8 +160,6 @@ SELECT lc.Id, lc.ListProfileId, lc.Columnname AS ColumnName, lc.DefaultValue, lc
   FROM ListColumns lc JOIN ListProfiles p ON p.Id = lc.ListProfileId WHERE p.Name = @name COLLATE NOCASE ORDER BY lc.DisplayIndex;
 -- route POST match/ResetInvoiceMatch/{ItemId} ok company
 SELECT 1;
--- route GET NovemberFirst/ApproveUrlGet scalar company
-SELECT '';
 
 -- ============================================================ approval flow
 -- Start a flow: the profile's first approver owns the invoice.
