@@ -27,6 +27,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         readonly ServerFixture _server = new ServerFixture();
         readonly string _app = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "bf010-profile-" + Guid.NewGuid().ToString("N"))).FullName;
         readonly LoginForm _login;
+        readonly HashSet<CompanySelectionForm> _pages = new HashSet<CompanySelectionForm>();
 
         public ProfileJobTests()
         {
@@ -44,6 +45,8 @@ namespace SyveZa.BatchFlow4.Interface.Tests
 
         public void Dispose()
         {
+            // The pages' hub connections end before their server does (a lost hub is built again from the server).
+            foreach (var p in _pages) Ui.Get<Microsoft.AspNet.SignalR.Client.HubConnection>(p, "hubConnection")?.Stop();
             Page?.Dispose();
             _login.Dispose();
             typeof(Syveza.Exceptions).GetField("onErrorEvent", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.Exceptions, null);
@@ -57,10 +60,11 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             owner.GetType().GetMethod(method, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(owner, args);
         }
 
-        static void PumpUntil(Func<bool> done)
+        void PumpUntil(Func<bool> done)
         {
             for (var end = DateTime.Now.AddSeconds(10); !done() && DateTime.Now < end; Thread.Sleep(10))
                 Application.DoEvents();
+            if (Page != null) _pages.Add(Page);
         }
 
         CompanySelectionForm Page => Ui.Get<CompanySelectionForm>(_login, "_frm");
@@ -71,8 +75,15 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Ui.Get<TextEdit>(_login, "txtEmail").Text = email;
             Ui.Get<ButtonEdit>(_login, "txtPassword").Text = password;
             Call(_login, "loginButton_Click", _login, EventArgs.Empty);
-            PumpUntil(() => Page != null && !_login.Visible || _login.Controls.OfType<PopupControl>().Any() || _login.Controls.OfType<ChangePassword>().Any());
+            PumpUntil(() => Page != null && !_login.Visible || Error == Session.Translate.GetText("INVALID_LOGIN") || _login.Controls.OfType<PopupControl>().Any() || _login.Controls.OfType<ChangePassword>().Any());
             return Page;
+        }
+
+        /// <summary>Back to the login window for another user; the page's hub ends first, as at the end of a test.</summary>
+        void Leave(CompanySelectionForm page)
+        {
+            Ui.Get<Microsoft.AspNet.SignalR.Client.HubConnection>(page, "hubConnection")?.Stop();
+            _login.Show();
         }
 
         /// <summary>The code the stand-in's SMS service last texted to the number.</summary>
@@ -125,13 +136,11 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Assert.Equal("No user has this e-mail address.", Error);
             Call(_login, "ForgotPasswordControl_SendMail", _login, "bo@nordlys.example");
             Assert.Equal("A link to a new password was sent to your e-mail.", Error);
-            Assert.NotNull(LogIn("bo@nordlys.example", "Bo-2024!"));
-            Page.Dispose();
+            Leave(LogIn("bo@nordlys.example", "Bo-2024!"));
 
             var mail = File.ReadAllText(Directory.GetFiles(Path.Combine(Ui.Get<string>(_server, "_data"), "mail")).Single());
             string answer;
             using (var web = new WebClient()) answer = web.DownloadString(Regex.Match(mail, @"http\S+/resetpassword/\w+").Value);
-            _login.Show();
             LogIn("bo@nordlys.example", Regex.Match(answer, @"password: (\S+)").Groups[1].Value);
             Assert.Single(_login.Controls.OfType<ChangePassword>());
         }
@@ -151,11 +160,10 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             EnterCode("1234567");
             Assert.Equal("The code does not match.", Ui.Get<Label>(_login.twoFactorControl, "lblError").Text);
             EnterCode(TextedCode("+4520000004"));
-            PumpUntil(() => Page != null);
-            Page.Dispose();
+            PumpUntil(() => Page != null && !_login.Visible);
 
             // Eva has no verified phone: she is asked for one, and the code texted to it verifies it.
-            _login.Show();
+            Leave(Page);
             LogIn("eva@nordlys.example", "Eva-2024!");
             var phone = _login.Controls.OfType<EditValidatedPhoneControl>().Single();
             Ui.Get<TextEdit>(phone, "txtPhoneNumber").Text = "7";
@@ -164,7 +172,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Ui.Get<TextEdit>(phone, "txtPhoneNumber").Text = "+4531112233";
             Call(phone, "save");
             EnterCode(TextedCode("+4531112233"));
-            PumpUntil(() => Page != null && Page.Visible);
+            PumpUntil(() => Page != null && !_login.Visible);
             Assert.Equal("+4531112233", Session.Users.GetByLogin("eva@nordlys.example").ValidatedPhone);
         }
 
