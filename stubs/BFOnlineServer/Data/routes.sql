@@ -133,8 +133,6 @@ SELECT Id, ItemId, Created, Filename, OcrDone, ParentFolderId, OrgFilename AS Or
 SELECT 0 AS [Result:bit];
 -- route GET Document/{id}/ValidatePaymentFlowProfile list company
 SELECT 1 WHERE 0;
--- route GET Document/{id}/Validation strings company
-SELECT 1 WHERE 0;
 -- route POST Document/SaveUserColumnSettings ok company
 DELETE FROM UserColumnSettings WHERE UserId = (SELECT Id FROM Users WHERE UserId = @CurrentUserId)
    AND ObjectId IN (SELECT json_extract(value, '$.ObjectID') FROM json_each(@body));
@@ -241,18 +239,6 @@ SELECT 'Not an owner of the document' WHERE NOT EXISTS (SELECT 1 FROM temp.Allow
 UPDATE Flows SET Ended = getdate(), EndResult = 2 WHERE Id = (SELECT CurrentFlowId FROM Items WHERE Id = @documentId) AND Ended IS NULL;
 UPDATE Items SET FlowStatus = 2 WHERE Id = @documentId AND FlowStatus = 1;
 INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), 8, @CurrentLogin, '');
-
--- Hand the invoice on: replace the current user with another, or add another beside them.
--- route POST Flow/{documentId}/ReplaceUserInActiveFlow/{currentUser}/{nextUser} scalar company
-DELETE FROM Owners WHERE DocumentId = @documentId AND UserLogin = @currentUser;
-INSERT OR IGNORE INTO Owners (DocumentId, UserLogin) VALUES (@documentId, @nextUser);
-UPDATE Items SET Owner = @nextUser WHERE Id = @documentId;
-INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), 37, @nextUser, @currentUser);
-SELECT 1 AS [Result:bit];
--- route POST Flow/{documentId}/InjectUserInActiveFlow/{currentUser}/{nextUser} scalar company
-INSERT OR IGNORE INTO Owners (DocumentId, UserLogin) VALUES (@documentId, @nextUser);
-INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), 1, @nextUser, '');
-SELECT 1 AS [Result:bit];
 
 -- ============================================================ creditors
 -- route GET Creditor/GetCreditors list company

@@ -1,4 +1,8 @@
 -- database: 10001
+-- Documents go to and come from the stand-in's FTP folder (DocumentFolder.cs sets FTPAddress and BaseFolder);
+-- the program stores them in the FTP root.
+UPDATE Configuration SET KeyValue = '0' WHERE KeyName IN ('FTPCONNECTION_ENGINE', 'USE_API_FILETRANSFER');
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('FTPAddress', ''), ('BASESUBFOLDER', '/'), ('BaseFolderUid', 'nordlys'), ('BaseFolderPwd', 'Ftp-2024!');
 -- Quick search above the invoice list: "#" is the term typed (011 ctrlDataList TextBox_QuickSearch).
 INSERT INTO Configuration (KeyName, KeyValue) VALUES
   ('LISTFILTER_STRING_V2', 'Kreditor LIKE ''%#%'' OR KreditorNo LIKE ''%#%'' OR InvoiceNo LIKE ''%#%'' OR Note LIKE ''%#%'''),
@@ -8,6 +12,13 @@ INSERT INTO ColumnMappings (Name, oioPropertyName, ItemColumnName) VALUES
   ('CRED', 'Name', 'Kreditor'), ('CRED', 'CreditorNumber', 'KreditorNo'), ('CRED', 'CurrencyCode', 'CurrencyCode');
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
   SELECT column1, 'Forfalds_dato', 'Due date', 'DATE', 0, 11, 0, 'LEFT' FROM (VALUES ('INBOX'), ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
+-- An invoice whose document is an image (PNG), in Bo's inbox.
+INSERT INTO Items (Id, DocId, Created, Kreditor, KreditorNo, InvoiceNo, InvoiceDate, PaymentDate, Belob, CurrencyCode, Owner, FlowStatus) VALUES
+  ('88888888-0000-0000-0000-000000001006', 1006, datetime('now', '-2 days'), 'Hanse Papier GmbH', '5004', '4650', date('now', '-2 days'), date('now', '+43 days'), 412.00, 'EUR', 'bo@nordlys.example', 0);
+INSERT INTO Owners (DocumentId, UserLogin) VALUES ('88888888-0000-0000-0000-000000001006', 'bo@nordlys.example');
+INSERT INTO Documents (Id, ItemId, Created, Filename, OrgFilename, Uploader, OcrText, FileData) VALUES
+  ('aaaaaaaa-0000-0000-0000-000000001006', '88888888-0000-0000-0000-000000001006', datetime('now', '-2 days'), 'invoice-1006.png', 'invoice-1006.png', 'scanner', '', readfile('invoice-1006.png'));
+INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES ('88888888-0000-0000-0000-000000001006', datetime('now', '-2 days'), 2, 'scanner', '');
 UPDATE Items SET Forfalds_dato = PaymentDate;
 INSERT INTO FlowStatuses (Id, FlowStatusName) VALUES (0, 'Not in flow'), (1, 'In flow'), (2, 'Flow cancelled'), (3, 'Declined'), (4, 'Accepted'),
   (5, 'Waiting'), (6, 'Deleted'), (7, 'Exported'), (8, 'Paid'), (9, 'Archived'), (10, 'Ready for export'), (11, 'Export failed');
@@ -15,3 +26,21 @@ INSERT INTO DubParams (ColumnName, SortOrder) VALUES ('DocumentType', 1), ('Invo
 -- A creditor invoicing in euro, for the creditor picked in the fields.
 INSERT INTO Creditors (Id, CreditorNumber, CVR, Name, Address1, ZipCode, City, Country, CountryCode, PaymentDays, CurrencyCode, DefaultAccount) VALUES
   ('77777777-0000-0000-0000-000000005004', '5004', '', 'Hanse Papier GmbH', 'Speicherstadt 7', '20457', 'Hamburg', 'Germany', 'DE', 45, 'EUR', '2200');
+-- Folder rights of the administrators: start a flow, hand an invoice on to a user.
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, column1, 3 FROM (VALUES ('FORWARD_DOCUMENT'));
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m
+   WHERE f.KeyValue IN ('STARTFLOW', 'FORWARD_DOCUMENT');
+-- Data rules: an invoice is sent into a flow or exported only with its number and creditor, and exported only with an amount.
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('DOCUMENT_VALIDATION', '6');
+INSERT INTO ValidationRules (ColumnName, MessageKey, Contexts) VALUES
+  ('InvoiceNo', 'VALIDATION_INVOICENO_MISSING', 6), ('KreditorNo', 'VALIDATION_CREDITOR_MISSING', 6), ('Belob', 'VALIDATION_AMOUNT_MISSING', 4);
+-- Folder rights of the administrators: export to the ERP system.
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'ERPEXPORT';
+
+-- database: server
+INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
+  ('VALIDATION_INVOICENO_MISSING', 'UK', 'The invoice number is missing.'),
+  ('VALIDATION_CREDITOR_MISSING', 'UK', 'No creditor is chosen.'),
+  ('VALIDATION_AMOUNT_MISSING', 'UK', 'The amount is missing.');
