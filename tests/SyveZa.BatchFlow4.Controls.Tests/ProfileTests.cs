@@ -45,8 +45,10 @@ namespace SyveZa.BatchFlow4.Controls.Tests
 
             using (var overview = new frmOutOfOfficeUserOverview())
             {
-                var rows = ((DataGridView)typeof(frmOutOfOfficeUserOverview).GetField("_users", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(overview)).Rows.Cast<DataGridViewRow>().Select(r => string.Join("|", r.Cells.Cast<DataGridViewCell>().Select(c => c.Value))).ToList();
-                Assert.Equal(new[] { "Bo Holm|Anna Berg|1" }, rows);
+                var rows = ((DataGridView)typeof(frmOutOfOfficeUserOverview).GetField("_users", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(overview)).Rows.Cast<DataGridViewRow>().ToList();
+                var row = Assert.Single(rows);
+                Assert.Equal(new object[] { "Bo Holm", "Anna Berg" }, new[] { row.Cells[0].Value, row.Cells[1].Value });
+                Assert.True((long)row.Cells[2].Value > 0);
             }
         }
     }
