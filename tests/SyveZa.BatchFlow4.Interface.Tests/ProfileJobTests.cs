@@ -120,8 +120,10 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             // The profile's change asks the same rules, then changes the password.
             Call(page, "loadProfileSettingsPage");
             var profile = Ui.Get<DevExpress.Utils.Layout.TablePanel>(page, "tablePanel1").Controls.OfType<ProfileSettings>().Single();
-            Ui.Get<TextEdit>(profile, "txtCurrentPassword").Text = "Nordlys-2025x";
             Ui.Get<TextEdit>(profile, "txtNewPassword").Text = Ui.Get<TextEdit>(profile, "txtConfirmPassword").Text = "NORDLYS-2026";
+            Call(profile, "btnSavePassword_Click", profile, EventArgs.Empty);
+            Assert.Equal("Warning / New password not empty", DialogText(page));
+            Ui.Get<TextEdit>(profile, "txtCurrentPassword").Text = "Nordlys-2025x";
             Call(profile, "btnSavePassword_Click", profile, EventArgs.Empty);
             Assert.Contains("At least one lower-case letter.", DialogText(page));
             Ui.Get<TextEdit>(profile, "txtNewPassword").Text = Ui.Get<TextEdit>(profile, "txtConfirmPassword").Text = "Nordlys-2026y";

@@ -343,7 +343,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 
 
 
-            if ((currPass != "" || currPass != null) && (newpass != "" || newpass != null) && confirmpass != "" && confirmpass != null)
+            if ((currPass != "" && currPass != null) && (newpass != "" && newpass != null) && confirmpass != "" && confirmpass != null)
             {
 
                 // Order of checks: the two entries must match, then the server must accept the
