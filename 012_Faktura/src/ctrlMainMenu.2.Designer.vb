@@ -44,6 +44,7 @@ Partial Class ctrlMainMenu
     Friend WithEvents BtnCurrency As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnWinCalc As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnFlowEditor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManuelFlowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DebugMessagesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SHowgaudioMenuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnSecurity As System.Windows.Forms.ToolStripMenuItem

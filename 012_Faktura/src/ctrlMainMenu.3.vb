@@ -532,7 +532,7 @@ Partial Public Class ctrlMainMenu
         frm.ShowDialog()
     End Sub
 
-    Private Sub ManuelFlowToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ManuelFlowToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ManuelFlowToolStripMenuItem.Click
         Dim frm As New SyveZa.BatchFlow4.Controls.ManuelFlow.Forms.frmManuelFlowEdit
         frm.ShowDialog()
     End Sub

@@ -72,6 +72,7 @@ Partial Class ctrlMainMenu
         Me.btnUsers = New System.Windows.Forms.ToolStripMenuItem()
         Me.UserGroupsToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnFlowEditor = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ManuelFlowToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnTemplates = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnTemplatesSearch = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnTemplatesAdd = New System.Windows.Forms.ToolStripMenuItem()
@@ -536,7 +537,7 @@ Partial Class ctrlMainMenu
         'btnAdministration
         '
         Me.btnAdministration.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(87, Byte), Integer), CType(CType(124, Byte), Integer))
-        Me.btnAdministration.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnSecurity, Me.btnFlowEditor, Me.btnTemplates, Me.NovemberFirstAdministrationToolStripMenuItem, Me.MatchAdministrationToolstripMenuItem, Me.ToolStripSeparator2, Me.CustomerInformationToolStripMenuItem, Me.ToolStripMenuItem3, Me.btnAdvanced, Me.btnTranslate, Me.btnNotifications, Me.ReportsToolStripMenuItem, Me.JobsToolStripMenuItem, Me.TestToolStripMenuItem, Me.btnPageStats, Me.ToolStripSeparator1, Me.SendLogfileToolStripMenuItem, Me.PeriodeLukDatoToolStripMenuItem})
+        Me.btnAdministration.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnSecurity, Me.btnFlowEditor, Me.ManuelFlowToolStripMenuItem, Me.btnTemplates, Me.NovemberFirstAdministrationToolStripMenuItem, Me.MatchAdministrationToolstripMenuItem, Me.ToolStripSeparator2, Me.CustomerInformationToolStripMenuItem, Me.ToolStripMenuItem3, Me.btnAdvanced, Me.btnTranslate, Me.btnNotifications, Me.ReportsToolStripMenuItem, Me.JobsToolStripMenuItem, Me.TestToolStripMenuItem, Me.btnPageStats, Me.ToolStripSeparator1, Me.SendLogfileToolStripMenuItem, Me.PeriodeLukDatoToolStripMenuItem})
         Me.btnAdministration.Name = "btnAdministration"
         Me.btnAdministration.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
         Me.btnAdministration.Size = New System.Drawing.Size(103, 20)
@@ -571,6 +572,12 @@ Partial Class ctrlMainMenu
         Me.btnFlowEditor.Name = "btnFlowEditor"
         Me.btnFlowEditor.Size = New System.Drawing.Size(236, 22)
         Me.btnFlowEditor.Text = "_FlowEditor"
+        '
+        'ManuelFlowToolStripMenuItem
+        '
+        Me.ManuelFlowToolStripMenuItem.Name = "ManuelFlowToolStripMenuItem"
+        Me.ManuelFlowToolStripMenuItem.Size = New System.Drawing.Size(236, 22)
+        Me.ManuelFlowToolStripMenuItem.Text = "Manual flow"
         '
         'btnTemplates
         '

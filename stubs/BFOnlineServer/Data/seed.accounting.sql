@@ -1,3 +1,7 @@
+-- database: server
+-- Captions of the accounting area's windows.
+INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES ('MANUEL_FLOW', 'UK', 'Manual flow');
+
 -- database: 10001
 -- Seed rows of the accounting area (same form as seed.sql).
 
