@@ -635,14 +635,13 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (row != lastRow)
             {
                 int prev = lastRow; lastRow = row;
-                // Leaving the new row commits it once the grid has ended the click or key that moved on (the
-                // binding has ended its edit by then); one that nothing was typed into is dropped.
+                // Leaving the new row ends it once the grid has ended the click or key that moved on (the
+                // binding has ended its edit by then).
                 if (prev == GridControl.NewItemRowHandle && pendingNew != null)
                     GridControl.BeginInvoke(new MethodInvoker(() =>
                     {
                         if (pendingNew == null) return;
-                        if (!pendingInit) CommitNewRow();
-                        else { if (pendingNew.Row.RowState == DataRowState.Added) pendingNew.Row.Table.Rows.Remove(pendingNew.Row); CancelUpdateCurrentRow(); }
+                        EndNewRow();
                         if (pendingNew == null) FocusedRowChanged?.Invoke(this, new FocusedRowChangedEventArgs(prev, FocusedRowHandle));
                     }));
                 else FocusedRowChanged?.Invoke(this, new FocusedRowChangedEventArgs(prev, FocusedRowHandle));
@@ -793,6 +792,13 @@ namespace DevExpress.XtraGrid.Views.Grid
             lastRow = GridControl.NewItemRowHandle;
             pendingInit = true;
         }
+        /// <summary>Commits the pending new row, or drops it when nothing was typed into it (the real grid adds no such row).</summary>
+        void EndNewRow()
+        {
+            if (!pendingInit) { CommitNewRow(); return; }
+            if (pendingNew.Row.RowState == DataRowState.Added) pendingNew.Row.Table.Rows.Remove(pendingNew.Row);
+            CancelUpdateCurrentRow();
+        }
         void CommitNewRow()
         {
             var row = pendingNew;
@@ -816,7 +822,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool UpdateCurrentRow()
         {
             if (!CloseEditor()) return false;
-            if (pendingNew != null) { CommitNewRow(); return pendingNew == null; }
+            if (pendingNew != null) { EndNewRow(); return pendingNew == null; }
             var row = GetFocusedRow();
             if (row == null) return true;
             var e = new ValidateRowEventArgs(FocusedRowHandle, row);

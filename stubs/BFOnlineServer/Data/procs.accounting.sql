@@ -37,3 +37,35 @@ SELECT DISTINCT p.Name, p.Id FROM StepFlowProfiles p JOIN StepFlowProfileUsers u
 SELECT i.DocId, i.Kreditor, i.InvoiceNo, i.Belob, p.Name AS Flow, f.CurrentStep + 1 AS Step, f.Created AS Started, i.Owner
   FROM Flows f JOIN Items i ON i.Id = f.DocumentId AND i.CurrentFlowId = f.Id LEFT JOIN StepFlowProfiles p ON p.Id = f.FlowProfileId
  WHERE f.Ended IS NULL ORDER BY i.DocId;
+
+-- ============================================================ accounting rules for approval
+-- An invoice may be approved when its accounting lines add up to its amount: result is '' then, else the
+-- reason (004 Accounting.CanApprove appends it to its message); antal is the number of lines.
+-- proc p_Acounting_CanApprove(@id uniqueidentifier, @userid nvarchar)
+SELECT CASE WHEN round(coalesce(sum(a.Amount), 0), 2) = round(coalesce(i.Belob, 0), 2) THEN ''
+            ELSE printf('The accounting lines (%.2f) do not add up to the invoice amount (%.2f).', coalesce(sum(a.Amount), 0), coalesce(i.Belob, 0)) END AS result,
+       count(a.Id) AS antal
+  FROM Items i LEFT JOIN Accounting a ON a.ItemId = i.Id WHERE i.Id = @id GROUP BY i.Id;
+-- The dimensions (accounting columns) a user must fill in on every line.
+-- proc p_Acounting_MustAccount_Get(@userlogin nvarchar)
+SELECT Dimension FROM MustAccount WHERE UserLogin = @userlogin ORDER BY Dimension;
+
+-- Selective accounting: the accounting columns marked Selective, and per user group the values of each that
+-- the group's members may use (Security ▸ Groups).
+-- proc p_Acounting_Selective_GetDimensions
+SELECT Id AS id, caption, Columnname AS columnname, LookupListReturnColumnName AS LookupListReturncolumnName, LookupListSQL
+  FROM ListColumns WHERE Selective = 1 ORDER BY DisplayIndex;
+-- proc p_Acounting_Selective_GetItemsByGroup(@groupid uniqueidentifier, @dimension nvarchar)
+SELECT Id AS id, Item AS item FROM SelectiveItems WHERE GroupId = @groupid AND Dimension = @dimension ORDER BY Item;
+-- proc p_Acounting_Selective_SetCheck(@groupId uniqueidentifier, @dimension nvarchar, @item nvarchar)
+INSERT INTO SelectiveItems (Id, GroupId, Dimension, Item)
+  SELECT newid(), @groupId, @dimension, @item
+   WHERE NOT EXISTS (SELECT 1 FROM SelectiveItems WHERE GroupId = @groupId AND Dimension = @dimension AND Item = @item);
+-- proc p_Acounting_Selective_DelCheck(@groupId uniqueidentifier, @dimension nvarchar, @item nvarchar)
+DELETE FROM SelectiveItems WHERE GroupId = @groupId AND Dimension = @dimension AND Item = @item;
+-- proc p_Acounting_Selective_DelCheckAll(@groupId uniqueidentifier, @dimension nvarchar)
+DELETE FROM SelectiveItems WHERE GroupId = @groupId AND Dimension = @dimension;
+-- The values of a dimension the user may use: those of the user's groups.
+-- proc p_Acounting_Selective_GetUserItems(@userlogin nvarchar, @dimension nvarchar)
+SELECT DISTINCT s.Item AS item FROM SelectiveItems s JOIN UserGroupMembers m ON m.GroupId = s.GroupId JOIN Users u ON u.Id = m.UserId
+ WHERE u.UserLogin = @userlogin AND s.Dimension = @dimension ORDER BY s.Item;

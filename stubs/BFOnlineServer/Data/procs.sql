@@ -271,14 +271,6 @@ SELECT coalesce(sum(Amount), 0) AS [Amount:decimal] FROM Accounting WHERE ItemId
 SELECT coalesce(Belob, 0) AS [Amount:decimal] FROM Items WHERE Id = @ItemId;
 -- proc p_SetAccountingStatus(@ItemId uniqueidentifier, @Status int)
 UPDATE Items SET AccountingStatus = @Status WHERE Id = @ItemId;
--- proc p_Acounting_CanApprove(@id uniqueidentifier, @userid uniqueidentifier)
-SELECT 1 AS result, (SELECT count(*) FROM Accounting WHERE ItemId = @id) AS antal;
--- proc p_Acounting_MustAccount_Get(@userlogin nvarchar)
-SELECT '' AS Dimension WHERE 0;
--- proc p_Acounting_Selective_GetDimensions
-SELECT NULL AS [id:uniqueidentifier], '' AS caption, '' AS columnname, '' AS LookupListReturncolumnName, '' AS LookupListSQL WHERE 0;
--- proc p_Acounting_Selective_GetUserItems(@userlogin nvarchar, @dimension nvarchar)
-SELECT '' AS Item WHERE 0;
 
 -- ============================================================ creditors
 -- proc p_Creditors_update6

@@ -181,11 +181,18 @@ SELECT p.Id, p.Name, p.IsActive AS Active, p.Description, p.FlowType, p.ApproveC
        p.Groupname AS GroupName, p.Visible
   FROM StepFlowProfiles p WHERE p.Id = @profileId AND EXISTS (SELECT 1 FROM temp.NewFlow);
 
--- Approve: only an owner may. The next approver in the profile gets the invoice; after the last
+-- Approve: only an owner may, and only once the accounting lines add up to the invoice amount (as
+-- p_Acounting_CanApprove). The next approver in the profile gets the invoice; after the last
 -- one the flow ends accepted (FlowStatus 4) and the invoice leaves every inbox.
 -- route GET V2/Document/{documentId}/Approve object company
+DROP TABLE IF EXISTS temp.Refused;
+CREATE TEMP TABLE Refused AS
+  SELECT printf('The accounting lines (%.2f) do not add up to the invoice amount (%.2f).', a.Total, coalesce(i.Belob, 0)) AS Message
+    FROM Items i, (SELECT coalesce(sum(Amount), 0) AS Total FROM Accounting WHERE ItemId = @documentId) a
+   WHERE i.Id = @documentId AND round(a.Total, 2) <> round(coalesce(i.Belob, 0), 2);
 DROP TABLE IF EXISTS temp.Allowed;
-CREATE TEMP TABLE Allowed AS SELECT 1 AS ok WHERE EXISTS (SELECT 1 FROM Owners WHERE DocumentId = @documentId AND UserLogin = @CurrentLogin);
+CREATE TEMP TABLE Allowed AS SELECT 1 AS ok WHERE EXISTS (SELECT 1 FROM Owners WHERE DocumentId = @documentId AND UserLogin = @CurrentLogin)
+  AND NOT EXISTS (SELECT 1 FROM temp.Refused);
 INSERT INTO FlowReplies (FlowId, DocumentId, FlowProfileId, FlowIndex, UserLogin, Flowreply, Created)
   SELECT f.Id, f.DocumentId, f.FlowProfileId, f.CurrentStep, @CurrentLogin, 1, getdate()
     FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @documentId AND f.Ended IS NULL AND EXISTS (SELECT 1 FROM temp.Allowed);
@@ -209,7 +216,7 @@ INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message)
   SELECT @documentId, getdate(), 6, @CurrentLogin, '' WHERE EXISTS (SELECT 1 FROM temp.Allowed) AND NOT EXISTS (SELECT 1 FROM temp.NextUser);
 UPDATE Items SET FlowStatus = CASE WHEN EXISTS (SELECT 1 FROM temp.NextUser) THEN 1 ELSE 4 END
  WHERE Id = @documentId AND EXISTS (SELECT 1 FROM temp.Allowed);
-SELECT FlowStatus AS NewStatus, CASE WHEN EXISTS (SELECT 1 FROM temp.Allowed) THEN '' ELSE 'Not an owner of the document' END AS Message
+SELECT FlowStatus AS NewStatus, CASE WHEN EXISTS (SELECT 1 FROM temp.Allowed) THEN '' ELSE coalesce((SELECT Message FROM temp.Refused), 'Not an owner of the document') END AS Message
   FROM Items WHERE Id = @documentId;
 
 -- Decline: only an owner may. The flow ends declined (FlowStatus 3) and the invoice goes back to

@@ -12,3 +12,7 @@ UPDATE Accounting SET OwnerName = 'anna@nordlys.example';
 
 -- Flow profiles are picked from their tree (011 ctrlCBOSelectFlow).
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('FlowProfileTree', '1');
+
+-- Selective accounting: each user group may be given the accounts its members use (Security ▸ Groups).
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('SelectiveAccounting', '1');
+UPDATE ListColumns SET Selective = 1 WHERE Id = 'cccccccc-0000-0000-0000-000000000014';

@@ -1,10 +1,10 @@
 Imports Syveza.BFOnline.Controls
 
 ''' <summary>
-''' The approval-flow profiles editor (Administration ▸ Stepflow editor, CtrlEditStepFlow) against the
-''' server stand-in, with fresh data for each test.
+''' The accounting rules approval rests on, the approval-flow profiles editor (Administration ▸ Stepflow
+''' editor, CtrlEditStepFlow) and the flow combo against the server stand-in, with fresh data for each test.
 ''' </summary>
-Public Class FlowProfileTests
+Public Class AccountingTests
     Implements IDisposable
 
     Private ReadOnly Server As New Server
@@ -113,5 +113,33 @@ Public Class FlowProfileTests
         Assert.False(combo.CboFlow.DroppedDown)
         Assert.Equal(director.Id, combo.SelectedId)
         Assert.Equal(director.Id, session.Invoices.CurrentRow("FlowProfileId"))
+    End Sub
+
+    <Fact>
+    Public Sub AnInvoiceIsApprovedOnlyOnceItsLinesAddUpAndAGroupKeepsTheAccountsChosenForIt()
+        Dim session = SharedSession.Session
+        Dim invoice As New Guid("88888888-0000-0000-0000-000000001002")
+        Dim owners = Function() session.Flow.GetItemOwners(invoice).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("UserLogin").ToString).ToArray
+        Dim kontering = session.ApiClient.GetListProfileByName("Kontering").Id
+        Dim addLine = Sub(amount As Decimal) session.ApiClient.AddCustomListLine(New BFOnline.Library.DTO.CustomList.CustomListRowData(Guid.NewGuid, invoice,
+            New List(Of BFOnline.Library.DTO.FieldData) From {New BFOnline.Library.DTO.FieldData With {.Name = "account", .Value = "2750"},
+                                                              New BFOnline.Library.DTO.FieldData With {.Name = "amount", .Value = amount}}), kontering, "UK")
+
+        addLine(2000D)
+        session.Flow.ApproveDocument(invoice)
+        Assert.Equal({Server.Anna}, owners())
+        addLine(1480.5D)
+        session.Flow.ApproveDocument(invoice)
+        Assert.Equal({Server.Bo}, owners())
+
+        ' Selective accounting: the Approvers group (Bo's) may use the accounts ticked for it.
+        Dim account = session.AccountingSelective.GetDimensions().Single()
+        Dim approvers As New Guid("44444444-0000-0000-0000-000000000002")
+        account.SetCheck(approvers, "2750", True)
+        account.SetCheck(approvers, "3100", True)
+        account.SetCheck(approvers, "2750", False)
+        Assert.Equal({"3100"}, account.GetItemsByGroup(approvers).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("item").ToString).ToArray)
+        account.RemoveAll(approvers)
+        Assert.Empty(account.GetItemsByGroup(approvers).Tables(0).Rows)
     End Sub
 End Class
