@@ -46,8 +46,15 @@ namespace SyveZa.BatchFlow4.Interface.Tests
 
         public void Dispose()
         {
-            // The pages' hub connections end before their server does (a lost hub is built again from the server).
-            foreach (var p in _pages) Get<Microsoft.AspNet.SignalR.Client.HubConnection>(p, "hubConnection")?.Stop(TimeSpan.FromSeconds(2));
+            // The pages outlive their server and their test: off its error handler a lost hub is not built again
+            // from a server that is gone, and a page left in a workspace no longer answers the session's logout.
+            foreach (var p in _pages)
+            {
+                Session.Invoices.onLogout -= (Syveza.Invoices.onLogoutEventHandler)Delegate.CreateDelegate(typeof(Syveza.Invoices.onLogoutEventHandler), p,
+                    typeof(CompanySelectionForm).GetMethod("Invoices_onLogout", BindingFlags.Instance | BindingFlags.NonPublic));
+                if (Get<Microsoft.AspNet.SignalR.Client.HubConnection>(p, "hubConnection") is Microsoft.AspNet.SignalR.Client.HubConnection hub)
+                    hub.Error -= Get<Action<Exception>>(p, "hubErrorHandler");
+            }
             var page = Page;
             if (page != null) page.Dispose();
             _login.Dispose();
