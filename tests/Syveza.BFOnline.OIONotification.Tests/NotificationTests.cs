@@ -1,5 +1,4 @@
 using System;
-using System.Data;
 using System.IO;
 using System.Linq;
 using Microsoft.Office.Interop.Outlook;
@@ -8,81 +7,72 @@ using Xunit;
 
 namespace Syveza.BFOnline.OIONotification.Tests
 {
-    public class NotificationTests
+    /// <summary>The e-invoice notice for the invoice shown, against the server stand-in (fresh data for each test).</summary>
+    public class NotificationTests : IDisposable
     {
-        private readonly FakeApi Api = FakeApi.Instance;
+        private readonly ServerFixture Server = new ServerFixture();
         private readonly Session S;
-        private readonly Guid ItemId = Guid.NewGuid();
 
         public NotificationTests()
         {
-            S = FakeApi.SignIn();
-            Api.Answers.Clear();
-            Api.Json.Clear();
-            lock (Api.Bodies) Api.Bodies.Clear();
-            S.AccessControl.ClearCache();
-            S.Invoices.CurrentDatabase = new Entities.ServerDatabase("S1", "Test", "", "", "", "INVOICE", "5790000000001", "", "", true, "", ref S);
-            Api.Answers["p_GetUserPermissions"] = FakeApi.Table(new[] { "SecurityCreate", "SecurityDelete", "SecurityExecute", "SecurityRead", "SecurityWrite", "KeyValue", "ObjectId" },
-                new object[] { "0", "0", "0", "1", "0", "OIONotification", DBNull.Value });
-            Api.Json["Creditor/GetByNumber"] = "{\"id\":\"" + Guid.NewGuid() + "\",\"CreditorNumber\":\"V1\",\"CVR\":\"12345678\",\"ContactEmail\":\"ap@vendor.example\",\"InvoiceEmail\":\"\"}";
+            S = Server.SignIn();
         }
 
-        private OIONotificationClass ForInvoice(string vendor)
+        public void Dispose()
         {
-            var t = new DataTable();
-            t.Columns.Add("id", typeof(Guid));
-            t.Columns.Add("KreditorNo");
-            t.Columns.Add("InvoiceNo");
-            t.Rows.Add(ItemId, vendor, "1234");
-            S.Invoices.CurrentRow = t.Rows[0];
+            S.Invoices.ClearAllCache();
+            Server.Dispose();
+        }
+
+        private OIONotificationClass ForInvoice(int docId)
+        {
+            S.Invoices.CurrentRow = S.Invoices.GetItemRow(new Guid("88888888-0000-0000-0000-00000000" + docId));
             return new OIONotificationClass(S);
         }
 
+        /// <summary>Issue 16 job 8: the notice is offered for a paper invoice of a creditor who can send e-invoices, in the format the creditor can send.</summary>
         [Fact]
-        public void TheNoticeIsOfferedWhenTheVendorCanSendAndTheInvoiceIsNotYetOio()
+        public void TheNoticeIsOfferedForAPaperInvoiceOfACreditorWhoCanSendEInvoices()
         {
-            Api.Answers["p_OioNotification_VendorCanSend_GetV2"] = FakeApi.Table(new[] { "VendorCount" }, new object[] { "1" });
-            Api.Answers["p_OioNotification_DocumentIsOIO_Get"] = FakeApi.Table(new[] { "DocCount" }, new object[] { "0" });
-            Assert.True(ForInvoice("V1").ValidateOIONotification());
-            Assert.Equal("12345678", Api.Calls("p_OioNotification_VendorCanSend_GetV2").Last()["Parameters"][0]["Value"].ToString());
-
-            Api.Answers["p_OioNotification_DocumentIsOIO_Get"] = FakeApi.Table(new[] { "DocCount" }, new object[] { "1" });
-            Assert.False(ForInvoice("V1").ValidateOIONotification());
-            Api.Answers["p_GetUserPermissions"] = FakeApi.Table(new[] { "SecurityCreate", "SecurityDelete", "SecurityExecute", "SecurityRead", "SecurityWrite", "KeyValue", "ObjectId" });
-            S.AccessControl.ClearCache();
-            Api.Answers["p_OioNotification_DocumentIsOIO_Get"] = FakeApi.Table(new[] { "DocCount" }, new object[] { "0" });
-            Assert.False(ForInvoice("V1").ValidateOIONotification());
+            Assert.True(ForInvoice(1001).ValidateOIONotification());
+            Assert.False(ForInvoice(1004).ValidateOIONotification());
+            var peppol = ForInvoice(1002);
+            Assert.False(peppol.ValidateOIONotification());
+            Assert.True(peppol.ValidatePepolNotification());
+            var paperOnly = ForInvoice(1003);
+            Assert.False(paperOnly.ValidateOIONotification());
+            Assert.False(paperOnly.ValidatePepolNotification());
         }
 
         [Fact]
-        public void SendMailWritesTheNoticeFilledFromTheInvoiceAndMarksTheVendor()
+        public void SendMailWritesTheNoticeFilledFromTheInvoiceAndMarksTheCreditor()
         {
-            Api.Answers["p_Templates_GetConfigHeaderByName"] = FakeApi.Table(new[] { "id", "TemplateHeader", "TemplateLine", "TemplateBottom", "TemplateLanguage" },
-                new object[] { Guid.NewGuid().ToString(), "<p>Please send e-invoices to EAN ##CustomerEan (#Unknown#).</p>", "Invoice #InvoiceNo#", "", "DK" });
-            Api.Answers["p_Templates_GetConfigLines"] = FakeApi.Table(new[] { "id", "headerid", "FieldType", "FieldName", "FieldValue", "FieldValueType" },
-                new object[] { Guid.NewGuid().ToString(), Guid.NewGuid().ToString(), "0", "x", "y", "0" });
             var before = DateTime.Now.AddSeconds(-1);
 
-            Assert.True(ForInvoice("V1").SendMail(OioType.OIO));
+            Assert.True(ForInvoice(1001).SendMail(OioType.OIO));
 
             var mail = new DirectoryInfo(MailItem.DraftFolder).GetFiles("*.eml").Where(f => f.LastWriteTime >= before).OrderBy(f => f.LastWriteTime).Last();
             string text = File.ReadAllText(mail.FullName);
             mail.Delete();
-            Assert.Contains("To: ap@vendor.example", text);
-            Assert.Contains("Subject: Invoice 1234", text);
-            Assert.Contains("EAN 5790000000001 (!Unknown!)", text);
-            Assert.Single(Api.Calls("p_OioNotification_CreditorMailSend_Set"));
+            Assert.Contains("ordre@kontorland.example", text);
+            Assert.Contains("faktura@kontorland.example", text);
+            Assert.Contains("Subject: E-invoices from Kontorland A/S, invoice F-2024-118", text);
+            Assert.Contains("to EAN 5790000000001.", text);
+            var again = ForInvoice(1001);
+            Assert.True(again.MailAllreadySend);
+            Assert.Equal(DateTime.Today, again.LastTimeMailSend.Date);
         }
 
         [Fact]
-        public void WithoutAVendorNothingIsOfferedOrSent()
+        public void WithoutACreditorNothingIsOfferedOrSent()
         {
-            Api.Json.Clear();
-            var notice = ForInvoice("");
+            S.Invoices.CurrentRow = S.Invoices.GetItemRow(new Guid("88888888-0000-0000-0000-000000001001"));
+            S.Invoices.CurrentRow["KreditorNo"] = "";
+            var notice = new OIONotificationClass(S);
             Assert.False(notice.ValidateOIONotification());
             Assert.False(notice.ValidatePepolNotification());
             Assert.False(notice.SendMail());
-            Assert.Empty(Api.Calls("p_OioNotification_CreditorMailSend_Set"));
+            Assert.False(ForInvoice(1001).MailAllreadySend);
         }
     }
 }

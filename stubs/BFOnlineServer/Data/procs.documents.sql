@@ -57,3 +57,20 @@ SELECT coalesce(i.FlowProfileId, c.FlowProfileId, f.FlowProfileId) AS [FlowProfi
 -- One row per rule the document fails in the context @Type: the message key, and the verdict.
 -- proc p_DocumentDataValidationV2(@ItemId uniqueidentifier, @UserId uniqueidentifier, @Type int)
 SELECT MessageKey AS Message, 'false' AS Result FROM FailedValidations WHERE ItemId = @ItemId AND (Contexts & @Type) <> 0 ORDER BY RuleNo;
+
+-- ============================================================ e-invoice notice to a creditor (014)
+-- proc p_OioNotification_DocumentIsOIO_Get(@id uniqueidentifier)
+SELECT count(*) AS DocCount FROM Documents WHERE ItemId = @id AND EInvoiceType = 0;
+-- proc p_OioNotification_DocumentIsPepol_Get(@id uniqueidentifier)
+SELECT count(*) AS DocCount FROM Documents WHERE ItemId = @id AND EInvoiceType = 1;
+-- proc p_OioNotification_VendorCanSend_GetV2(@id nvarchar, @oiotype int) server
+SELECT count(*) AS VendorCount FROM EInvoiceSenders WHERE Identifier = @id AND OioType = @oiotype;
+-- proc p_OioNotification_CreditorMailSend_Set(@id uniqueidentifier)
+UPDATE Creditors SET OIONotificationSend = getdate() WHERE Id = @id;
+-- The templates are the server's; a company database has none of its own, so its call reads them too.
+-- proc p_Templates_GetConfigHeaderByName(@name nvarchar) server
+SELECT Id AS id, TemplateHeader, TemplateLine, TemplateBottom, TemplateLanguage FROM TemplateHeaders WHERE Name = @name;
+-- proc p_Templates_GetConfigLines(@id uniqueidentifier) server
+SELECT Id AS id, HeaderId AS headerid, FieldType, FieldName, FieldValue, FieldValueType FROM TemplateLines WHERE HeaderId = @id;
+-- proc p_OioNotification_MailTemplate_Get server
+SELECT Id AS id, TemplateLine AS Subject, TemplateHeader AS Body FROM TemplateHeaders WHERE Name = 'OioNotifyMail';

@@ -14,3 +14,7 @@ CREATE VIEW FailedValidations AS
   SELECT i.Id AS ItemId, r.RuleNo, r.MessageKey, r.Contexts FROM Items i JOIN ValidationRules r
    WHERE coalesce(CASE r.ColumnName WHEN 'InvoiceNo' THEN i.InvoiceNo WHEN 'KreditorNo' THEN i.KreditorNo WHEN 'Kreditor' THEN i.Kreditor
                   WHEN 'InvoiceDate' THEN i.InvoiceDate WHEN 'Belob' THEN nullif(i.Belob, 0) END, '') = '';
+-- The e-invoice format a document came in (014 OioType: 0 OIOUBL, 1 Peppol); NULL for paper (a scan or a PDF).
+ALTER TABLE Documents ADD COLUMN EInvoiceType INT;
+-- When the creditor was last asked to send e-invoices (p_OioNotification_CreditorMailSend_Set).
+ALTER TABLE Creditors ADD COLUMN OIONotificationSend DATETIME;

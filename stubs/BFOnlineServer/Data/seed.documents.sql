@@ -39,7 +39,29 @@ INSERT INTO ValidationRules (ColumnName, MessageKey, Contexts) VALUES
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'ERPEXPORT';
 
+-- The e-invoice notice: the administrators may see and send it; Kontorland's invoice 1004 came as OIOUBL.
+INSERT INTO Features (Id, KeyValue, Name) VALUES (newid(), 'OIONotification', 'OIONotification');
+INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'OIONotification';
+UPDATE Documents SET EInvoiceType = 0 WHERE ItemId = '88888888-0000-0000-0000-000000001004';
+
 -- database: server
+-- Kontorland (CVR 12345678) can send OIOUBL, Elvaerket (CVR 23456789) Peppol; Papirhuset and Hanse Papier neither.
+INSERT INTO EInvoiceSenders (Identifier, OioType) VALUES ('12345678', 0), ('23456789', 1);
+INSERT INTO TemplateHeaders (Id, Name, TemplateLine, TemplateHeader) VALUES
+  ('dddddddd-0000-0000-0000-000000000001', 'OioNotifyMail', 'E-invoices from #Kreditor#, invoice #InvoiceNo#',
+   '<p>Dear #Kreditor#,</p><p>Your invoice #InvoiceNo# reached us on paper. Please send your invoices as OIOUBL e-invoices to EAN ##CustomerEan.</p>'),
+  ('dddddddd-0000-0000-0000-000000000002', 'PepolNotifyMail', 'E-invoices from #Kreditor#, invoice #InvoiceNo#',
+   '<p>Dear #Kreditor#,</p><p>Your invoice #InvoiceNo# reached us on paper. Please send your invoices through Peppol to EAN ##CustomerEan.</p>');
+INSERT INTO TemplateLines (Id, HeaderId, FieldType, FieldName, FieldValue, FieldValueType) VALUES
+  ('dddddddd-0000-0000-0000-000000000011', 'dddddddd-0000-0000-0000-000000000001', 0, 'EAN', '##CustomerEan', 0),
+  ('dddddddd-0000-0000-0000-000000000012', 'dddddddd-0000-0000-0000-000000000002', 0, 'EAN', '##CustomerEan', 0);
+UPDATE Translations SET Text = 'This creditor can send e-invoices (OIOUBL).' WHERE KeyName = 'OIONOTIFY_LABELTEXT' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'This creditor can send e-invoices through Peppol.' WHERE KeyName = 'OIONOTIFY_PEPOL_LABELTEXT' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'Ask for e-invoices' WHERE KeyName = 'OIONOTIFY_LINKTEXT' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'The creditor was asked for e-invoices.' WHERE KeyName = 'OIONOTIFY_MAILSEND' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'The creditor was already asked on @@. Ask again?' WHERE KeyName = 'OIONOTIFY_MAILALLREADYSEND' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'The mail could not be written.' WHERE KeyName = 'OIONOTIFY_MAILERROR' AND LanguageKey = 'UK';
 INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
   ('VALIDATION_INVOICENO_MISSING', 'UK', 'The invoice number is missing.'),
   ('VALIDATION_CREDITOR_MISSING', 'UK', 'No creditor is chosen.'),
