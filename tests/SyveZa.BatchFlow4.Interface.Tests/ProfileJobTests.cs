@@ -12,6 +12,7 @@ using System.Threading;
 using System.Windows.Forms;
 using Syveza.BFOnline.Library.DTO;
 using Xunit;
+using Microsoft.AspNet.SignalR.Client;
 using static Syveza.SharedSession;
 
 namespace SyveZa.BatchFlow4.Interface.Tests
@@ -39,6 +40,8 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Session.ApiClient.Token = null;
             typeof(Syveza.BFOnline.Library.WebApiClientClass).GetField("_restClient", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.ApiClient, null);
             Session.Translate.Language = "";
+            // No page of a test before still listens for the workspace's logout (the session outlives the pages).
+            typeof(Syveza.Invoices).GetField("onLogoutEvent", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.Invoices, null);
             _login = new LoginForm();
             _login.Show();
         }
@@ -46,7 +49,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         public void Dispose()
         {
             // The pages' hub connections end before their server does (a lost hub is built again from the server).
-            foreach (var p in _pages) Ui.Get<Microsoft.AspNet.SignalR.Client.HubConnection>(p, "hubConnection")?.Stop();
+            foreach (var p in _pages) EndHub(p);
             Page?.Dispose();
             _login.Dispose();
             typeof(Syveza.Exceptions).GetField("onErrorEvent", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.Exceptions, null);
@@ -82,8 +85,17 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         /// <summary>Back to the login window for another user; the page's hub ends first, as at the end of a test.</summary>
         void Leave(CompanySelectionForm page)
         {
-            Ui.Get<Microsoft.AspNet.SignalR.Client.HubConnection>(page, "hubConnection")?.Stop();
+            EndHub(page);
             _login.Show();
+        }
+
+        /// <summary>The page's hub connection ends without being built again (its error handler taken off first).</summary>
+        static void EndHub(CompanySelectionForm page)
+        {
+            var hub = Ui.Get<HubConnection>(page, "hubConnection");
+            if (hub == null) return;
+            hub.Error -= Ui.Get<Action<Exception>>(page, "hubErrorHandler");
+            hub.Stop();
         }
 
         /// <summary>The code the stand-in's SMS service last texted to the number.</summary>
@@ -224,12 +236,17 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         {
             var page = LogIn("anna@nordlys.example", "Anna-2024!");
             Call(page, "CtrlContainer_handleCompanyClicked", page, new CompanyClickedEventArgs() { customerInfo = Company(page, "20001"), viewNameToOpen = "" });
-            PumpUntil(() => page.Controls.OfType<ContractArchive.MasterControl>().Any());
+            // The workspace is open and the page connected to the hub for its company.
+            Func<bool, bool> connected = company => Ui.Get<HubConnection>(page, "hubConnection") is HubConnection hub
+                && hub.State == ConnectionState.Connected && hub.Headers.ContainsKey("Serial") == company;
+            PumpUntil(() => page.Controls.OfType<ContractArchive.MasterControl>().Any() && connected(true));
             page.Activate();
             Application.DoEvents();
             Session.Invoices.Logout();
             Application.DoEvents();
             Assert.True(page.ContainsFocus);
+            // The page connects to the hub again without the company, as after every workspace.
+            PumpUntil(() => connected(false));
         }
 
         [Fact]

@@ -15,10 +15,9 @@ INSERT INTO UserCompanies (UserId, CustomerId, IsAdmin, IsFavorite) VALUES
 ('22222222-0000-0000-0000-000000000022', '11111111-0000-0000-0000-000000010001', 0, 0),
 ('22222222-0000-0000-0000-000000000023', '11111111-0000-0000-0000-000000020001', 0, 0);
 UPDATE Customers SET UsesMilage = 1 WHERE Serial = '10001';
-UPDATE ServerConfiguration SET KeyValue = 'https://www.example.com/newsletter' WHERE KeyName = 'NEWSLETTER_LINK';
-UPDATE Translations SET Text = '8+ characters with upper and lower case and a digit.' WHERE KeyName = 'PWD_RULE1' AND LanguageKey = 'UK';
-UPDATE Translations SET Text = 'A link to a new password was sent to your e-mail.' WHERE KeyName = 'BATCHWEB_LBL_FORGOT_PWD_SUCCESS' AND LanguageKey = 'UK';
-INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES ('COMPANY_NAME', 'UK', 'Company'), ('DEPUTY', 'UK', 'Deputy'),
+INSERT INTO ServerConfiguration (KeyName, KeyValue) VALUES ('NEWSLETTER_LINK', 'https://www.example.com/newsletter');
+INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES ('PWD_RULE1', 'UK', '8+ characters with upper and lower case and a digit.'),
+  ('BATCHWEB_LBL_FORGOT_PWD_SUCCESS', 'UK', 'A link to a new password was sent to your e-mail.'), ('COMPANY_NAME', 'UK', 'Company'), ('DEPUTY', 'UK', 'Deputy'),
   ('DEPUTY_TYPE', 'UK', 'Deputy type'), ('DEPUTY_NAME', 'UK', 'Deputy'), ('DEPUTY_TYPE_USER', 'UK', 'User'), ('DEPUTY_TYPE_FLOW', 'UK', 'Flow');
 
 -- database: 10001

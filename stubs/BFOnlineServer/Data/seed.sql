@@ -23,7 +23,7 @@ INSERT INTO FolderCountActions (UserId, CompanyId, SortOrder, Color, Action) VAL
 INSERT INTO Languages (Id, Description, Culture) VALUES ('UK', 'English', 'en'), ('DK', 'Dansk', 'da');
 -- {ServerUrl} in a value is this server's own address (its port from BFONLINE_PORT): the notification hub is served here (Hub.cs).
 INSERT INTO ServerConfiguration (KeyName, KeyValue) VALUES ('ApiUrl', ''), ('AllwaysMasterApi', '0'), ('HUB_CONNECTION_URL', '{ServerUrl}'),
-  ('NEWSLETTER_LINK', ''), ('SURVEY_LINK_DK', ''), ('UpdateUrl', '');
+  ('SURVEY_LINK_DK', ''), ('UpdateUrl', '');
 INSERT INTO CountryCodes (Code, Country) VALUES ('DK', 'Denmark'), ('SE', 'Sweden'), ('NO', 'Norway'), ('DE', 'Germany'), ('GB', 'United Kingdom');
 INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('ACCEPTED', 'UK', 'Accepted'),
@@ -81,7 +81,6 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('BATCHWEB_LBL_CHANGEPWD_NOT_CHANGED', 'UK', 'Changepwd not changed'),
 ('BATCHWEB_LBL_DATABASE_INACTIVE', 'UK', 'This company''s database is no longer active.'),
 ('BATCHWEB_LBL_DEACTIVATION_DAYS_LEFT', 'UK', 'This company will be deactivated in {0} days.'),
-('BATCHWEB_LBL_FORGOT_PWD_SUCCESS', 'UK', 'Forgot pwd success'),
 ('BATCHWEB_LBL_NEW_PASSWORD_NOT_EMPTY', 'UK', 'New password not empty'),
 ('BATCHWEB_LBL_NUMBER_CHANGED', 'UK', 'Number changed'),
 ('BATCHWEB_LBL_OUTOFOFFICE', 'UK', 'Outofoffice'),
@@ -506,7 +505,6 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('PROPERTY', 'UK', 'Property'),
 ('PWD_IDENTICAL', 'UK', 'Pwd identical'),
 ('PWD_MUSTCHANGE', 'UK', 'Pwd mustchange'),
-('PWD_RULE1', 'UK', 'Pwd rule1'),
 ('PWD_WEAK', 'UK', 'Pwd weak'),
 ('QUICK_SEARCH', 'UK', 'Quick search'),
 ('QUICK_SEARCH_TOOLTIP', 'UK', 'Quick search tooltip'),
