@@ -140,4 +140,30 @@ Public Class DocumentsListTests
         Assert.Equal({1002}, Listed())
         Assert.Empty(Server.Errors)
     End Sub
+
+    ''' <summary>Issue 16 job 6: the field order editor lists the folder's fields in their order; F5 moves the chosen one up (not past the top) and Save stores the new order.</summary>
+    <Fact>
+    Public Sub TheFieldOrderEditorMovesAFieldUpAndSavesTheOrder()
+        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Using f As New frmEditFieldSort
+            f.Initialize("INBOX")
+            f.Show()
+            Dim lw = f.FieldSorter.lw
+            Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "PaymentDate", "Belob", "CurrencyCode", "IsCreditNote", "Note", "Forfalds_dato"},
+                         lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Dim press = Sub(k As Keys) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lw, {New KeyEventArgs(k)})
+            lw.Items(0).Selected = True
+            press(Keys.F5)
+            lw.SelectedItems.Clear()
+            lw.Items(10).Selected = True
+            For i = 1 To 5
+                press(Keys.F5)
+            Next
+            f.FieldSorter.btnSave.PerformClick()
+        End Using
+        s.InvoiceFields.ClearCache()
+        Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "Forfalds_dato", "PaymentDate"},
+                     s.Invoices.GetInvoiceEditFields("INBOX").Take(7).Select(Function(x) x.ColumnName).ToArray())
+        Assert.Empty(Server.Errors)
+    End Sub
 End Class

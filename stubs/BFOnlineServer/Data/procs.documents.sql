@@ -3,6 +3,9 @@
 -- ============================================================ fields
 -- proc p_GetOIOColumnMappings(@Name nvarchar)
 SELECT oioPropertyName, ItemColumnName FROM ColumnMappings WHERE Name = @Name;
+-- The fields of a folder's profile (MenuItems.profilename, the view its fields belong to), in their order.
+-- proc p_GetEditcolumnNamesSortList(@Profile nvarchar)
+SELECT Id AS id, ColumnName AS columnname FROM EditColumns WHERE ViewName = @Profile ORDER BY sortorder, ColumnName;
 
 -- ============================================================ duplicates: same creditor number and invoice number
 -- proc p_InvoiceDublicateCheck(@Id uniqueidentifier)

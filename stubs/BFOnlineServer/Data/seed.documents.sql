@@ -39,6 +39,8 @@ INSERT INTO ValidationRules (ColumnName, MessageKey, Contexts) VALUES
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'ERPEXPORT';
 
+-- Each invoice folder's field profile is its own view (the field order editor lists the view's fields).
+UPDATE MenuItems SET profilename = action WHERE menutype = 'LIST' AND action IN ('INBOX', 'ALL', 'APPROVED', 'PAID', 'ARCHIVE', 'DELETED');
 -- The e-invoice notice: the administrators may see and send it; Kontorland's invoice 1004 came as OIOUBL.
 INSERT INTO Features (Id, KeyValue, Name) VALUES (newid(), 'OIONotification', 'OIONotification');
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
