@@ -364,14 +364,53 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool ActiveFilterEnabled { get; set; } = true;
         public string FindFilterText { get; private set; } = "";
         public Form CustomizationForm => null;
-        public int GroupCount => 0;
         public string PaintStyleName { get; set; }
-        public int GetParentRowHandle(int rowHandle) => GridControl.InvalidRowHandle;
-        public int GetChildRowHandle(int rowHandle, int childIndex) => GridControl.InvalidRowHandle;
-        public int GetChildRowCount(int rowHandle) => 0;
+        // ----- groups: the rows with the same values in the grouped columns (GroupIndex) form a group, whose
+        // handle counts down from -1 in the order the groups first come; its values show in a band above its first row.
+        List<GridColumn> GroupedColumns => Columns.Where(c => c.GroupIndex >= 0).OrderBy(c => c.GroupIndex).ToList();
+        List<List<int>> Groups()
+        {
+            var cols = GroupedColumns;
+            var groups = new List<List<int>>();
+            var byKey = new Dictionary<string, List<int>>();
+            for (int r = 0; cols.Count > 0 && r < RowCount; r++)
+            {
+                var key = string.Join("\u0001", cols.Select(c => Convert.ToString(GetRowCellValue(r, c))));
+                if (!byKey.TryGetValue(key, out var rows)) { byKey[key] = rows = new List<int>(); groups.Add(rows); }
+                rows.Add(r);
+            }
+            return groups;
+        }
+        List<int> Group(int rowHandle) { var groups = Groups(); int i = -1 - rowHandle; return rowHandle < 0 && i < groups.Count ? groups[i] : null; }
+        public int GroupCount => GroupedColumns.Count;
+        public int GetParentRowHandle(int rowHandle) { int i = Groups().FindIndex(g => g.Contains(rowHandle)); return i < 0 ? GridControl.InvalidRowHandle : -1 - i; }
+        public int GetChildRowHandle(int rowHandle, int childIndex) { var g = Group(rowHandle); return g != null && childIndex < g.Count ? g[childIndex] : GridControl.InvalidRowHandle; }
+        public int GetChildRowCount(int rowHandle) => Group(rowHandle)?.Count ?? 0;
         public object GetGroupRowValue(int rowHandle) => null;
-        public object GetGroupRowValue(int rowHandle, GridColumn column) => null;
-        public string GetGroupRowDisplayText(int rowHandle) => "";
+        public object GetGroupRowValue(int rowHandle, GridColumn column) { var g = Group(rowHandle); return g == null ? null : GetRowCellValue(g[0], column); }
+        /// <summary>The group's text values (flags left out).</summary>
+        public string GetGroupRowDisplayText(int rowHandle) => string.Join("  ", GroupedColumns.Select(c => Convert.ToString(GetGroupRowValue(rowHandle, c))).Where(t => t.Length > 0 && !bool.TryParse(t, out _)));
+        const int GroupBand = 20;
+        /// <summary>The first row of each group is taller; its upper band holds the group's values.</summary>
+        void ShowGroups()
+        {
+            var g = GridControl;
+            var firsts = new HashSet<int>(Groups().Select(rows => RowIndex(rows[0])));
+            foreach (DataGridViewRow row in g.Rows)
+            {
+                bool first = firsts.Contains(row.Index);
+                row.DefaultCellStyle.Padding = new System.Windows.Forms.Padding(0, first ? GroupBand : 0, 0, 0);
+                row.Height = g.RowTemplate.Height + (first ? GroupBand : 0);
+            }
+        }
+        void PaintGroup(object sender, DataGridViewRowPostPaintEventArgs e)
+        {
+            int group = Groups().FindIndex(rows => RowIndex(rows[0]) == e.RowIndex);
+            if (group < 0) return;
+            var band = new Rectangle(e.RowBounds.X, e.RowBounds.Y, e.RowBounds.Width, GroupBand);
+            e.Graphics.FillRectangle(SystemBrushes.Control, band);
+            TextRenderer.DrawText(e.Graphics, GetGroupRowDisplayText(-1 - group), GridControl.Font, band, SystemColors.ControlText, TextFormatFlags.VerticalCenter | TextFormatFlags.Left);
+        }
         public event EventHandler ColumnChanged;
 
         public event FocusedRowChangedEventHandler FocusedRowChanged;
@@ -439,6 +478,8 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.GotFocus += (s, e) => GotFocus?.Invoke(this, e);
             g.LostFocus += (s, e) => LostFocus?.Invoke(this, e);
             g.CellFormatting += OnCellFormatting;
+            g.DataBindingComplete += (s, e) => { if (GroupCount > 0) ShowGroups(); };
+            g.RowPostPaint += (s, e) => { if (GroupCount > 0) PaintGroup(s, e); };
             g.SelectionChanged += (s, e) => SelectionChanged?.Invoke(this, new Data.SelectionChangedEventArgs(CollectionChangeAction.Refresh, FocusedRowHandle));
             g.ColumnWidthChanged += (s, e) => { var c = ColumnOf(e.Column); if (c != null) ColumnWidthChanged?.Invoke(this, new ColumnEventArgs(c)); };
             g.ColumnDisplayIndexChanged += (s, e) => { var c = ColumnOf(e.Column); if (updating == 0 && !syncing && c != null) ColumnPositionChanged?.Invoke(c, EventArgs.Empty); };
@@ -568,8 +609,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         }
         public int RowCount => list == null ? 0 : list.Count - (pendingNew != null ? 1 : 0);
         public int DataRowCount => RowCount;
-        public bool IsValidRowHandle(int rowHandle) => rowHandle == GridControl.NewItemRowHandle ? pendingNew != null : rowHandle >= 0 && rowHandle < RowCount;
-        public bool IsGroupRow(int rowHandle) => false;
+        public bool IsValidRowHandle(int rowHandle) => rowHandle == GridControl.NewItemRowHandle ? pendingNew != null : rowHandle >= 0 && rowHandle < RowCount || IsGroupRow(rowHandle);
+        public bool IsGroupRow(int rowHandle) => Group(rowHandle) != null;
         public int GetDataSourceRowIndex(int rowHandle) => RowIndex(rowHandle);
         public object GetRow(int rowHandle)
         {

@@ -447,10 +447,10 @@ namespace DevExpress.Utils.Layout
         public void BeginInit() { }
         public void EndInit() { Sync(); }
     }
-    /// <summary>Controls in a row or column, laid out by a WinForms FlowLayoutPanel.</summary>
+    /// <summary>Controls in one row or column (no wrapping), laid out by a WinForms FlowLayoutPanel.</summary>
     public class StackPanel : FlowLayoutPanel, ISupportInitialize
     {
-        public StackPanel() { Appearance = new AppearanceObject(); Appearance.Changed += (s, e) => Appearance.ApplyTo(this); }
+        public StackPanel() { WrapContents = false; Appearance = new AppearanceObject(); Appearance.Changed += (s, e) => Appearance.ApplyTo(this); }
         public AppearanceObject Appearance { get; }
         StackPanelLayoutDirection direction;
         public StackPanelLayoutDirection LayoutDirection

@@ -91,6 +91,48 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             t.Start();
         }
 
+        /// <summary>Runs act on each modal window as it is shown, in turn.</summary>
+        static void OnDialogs(params Action<Form>[] acts)
+        {
+            int next = 0;
+            Form last = null;
+            var t = new System.Windows.Forms.Timer { Interval = 50 };
+            t.Tick += (s, e) =>
+            {
+                var f = Application.OpenForms.Cast<Form>().LastOrDefault(x => x.Modal && x.Visible);
+                if (f == null || f == last) return;
+                last = f;
+                acts[next++](f);
+                if (next == acts.Length) t.Dispose();
+            };
+            t.Start();
+        }
+
+        [Fact]
+        public void TheLinesOfAnInvoiceSavedAsATemplateAreAppliedToAnotherOfTheCreditor()
+        {
+            OnDialogs(f =>
+            {
+                // No name: the template is not stored and the dialog stays.
+                f.AcceptButton.PerformClick();
+                Assert.True(f.Visible);
+                Ui.Get<TextEdit>(Ui.Get<Control>(f, "_createTemplate"), "txtTemplateName").Text = "Kontorland standard";
+                f.AcceptButton.PerformClick();
+            });
+            Ui.Get<SimpleButton>(_lines, "btnCreateTemplate").PerformClick();
+
+            var other = new Guid("88888888-0000-0000-0000-000000001004");
+            _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(other);
+            _lines.Item = other;
+            Application.DoEvents();
+            OnDialogs(f => f.AcceptButton.PerformClick(), box => box.DialogResult = DialogResult.Yes);
+            Ui.Get<SimpleButton>(_lines, "btnChooseTemplate").PerformClick();
+
+            var lines = _session.ApiClient.GetCustomListLines(other, "Kontering").Tables[0].Rows.Cast<DataRow>();
+            // The template's line comes after the invoice's own, with the invoice's amount (the template keeps none).
+            Assert.Equal(new[] { "3100:8900", "2200:8900" }, lines.Select(l => l["account"] + ":" + Convert.ToDecimal(l["amount"]).ToString("0", CultureInfo.InvariantCulture)));
+        }
+
         [Fact]
         public void TheDeleteButtonOfALineDeletesItOnceTheUserSaysYes()
         {

@@ -142,14 +142,8 @@ INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visi
     FROM json_each(@body);
 -- route GET Integration/GetExportStatusForItem/{id} list company
 SELECT 1 WHERE 0;
--- Custom lists (the accounting lines): profiles and their columns. The lines themselves, their
+-- Custom lists (the accounting lines): the columns of a profile (the profiles are in routes.accounting.sql). The lines themselves, their
 -- look-up lists, validation and saving are answered by CustomLists.cs from these rows.
--- route GET CustomList/GetProfiles list company
-SELECT Id, Name, '' AS AmountField, '' AS ValidateAmountField, 0 AS [UseTemplate:bit], Name AS TranslationProfile, 7 AS Attrib, 1 AS [Visible:bit]
-  FROM ListProfiles ORDER BY Name;
--- route GET CustomList/{name}/GetProfileByName object company
-SELECT Id, Name, '' AS AmountField, '' AS ValidateAmountField, 0 AS [UseTemplate:bit], Name AS TranslationProfile, 7 AS Attrib, 1 AS [Visible:bit]
-  FROM ListProfiles WHERE Name = @name COLLATE NOCASE;
 -- route GET CustomList/{name}/GetColumnsByName list company
 SELECT lc.Id, lc.ListProfileId, lc.Columnname AS ColumnName, lc.DefaultValue, lc.Readonly AS ReadOnly, lc.DisplayIndex, lc.Visible,
        lc.DataType AS ColumnType, lc.Formatting AS Formating, lc.caption AS Caption, lc.mandatory AS Mandatory, lc.Selective AS SelectiveAccounting,

@@ -10,3 +10,14 @@ CREATE TABLE SelectiveItems (
   Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY, GroupId UNIQUEIDENTIFIER COLLATE NOCASE,
   Dimension NVARCHAR(100) COLLATE NOCASE, Item NVARCHAR(200) COLLATE NOCASE
 );
+
+-- Accounting lines keep their order (a template's lines are read by sortid); a list profile may use templates.
+ALTER TABLE Accounting ADD COLUMN sortid INT;
+ALTER TABLE ListProfiles ADD COLUMN UseTemplate BIT NOT NULL DEFAULT 0;
+-- Custom-list templates (001 CustomListTemplate): a header per template; its lines are accounting lines whose ItemId
+-- is the template's id.
+CREATE TABLE ListTemplates (
+  Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY, Name NVARCHAR(200), IsPublic BIT NOT NULL DEFAULT 0,
+  Profile UNIQUEIDENTIFIER COLLATE NOCASE, UserId UNIQUEIDENTIFIER COLLATE NOCASE, VendorNo NVARCHAR(50), UseAmount BIT NOT NULL DEFAULT 0,
+  Created DATETIME
+);

@@ -16,3 +16,6 @@ INSERT INTO Configuration (KeyName, KeyValue) VALUES ('FlowProfileTree', '1');
 -- Selective accounting: each user group may be given the accounts its members use (Security ▸ Groups).
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('SelectiveAccounting', '1');
 UPDATE ListColumns SET Selective = 1 WHERE Id = 'cccccccc-0000-0000-0000-000000000014';
+
+-- The accounting lines can be saved as a template and one applied (custom-list templates).
+UPDATE ListProfiles SET UseTemplate = 1 WHERE Name = 'Kontering';

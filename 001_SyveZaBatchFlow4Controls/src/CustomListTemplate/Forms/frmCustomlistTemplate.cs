@@ -25,10 +25,11 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Forms
         {
             Host(_createTemplate, "CUSTOMLIST_TEMPLATE_CREATE");
             AddButton("CANCEL", DialogResult.Cancel);
-            AddButton("OK", DialogResult.OK, (sender, e) =>
+            // The result is set only once the template is stored: Mono closes a dialog as soon as a button sets it.
+            AcceptButton = AddButton("OK", DialogResult.None, (sender, e) =>
             {
-                if (!Save())
-                    DialogResult = DialogResult.None;
+                if (Save())
+                    DialogResult = DialogResult.OK;
             });
         }
 
