@@ -1,7 +1,8 @@
 // Stand-in for the BFOnline document archive that a company reaches over FTP (004 FTPEngineType.EnterpriseDT:
 // FTPCONNECTION_ENGINE 0, USE_API_FILETRANSFER not 1): an FTP server (FubarDev.FtpServer) on 127.0.0.1 serving
 // the folder "documents" in the data folder. At start each such company's FTPAddress and BaseFolder point at it,
-// and the documents it holds in Documents.FileData are laid in the folder under their archive names.
+// and the documents it holds in Documents.FileData are laid in the folder under their archive names. Also the
+// company's integrations (ERP export) as its token carries them.
 using System.Data;
 using System.Net;
 using System.Security.Claims;
@@ -52,6 +53,17 @@ static class DocumentFolder
             }
         }
         Console.WriteLine($"FTP document folder {root} on {address}");
+    }
+
+    /// <summary>The company's integrations as the token carries them (016 TokenData.customerIntegrations): a JSON list of
+    /// [integration type, document type] pairs, or null for none.</summary>
+    public static string Integrations(Store store, string serial)
+    {
+        if (string.IsNullOrEmpty(serial)) return null;
+        using var s = store.OpenServer();
+        var rows = store.Run(s, "SELECT i.IntegrationType, i.DocumentType FROM CustomerIntegrations i JOIN Customers c ON c.Id = i.CustomerId WHERE c.Serial = @serial",
+            new Dictionary<string, object> { ["serial"] = serial }).Tables[0].Rows.Cast<DataRow>().ToList();
+        return rows.Count == 0 ? null : "[" + string.Join(",", rows.Select(r => "[" + r[0] + "," + r[1] + "]")) + "]";
     }
 
     /// <summary>Signs in whoever the company's settings name (BaseFolderUid/BaseFolderPwd and the mode test's user).</summary>

@@ -226,6 +226,7 @@ async Task Token(HttpContext ctx, Dictionary<string, object> values, Session fro
         changePassword = (bool)user["ChangePassword"],
         validatePhone = Account.MustValidatePhone(store, (Guid)user["Id"]),
         TravelModule = false,
+        customerIntegrations = DocumentFolder.Integrations(store, serial),
     }, json));
 }
 

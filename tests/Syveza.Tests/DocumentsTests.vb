@@ -79,4 +79,26 @@ Public Class DocumentsTests
         Assert.Throws(Of ArgumentNullException)(Function() S.Validation.Validate(Id(1003), ValidationContext.Flow, Nothing, True))
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>
+    ''' Issue 16 job 11: an invoice sent to the ERP export is queued for the company's integration (the token
+    ''' names it) and a re-export queues it again; invoices merged into another become its attachments and leave
+    ''' the lists.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportQueuesTheInvoiceForTheIntegrationAndMergedInvoicesBecomeAttachments()
+        Dim api = S.ApiClient
+        Assert.Equal({New List(Of Integer) From {2, 0}}, api.Token.integrations)
+        Assert.True(api.ExportItems(New List(Of BFOnline.Library.DTO.ExportRequestDTO) From {New BFOnline.Library.DTO.ExportRequestDTO(Id(1001), False, Nothing)}))
+        Dim status = api.GetExportStatus(Id(1001)).Single()
+        Assert.Equal({IntegrationType.ECONOMIC, ExportState.ExportReady}, {CType(status.IntegrationTypeId, Object), status.Status})
+        Assert.True(api.ReExportItem(Id(1001), IntegrationType.ECONOMIC))
+        Assert.Equal(ExportState.ReExport, api.GetExportStatus(Id(1001)).Single().Status)
+        Assert.False(api.ReExportItem(Id(1002), IntegrationType.ECONOMIC))
+
+        Assert.True(api.MergeDocuments(Id(1005), New List(Of Guid) From {Id(1003)}))
+        Assert.Equal("invoice-1003.pdf", S.Documents.GetDocumentsInFolder(Id(1005), True).Single().OrgFilename)
+        Assert.Equal(FlowStatus.Deleted, CType(S.Invoices.GetItemRow(Id(1003))("FlowStatus"), FlowStatus))
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class

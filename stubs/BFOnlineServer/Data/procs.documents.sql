@@ -77,3 +77,10 @@ SELECT Id AS id, TemplateHeader, TemplateLine, TemplateBottom, TemplateLanguage 
 SELECT Id AS id, HeaderId AS headerid, FieldType, FieldName, FieldValue, FieldValueType FROM TemplateLines WHERE HeaderId = @id;
 -- proc p_OioNotification_MailTemplate_Get server
 SELECT Id AS id, TemplateLine AS Subject, TemplateHeader AS Body FROM TemplateHeaders WHERE Name = 'OioNotifyMail';
+
+-- ============================================================ document pane
+-- proc p_GetDocumentAttribute(@Document uniqueidentifier, @Page int, @Attribute int)
+SELECT Value FROM DocumentAttributes WHERE DocumentId = @Document AND Page = @Page AND Attribute = @Attribute;
+-- proc p_SetDocumentAttribute(@Document uniqueidentifier, @Page int, @Attribute int, @Value nvarchar)
+INSERT INTO DocumentAttributes (DocumentId, Page, Attribute, Value) VALUES (@Document, @Page, @Attribute, @Value)
+  ON CONFLICT (DocumentId, Page, Attribute) DO UPDATE SET Value = excluded.Value;

@@ -140,8 +140,6 @@ INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visi
   SELECT json_extract(value, '$.ObjectID'), (SELECT Id FROM Users WHERE UserId = @CurrentUserId), json_extract(value, '$.ColumnName'),
          json_extract(value, '$.DisplayIndex'), json_extract(value, '$.Visible'), json_extract(value, '$.Width')
     FROM json_each(@body);
--- route GET Integration/GetExportStatusForItem/{id} list company
-SELECT 1 WHERE 0;
 -- Custom lists (the accounting lines): profiles and their columns. The lines themselves, their
 -- look-up lists, validation and saving are answered by CustomLists.cs from these rows.
 -- route GET CustomList/GetProfiles list company

@@ -18,3 +18,8 @@ CREATE VIEW FailedValidations AS
 ALTER TABLE Documents ADD COLUMN EInvoiceType INT;
 -- When the creditor was last asked to send e-invoices (p_OioNotification_CreditorMailSend_Set).
 ALTER TABLE Creditors ADD COLUMN OIONotificationSend DATETIME;
+-- Each invoice's export to an integration (016 ExportStatusInfo; Status: 016 ExportState).
+CREATE TABLE ExportStatuses (ExportStatusId INTEGER PRIMARY KEY, ItemId UNIQUEIDENTIFIER COLLATE NOCASE, IntegrationTypeId INT, Status INT,
+  Message NVARCHAR(2000) DEFAULT '', CreateUpdateDate DATETIME);
+-- A value kept per document page (ctrlDocument: attribute 0 is the page's view rotation).
+CREATE TABLE DocumentAttributes (DocumentId UNIQUEIDENTIFIER COLLATE NOCASE, Page INT, Attribute INT, Value NVARCHAR(200), PRIMARY KEY (DocumentId, Page, Attribute));

@@ -7,3 +7,5 @@ CREATE TABLE TemplateHeaders (Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY, Na
   TemplateLine NVARCHAR(400), TemplateBottom NVARCHAR(4000) DEFAULT '', TemplateLanguage NVARCHAR(10) DEFAULT 'UK');
 CREATE TABLE TemplateLines (Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY, HeaderId UNIQUEIDENTIFIER COLLATE NOCASE, FieldType INT,
   FieldName NVARCHAR(100), FieldValue NVARCHAR(400), FieldValueType INT);
+-- A company's integrations (016 IntegrationType by number and name, IntegrationDocumentType), as its token lists them.
+CREATE TABLE CustomerIntegrations (CustomerId UNIQUEIDENTIFIER COLLATE NOCASE, IntegrationType INT, DocumentType INT, Name NVARCHAR(50));

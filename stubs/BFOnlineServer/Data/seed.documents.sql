@@ -47,7 +47,14 @@ INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, Secu
   SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'OIONotification';
 UPDATE Documents SET EInvoiceType = 0 WHERE ItemId = '88888888-0000-0000-0000-000000001004';
 
+-- Folder rights of the administrators: merge invoices. The merge lists the invoices of the top-level "all invoices" folder.
+UPDATE MenuItems SET parent = NULL, sortorder = 1 WHERE action = 'ALL';
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'MERGE_DOCUMENTS', 'MERGE_DOCUMENTS', 3);
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'MERGE_DOCUMENTS';
 -- database: server
+-- Nordlys exports its invoices to e-conomic.
+INSERT INTO CustomerIntegrations (CustomerId, IntegrationType, DocumentType, Name) VALUES ('11111111-0000-0000-0000-000000010001', 2, 0, 'ECONOMIC');
 -- Kontorland (CVR 12345678) can send OIOUBL, Elvaerket (CVR 23456789) Peppol; Papirhuset and Hanse Papier neither.
 INSERT INTO EInvoiceSenders (Identifier, OioType) VALUES ('12345678', 0), ('23456789', 1);
 INSERT INTO TemplateHeaders (Id, Name, TemplateLine, TemplateHeader) VALUES
