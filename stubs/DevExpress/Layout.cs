@@ -214,7 +214,13 @@ namespace DevExpress.XtraLayout
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public object MenuManager { get; set; }
         public void BeginInit() { initialized = false; }
-        public void EndInit() { initialized = true; Snapshot(); root?.ApplyVisibility(); PerformLayout(); Invalidate(); }
+        public void EndInit()
+        {
+            initialized = true; Snapshot(); root?.ApplyVisibility();
+            // The root group's own back colour fills the control.
+            if (root != null && root.AppearanceGroup.Options.UseBackColor && root.AppearanceGroup.BackColor.A == 255) BackColor = root.AppearanceGroup.BackColor;
+            PerformLayout(); Invalidate();
+        }
         bool shownRaised;
         protected override void OnVisibleChanged(EventArgs e)
         {
