@@ -17,6 +17,8 @@ Public Class ctrlEditLanguages
         ds = SharedSession.Session.Translate.GetAllLanguages()
         ' The column indexes below assume the column order of the first table GetAllLanguages
         ' returns.
+        ' Mono's grid regenerates its columns when its handle is created; the handle is made before binding.
+        Dim handle As IntPtr = dg.Handle
         dg.DataSource = ds.Tables(0)
         dg.Columns(0).Visible = False
         dg.Columns(1).ReadOnly = True

@@ -16,6 +16,8 @@ Public Class ctrlTranslateColumns
         ' columns 0 and 5 needs at least six columns.
         ds = SharedSession.Session.Translate.GetAllColumnTranslations()
 
+        ' Mono's grid regenerates its columns when its handle is created; the handle is made before binding.
+        Dim handle As IntPtr = dg.Handle
         dg.DataSource = ds.Tables(0)
         dg.Columns(0).Visible = False
         dg.Columns(5).Visible = False

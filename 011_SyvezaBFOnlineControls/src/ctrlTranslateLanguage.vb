@@ -15,6 +15,8 @@ Public Class ctrlTranslateLanguage
 
     Public Sub Initialize()
         ds = Session.Translate.GetAllTranslations()
+        ' Mono's grid regenerates its columns when its handle is created; the handle is made before binding.
+        Dim handle As IntPtr = dg.Handle
         dg.DataSource = ds.Tables(0)
         dg.Columns(0).Visible = False
     End Sub

@@ -53,11 +53,15 @@ Public Class ctrlUsergroups
             dr("Members") = Gr.Members.Count
             dr("description") = Gr.Description
         Next
+        ' Mono's grid regenerates its columns when its handle is created; the handle is made before binding.
+        Dim handle As IntPtr = dg.Handle
         dg.DataSource = ds.Tables(0)
         dg.Columns("Id").Visible = False
         dg.Columns("Name").HeaderText = SharedSession.Session.Translate.GetText("NAME")
         dg.Columns("Members").HeaderText = SharedSession.Session.Translate.GetText("MEMBERS")
         dg.Columns("Description").HeaderText = SharedSession.Session.Translate.GetText("DESCRIPTION")
+        ' Mono's grid shares the width among the visible Fill columns only on layout, not when a column is hidden.
+        dg.PerformLayout()
     End Sub
     Private Sub SetCaptions()
         btnNew.Text = SharedSession.Session.Translate.GetText("ADD")

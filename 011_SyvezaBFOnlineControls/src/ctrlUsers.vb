@@ -31,15 +31,15 @@ Public Class ctrlUsers
             lblLicenses.Visible = False
         End If
 
-        ' This runs after Setcaptions because Setcaptions addresses columns by fixed index, and
-        ' this step may remove ColMax.
+        ' This runs after Setcaptions, which addresses columns by fixed index; ColMax stays in place,
+        ' hidden, so each row's sub items still fall under their columns.
         Initialize_display()
     End Sub
 
     Public Sub Initialize_display()
         Dim dbtype As String = SharedSession.Session.Configuration.GetKeyValue("DBTYPE")
         If dbtype = "CONTRACTARCHIVE" Then
-            lw.Columns.Remove(ColMax)
+            ColMax.Width = 0
         End If
     End Sub
 

@@ -19,13 +19,17 @@ Public Class ctrlEditColumnsProfiles
 
     End Sub
     Private Sub SetBindings()
-        ' Clearing first forces a rebind; assigning the same Items object again would leave the
-        ' grid unrefreshed.
+        ' Mono's grid regenerates its columns when its handle is created; the handle is made before binding.
+        Dim handle As IntPtr = dg.Handle
+        ' Clearing first forces a rebind. The grid gets a copy of the list: Mono keeps the binding of
+        ' the same list object at its old position, past the end once the last profile is deleted.
         dg.DataSource = Nothing
-        dg.DataSource = Session.EditColumnsProfiles.Items
+        dg.DataSource = Session.EditColumnsProfiles.Items.ToList()
         ' Columns are regenerated on every bind, so Id must be hidden each time; it stays in the
         ' grid for GetCurrentId.
         dg.Columns("Id").Visible = False
+        ' Mono's grid shares the width among the visible Fill columns only on layout, not when a column is hidden.
+        dg.PerformLayout()
     End Sub
 
     Private Sub btnDElete_Click(sender As Object, e As EventArgs) Handles btnDElete.Click

@@ -13,12 +13,16 @@ Public Class ctrlEditConfiguration
         End If
         ' Indices follow the returned table's column order; of the first six, only column 2 stays
         ' editable.
+        ' Mono's grid regenerates its columns when its handle is created; the handle is made before binding.
+        Dim handle As IntPtr = dg.Handle
         dg.DataSource = ds.Tables(0)
         dg.Columns(0).Visible = False
         dg.Columns(1).ReadOnly = True
         dg.Columns(3).Visible = False
         dg.Columns(4).ReadOnly = True
         dg.Columns(5).ReadOnly = True
+        ' Mono's grid shares the width among the visible Fill columns only on layout, not when a column is hidden.
+        dg.PerformLayout()
 
         btnSave.Text = SharedSession.Session.Translate.GetText("SAVE")
         btnUndo.Text = SharedSession.Session.Translate.GetText("UNDO")
@@ -64,10 +68,13 @@ Public Class ctrlEditConfiguration
                     dg.Rows(r).Visible = True
                 Else
                     ' A row holding the current cell cannot be hidden, so the current cell is
-                    ' cleared before hiding row 0.
-                    If r = 0 Then
+                    ' cleared before hiding its row.
+                    If r = dg.CurrentCellAddress.Y Then
                         dg.CurrentCell = Nothing
                     End If
+                    ' Mono also refuses to hide the row its binding is positioned on, current cell or not:
+                    ' the position moves to the next row, from the last row to the first one shown.
+                    If dg.BindingContext(dg.DataSource).Position = r Then dg.BindingContext(dg.DataSource).Position = If(r < dg.RowCount - 1, r + 1, dg.Rows.GetFirstRow(DataGridViewElementStates.Visible))
                     dg.Rows(r).Visible = False
                 End If
             Next
@@ -76,13 +83,15 @@ Public Class ctrlEditConfiguration
 
     Private Sub dg_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dg.CellValueChanged
 
-            Dim row = ds.Tables(0).Rows(e.RowIndex)
+            ' The grid's row, not the table's row of that index: the grid may be sorted.
+            Dim row = CType(dg.Rows(e.RowIndex).DataBoundItem, DataRowView).Row
             Dim keyname = row("keyname").ToString()
             Dim keyValue = row("keyvalue").ToString()
             If Not String.IsNullOrEmpty(keyname) Then SharedSession.Session.Configuration.SetKeyValue(keyname, keyValue)
             ' The value is already stored, so changes are accepted to keep Save and HasChanges
-            ' from seeing it again.
-            ds.AcceptChanges()
+            ' from seeing it again. Only the row is accepted: Mono's grid rebuilds its rows when the
+            ' whole table is accepted while it is still ending the cell's edit.
+            row.AcceptChanges()
             ' Reapplies the current search filter after the edit.
             TxtSearchConfiguration_KeyDown(sender, New KeyEventArgs(Keys.Enter))
 

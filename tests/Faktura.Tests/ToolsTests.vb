@@ -125,7 +125,17 @@ Public Class ToolsTests
             Dim dg = frm.ctlConfig.dg
             Assert.Equal({"Id", "KeyName", "KeyValue", "UserEditable", "Description", "Category"}, dg.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name))
             Assert.True(dg.Rows.Cast(Of DataGridViewRow)().All(Function(r) CBool(r.Cells("UserEditable").Value)))
-            dg.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("KeyName").Value.ToString() = "treeitem_rowcount").Cells("KeyValue").Value = "50"
+            Assert.False(dg.Columns("Id").Visible)
+            ' Sorted, a search keeps the matching rows, hiding the others.
+            dg.Sort(dg.Columns("KeyName"), ComponentModel.ListSortDirection.Descending)
+            frm.ctlConfig.txtSearchConfiguration.Text = "treeitem"
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.ctlConfig.txtSearchConfiguration, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal({"treeitem_rowcount"}, dg.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Visible).Select(Function(r) r.Cells("KeyName").Value.ToString()))
+            ' The value typed into the cell, the edit ended as Enter ends it.
+            dg.CurrentCell = dg.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("KeyName").Value.ToString() = "treeitem_rowcount").Cells("KeyValue")
+            dg.BeginEdit(True)
+            dg.EditingControl.Text = "50"
+            Assert.True(dg.EndEdit())
         End Using
         S.Configuration.ClearCache()
         Assert.Equal("50", S.Configuration.GetKeyValue("treeitem_rowcount"))
@@ -149,14 +159,15 @@ Public Class ToolsTests
             frm.ctPop3.btnReload.PerformClick()
             Assert.Equal("mail.nordlys.example", Assert.Single(S.POP3Servers.Items).Server)
         End Using
-        ' Edit Column Profiles: a profile added is stored, one removed is gone.
+        ' Edit Column Profiles: a profile added is stored, one deleted (the last row) is gone.
         Using frm As New frmEditcolumnsProfiles
             frm.Initialize()
             frm.Show()
             frm.ct.btnAdd.PerformClick()
-            S.EditColumnsProfiles.ClearCache()
-            Dim added = S.EditColumnsProfiles.Items.Single(Function(p) p.ProfileName = "NEW ITEM")
-            S.EditColumnsProfiles.Remove(added)
+            Assert.False(frm.ct.dg.Columns("Id").Visible)
+            frm.ct.dg.CurrentCell = frm.ct.dg.Rows(frm.ct.dg.RowCount - 1).Cells("ProfileName")
+            Assert.Equal("NEW ITEM", frm.ct.dg.CurrentCell.Value)
+            Assert.Single(Answering(DialogResult.Yes, Sub() frm.ct.btnDElete.PerformClick()))
             S.EditColumnsProfiles.ClearCache()
             Assert.DoesNotContain(S.EditColumnsProfiles.Items, Function(p) p.ProfileName = "NEW ITEM")
         End Using

@@ -47,6 +47,15 @@ Public Class AdminTests
         Assert.Equal(250000, s.Users.GetById(BoId).MaxApprove)
         Assert.True(s.Users.LoginExists("carl@nordlys.example"))
         Assert.Empty(Server.Errors)
+
+        ' The contract archive has no approval limit column: each user's groups still show under Groups.
+        s = Server.SignIn(Server.Anna, Server.AnnaPassword, "20001")
+        Using frm As New frmUsers With {.ShowInTaskbar = False}
+            frm.Show()
+            Dim lw = Find(Of ListView)(frm)
+            Dim groups = lw.Columns.Cast(Of ColumnHeader).Single(Function(c) c.Text = s.Translate.GetText("GROUPS")).Index
+            Assert.Equal("Administrators", lw.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = Server.Anna).SubItems(groups).Text)
+        End Using
     End Sub
 
     <Fact>
@@ -57,6 +66,8 @@ Public Class AdminTests
             frm.Show()
             Application.DoEvents()
             Assert.Contains("Approvers", Find(Of DataGridView)(frm).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Name").Value.ToString))
+            ' Bound before the window is shown, the grid keeps the columns Initialize laid out.
+            Assert.False(Find(Of DataGridView)(frm).Columns("Id").Visible)
         End Using
 
         Assert.Null(s.AccessControl.Usergroups.Add("   "))
@@ -85,11 +96,27 @@ Public Class AdminTests
 
         s = Server.SignIn(Server.Bo, Server.BoPassword)
         Assert.False(s.TreeItemSecurities.CanUserAccessFolder(folder))
+
+        ' The folder tree's Permissions: VIEW taken from the approvers on All invoices hides that folder from Bo.
+        s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        s.AccessControl.SetFeatureObjectPermission(allInvoices, ApproversId, New Feature(s) With {.Id = view.FeatureId})
+        s = Server.SignIn(Server.Bo, Server.BoPassword)
+        Dim shown = s.TreeMenuItems.AsCollection(False).Where(Function(i) CType(i.Permissions("VIEW"), AccessProfile).Execute).Select(Function(i) i.Label)
+        Assert.Contains("Inbox", shown)
+        Assert.DoesNotContain("All invoices", shown)
     End Sub
 
     <Fact>
     Public Sub AChangedTextShowsAtTheNextLoginAndATakenLanguageKeyIsRefused()
         Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Using frm As New frmTranslateAllLanguages With {.ShowInTaskbar = False}
+            frm.Initialize()
+            frm.Show()
+            ' Each tab's grid keeps its id column hidden once shown.
+            For Each page As TabPage In Find(Of TabControl)(frm).TabPages
+                Assert.False(Find(Of DataGridView)(page).Columns(0).Visible)
+            Next
+        End Using
         s.Translate.SyncronizeLanguageKeys()
         Dim row = s.Translate.GetAllTranslations().Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("keyname").ToString = "ADMINISTRATION" AndAlso r("languagekey").ToString = "UK")
         s.Translate.SaveAppTranslation(CType(row("id"), Guid), "Admin centre")
