@@ -29,7 +29,8 @@ Public Class Creditors
     Public CachedItems As List(Of BFOnline.Library.DTO.CreditorInfo)
     Public CachedDataSet As DataSet
 
-    Public ItemsHasChanged As Boolean
+    ' Starts True, as _ItemsHasChanged does, so the first table the handlers are asked for is built.
+    Public ItemsHasChanged As Boolean = True
 
     Public Sub New(ByRef ses As Session)
         _session = ses
@@ -53,10 +54,11 @@ Public Class Creditors
     ''' Returns dataset
     ''' </summary>
     Public Function ItemsAsDataset(Optional ByVal deprecated As Boolean = False) As DataSet
-        ' Without deprecated, this only raises LoadDataSet and the function returns Nothing. The
+        ' Without deprecated, this raises LoadDataSet and returns the table its handlers built. The
         ' table is built here only on the deprecated path.
         If Not deprecated Then
             RaiseEvent LoadDataSet()
+            Return CachedDataSet
         Else
             ' The table built last time is reused until LoadItems or Delete sets _ItemsHasChanged
             ' again.

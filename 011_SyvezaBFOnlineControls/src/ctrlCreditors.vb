@@ -264,6 +264,8 @@ Public Class ctrlCreditors
         ' Mono's grid regenerates its columns when its handle is created, which would undo SetColumns
         ' in a form not shown yet; the handle is made before binding.
         Dim handle As IntPtr = dg.Handle
+        ' Mono's grid keeps its columns when bs is given a table of other columns; unbinding first makes it read them anew.
+        dg.DataSource = Nothing
         ' The grid binds through bs so that the search filter applies to it.
         bs.DataSource = ds.Tables(0)
         dg.DataSource = bs

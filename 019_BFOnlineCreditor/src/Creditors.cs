@@ -145,7 +145,7 @@ namespace BFOnline.Creditor
             var props = typeof(CreditorInfo).GetProperties
                   (System.Reflection.BindingFlags.Public
                     | System.Reflection.BindingFlags.Static
-                    | System.Reflection.BindingFlags.Instance);
+                    | System.Reflection.BindingFlags.Instance).Where(p => p.Name != "Risk" && !p.Name.StartsWith("SplitInvoice_")).ToArray();
 
             try
             {
@@ -159,8 +159,7 @@ namespace BFOnline.Creditor
                 table.Columns.Add("Risk", typeof(System.Drawing.Bitmap));
 
                 // These duplicate IsSplit and IntercompanyAccount under the column names the grid
-                // expects. Property names must not clash with these three extra columns, or Add
-                // throws.
+                // expects; the properties of these three names are left out of the loop above.
                 table.Columns.Add("SplitInvoice_Use", typeof(bool));
                 table.Columns.Add("SplitInvoice_FinanceAccount", typeof(string));
 
