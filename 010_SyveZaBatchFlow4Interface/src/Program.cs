@@ -27,10 +27,10 @@ namespace SyveZa.BatchFlow4.Interface
             Syveza.SharedSession.Session.Documents.LocalUserAppDataPath = Application.LocalUserAppDataPath;
             Syveza.SharedSession.Session.ApiClient.ApiUrl = Syveza.SharedSession.Session.Configuration.GetConnectionString();
             // An exception a handler leaves shows .NET's dialog, and the program carries on unless the user
-            // aborts; Mono, which counts no session as interactive, would end the program instead.
+            // aborts, which ends the process as .NET does; Mono, which counts no session as interactive, would end the program instead.
             Application.ThreadException += (sender, e) =>
             {
-                if (new ThreadExceptionDialog(e.Exception).ShowDialog() == DialogResult.Abort) Application.Exit();
+                if (new ThreadExceptionDialog(e.Exception).ShowDialog() == DialogResult.Abort) { Application.Exit(); Environment.Exit(0); }
             };
             Application.Run(new LoginForm());
         }
