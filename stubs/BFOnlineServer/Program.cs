@@ -54,7 +54,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
         }
         if (session?.Serial != null && await Creditors.TryAnswer(ctx, path, body, store, session.Serial, dataDir)) return;
 
-        if (await Hub.TryAnswer(ctx, path, values)) return;
+        if (await Hub.TryAnswer(ctx, path, values) || session != null && await AcrossCompanies.TryAnswer(ctx, path, values, store, session, dataDir)) return;
         if (await Account.TryAnswer(ctx, path, values, store, dataDir)) return;
         if (await Tools.TryAnswer(ctx, path, values, store, session?.Serial)) return;
 
@@ -226,6 +226,7 @@ async Task Token(HttpContext ctx, Dictionary<string, object> values, Session fro
         changePassword = (bool)user["ChangePassword"],
         validatePhone = Account.MustValidatePhone(store, (Guid)user["Id"]),
         TravelModule = false,
+        customerIntegrations = DocumentFolder.Integrations(store, serial),
     }, json));
 }
 

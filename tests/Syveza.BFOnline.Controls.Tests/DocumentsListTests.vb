@@ -110,4 +110,60 @@ Public Class DocumentsListTests
         Assert.Equal(New Guid("66666666-0000-0000-0000-000000000002"), SharedSession.Session.Flow.GetStepFlowProfileByItemId(Id(1003)).Id)
         Assert.Empty(Server.Errors)
     End Sub
+
+    ''' <summary>Clicks the row with Ctrl held, as the user does; Ctrl is set in the keyboard state of Mono's X11 driver, which Control.ModifierKeys reads.</summary>
+    Private Sub CtrlClick(docId As Integer)
+        Dim grid = List.docList.Grid
+        Dim row = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = docId)
+        Dim keys = CType(GetType(Control).Assembly.GetType("System.Windows.Forms.X11Keyboard").GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(
+            GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)), Byte())
+        Dim cell = grid.GetCellDisplayRectangle(1, row.Index, False)
+        keys(&H11) = &H80
+        Try
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 2, cell.Y + 2, 0)})
+        Finally
+            keys(&H11) = 0
+        End Try
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Issue 16 job 12: Ctrl+click adds a row to the selection (a second Ctrl+click takes it out again), and the list's actions act on every row selected.</summary>
+    <Fact>
+    Public Sub CtrlClickAddsARowToTheSelectionThatTheActionsActOn()
+        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Pick(1002)
+        CtrlClick(1001)
+        CtrlClick(1003)
+        CtrlClick(1002)
+        Assert.Equal({1003, 1001}, List.docList.GetSelectedRows().Select(Function(g) CInt(SharedSession.Session.Invoices.GetItemRow(g)("DocId"))).OrderByDescending(Function(n) n).ToArray())
+        List.btnArchive.PerformClick()
+        Assert.Equal({1002}, Listed())
+        Assert.Empty(Server.Errors)
+    End Sub
+
+    ''' <summary>Issue 16 job 6: the field order editor lists the folder's fields in their order; F5 moves the chosen one up (not past the top) and Save stores the new order.</summary>
+    <Fact>
+    Public Sub TheFieldOrderEditorMovesAFieldUpAndSavesTheOrder()
+        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Using f As New frmEditFieldSort
+            f.Initialize("INBOX")
+            f.Show()
+            Dim lw = f.FieldSorter.lw
+            Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "PaymentDate", "Belob", "CurrencyCode", "IsCreditNote", "Note", "Forfalds_dato"},
+                         lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Dim press = Sub(k As Keys) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lw, {New KeyEventArgs(k)})
+            lw.Items(0).Selected = True
+            press(Keys.F5)
+            lw.SelectedItems.Clear()
+            lw.Items(10).Selected = True
+            For i = 1 To 5
+                press(Keys.F5)
+            Next
+            f.FieldSorter.btnSave.PerformClick()
+        End Using
+        s.InvoiceFields.ClearCache()
+        Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "Forfalds_dato", "PaymentDate"},
+                     s.Invoices.GetInvoiceEditFields("INBOX").Take(7).Select(Function(x) x.ColumnName).ToArray())
+        Assert.Empty(Server.Errors)
+    End Sub
 End Class

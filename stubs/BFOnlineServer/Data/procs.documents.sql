@@ -3,6 +3,9 @@
 -- ============================================================ fields
 -- proc p_GetOIOColumnMappings(@Name nvarchar)
 SELECT oioPropertyName, ItemColumnName FROM ColumnMappings WHERE Name = @Name;
+-- The fields of a folder's profile (MenuItems.profilename, the view its fields belong to), in their order.
+-- proc p_GetEditcolumnNamesSortList(@Profile nvarchar)
+SELECT Id AS id, ColumnName AS columnname FROM EditColumns WHERE ViewName = @Profile ORDER BY sortorder, ColumnName;
 
 -- ============================================================ duplicates: same creditor number and invoice number
 -- proc p_InvoiceDublicateCheck(@Id uniqueidentifier)
@@ -52,3 +55,32 @@ UPDATE Documents SET ParentFolderId = nullif(@FolderId, '00000000-0000-0000-0000
 SELECT coalesce(i.FlowProfileId, c.FlowProfileId, f.FlowProfileId) AS [FlowProfileId:uniqueidentifier]
   FROM Items i LEFT JOIN Creditors c ON c.CreditorNumber = i.KreditorNo LEFT JOIN Flows f ON f.Id = i.CurrentFlowId
  WHERE i.Id = @DocumentId;
+
+-- ============================================================ validation of a document's data
+-- One row per rule the document fails in the context @Type: the message key, and the verdict.
+-- proc p_DocumentDataValidationV2(@ItemId uniqueidentifier, @UserId uniqueidentifier, @Type int)
+SELECT MessageKey AS Message, 'false' AS Result FROM FailedValidations WHERE ItemId = @ItemId AND (Contexts & @Type) <> 0 ORDER BY RuleNo;
+
+-- ============================================================ e-invoice notice to a creditor (014)
+-- proc p_OioNotification_DocumentIsOIO_Get(@id uniqueidentifier)
+SELECT count(*) AS DocCount FROM Documents WHERE ItemId = @id AND EInvoiceType = 0;
+-- proc p_OioNotification_DocumentIsPepol_Get(@id uniqueidentifier)
+SELECT count(*) AS DocCount FROM Documents WHERE ItemId = @id AND EInvoiceType = 1;
+-- proc p_OioNotification_VendorCanSend_GetV2(@id nvarchar, @oiotype int) server
+SELECT count(*) AS VendorCount FROM EInvoiceSenders WHERE Identifier = @id AND OioType = @oiotype;
+-- proc p_OioNotification_CreditorMailSend_Set(@id uniqueidentifier)
+UPDATE Creditors SET OIONotificationSend = getdate() WHERE Id = @id;
+-- The templates are the server's; a company database has none of its own, so its call reads them too.
+-- proc p_Templates_GetConfigHeaderByName(@name nvarchar) server
+SELECT Id AS id, TemplateHeader, TemplateLine, TemplateBottom, TemplateLanguage FROM TemplateHeaders WHERE Name = @name;
+-- proc p_Templates_GetConfigLines(@id uniqueidentifier) server
+SELECT Id AS id, HeaderId AS headerid, FieldType, FieldName, FieldValue, FieldValueType FROM TemplateLines WHERE HeaderId = @id;
+-- proc p_OioNotification_MailTemplate_Get server
+SELECT Id AS id, TemplateLine AS Subject, TemplateHeader AS Body FROM TemplateHeaders WHERE Name = 'OioNotifyMail';
+
+-- ============================================================ document pane
+-- proc p_GetDocumentAttribute(@Document uniqueidentifier, @Page int, @Attribute int)
+SELECT Value FROM DocumentAttributes WHERE DocumentId = @Document AND Page = @Page AND Attribute = @Attribute;
+-- proc p_SetDocumentAttribute(@Document uniqueidentifier, @Page int, @Attribute int, @Value nvarchar)
+INSERT INTO DocumentAttributes (DocumentId, Page, Attribute, Value) VALUES (@Document, @Page, @Attribute, @Value)
+  ON CONFLICT (DocumentId, Page, Attribute) DO UPDATE SET Value = excluded.Value;

@@ -133,8 +133,6 @@ SELECT Id, ItemId, Created, Filename, OcrDone, ParentFolderId, OrgFilename AS Or
 SELECT 0 AS [Result:bit];
 -- route GET Document/{id}/ValidatePaymentFlowProfile list company
 SELECT 1 WHERE 0;
--- route GET Document/{id}/Validation strings company
-SELECT 1 WHERE 0;
 -- route POST Document/SaveUserColumnSettings ok company
 DELETE FROM UserColumnSettings WHERE UserId = (SELECT Id FROM Users WHERE UserId = @CurrentUserId)
    AND ObjectId IN (SELECT json_extract(value, '$.ObjectID') FROM json_each(@body));
@@ -142,16 +140,8 @@ INSERT INTO UserColumnSettings (ObjectId, UserId, ColumnName, DisplayIndex, Visi
   SELECT json_extract(value, '$.ObjectID'), (SELECT Id FROM Users WHERE UserId = @CurrentUserId), json_extract(value, '$.ColumnName'),
          json_extract(value, '$.DisplayIndex'), json_extract(value, '$.Visible'), json_extract(value, '$.Width')
     FROM json_each(@body);
--- route GET Integration/GetExportStatusForItem/{id} list company
-SELECT 1 WHERE 0;
--- Custom lists (the accounting lines): profiles and their columns. The lines themselves, their
+-- Custom lists (the accounting lines): the columns of a profile (the profiles are in routes.accounting.sql). The lines themselves, their
 -- look-up lists, validation and saving are answered by CustomLists.cs from these rows.
--- route GET CustomList/GetProfiles list company
-SELECT Id, Name, '' AS AmountField, '' AS ValidateAmountField, 0 AS [UseTemplate:bit], Name AS TranslationProfile, 7 AS Attrib, 1 AS [Visible:bit]
-  FROM ListProfiles ORDER BY Name;
--- route GET CustomList/{name}/GetProfileByName object company
-SELECT Id, Name, '' AS AmountField, '' AS ValidateAmountField, 0 AS [UseTemplate:bit], Name AS TranslationProfile, 7 AS Attrib, 1 AS [Visible:bit]
-  FROM ListProfiles WHERE Name = @name COLLATE NOCASE;
 -- route GET CustomList/{name}/GetColumnsByName list company
 SELECT lc.Id, lc.ListProfileId, lc.Columnname AS ColumnName, lc.DefaultValue, lc.Readonly AS ReadOnly, lc.DisplayIndex, lc.Visible,
        lc.DataType AS ColumnType, lc.Formatting AS Formating, lc.caption AS Caption, lc.mandatory AS Mandatory, lc.Selective AS SelectiveAccounting,
@@ -183,11 +173,18 @@ SELECT p.Id, p.Name, p.IsActive AS Active, p.Description, p.FlowType, p.ApproveC
        p.Groupname AS GroupName, p.Visible
   FROM StepFlowProfiles p WHERE p.Id = @profileId AND EXISTS (SELECT 1 FROM temp.NewFlow);
 
--- Approve: only an owner may. The next approver in the profile gets the invoice; after the last
+-- Approve: only an owner may, and only once the accounting lines add up to the invoice amount (as
+-- p_Acounting_CanApprove). The next approver in the profile gets the invoice; after the last
 -- one the flow ends accepted (FlowStatus 4) and the invoice leaves every inbox.
 -- route GET V2/Document/{documentId}/Approve object company
+DROP TABLE IF EXISTS temp.Refused;
+CREATE TEMP TABLE Refused AS
+  SELECT printf('The accounting lines (%.2f) do not add up to the invoice amount (%.2f).', a.Total, coalesce(i.Belob, 0)) AS Message
+    FROM Items i, (SELECT coalesce(sum(Amount), 0) AS Total FROM Accounting WHERE ItemId = @documentId) a
+   WHERE i.Id = @documentId AND round(a.Total, 2) <> round(coalesce(i.Belob, 0), 2);
 DROP TABLE IF EXISTS temp.Allowed;
-CREATE TEMP TABLE Allowed AS SELECT 1 AS ok WHERE EXISTS (SELECT 1 FROM Owners WHERE DocumentId = @documentId AND UserLogin = @CurrentLogin);
+CREATE TEMP TABLE Allowed AS SELECT 1 AS ok WHERE EXISTS (SELECT 1 FROM Owners WHERE DocumentId = @documentId AND UserLogin = @CurrentLogin)
+  AND NOT EXISTS (SELECT 1 FROM temp.Refused);
 INSERT INTO FlowReplies (FlowId, DocumentId, FlowProfileId, FlowIndex, UserLogin, Flowreply, Created)
   SELECT f.Id, f.DocumentId, f.FlowProfileId, f.CurrentStep, @CurrentLogin, 1, getdate()
     FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @documentId AND f.Ended IS NULL AND EXISTS (SELECT 1 FROM temp.Allowed);
@@ -211,7 +208,7 @@ INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message)
   SELECT @documentId, getdate(), 6, @CurrentLogin, '' WHERE EXISTS (SELECT 1 FROM temp.Allowed) AND NOT EXISTS (SELECT 1 FROM temp.NextUser);
 UPDATE Items SET FlowStatus = CASE WHEN EXISTS (SELECT 1 FROM temp.NextUser) THEN 1 ELSE 4 END
  WHERE Id = @documentId AND EXISTS (SELECT 1 FROM temp.Allowed);
-SELECT FlowStatus AS NewStatus, CASE WHEN EXISTS (SELECT 1 FROM temp.Allowed) THEN '' ELSE 'Not an owner of the document' END AS Message
+SELECT FlowStatus AS NewStatus, CASE WHEN EXISTS (SELECT 1 FROM temp.Allowed) THEN '' ELSE coalesce((SELECT Message FROM temp.Refused), 'Not an owner of the document') END AS Message
   FROM Items WHERE Id = @documentId;
 
 -- Decline: only an owner may. The flow ends declined (FlowStatus 3) and the invoice goes back to

@@ -31,3 +31,47 @@ INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, 
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m
    WHERE f.KeyValue IN ('STARTFLOW', 'FORWARD_DOCUMENT');
+-- Data rules: an invoice is sent into a flow or exported only with its number and creditor, and exported only with an amount.
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('DOCUMENT_VALIDATION', '6');
+INSERT INTO ValidationRules (ColumnName, MessageKey, Contexts) VALUES
+  ('InvoiceNo', 'VALIDATION_INVOICENO_MISSING', 6), ('KreditorNo', 'VALIDATION_CREDITOR_MISSING', 6), ('Belob', 'VALIDATION_AMOUNT_MISSING', 4);
+-- Folder rights of the administrators: export to the ERP system.
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'ERPEXPORT';
+
+-- Each invoice folder's field profile is its own view (the field order editor lists the view's fields).
+UPDATE MenuItems SET profilename = action WHERE menutype = 'LIST' AND action IN ('INBOX', 'ALL', 'APPROVED', 'PAID', 'ARCHIVE', 'DELETED');
+-- The e-invoice notice: the administrators may see and send it; Kontorland's invoice 1004 came as OIOUBL.
+INSERT INTO Features (Id, KeyValue, Name) VALUES (newid(), 'OIONotification', 'OIONotification');
+INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'OIONotification';
+UPDATE Documents SET EInvoiceType = 0 WHERE ItemId = '88888888-0000-0000-0000-000000001004';
+
+-- Folder rights of the administrators: merge invoices. The merge lists the invoices of the top-level "all invoices" folder.
+UPDATE MenuItems SET parent = NULL, sortorder = 1 WHERE action = 'ALL';
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'MERGE_DOCUMENTS', 'MERGE_DOCUMENTS', 3);
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'MERGE_DOCUMENTS';
+-- database: server
+-- Nordlys exports its invoices to e-conomic.
+INSERT INTO CustomerIntegrations (CustomerId, IntegrationType, DocumentType, Name) VALUES ('11111111-0000-0000-0000-000000010001', 2, 0, 'ECONOMIC');
+-- Kontorland (CVR 12345678) can send OIOUBL, Elvaerket (CVR 23456789) Peppol; Papirhuset and Hanse Papier neither.
+INSERT INTO EInvoiceSenders (Identifier, OioType) VALUES ('12345678', 0), ('23456789', 1);
+INSERT INTO TemplateHeaders (Id, Name, TemplateLine, TemplateHeader) VALUES
+  ('dddddddd-0000-0000-0000-000000000001', 'OioNotifyMail', 'E-invoices from #Kreditor#, invoice #InvoiceNo#',
+   '<p>Dear #Kreditor#,</p><p>Your invoice #InvoiceNo# reached us on paper. Please send your invoices as OIOUBL e-invoices to EAN ##CustomerEan.</p>'),
+  ('dddddddd-0000-0000-0000-000000000002', 'PepolNotifyMail', 'E-invoices from #Kreditor#, invoice #InvoiceNo#',
+   '<p>Dear #Kreditor#,</p><p>Your invoice #InvoiceNo# reached us on paper. Please send your invoices through Peppol to EAN ##CustomerEan.</p>');
+INSERT INTO TemplateLines (Id, HeaderId, FieldType, FieldName, FieldValue, FieldValueType) VALUES
+  ('dddddddd-0000-0000-0000-000000000011', 'dddddddd-0000-0000-0000-000000000001', 0, 'EAN', '##CustomerEan', 0),
+  ('dddddddd-0000-0000-0000-000000000012', 'dddddddd-0000-0000-0000-000000000002', 0, 'EAN', '##CustomerEan', 0);
+UPDATE Translations SET Text = 'This creditor can send e-invoices (OIOUBL).' WHERE KeyName = 'OIONOTIFY_LABELTEXT' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'This creditor can send e-invoices through Peppol.' WHERE KeyName = 'OIONOTIFY_PEPOL_LABELTEXT' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'Ask for e-invoices' WHERE KeyName = 'OIONOTIFY_LINKTEXT' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'The creditor was asked for e-invoices.' WHERE KeyName = 'OIONOTIFY_MAILSEND' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'The creditor was already asked on @@. Ask again?' WHERE KeyName = 'OIONOTIFY_MAILALLREADYSEND' AND LanguageKey = 'UK';
+UPDATE Translations SET Text = 'The mail could not be written.' WHERE KeyName = 'OIONOTIFY_MAILERROR' AND LanguageKey = 'UK';
+INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
+  ('VALIDATION_INVOICENO_MISSING', 'UK', 'The invoice number is missing.'),
+  ('VALIDATION_CREDITOR_MISSING', 'UK', 'No creditor is chosen.'),
+  ('VALIDATION_AMOUNT_MISSING', 'UK', 'The amount is missing.');
