@@ -152,6 +152,40 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void NovemberFirstAdministrationStoresThePaymentFlowAndReadsItBack()
+        {
+            string[] approvers;
+            using (var form = new frmNovemberFirstAdministration())
+            {
+                form.Show();
+                var admin = form.Controls.OfType<ctrlNovemberFirstAdministration>().Single();
+                var group = Ui.Get<ListView>(admin, "lwPaymentApprovers");
+                approvers = group.Items.Cast<ListViewItem>().Select(i => i.ToolTipText).ToArray();
+                foreach (ListViewItem item in group.Items) item.Selected = true;
+                Ui.Get<Button>(admin, "btnAdd").PerformClick();
+                Ui.Get<NumericUpDown>(admin, "nudNumberOfApprovers").Value = 2;
+                ((Button)form.AcceptButton).PerformClick();
+            }
+            var flow = _session.Flow.GetPaymentFlowProfile();
+            Assert.Equal(StepFlowProfileType.PaymentFlow, flow.StepFlowProfileType);
+            Assert.Equal(approvers, flow.Users.Select(u => u.User.login));
+
+            // Reopened, it shows the stored flow; a user taken out of it is deleted from the profile.
+            using (var again = new frmNovemberFirstAdministration())
+            {
+                again.Show();
+                var admin = again.Controls.OfType<ctrlNovemberFirstAdministration>().Single();
+                var users = Ui.Get<ListView>(admin, "lwPaymentFlowUsers");
+                Assert.Equal(approvers, users.Items.Cast<ListViewItem>().Select(i => i.ToolTipText));
+                Assert.Equal(2, Ui.Get<NumericUpDown>(admin, "nudNumberOfApprovers").Value);
+                users.Items[0].Selected = true;
+                Ui.Get<Button>(admin, "btnRemove").PerformClick();
+                ((Button)again.AcceptButton).PerformClick();
+            }
+            Assert.Equal(approvers.Skip(1), _session.Flow.GetPaymentFlowProfile().Users.Select(u => u.User.login));
+        }
+
+        [Fact]
         public void CloudStorageListsTheWaitingExpensesAndAttachesTheChosenOneToTheInvoiceShown()
         {
             _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(Invoice(1001));

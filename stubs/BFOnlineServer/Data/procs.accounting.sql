@@ -7,14 +7,15 @@
 SELECT p.Name, u.UserLogin, u.FlowIndex AS flowindex, p.Id AS StepFlowProfileId
   FROM StepFlowProfiles p JOIN StepFlowProfileUsers u ON u.StepFlowProfileId = p.Id
  ORDER BY p.Name, u.FlowIndex;
--- A profile stored by the profiles editor (011 CtrlEditStepFlow, CtrlStepFlowProfileAdd): added, or changed by its id.
+-- A profile stored by the profiles editor (011 CtrlEditStepFlow, CtrlStepFlowProfileAdd) or NovemberFirst's administration
+-- (001 ctrlNovemberFirstAdministration): added, or changed by its id; a profile of type 5 is the payment flow.
 -- proc p_AddStepFlowProfile4(@id uniqueidentifier, @Name nvarchar, @Description nvarchar, @FlowType int, @isactive bit, @Groupname nvarchar, @visible bit, @RejectCount int, @ApproveCount int, @MinFlowCount int)
-INSERT INTO StepFlowProfiles (Id, Name, Description, FlowType, IsActive, Groupname, Visible, RejectCount, ApproveCount, MinFlowCount)
+INSERT INTO StepFlowProfiles (Id, Name, Description, FlowType, IsActive, Groupname, Visible, RejectCount, ApproveCount, MinFlowCount, IsPaymentFlow)
 VALUES (@id, @Name, coalesce(@Description, ''), coalesce(@FlowType, 0), coalesce(@isactive, 1), coalesce(@Groupname, ''), coalesce(@visible, 1),
-        coalesce(@RejectCount, 0), coalesce(@ApproveCount, 0), coalesce(@MinFlowCount, 0))
+        coalesce(@RejectCount, 0), coalesce(@ApproveCount, 0), coalesce(@MinFlowCount, 0), coalesce(@FlowType, 0) = 5)
   ON CONFLICT (Id) DO UPDATE SET Name = excluded.Name, Description = excluded.Description, FlowType = excluded.FlowType, IsActive = excluded.IsActive,
        Groupname = excluded.Groupname, Visible = excluded.Visible, RejectCount = excluded.RejectCount, ApproveCount = excluded.ApproveCount,
-       MinFlowCount = excluded.MinFlowCount;
+       MinFlowCount = excluded.MinFlowCount, IsPaymentFlow = excluded.IsPaymentFlow;
 -- proc p_DeleteStepFlowProfile(@StepFlowProfileId uniqueidentifier)
 DELETE FROM StepFlowProfileUsers WHERE StepFlowProfileId = @StepFlowProfileId;
 DELETE FROM StepFlowProfiles WHERE Id = @StepFlowProfileId;

@@ -31,7 +31,11 @@ INSERT INTO Configuration (KeyName, KeyValue, UserEditable, Description, Categor
   ('PathToManuals', 'https://docs.example/batchflow/manual.pdf', 1, 'Address of the user manual (Help > Manuals)', 'Help'),
   ('NovemberFirst_AdminGroup', '44444444-0000-0000-0000-000000000001', 0, 'Group that administers NovemberFirst payments', 'NovemberFirst'),
   ('NovemberFirst_PaymentGroup', '44444444-0000-0000-0000-000000000002', 0, 'Group whose members may approve payments', 'NovemberFirst'),
-  ('NOVEMBERFIRST_CUSTOMER_NUMBER', '10001', 0, 'Customer number at NovemberFirst', 'NovemberFirst');
+  ('NOVEMBERFIRST_CUSTOMER_NUMBER', '10001', 0, 'Customer number at NovemberFirst', 'NovemberFirst'),
+  ('NovemberFirst_Account', '5910', 0, 'Ledger account of the NovemberFirst bank account', 'NovemberFirst'),
+  ('NovemberFirst_FeeAccount', '7220', 0, 'Ledger account of the bank fees', 'NovemberFirst'),
+  ('NovemberFirst_ExchangeDifferenceAccount', '7240', 0, 'Ledger account of exchange rate differences', 'NovemberFirst'),
+  ('NovemberFirst_SenderBankAccount', '5301 0004417713', 0, 'Bank account the payments are sent from', 'NovemberFirst');
 UPDATE Configuration SET UserEditable = 1, Category = 'Approval', Description = 'User who gets a declined invoice back' WHERE KeyName = 'DeclineUser';
 UPDATE Configuration SET UserEditable = 1, Category = 'Folders', Description = 'Rows shown per folder (0: all)' WHERE KeyName = 'treeitem_rowcount';
 -- The ledger accounts NovemberFirst books to (Administration > Novemberfirst administration).
@@ -39,10 +43,11 @@ INSERT INTO Accounts (AccountNo, AccountName) VALUES ('5910', 'Bank, NovemberFir
 INSERT INTO Features (Id, KeyValue, Name) SELECT newid(), column1, column1 FROM (VALUES ('PLEOUPLOAD'), ('TRAVELSETUP'));
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue IN ('PLEOUPLOAD', 'TRAVELSETUP');
--- Approved invoices can be sent to payment (the list's retry payment button) by administrators.
-INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'RETRYPAYMENT', 'RETRYPAYMENT', 3);
+-- Approved invoices can be sent to payment (the list's retry payment button) and approved at the bank (its approve in
+-- NovemberFirst button) by administrators.
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'RETRYPAYMENT', 'RETRYPAYMENT', 3), (newid(), 'APPROVE_NOVEMBERFIRST', 'APPROVE_NOVEMBERFIRST', 3);
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
-  SELECT '44444444-0000-0000-0000-000000000001', Id, '55555555-0000-0000-0000-000000000003', 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'RETRYPAYMENT';
+  SELECT '44444444-0000-0000-0000-000000000001', Id, '55555555-0000-0000-0000-000000000003', 1, 1, 1, 1, 1 FROM Features WHERE KeyValue IN ('RETRYPAYMENT', 'APPROVE_NOVEMBERFIRST');
 -- The folder views' column profiles, a POP3 mailbox, an SP list and the integration log of the last export.
 INSERT INTO EditColumnsProfiles (Id, ViewName, ProfileName, ColumnTranslator, Query, CountQuery)
   SELECT newid(), action, 'Standard', columntranslator, Query, CountQuery FROM MenuItems WHERE menutype = 'LIST';
