@@ -227,7 +227,7 @@ Public Class ctrlCreditor
     End Sub
 
     ''' <summary>
-    ''' This only copies the fields into the Creditor object and saves the custom fields. It returns
+    ''' This copies the fields into the Creditor object, stores it and saves the custom fields. It returns
     ''' False only when the creditor number is blank.
     ''' </summary>
     Public Function Save() As Boolean
@@ -285,6 +285,7 @@ Public Class ctrlCreditor
             Cred.IntercompanyAccount = cboInterCompanyAccount.Value
         End If
 
+        Cred.Save()
         customFields.SaveData()
         Return True
     End Function

@@ -498,9 +498,19 @@ Namespace Entities
       End Select
     End Function
 
+    ''' <summary>
+    ''' Hands the creditor to the session's creditors, whose handlers store it: the loaded record of the same id, or a new
+    ''' one, takes the value of each property the two classes share.
+    ''' </summary>
     <ComponentModel.Bindable(False)>
     Sub Save()
-
+      _session.Creditors.LoadItems()
+      Dim info As CreditorInfo = If(_session.Creditors.CachedItems.Find(Function(c) c.id = _id), New CreditorInfo)
+      For Each p As Reflection.PropertyInfo In GetType(CreditorInfo).GetProperties()
+        Dim own As Reflection.PropertyInfo = GetType(Creditor).GetProperty(p.Name)
+        If p.CanWrite AndAlso own IsNot Nothing AndAlso own.PropertyType Is p.PropertyType Then p.SetValue(info, own.GetValue(Me, Nothing), Nothing)
+      Next
+      _session.Creditors.Save(info)
     End Sub
 
     ''' <summary>

@@ -1,0 +1,76 @@
+Imports Syveza.BFOnline.Controls
+
+''' <summary>
+''' Tools area, this part's leftovers against the server stand-in with fresh data: the creditor picker's editor
+''' stores what is added or edited in it, and the approved folder's "approve in NovemberFirst" button.
+''' </summary>
+Public Class ToolsTests
+    Implements IDisposable
+
+    Private ReadOnly Server As New Server
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Server.Dispose()
+    End Sub
+
+    ''' <summary>Fills in the creditor editor the picker opens next and presses its OK, as the user does.</summary>
+    Private Shared Sub Fill(fields As Dictionary(Of String, String))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of frmCreditor)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                   If f Is Nothing Then Return
+                                   timer.Dispose()
+                                   For Each field In fields
+                                       f.Controls.Find(field.Key, True).Single().Text = field.Value
+                                   Next
+                                   CType(f.Controls.Find("btnOK", True).Single(), Button).PerformClick()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    <Fact>
+    Public Sub ACreditorAddedOrEditedInThePickerIsStoredAndListed()
+        Server.SignIn(Server.Anna, Server.AnnaPassword)
+        ' The invoice workspace joins the creditor service to the session; the picker is opened as the search
+        ' folder's button next to Kreditor opens it.
+        Dim service As New Global.BFOnline.Creditor.Creditors(SharedSession.Session)
+        Using picker As New frmCreditors
+            picker.Initialize(True, "", True)
+            picker.Show()
+            Application.DoEvents()
+            Dim dg = CType(picker.Controls.Find("dg", True).Single(), DataGridView)
+            Dim tools = CType(picker.Controls.Find("ToolStrip1", True).Single(), ToolStrip)
+            Fill(New Dictionary(Of String, String) From {{"txtName", "Nordisk Kaffe ApS"}, {"txtNo", "5010"}})
+            tools.Items("BtnAdd").PerformClick()
+            Assert.Equal("Nordisk Kaffe ApS", SharedSession.Session.ApiClient.GetCreditorByNumber("5010").Name)
+            Assert.Contains(dg.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells("CreditorNumber").Value) = "5010")
+
+            dg.CurrentCell = dg.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("CreditorNumber").Value) = "5002").Cells("Name")
+            Fill(New Dictionary(Of String, String) From {{"txtCVR", "98765432"}})
+            tools.Items("btnEdit").PerformClick()
+        End Using
+        Dim edited = SharedSession.Session.ApiClient.GetCreditors(Nothing).Single(Function(c) c.CreditorNumber = "5002")
+        Assert.Equal("98765432", edited.CVR)
+        Assert.Equal("Odense C", edited.City)
+        Assert.Empty(Server.Errors)
+    End Sub
+
+    <Fact>
+    Public Sub AdministratorsApproveTheApprovedInvoicesOnTheBanksPage()
+        Server.SignIn(Server.Anna, Server.AnnaPassword)
+        Using screen As New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1200, 700)}
+            Dim tree As New ctrlMenuTree With {.Dock = DockStyle.Left, .SelectedViewName = "APPROVED"}
+            Dim list As New ctrlDataList With {.Dock = DockStyle.Fill}
+            screen.Controls.Add(list)
+            screen.Controls.Add(tree)
+            screen.Show()
+            list.Initialize()
+            tree.Initialize()
+            tree.SelectDefaultNode()
+            Application.DoEvents()
+            Assert.True(list.btnApproveInNovemberFirst.Available)
+        End Using
+        ' The page the button opens (its address, the known limit under Mono, is not opened here).
+        Assert.Equal("https://bank.novemberfirst.example/approve/<customerno>", SharedSession.Session.ApiClient.GetApproveUrl())
+    End Sub
+End Class
