@@ -1,5 +1,5 @@
 // Stand-in for DevExpress WinForms (not the vendor's code): DevExpress.XtraEditors. Each editor is a
-// WinForms control that hosts the nearest WinForms control (TextBox, ComboBox, DateTimePicker,
+// WinForms control that hosts the nearest WinForms control (TextBox, ComboBox, MonthCalendar,
 // CheckBox, ...), keeps its value in EditValue and raises EditValueChanged when it changes.
 // Only the members the program uses.
 using System;
@@ -224,6 +224,8 @@ namespace DevExpress.XtraEditors
         public ToolTipAnchor ToolTipAnchor { get; set; }
         public string ToolTip { get; set; }
         public ToolTipController ToolTipController { get; set; }
+        /// <summary>Kept off the WinForms button: Mono draws its text only inside the padding and leaves out a line taller than what is left there.</summary>
+        public new Padding Padding { get; set; }
         public ImageLocation ImageLocation { get { return ImageOptions.Location; } set { ImageOptions.Location = value; } }
         public new Image Image { get { return base.Image; } set { base.Image = value; } }
     }
@@ -473,11 +475,14 @@ namespace DevExpress.XtraEditors
         internal void RebuildButtons()
         {
             strip.Controls.Clear();
+            bool dropShown = false;
             foreach (EditorButton b in Properties.Buttons)
             {
                 if (!b.Visible) continue;
-                // A drop-down editor's hosted control has its own drop button.
-                if (this is PopupBaseEdit && !(inner is TextBox) && (b.Kind == ButtonPredefines.Combo || b.Kind == ButtonPredefines.DropDown)) continue;
+                // A drop-down editor's hosted control has its own drop button; a text box shows one (the default and the designer's are one).
+                bool isDrop = b.Kind == ButtonPredefines.Combo || b.Kind == ButtonPredefines.DropDown;
+                if (this is PopupBaseEdit && isDrop && (!(inner is TextBox) || dropShown)) continue;
+                dropShown |= isDrop;
                 var eb = b;
                 var btn = new Button { Dock = DockStyle.Left, Width = b.Width > 0 ? b.Width : !string.IsNullOrEmpty(b.Caption) ? TextRenderer.MeasureText(b.Caption, Font).Width + 8 : 22, Height = 18, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, Enabled = b.Enabled, TabStop = false, Tag = b, UseVisualStyleBackColor = true };
                 btn.FlatAppearance.BorderSize = 0;
@@ -485,6 +490,8 @@ namespace DevExpress.XtraEditors
                 if (img != null) btn.Image = img;
                 else btn.Text = !string.IsNullOrEmpty(b.Caption) ? b.Caption : b.Kind == ButtonPredefines.Combo || b.Kind == ButtonPredefines.DropDown ? "▾" : b.Kind == ButtonPredefines.Ellipsis ? "…" : b.Kind == ButtonPredefines.Close || b.Kind == ButtonPredefines.Delete ? "×" : b.Kind == ButtonPredefines.Plus ? "+" : b.Kind == ButtonPredefines.Search ? "⌕" : "";
                 btn.Click += (s, e) => PerformClick(eb);
+                // Mono leaves out a glyph taller than the button's client area less 4 pixels a side, so the arrow is drawn as a combo's.
+                if (isDrop && img == null && string.IsNullOrEmpty(b.Caption)) btn.Paint += (s, e) => ControlPaint.DrawComboButton(e.Graphics, ((Control)s).ClientRectangle, ButtonState.Flat);
                 strip.Controls.Add(btn);
                 btn.BringToFront();
             }
@@ -726,43 +733,45 @@ namespace DevExpress.XtraEditors
         protected override void OnClosePopup() { Combo.DroppedDown = false; }
     }
 
-    /// <summary>A date picker; EditValue is a DateTime or null (shown blank).</summary>
+    /// <summary>
+    /// A date editor: a text box that takes a date typed in the culture's short date form, read as the real editor reads
+    /// it when the editor is left or on Enter, and a drop-down calendar; EditValue is a DateTime or null (shown blank).
+    /// </summary>
     public class DateEdit : PopupBaseEdit
     {
-        bool showing;
-        protected DateTimePicker Picker => (DateTimePicker)inner;
+        readonly MonthCalendar calendar = new MonthCalendar { MaxSelectionCount = 1 };
+        readonly ToolStripDropDown drop = new ToolStripDropDown { Padding = Padding.Empty };
         public DateEdit()
         {
-            Picker.Format = DateTimePickerFormat.Short;
-            // A date before Properties.MinValue is refused: the editor keeps its value.
-            Picker.ValueChanged += (s, e) => { if (!showing && Picker.Value.Date < Properties.MinValue.Date) ShowValue(EditValue); else if (!showing) { ShowBlank(false); SetValueFromInner(Picker.Value); DateTimeChanged?.Invoke(this, EventArgs.Empty); } };
-            ShowBlank(true);
+            Properties.DisplayFormat.FormatType = FormatType.DateTime;
+            Properties.DisplayFormat.FormatString = "d";
+            drop.Items.Add(new ToolStripControlHost(calendar) { Padding = Padding.Empty });
+            calendar.DateSelected += (s, e) => { drop.Close(); Take(e.Start); };
+            Box.Leave += (s, e) => Take(Box.Text);
+            // Mono draws the days with LineLimit in cells a pixel lower than libgdiplus's line of text, which leaves every day out.
+            if (typeof(MonthCalendar).GetField("centered_format", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)?.GetValue(calendar) is StringFormat f) f.FormatFlags &= ~StringFormatFlags.LineLimit;
         }
-        protected override Control CreateInner() => new DateTimePicker();
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemDateEdit();
         public new RepositoryItemDateEdit Properties => (RepositoryItemDateEdit)base.Properties;
         public event EventHandler DateTimeChanged;
-        void ShowBlank(bool blank)
+        /// <summary>Typing changes the text only; Take reads the value from it.</summary>
+        public override object EditValue { get { return base.EditValue; } set { if (!syncing) base.EditValue = value; } }
+        protected override void OnKeyDown(KeyEventArgs e) { if (e.KeyCode == Keys.Enter) Take(Box.Text); base.OnKeyDown(e); }
+        /// <summary>A date picked or typed (blank text clears it); text that is no date, or a date before Properties.MinValue, is refused: the editor keeps its value.</summary>
+        void Take(object value)
         {
-            if (blank) { Picker.Format = DateTimePickerFormat.Custom; Picker.CustomFormat = " "; }
-            else if (Picker.CustomFormat == " ") { Picker.Format = DateTimePickerFormat.Short; Picker.CustomFormat = null; }
+            if (value is string text) value = text.Trim().Length == 0 ? null : DateTime.TryParse(text, out var typed) ? (object)typed : EditValue;
+            if (value is DateTime d && d.Date < Properties.MinValue.Date) value = EditValue;
+            var old = EditValue;
+            EditValue = value;
+            if (!Equals(old, EditValue)) DateTimeChanged?.Invoke(this, EventArgs.Empty);
         }
-        protected override void ApplyProperties() { Picker.Enabled = !Properties.ReadOnly; }
-        protected override void ShowValue(object value)
+        protected override void OnButtonClicked(EditorButton button) { if (button.Kind == ButtonPredefines.Combo || button.Kind == ButtonPredefines.DropDown) ShowPopup(); }
+        protected override void OnShowPopup()
         {
-            showing = true;
-            try
-            {
-                DateTime d;
-                if (value is DateTime dt) d = dt;
-                else if (value != null && value != DBNull.Value && DateTime.TryParse(Convert.ToString(value), out var p)) d = p;
-                else { ShowBlank(true); return; }
-                if (d < Picker.MinDate) d = Picker.MinDate;
-                if (d > Picker.MaxDate) d = Picker.MaxDate;
-                Picker.Value = d;
-                ShowBlank(false);
-            }
-            finally { showing = false; }
+            if (Properties.ReadOnly) return;
+            calendar.SetDate(EditValue is DateTime d ? d : DateTime.Today);
+            drop.Show(this, 0, Height);
         }
         public DateTime DateTime
         {
@@ -770,7 +779,7 @@ namespace DevExpress.XtraEditors
             set { EditValue = value; }
         }
         public DateTimeOffset DateTimeOffset { get { return new DateTimeOffset(DateTime); } set { DateTime = value.DateTime; } }
-        public override string Text { get { return EditValue == null || EditValue == DBNull.Value ? "" : Picker.Text; } set { if (DateTime.TryParse(value, out var d)) EditValue = d; else EditValue = null; } }
+        public override string Text { get { return Box.Text; } set { if (DateTime.TryParse(value, out var d)) EditValue = d; else EditValue = null; } }
     }
 
     public class BaseCheckEdit : BaseEdit { }
