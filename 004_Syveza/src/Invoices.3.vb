@@ -53,6 +53,10 @@ Partial Public Class Invoices
         RaiseEvent onAccountingChanged(Status, Item)
     End Sub
 
+    Public Sub FireOnDoTemplateExecute(ItemId As Guid, templateId As Guid)
+        RaiseEvent OnDoTemplateExecute(ItemId, templateId)
+    End Sub
+
 #End Region
 
 End Class

@@ -1318,6 +1318,8 @@ Public Class ctrlField
 
             _field.FieldValue = Item.id
             SharedSession.Session.Invoices.CurrentRow(_field.ColumnName) = Item.id
+            ' The template chosen fills the invoice's accounting lines (008 AccountingTemplatesClass).
+            SharedSession.Session.Invoices.FireOnDoTemplateExecute(CType(SharedSession.Session.Invoices.CurrentRow("Id"), Guid), Item.id)
 
             RaiseEvent onValueChanged()
             SharedSession.Session.Invoices.SetColumnValue(_field.ColumnName, Item.id)

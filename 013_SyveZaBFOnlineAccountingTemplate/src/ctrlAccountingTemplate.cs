@@ -891,7 +891,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             this.tableLayoutPanel5.TabIndex = 3;
 
             this.accountingGroupBox.Anchor = ((System.Windows.Forms.AnchorStyles)(((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Left) | System.Windows.Forms.AnchorStyles.Right)));
-            this.accountingGroupBox.AutoSize = true;
+            this.accountingGroupBox.AutoSize = false; // Mono sizes an auto-sized group box from its docked table's own height, which grows with it
             this.accountingGroupBox.Controls.Add(this.tableLayoutPanel6);
             this.accountingGroupBox.Location = new System.Drawing.Point(3, 255);
             this.accountingGroupBox.Name = "accountingGroupBox";
@@ -942,7 +942,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             this.txtAccTemplate.TabIndex = 3;
 
             this.GrpInformation.Anchor = ((System.Windows.Forms.AnchorStyles)(((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Left) | System.Windows.Forms.AnchorStyles.Right)));
-            this.GrpInformation.AutoSize = true;
+            this.GrpInformation.AutoSize = false; // Mono sizes an auto-sized group box from its docked table's own height, which grows with it
             this.GrpInformation.Controls.Add(this.tableLayoutPanel2);
             this.GrpInformation.Location = new System.Drawing.Point(3, 3);
             this.GrpInformation.Name = "GrpInformation";
@@ -1030,7 +1030,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             this.txtCredName.KeyDown += new System.Windows.Forms.KeyEventHandler(this.txtCredName_KeyDown);
 
             this.grpStatus.Anchor = ((System.Windows.Forms.AnchorStyles)(((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Left) | System.Windows.Forms.AnchorStyles.Right)));
-            this.grpStatus.AutoSize = true;
+            this.grpStatus.AutoSize = false; // Mono sizes an auto-sized group box from its docked table's own height, which grows with it
             this.grpStatus.Controls.Add(this.tableLayoutPanel4);
             this.grpStatus.Location = new System.Drawing.Point(3, 163);
             this.grpStatus.Name = "grpStatus";
@@ -1151,7 +1151,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             this.lblPrivate.Visible = false;
 
             this.grpFlow.Anchor = ((System.Windows.Forms.AnchorStyles)(((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Left) | System.Windows.Forms.AnchorStyles.Right)));
-            this.grpFlow.AutoSize = true;
+            this.grpFlow.AutoSize = false; // Mono sizes an auto-sized group box from its docked table's own height, which grows with it
             this.grpFlow.Controls.Add(this.tableLayoutPanel3);
             this.grpFlow.Location = new System.Drawing.Point(3, 84);
             this.grpFlow.Name = "grpFlow";

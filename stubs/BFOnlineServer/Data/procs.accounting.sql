@@ -69,3 +69,41 @@ DELETE FROM SelectiveItems WHERE GroupId = @groupId AND Dimension = @dimension;
 -- proc p_Acounting_Selective_GetUserItems(@userlogin nvarchar, @dimension nvarchar)
 SELECT DISTINCT s.Item AS item FROM SelectiveItems s JOIN UserGroupMembers m ON m.GroupId = s.GroupId JOIN Users u ON u.Id = m.UserId
  WHERE u.UserLogin = @userlogin AND s.Dimension = @dimension ORDER BY s.Item;
+
+-- ============================================================ accounting templates (008, 013)
+-- proc p_templates_get
+SELECT Id AS id, Created, Name, CreditorNumber, CreditorName, Amount, FlowProfileId, AutoApprove, StartDate, EndDate, Private,
+       AccountingTemplate, Active, CreatedBy, OnlyLineCopy
+  FROM Templates ORDER BY Name;
+-- A template saved from the editor: added, or changed by its id.
+-- proc p_templates_updateV3(@id uniqueidentifier, @Name nvarchar, @CreditorNumber nvarchar, @CreditorName nvarchar, @Amount decimal, @FlowProfileId uniqueidentifier, @StartDate datetime, @EndDate datetime, @Private bit, @CreatedBy nvarchar, @Active bit, @AutoApprove bit, @AccountingTemplate uniqueidentifier, @OnlyLineCopy bit)
+INSERT INTO Templates (Id, Created, Name, CreditorNumber, CreditorName, Amount, FlowProfileId, StartDate, EndDate, Private, CreatedBy, Active, AutoApprove, AccountingTemplate, OnlyLineCopy)
+VALUES (@id, getdate(), @Name, @CreditorNumber, @CreditorName, coalesce(@Amount, 0), nullif(@FlowProfileId, '00000000-0000-0000-0000-000000000000'), @StartDate, @EndDate,
+        coalesce(@Private, 0), @CreatedBy, coalesce(@Active, 1), coalesce(@AutoApprove, 0), nullif(@AccountingTemplate, '00000000-0000-0000-0000-000000000000'), coalesce(@OnlyLineCopy, 0))
+  ON CONFLICT (Id) DO UPDATE SET Name = excluded.Name, CreditorNumber = excluded.CreditorNumber, CreditorName = excluded.CreditorName, Amount = excluded.Amount,
+       FlowProfileId = excluded.FlowProfileId, StartDate = excluded.StartDate, EndDate = excluded.EndDate, Private = excluded.Private, Active = excluded.Active,
+       AutoApprove = excluded.AutoApprove, AccountingTemplate = excluded.AccountingTemplate, OnlyLineCopy = excluded.OnlyLineCopy;
+-- The same for 004 AccountingTemplates (no lines template, no line-copy flag).
+-- proc p_Templates_update(@Id uniqueidentifier, @Name nvarchar, @CreditorNumber nvarchar, @CreditorName nvarchar, @Amount decimal, @Flowprofileid uniqueidentifier, @AutoApprove bit, @StartDate datetime, @EndDate datetime, @Private bit, @CreatedBy nvarchar, @Active bit)
+INSERT INTO Templates (Id, Created, Name, CreditorNumber, CreditorName, Amount, FlowProfileId, AutoApprove, StartDate, EndDate, Private, CreatedBy, Active)
+VALUES (@Id, getdate(), @Name, @CreditorNumber, @CreditorName, coalesce(@Amount, 0), nullif(@Flowprofileid, '00000000-0000-0000-0000-000000000000'), coalesce(@AutoApprove, 0),
+        @StartDate, @EndDate, coalesce(@Private, 0), @CreatedBy, coalesce(@Active, 1))
+  ON CONFLICT (Id) DO UPDATE SET Name = excluded.Name, CreditorNumber = excluded.CreditorNumber, CreditorName = excluded.CreditorName, Amount = excluded.Amount,
+       FlowProfileId = excluded.FlowProfileId, AutoApprove = excluded.AutoApprove, StartDate = excluded.StartDate, EndDate = excluded.EndDate,
+       Private = excluded.Private, Active = excluded.Active;
+-- proc p_Templates_delete(@id uniqueidentifier)
+DELETE FROM Templates WHERE Id = @id;
+-- The invoices that name the template (the editor's Invoices tab).
+-- proc p_Templates_GetInvoices(@id uniqueidentifier)
+SELECT i.* FROM Items i WHERE i.TemplateId = @id ORDER BY i.DocId DESC;
+-- proc p_Template_GetInvoices(@id uniqueidentifier)
+SELECT i.* FROM Items i WHERE i.TemplateId = @id ORDER BY i.DocId DESC;
+-- A template's line written to an invoice: the standard columns, then (same id) the user-defined ones.
+-- proc p_Accounting_Add(@Id uniqueidentifier, @ItemId uniqueidentifier, @Account nvarchar, @Amount decimal, @Text nvarchar)
+INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text)
+VALUES (@Id, @ItemId, (SELECT coalesce(max(LineNo), 0) + 1 FROM Accounting WHERE ItemId = @ItemId), @Account, coalesce(@Amount, 0), coalesce(@Text, ''));
+-- proc p_Accounting_Add_UserDefined(@Id uniqueidentifier, @OwnerName nvarchar, @sortid int)
+UPDATE Accounting SET OwnerName = coalesce(@OwnerName, ''), sortid = @sortid WHERE Id = @Id;
+-- The flow profile a template gives the invoice.
+-- proc p_Templates_updateflowprofileid(@id uniqueidentifier, @flowprofileid uniqueidentifier)
+UPDATE Items SET FlowProfileId = @flowprofileid WHERE Id = @id;

@@ -21,3 +21,13 @@ CREATE TABLE ListTemplates (
   Profile UNIQUEIDENTIFIER COLLATE NOCASE, UserId UNIQUEIDENTIFIER COLLATE NOCASE, VendorNo NVARCHAR(50), UseAmount BIT NOT NULL DEFAULT 0,
   Created DATETIME
 );
+
+-- Accounting templates (008 AccountingTemplatesClass): a creditor's standard accounting, flow and limits; the lines come
+-- from the custom-list template it names (AccountingTemplate). An invoice names the template chosen for it.
+CREATE TABLE Templates (
+  Id UNIQUEIDENTIFIER COLLATE NOCASE PRIMARY KEY, Created DATETIME, Name NVARCHAR(200), CreditorNumber NVARCHAR(50), CreditorName NVARCHAR(200),
+  Amount DECIMAL(18,2) DEFAULT 0, FlowProfileId UNIQUEIDENTIFIER COLLATE NOCASE, AutoApprove BIT NOT NULL DEFAULT 0,
+  StartDate DATETIME, EndDate DATETIME, Private BIT NOT NULL DEFAULT 0, AccountingTemplate UNIQUEIDENTIFIER COLLATE NOCASE,
+  Active BIT NOT NULL DEFAULT 1, CreatedBy NVARCHAR(200), OnlyLineCopy BIT NOT NULL DEFAULT 0
+);
+ALTER TABLE Items ADD COLUMN TemplateId UNIQUEIDENTIFIER COLLATE NOCASE;
