@@ -1,6 +1,4 @@
 using System;
-using System.Collections.Generic;
-using System.Data;
 using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
@@ -9,38 +7,42 @@ using Syveza.Tests.Shared;
 using static Syveza.Tests.Shared.Ui;
 using Xunit;
 using AccountingTemplateEntity = Syveza.Entities.AccountingTemplate;
+using AccountingTemplatesClass = global::BFOnline.AccountingTemplate.Library.AccountingTemplatesClass;
 
 namespace SyveZa.BFOnline.AccountingTemplate.Tests
 {
-    public class TemplateEditorTests
+    /// <summary>The accounting-template editor, list and combo against the server stand-in, fresh data for each test.</summary>
+    public class TemplateEditorTests : IDisposable
     {
-        private static readonly string[] Columns = { "id", "Created", "Name", "CreditorNumber", "CreditorName", "Amount", "FlowProfileId", "AutoApprove", "StartDate", "EndDate", "Private", "AccountingTemplate", "Active", "CreatedBy", "OnlyLineCopy" };
-        private readonly FakeApi Api = FakeApi.Instance;
-        private readonly Session S;
+        private readonly ServerFixture _server = new ServerFixture();
+        private Session S;
 
         public TemplateEditorTests()
         {
-            S = FakeApi.SignIn();
-            Api.Answers.Clear();
-            Api.Json.Clear();
-            lock (Api.Bodies) Api.Bodies.Clear();
-            S.AccessControl.ClearCache();
-            S.Configuration.ClearCache();
-            Api.Answers["p_GetUserPermissions"] = FakeApi.Table(new[] { "SecurityCreate", "SecurityDelete", "SecurityExecute", "SecurityRead", "SecurityWrite", "KeyValue", "ObjectId" },
-                new object[] { "1", "1", "1", "1", "1", "TEMPLATES", DBNull.Value });
+            S = _server.SignIn();
         }
 
-        private static object[] Row(string name, string vendor, bool active, int startDays, int endDays)
+        public void Dispose()
         {
-            return new object[] { Guid.NewGuid().ToString(), DBNull.Value, name, vendor, "Vendor", "100", DBNull.Value, "False",
-                DateTime.Today.AddDays(startDays).ToString("s"), DateTime.Today.AddDays(endDays).ToString("s"), "False", DBNull.Value, active.ToString(), "tester", "False" };
+            S.Invoices.ClearAllCache();
+            S.Users.CurrentUser = null;
+            _server.Dispose();
+        }
+
+        private void Store(string name, string vendor, bool active, int startDays, int endDays)
+        {
+            new AccountingTemplatesClass(S, false).Save(new AccountingTemplateEntity(ref S)
+            {
+                Name = name, CreditorNumber = vendor, CreditorName = "Vendor", Amount = 100, Active = active,
+                StartDate = DateTime.Today.AddDays(startDays), EndDate = DateTime.Today.AddDays(endDays),
+            });
         }
 
         [Fact]
         public void AnEditedTemplateAsksBeforeClosingAndSavesItsHeaderOnCtrlS()
         {
             var form = new frmAccountingTemplate();
-            form.Initialize(new AccountingTemplateEntity(ref SharedSession.Session) { Name = "Rent", CreditorNumber = "V1" });
+            form.Initialize(new AccountingTemplateEntity(ref S) { Name = "Rent", CreditorNumber = "5001" });
             form.Show();
             var control = Get<ctrlAccountingTemplate>(form, "ctlAccTemplate");
             Assert.False(control.ChangesMade());
@@ -49,21 +51,23 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
 
             Get<TextBox>(control, "txtName").Text = "Rent 2";
             Assert.True(control.ChangesMade());
-            Assert.Contains("TEMPLATE_CHANGES_MADE_CAPTION", Assert.Single(Dialogs(() => Raise(form, "OnKeyDown", new KeyEventArgs(Keys.Escape)))));
+            Assert.Contains(S.Translate.GetText("TEMPLATE_CHANGES_MADE_CAPTION"), Assert.Single(Dialogs(() => Raise(form, "OnKeyDown", new KeyEventArgs(Keys.Escape)))));
             Assert.True(form.Visible);
-            Assert.Empty(Api.Calls("p_templates_updateV3"));
+            Assert.Empty(new AccountingTemplatesClass(S, false).Items());
 
             Raise(form, "OnKeyDown", new KeyEventArgs(Keys.Control | Keys.S));
-            var sent = Api.Calls("p_templates_updateV3").Single()["Parameters"].ToDictionary(p => p["parameterName"].ToString(), p => p["Value"]);
-            Assert.Equal("Rent 2", sent["@Name"].ToString());
-            Assert.Equal(0, (double)sent["@Amount"]);
+            var saved = Assert.Single(new AccountingTemplatesClass(S, false).Items());
+            Assert.Equal("Rent 2", saved.Name);
+            Assert.Equal(0, saved.Amount);
             Assert.False(form.Visible);
         }
 
         [Fact]
         public void TheSearchListShowsTheActiveTemplatesAndHandsOverTheChosenOne()
         {
-            Api.Answers["p_templates_get"] = FakeApi.Table(Columns, Row("Rent", "V1", true, -1, 1), Row("Old rent", "V1", true, -10, -1), Row("Power", "V2", true, -1, 1));
+            Store("Rent", "V1", true, -1, 1);
+            Store("Old rent", "V1", true, -10, -1);
+            Store("Power", "V2", true, -1, 1);
             var form = new frmAccountingTemplates();
             form.Initialize(true, "V1");
             form.Show();
@@ -78,11 +82,10 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
         [Fact]
         public void TheTemplateComboOffersABlankAndTheValidTemplatesOfTheInvoiceCreditor()
         {
-            Api.Answers["p_templates_get"] = FakeApi.Table(Columns, Row("Rent", "v1", true, -1, 1), Row("Inactive", "V1", false, -1, 1), Row("Power", "V2", true, -1, 1));
-            var invoice = new DataTable();
-            invoice.Columns.Add("KreditorNo");
-            invoice.Rows.Add("V1");
-            S.Invoices.CurrentRow = invoice.Rows[0];
+            Store("Rent", "5001", true, -1, 1);
+            Store("Inactive", "5001", false, -1, 1);
+            Store("Power", "5002", true, -1, 1);
+            S.Invoices.CurrentRow = S.Invoices.GetItemRow(new Guid("88888888-0000-0000-0000-000000001004"));
             var combo = new ctrlCBOAccountingTemplate();
             combo.Initialize();
             combo.LoadTemplates(Syveza.Enumerations.CollectionLoadOption.ForceReload);

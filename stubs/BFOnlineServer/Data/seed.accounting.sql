@@ -20,11 +20,11 @@ UPDATE ListColumns SET Selective = 1 WHERE Id = 'cccccccc-0000-0000-0000-0000000
 -- The accounting lines can be saved as a template and one applied (custom-list templates).
 UPDATE ListProfiles SET UseTemplate = 1 WHERE Name = 'Kontering';
 
--- Accounting templates: the Templates menu, a template field on the invoice (choosing one fills the accounting lines),
--- and the template's flow started at once.
+-- Accounting templates: the Templates menu, a template field on the invoice in the folders beside the inbox (choosing
+-- one fills the accounting lines), and the template's flow started at once.
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('AllowTemplates', '1'), ('Flow_Autostart', '1');
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
-  SELECT column1, 'TemplateId', 'Template', 'CBOTEMPL', 0, 12, 0, 'LEFT' FROM (VALUES ('INBOX'), ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
+  SELECT column1, 'TemplateId', 'Template', 'CBOTEMPL', 0, 12, 0, 'LEFT' FROM (VALUES ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
 -- Custom-list templates may be made public (for the accounting templates to use).
 INSERT INTO Features (Id, KeyValue, Name) VALUES (newid(), 'CUSTOMLIST_TEMPLATE_PUBLIC', 'CUSTOMLIST_TEMPLATE_PUBLIC');
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
