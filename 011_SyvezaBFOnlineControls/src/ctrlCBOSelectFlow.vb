@@ -57,13 +57,14 @@ Public Class ctrlCBOSelectFlow
     Private Sub CboFlow_DropDown(sender As System.Object, e As System.EventArgs) Handles CboFlow.DropDown
         If SharedSession.Session.Configuration.GetKeyValue("FlowProfileTree") = "1" Then
             ' The list closes and the tree opens once the combo has ended the click (under Mono a
-            ' dialog shown inside this event leaves the combo handling the click on a stale list).
-            CboFlow.DroppedDown = False
+            ' dialog shown inside this event leaves the combo handling the click on a stale list,
+            ' and the list is shown only after this event).
             BeginInvoke(New MethodInvoker(AddressOf ShowFlowTree))
         End If
     End Sub
 
     Private Sub ShowFlowTree()
+        CboFlow.DroppedDown = False
         Dim flowtree As New frmStepflowprofilesTree
         flowtree.Initialize()
         If flowtree.ShowDialog(Me) = DialogResult.OK Then

@@ -242,7 +242,6 @@ Partial Class ctrlField
         Me.cboFlow.AllowAddNew = False
         Me.cboFlow.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboFlow.AutoSize = True
         Me.cboFlow.Location = New System.Drawing.Point(3, 316)
         Me.cboFlow.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.cboFlow.Name = "cboFlow"

@@ -113,4 +113,30 @@ Public Class DocumentsTests
         Assert.Equal(Today.AddDays(45), row("Forfalds_dato"))
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>Issue 16: the invoice's own flow field lies inside the field panel; a flow chosen with its "..." button is saved with the invoice.</summary>
+    <Fact>
+    Public Sub AFlowChosenInTheInvoicesFlowFieldIsSavedWithTheInvoice()
+        Open(1003)
+        Dim flow = Fields()("FlowProfileId").cboFlow
+        Assert.True(flow.Visible)
+        Assert.InRange(flow.Right, 1, flow.Parent.ClientSize.Width)
+        Dim standard = S.Flow.GetStepFlowProfiles().Single(Function(p) p.Name = "Standard")
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Name = "frmFlowSelector")
+                               If f Is Nothing Then Return
+                               t.Dispose()
+                               Dim dg = CType(f.Controls.Find("FlowAll", True).Single().Controls.Find("dg", True).Single(), DataGridView)
+                               dg.CurrentCell = dg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "Standard").Cells(1)
+                               CType(f.Controls.Find("btnOk", True).Single(), Button).PerformClick()
+                           End Sub
+        t.Start()
+        CType(flow.Controls.Find("btnFlow", True).Single(), Button).PerformClick()
+        Dim grid = CType(M.ctrlMainContents.cInvoicing.cList.Controls.Find("dg", True).Single(), Infragistics.Win.UltraWinGrid.UltraGrid)
+        grid.ActiveRow = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = 1002)
+        Application.DoEvents()
+        Assert.Equal(standard.Id, S.Invoices.GetItemRow(Id(1003))("FlowProfileId"))
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class

@@ -12,8 +12,9 @@ Public Class DocumentsListTests
     Private Screen As Form
     Private List As ctrlDataList
 
-    Private Sub Open(login As String, password As String, view As String)
-        Server.SignIn(login, password)
+    Private Sub Open(login As String, password As String, view As String, Optional serial As String = "10001")
+        Screen?.Dispose()
+        Server.SignIn(login, password, serial)
         Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1200, 700)}
         Dim tree As New ctrlMenuTree With {.Dock = DockStyle.Left, .SelectedViewName = view}
         List = New ctrlDataList With {.Dock = DockStyle.Fill}
@@ -149,7 +150,7 @@ Public Class DocumentsListTests
             f.Initialize("INBOX")
             f.Show()
             Dim lw = f.FieldSorter.lw
-            Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "PaymentDate", "Belob", "CurrencyCode", "IsCreditNote", "Note", "Forfalds_dato"},
+            Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "PaymentDate", "Belob", "CurrencyCode", "IsCreditNote", "Note", "Forfalds_dato", "FlowProfileId"},
                          lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
             Dim press = Sub(k As Keys) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lw, {New KeyEventArgs(k)})
             lw.Items(0).Selected = True
@@ -164,6 +165,49 @@ Public Class DocumentsListTests
         s.InvoiceFields.ClearCache()
         Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "Forfalds_dato", "PaymentDate"},
                      s.Invoices.GetInvoiceEditFields("INBOX").Take(7).Select(Function(x) x.ColumnName).ToArray())
+        Assert.Empty(Server.Errors)
+    End Sub
+
+    ''' <summary>Picks the company in the move dialog of Move documents; the text of the message box that follows, if one does.</summary>
+    Private Function MoveTo(serial As String) As String
+        Dim shown As String = Nothing
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Modal)
+                               If f Is Nothing Then Return
+                               Dim pick = f.Controls.OfType(Of ComboBox).SingleOrDefault()
+                               If pick IsNot Nothing Then
+                                   pick.SelectedValue = serial
+                                   CType(f.AcceptButton, Button).PerformClick()
+                               Else
+                                   t.Dispose()
+                                   shown = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                   f.Close()
+                               End If
+                           End Sub
+        t.Start()
+        List.btnMoveDocuments.PerformClick()
+        t.Dispose()
+        Return shown
+    End Function
+
+    ''' <summary>Issue 16 job 11: Move documents sends the invoice, with its document and accounting, into the inbox of the invoice company picked; a contract archive picked is refused with the server's reason.</summary>
+    <Fact>
+    Public Sub MoveDocumentsSendsTheInvoiceToTheInvoiceCompanyPicked()
+        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Pick(1001)
+        Assert.True(List.btnMoveDocuments.Visible)
+        Assert.Equal("1001: Fjord Kontrakter - Contracts is not an invoice company." & Environment.NewLine, MoveTo("20001"))
+        Assert.Equal({1003, 1002, 1001}, Listed())
+        Assert.Null(MoveTo("10002"))
+        Assert.Equal({1003, 1002}, Listed())
+        Assert.Null(SharedSession.Session.Invoices.GetItemRow(Id(1001)))
+
+        Open(Server.Anna, Server.AnnaPassword, "INBOX", "10002")
+        Assert.Equal({1}, Listed())
+        Dim moved = SharedSession.Session.Invoices.GetItemRow(Id(1001))
+        Assert.Equal({"F-2024-118", Server.Anna}, {moved("InvoiceNo"), moved("Owner")})
+        Assert.Equal("invoice-1001.pdf", SharedSession.Session.Invoices.GetDocumentList(Id(1001)).Single().OrgFilename)
         Assert.Empty(Server.Errors)
     End Sub
 End Class

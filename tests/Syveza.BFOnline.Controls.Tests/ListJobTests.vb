@@ -16,7 +16,7 @@ Public Class ListJobTests
 
     Private Sub Open(login As String, password As String, view As String)
         Server.SignIn(login, password)
-        Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1200, 700)}
+        Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1600, 700)}
         Dim tree As New ctrlMenuTree With {.Dock = DockStyle.Left, .SelectedViewName = view}
         List = New ctrlDataList With {.Dock = DockStyle.Fill}
         Screen.Controls.Add(List)

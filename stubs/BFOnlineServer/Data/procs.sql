@@ -98,11 +98,12 @@ SELECT i.*, (SELECT count(*) FROM Owners o WHERE o.DocumentId = i.Id) AS Antal F
 -- The invoice fields the program edits; each parameter is filled from the row column of its name.
 -- A contract's fields too; a contract made in the archive's editor (002 ItemDetails.Create)
 -- comes with a new id and is added, with the next document and contract numbers.
--- proc p_SaveItemRow(@Id uniqueidentifier, @Kreditor nvarchar, @KreditorNo nvarchar, @InvoiceNo nvarchar, @InvoiceDate datetime, @PaymentDate datetime, @Forfalds_dato datetime, @Belob decimal, @CurrencyCode nvarchar, @IsCreditNote bit, @Note nvarchar, @DocumentType int, @ContractNo nvarchar, @VendorName nvarchar, @Description nvarchar, @StartDate datetime, @ExpireDate datetime, @RenegotiationDate datetime, @TerminationDate datetime, @ContractValue decimal)
+-- proc p_SaveItemRow(@Id uniqueidentifier, @Kreditor nvarchar, @KreditorNo nvarchar, @InvoiceNo nvarchar, @InvoiceDate datetime, @PaymentDate datetime, @Forfalds_dato datetime, @Belob decimal, @CurrencyCode nvarchar, @IsCreditNote bit, @Note nvarchar, @DocumentType int, @FlowProfileId uniqueidentifier, @ContractNo nvarchar, @VendorName nvarchar, @Description nvarchar, @StartDate datetime, @ExpireDate datetime, @RenegotiationDate datetime, @TerminationDate datetime, @ContractValue decimal)
 INSERT OR IGNORE INTO Items (Id, DocId, Created, ContractId)
   SELECT @Id, coalesce(max(DocId), 0) + 1, getdate(), CASE WHEN @ContractNo IS NOT NULL THEN coalesce(max(ContractId), 0) + 1 END FROM Items HAVING @Id IS NOT NULL;
 UPDATE Items SET Kreditor = @Kreditor, KreditorNo = @KreditorNo, InvoiceNo = @InvoiceNo, InvoiceDate = @InvoiceDate, PaymentDate = @PaymentDate, Forfalds_dato = @Forfalds_dato,
-       Belob = @Belob, CurrencyCode = @CurrencyCode, IsCreditNote = coalesce(@IsCreditNote, 0), Note = @Note, DocumentType = coalesce(@DocumentType, 0)
+       Belob = @Belob, CurrencyCode = @CurrencyCode, IsCreditNote = coalesce(@IsCreditNote, 0), Note = @Note, DocumentType = coalesce(@DocumentType, 0),
+       FlowProfileId = nullif(@FlowProfileId, '00000000-0000-0000-0000-000000000000')
  WHERE Id = @Id;
 UPDATE Items SET ContractNo = @ContractNo, VendorName = @VendorName, Description = @Description, StartDate = @StartDate, ExpireDate = @ExpireDate,
        RenegotiationDate = @RenegotiationDate, TerminationDate = @TerminationDate, ContractValue = @ContractValue

@@ -52,6 +52,17 @@ UPDATE MenuItems SET parent = NULL, sortorder = 1 WHERE action = 'ALL';
 INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'MERGE_DOCUMENTS', 'MERGE_DOCUMENTS', 3);
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'MERGE_DOCUMENTS';
+-- The invoice's own flow, chosen in its fields.
+INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
+  SELECT column1, 'FlowProfileId', 'Flow', 'CBOFLOW', 0, 12, 0, 'LEFT' FROM (VALUES ('INBOX'), ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
+-- Moving invoices to another company: on for Nordlys; the administrators may, in every folder.
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('INTERCOMPANY_MOVEDOCUMENTS', '1');
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'INTERCOMPANY_MOVEDOCUMENTS', 'INTERCOMPANY_MOVEDOCUMENTS', 3),
+  (newid(), 'INTERCOMPANY_MOVEDOCUMENTSBUTTON', 'INTERCOMPANY_MOVEDOCUMENTSBUTTON', 0);
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN MenuItems m WHERE f.KeyValue = 'INTERCOMPANY_MOVEDOCUMENTS';
+INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'INTERCOMPANY_MOVEDOCUMENTSBUTTON';
 -- database: server
 -- Nordlys exports its invoices to e-conomic.
 INSERT INTO CustomerIntegrations (CustomerId, IntegrationType, DocumentType, Name) VALUES ('11111111-0000-0000-0000-000000010001', 2, 0, 'ECONOMIC');
@@ -75,3 +86,41 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
   ('VALIDATION_INVOICENO_MISSING', 'UK', 'The invoice number is missing.'),
   ('VALIDATION_CREDITOR_MISSING', 'UK', 'No creditor is chosen.'),
   ('VALIDATION_AMOUNT_MISSING', 'UK', 'The amount is missing.');
+-- Nordlys' second invoice company (Aarhus), for the invoices moved there.
+INSERT INTO Customers (Id, Number, Name, DisplayName, Serial, CvrNumber, EAN, Active, DbType, Paid, MissingPaymentDate, DeactivationDate, MissingInvoices) VALUES
+  ('11111111-0000-0000-0000-000000010002', 10002, 'Nordlys A/S', 'Nordlys A/S - Invoices Aarhus', '10002', '31415926', '5790000000002', 1, 0, 0, date('now', '+3 days'), date('now', '+5 days'), '[880412]');
+INSERT INTO UserCompanies (UserId, CustomerId, IsAdmin, IsFavorite) VALUES ('22222222-0000-0000-0000-000000000001', '11111111-0000-0000-0000-000000010002', 1, 0);
+
+-- database: 10002
+-- Its documents lie in the stand-in's FTP folder beside Nordlys' own (DocumentFolder.cs), so a moved invoice keeps its file.
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('DBTYPE', 'INVOICE'), ('DefaultLanguage', 'UK'), ('DefaultCurrency', 'DKK'), ('treeitem_rowcount', '0'),
+  ('START_TREE_NODE', '55555555-0000-0000-0000-000000100001'), ('FTPCONNECTION_ENGINE', '0'), ('USE_API_FILETRANSFER', '0'), ('FTPTimeout', '20000'),
+  ('FTPAddress', ''), ('BaseFolder', ''), ('BASESUBFOLDER', '/'), ('BaseFolderUid', 'nordlys'), ('BaseFolderPwd', 'Ftp-2024!');
+INSERT INTO Users (Id, UserId, UserLogin, DisplayName, Email, MaxApprove) VALUES
+  ('33333333-0000-0000-0000-000000100001', '22222222-0000-0000-0000-000000000001', 'anna@nordlys.example', 'Anna Berg', 'anna@nordlys.example', 50000);
+INSERT INTO UserGroups (Id, Name, Description) VALUES ('44444444-0000-0000-0000-000000100001', 'Administrators', 'All rights');
+INSERT INTO UserGroupMembers (GroupId, UserId) VALUES ('44444444-0000-0000-0000-000000100001', '33333333-0000-0000-0000-000000100001');
+INSERT INTO MenuItems (id, parent, menutype, label, action, Query, CountQuery, sortorder, Countable) VALUES
+  ('55555555-0000-0000-0000-000000100000', NULL, 'FOLDER', 'Invoices', 'INVOICES', 'SELECT i.* FROM Items i WHERE 0 = 1', NULL, 0, 0),
+  ('55555555-0000-0000-0000-000000100001', '55555555-0000-0000-0000-000000100000', 'LIST', 'Inbox', 'INBOX',
+   'SELECT i.* FROM Items i WHERE i.FlowStatus IN (0, 1, 3) AND i.Id IN (SELECT DocumentId FROM Owners WHERE UserLogin = ''%LOGIN%'') ORDER BY i.DocId DESC', NULL, 1, 1),
+  ('55555555-0000-0000-0000-000000100002', '55555555-0000-0000-0000-000000100000', 'LIST', 'All invoices', 'ALL', 'SELECT i.* FROM Items i WHERE i.FlowStatus <> 6 ORDER BY i.DocId DESC', NULL, 2, 1);
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, column1, column2 FROM (VALUES ('ADMIN', 0), ('Accounting', 0), ('VIEW', 3), ('ACCEPT', 3), ('DECLINE', 3));
+INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
+  SELECT '44444444-0000-0000-0000-000000100001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN (SELECT id FROM MenuItems UNION ALL SELECT NULL) m;
+INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
+  SELECT v.column1, f.column1, f.column2, f.column3, f.column4, f.column5, 1, f.column6 FROM (VALUES ('INBOX'), ('ALL')) v
+   CROSS JOIN (VALUES ('DocId', 'Doc. no.', 'NUMERIC', 1, 1, 'RIGHT'), ('Kreditor', 'Creditor', 'TEXT', 0, 2, 'LEFT'), ('KreditorNo', 'Creditor no.', 'TEXT', 0, 3, 'LEFT'),
+     ('InvoiceNo', 'Invoice no.', 'TEXT', 0, 4, 'LEFT'), ('InvoiceDate', 'Invoice date', 'DATE', 0, 5, 'LEFT'), ('Belob', 'Amount', 'MONEY', 0, 6, 'RIGHT'),
+     ('CurrencyCode', 'Currency', 'CURRENCY', 0, 7, 'LEFT')) f;
+-- Its accounting lines, as Nordlys keeps them.
+INSERT INTO Accounts (AccountNo, AccountName) VALUES ('2200', 'Office supplies'), ('2750', 'Electricity and heating'), ('3100', 'Furniture');
+INSERT INTO DocumentTypes (Id, Name, Label, DefaultListProfile) VALUES (0, 'INVOICE', 'Invoice', 'Kontering');
+INSERT INTO ListProfiles (Id, Name, UpSertProc, DeleteProc, ValidateProc, SelectSQL) VALUES
+  ('cccccccc-0000-0000-0000-000000000001', 'Kontering', 'p_Accounting_Upsert', 'p_Accounting_Delete', '',
+   'SELECT Id, ItemId, LineNo, Account, Amount, Text, OwnerName FROM Accounting WHERE ItemId = ''$ObjectId$'' ORDER BY LineNo');
+INSERT INTO ListColumns (Id, ListProfileId, Columnname, caption, DataType, DisplayIndex, Visible, Readonly, mandatory, DefaultValue, LookupListSQL, LookupListReturnColumnName, LookupListSearchColumns)
+  SELECT newid(), 'cccccccc-0000-0000-0000-000000000001', column1, column2, column3, column4, column5, column6, column7, column8, column9, column10, column11 FROM (VALUES
+    ('Id', 'Id', 3, 0, 0, 1, 0, '$NewId$', '', '', ''), ('ItemId', 'Invoice', 3, 1, 0, 1, 0, '$ObjectId$', '', '', ''), ('LineNo', 'Line', 0, 2, 1, 1, 0, '', '', '', ''),
+    ('Account', 'Account', 2, 3, 1, 0, 1, '', 'SELECT AccountNo, AccountName FROM Accounts ORDER BY AccountNo', 'AccountNo', 'AccountNo,AccountName'),
+    ('Amount', 'Amount', 1, 4, 1, 0, 1, '', '', '', ''), ('Text', 'Text', 2, 5, 1, 0, 0, '', '', '', ''));
