@@ -205,6 +205,8 @@ namespace DevExpress.XtraEditors
     {
         public SimpleButton()
         {
+            // Drawn in its own (system button) colours, not its parent's, unless its appearance or the code sets them.
+            BackColor = SystemColors.Control; ForeColor = SystemColors.ControlText;
             Appearance = new AppearanceObject(); DX.Hook(Appearance, this);
             ImageOptions.Changed = () => Image = ImageOptions.Resolve();
             UseVisualStyleBackColor = true;

@@ -1,9 +1,10 @@
 // Stand-in for DevExpress WinForms (not the vendor's code): DevExpress.XtraLayout. A LayoutControl is
 // a panel whose controls keep the places the designer gave them; when the panel is resized, the
 // items that reach the right (bottom) edge of their group, or stand left of (above) fixed-size items
-// that do, grow or move with it, and their controls follow. An item's Visibility shows or hides its
-// control; captions, label items and separators are painted by the panel. Only the members the
-// program uses.
+// that do, grow or move with it, and their controls follow. An item is at least as large as its
+// control's minimum size (the items beyond it move on; scroll bars show when they no longer fit), and
+// a control stands beside its caption. An item's Visibility shows or hides its control; captions,
+// label items and separators are painted by the panel. Only the members the program uses.
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -144,6 +145,7 @@ namespace DevExpress.XtraLayout
             get { return control; }
             set { control = value; var o = Owner; if (value != null && o != null && value.Parent == null) o.Controls.Add(value); }
         }
+        public LayoutControlItem() { Padding = new Utils.Padding(2); }
         public ContentAlignment ControlAlignment { get; set; }
         public HorzAlignment ContentHorzAlignment { get; set; }
         public VertAlignment ContentVertAlignment { get; set; }
@@ -205,6 +207,8 @@ namespace DevExpress.XtraLayout
             get { return root; }
             set { root = value; if (value != null) value.owner = this; snapped = false; }
         }
+        bool scrollBars = true;
+        public override bool AutoScroll { get { return base.AutoScroll; } set { scrollBars = value; if (!value) base.AutoScroll = false; } }
         public bool AllowCustomization { get; set; } = true;
         public OptionsCustomizationForm OptionsCustomizationForm { get; } = new OptionsCustomizationForm();
         public OptionsFocus OptionsFocus { get; } = new OptionsFocus();
@@ -246,6 +250,14 @@ namespace DevExpress.XtraLayout
                 i.Snapshot();
                 if (i is LayoutControlItem ci && ci.Control != null) ci.controlDesign = ci.Control.Bounds;
             }
+            // As in the real control, an item's control stands beside its caption: a designer's place under the caption gives way.
+            var o = Origin();
+            foreach (var ci in root.AllItems().OfType<LayoutControlItem>().Where(i => i.Control != null && CaptionWidth(i) > 0))
+            {
+                int left = o.X + ci.design.X + ci.Spacing.Left + ci.Padding.Left + CaptionWidth(ci), right = o.X + ci.design.Right - ci.Spacing.Right - ci.Padding.Right;
+                var d = ci.controlDesign;
+                if (d.X < left) ci.Control.Bounds = ci.controlDesign = new Rectangle(left, d.Y, Math.Min(d.Width, right - left), d.Height);
+            }
             snapped = true;
         }
         protected override void OnLayout(LayoutEventArgs levent)
@@ -253,8 +265,15 @@ namespace DevExpress.XtraLayout
             base.OnLayout(levent);
             if (root == null || !initialized || updating > 0) return;
             if (!snapped) Snapshot();
-            Arrange(root, Point.Empty, ClientSize.Width - designSize.Width, ClientSize.Height - designSize.Height);
+            int dW = ClientSize.Width - designSize.Width, dH = ClientSize.Height - designSize.Height;
+            var need = Arrange(root, AutoScrollPosition, dW, dH) + designSize;
+            // Scroll bars show when the items need more room than the control has; a vertical one takes its width from the items.
+            if (scrollBars && need.Height > ClientSize.Height) need = Arrange(root, AutoScrollPosition, dW - SystemInformation.VerticalScrollBarWidth, dH) + designSize + new Size(SystemInformation.VerticalScrollBarWidth, 0);
+            bool scroll = scrollBars && (need.Width > ClientSize.Width || need.Height > ClientSize.Height);
+            if (scroll != base.AutoScroll) { base.AutoScroll = scroll; base.OnLayout(levent); }
         }
+        protected override void OnScroll(ScrollEventArgs se) { base.OnScroll(se); PerformLayout(); Invalidate(); }
+        protected override void OnHandleCreated(EventArgs e) { base.OnHandleCreated(e); if (base.AutoScroll) PerformLayout(); }
         /// <summary>With AutoSize the control wants its designed size, taller by what its items' minimum heights ask beyond their designed heights.</summary>
         public override Size GetPreferredSize(Size proposedSize)
         {
@@ -292,13 +311,28 @@ namespace DevExpress.XtraLayout
             if (max > 0 && max <= size) return false;
             return horizontal || GrowsVertically(i);
         }
-        void Arrange(LayoutControlGroup group, Point offset, int dW, int dH)
+        /// <summary>An item is at least as large as its control's minimum size asks; the edges beyond it move on.</summary>
+        static void Push(List<BaseLayoutItem> items, Dictionary<int, int> shifts, bool horizontal)
+        {
+            foreach (var i in items.OrderBy(i => horizontal ? i.design.Right : i.design.Bottom))
+            {
+                if (!(i is LayoutControlItem ci) || ci.Control == null || !i.IsShown) continue;
+                int a = horizontal ? i.design.Left : i.design.Top, b = horizontal ? i.design.Right : i.design.Bottom;
+                int min = horizontal ? ci.Control.MinimumSize.Width : ci.Control.MinimumSize.Height;
+                int need = min + (b - a) - (horizontal ? ci.controlDesign.Width : ci.controlDesign.Height) - (b + shifts[b] - a - shifts[a]);
+                if (min > 0 && need > 0) foreach (var e in shifts.Keys.Where(e => e >= b).ToList()) shifts[e] += need;
+            }
+        }
+        /// <summary>Places a group's items; returns how much the items' extent has grown beyond the designer's.</summary>
+        Size Arrange(LayoutControlGroup group, Point offset, int dW, int dH)
         {
             var items = group.Items.Where(i => i.snapped).ToList();
-            if (items.Count == 0) return;
+            if (items.Count == 0) return Size.Empty;
             // The items' own extent, not the group's size, marks the edges (a group's padding is not known here).
-            var hs = EdgeShifts(items, items.Max(i => i.design.Right), dW, true);
-            var vs = EdgeShifts(items, items.Max(i => i.design.Bottom), dH, false);
+            int right = items.Max(i => i.design.Right), bottom = items.Max(i => i.design.Bottom);
+            var hs = EdgeShifts(items, right, dW, true);
+            var vs = EdgeShifts(items, bottom, dH, false);
+            Push(items, hs, true); Push(items, vs, false);
             foreach (var i in items)
             {
                 int x1 = i.design.Left + hs[i.design.Left], x2 = i.design.Right + hs[i.design.Right];
@@ -318,15 +352,24 @@ namespace DevExpress.XtraLayout
                     if (ci.Control.Bounds != r) ci.Control.Bounds = r;
                 }
             }
+            return new Size(hs[right], vs[bottom]);
         }
         /// <summary>Where item coordinates start in this control: found from an item whose control has a place.</summary>
         Point Origin()
         {
             if (root == null) return Point.Empty;
-            var ci = root.AllItems().OfType<LayoutControlItem>().FirstOrDefault(i => i.Control != null && i.snapped && i.Parent == root);
-            if (ci == null) return new Point(12, 12);
-            var textW = ci.TextVisible && ci.TextLocation != Locations.Top && ci.Text.Length > 0 ? ci.TextSize.Width + ci.TextToControlDistance : 0;
-            return new Point(ci.controlDesign.X - ci.design.X - textW - 2, ci.controlDesign.Y - ci.design.Y - 2);
+            var items = root.AllItems().OfType<LayoutControlItem>().Where(i => i.Control != null && i.snapped && i.Parent == root).ToList();
+            // Items without a caption tell it best: a control stands just inside its item's spacing and padding, or further in when aligned.
+            var plain = items.Where(i => !i.TextVisible || i.Text.Length == 0).ToList();
+            if (plain.Count == 0) plain = items.Take(1).ToList();
+            if (plain.Count == 0) return new Point(12, 12);
+            return new Point(plain.Min(ci => ci.controlDesign.X - ci.design.X - ci.Spacing.Left - ci.Padding.Left - CaptionWidth(ci)), plain.Min(ci => ci.controlDesign.Y - ci.design.Y - ci.Spacing.Top - ci.Padding.Top));
+        }
+        /// <summary>The room a caption left of its control takes, with the distance to the control.</summary>
+        int CaptionWidth(LayoutControlItem ci)
+        {
+            if (!ci.TextVisible || ci.Text.Length == 0 || ci.TextLocation == Locations.Top) return 0;
+            return (ci.TextSize.Width > 0 ? ci.TextSize.Width : TextRenderer.MeasureText(ci.Text, ci.AppearanceItemCaption.Font ?? Font).Width) + ci.TextToControlDistance;
         }
         protected override void OnPaint(PaintEventArgs e)
         {

@@ -49,10 +49,11 @@ namespace SyveZa.BatchFlow4.Interface.Controls
             foreach (UserAttachment attachment in userAttachments)
             {
                 UserAttachment row = attachment;
-                var chkCompany = new CheckEdit() { Text = row.companyName, Checked = row.isChecked, Location = new Point(0, top + 2), Width = 180 };
-                var lookupRole = new LookUpEdit() { Location = new Point(185, top), Width = 160 };
-                var btnAdd = new SimpleButton() { Text = "+", Location = new Point(350, top), Size = new Size(30, 24) };
-                var btnEdit = new SimpleButton() { Text = "...", Location = new Point(385, top), Size = new Size(30, 24) };
+                // The company's name across the width, its role with the add and edit buttons below it.
+                var chkCompany = new CheckEdit() { Text = row.companyName, Checked = row.isChecked, Location = new Point(0, top + 2), Width = Width - 20 };
+                var lookupRole = new LookUpEdit() { Location = new Point(20, top + 26), Width = Width - 110 };
+                var btnAdd = new SimpleButton() { Text = "+", Location = new Point(Width - 85, top + 26), Size = new Size(30, 24) };
+                var btnEdit = new SimpleButton() { Text = "...", Location = new Point(Width - 50, top + 26), Size = new Size(30, 24) };
                 lookupRole.Properties.ValueMember = "Id";
                 lookupRole.Properties.DisplayMember = "Name";
                 lookupRole.Properties.ShowHeader = false;
@@ -72,7 +73,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 
                 Controls.AddRange(new Control[] { chkCompany, lookupRole, btnAdd, btnEdit });
                 repoItems[row.companyId] = lookupRole;
-                top += 30;
+                top += 56;
             }
         }
 
