@@ -97,16 +97,21 @@ Public Class ToolsTests
         Assert.Equal(File.ReadAllBytes(Path.Combine(stubs, "stubs", "SupportTool", "bin", "Debug", "SupportTool.exe")), File.ReadAllBytes(tool))
         ' The tool started is this process's child and waits for its message to be closed.
         Dim started = 0
-        For Each proc In Directory.GetDirectories("/proc").Where(Function(d) IsNumeric(Path.GetFileName(d)))
-            Try
-                If File.ReadAllText(Path.Combine(proc, "cmdline")).Contains(tool) AndAlso
-                   File.ReadAllText(Path.Combine(proc, "stat")).Split(" "c)(3) = Process.GetCurrentProcess().Id.ToString() Then
-                    Process.GetProcessById(CInt(Path.GetFileName(proc))).Kill()
-                    started += 1
-                End If
-            Catch ex As IOException
-            End Try
-        Next
+        Dim until = Date.Now.AddSeconds(20)
+        ' The child may not have started yet on a busy machine: look again until it has.
+        Do While started = 0 AndAlso Date.Now < until
+            Threading.Thread.Sleep(200)
+            For Each proc In Directory.GetDirectories("/proc").Where(Function(d) IsNumeric(Path.GetFileName(d)))
+                Try
+                    If File.ReadAllText(Path.Combine(proc, "cmdline")).Contains(tool) AndAlso
+                       File.ReadAllText(Path.Combine(proc, "stat")).Split(" "c)(3) = Process.GetCurrentProcess().Id.ToString() Then
+                        Process.GetProcessById(CInt(Path.GetFileName(proc))).Kill()
+                        started += 1
+                    End If
+                Catch ex As IOException
+                End Try
+            Next
+        Loop
         Assert.Equal(1, started)
 
         ' Manuals and Feedback hand the seeded address to the shell, which cannot open an address under
