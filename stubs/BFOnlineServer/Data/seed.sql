@@ -1,11 +1,13 @@
 -- Stand-in seed for the BFOnline server and company databases. "-- database: NAME" starts the SQL for
--- server.db or for the company with that serial (run after schema-server.sql / schema-company.sql).
+-- server.db or for the company with that serial (run after schema-server.sql / schema-company.sql); each
+-- area's seed.AREA.sql follows.
 -- Users and passwords (only the hashes are stored):
 --   anna@nordlys.example / Anna-2024!   administrator in 10001, 20001, 30001
 --   bo@nordlys.example   / Bo-2024!     approver in 10001
 -- Companies: 10001 Nordlys A/S (INVOICE), 20001 Fjord Kontrakter ApS (CONTRACTARCHIVE),
---            30001 Gammel Handel ApS (INVOICE, no longer active). All unpaid: payment due in 3 days,
---            deactivation in 5, inside the program's 0-5 day warning window.
+--            30001 Gammel Handel ApS (INVOICE, no longer active); 10002 Nordlys A/S - Invoices Aarhus (INVOICE,
+--            seed.documents.sql), where invoices are moved to. All unpaid: payment due in 3 days,
+--            deactivation in 5, inside the program's 0-5 day warning window. Other users: seed.profile.sql.
 -- Dates are relative to the day the data is seeded.
 
 -- database: server
