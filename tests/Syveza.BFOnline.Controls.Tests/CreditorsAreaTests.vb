@@ -50,8 +50,9 @@ Public Class CreditorsAreaTests
             Assert.Equal({"Name", "CreditorNumber", "CVR", "Address1", "ZipCode", "City", "PhoneNumber", "PaymentDays", "CurrencyCode",
                           "SplitInvoice_Use", "SplitInvoice_FinanceAccount", "Country", "CountryCode", "Risk"}, shown.Select(Function(c) c.Name))
             Assert.True(shown.Sum(Function(c) c.Width) > dg.ClientSize.Width * 0.9)
-            ' Refresh (as Add and Insert after their dialog) reloads the list the picker was opened with.
-            Dim listed = dg.Rows.Count
+            ' Refresh (as Add and Insert after their dialog) reloads the company's creditors. (The list the
+            ' picker opens with is the session's, which an earlier test's company may have filled.)
+            Dim listed = SharedSession.Session.ApiClient.GetCreditors(Nothing).Count
             CType(picker.Controls.Find("ToolStrip1", True).Single(), ToolStrip).Items("btnUpdate").PerformClick()
             Assert.Equal(shown.Select(Function(c) c.Name), dg.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.Name))
             Assert.Equal(listed, dg.Rows.Count)
