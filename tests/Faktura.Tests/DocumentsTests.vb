@@ -6,22 +6,9 @@ Imports Syveza
 ''' each test: creditor picked, duplicates, attachments, validation and the e-invoice notice.
 ''' </summary>
 Public Class DocumentsTests
-    Implements IDisposable
+    Inherits FreshServerTests
 
-    Private ReadOnly Srv As New Server
-    Private ReadOnly S As Session
-    Private Screen As Form
     Private M As MasterControl_Invoices
-
-    Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
-        S = Srv.SignIn(Server.Anna, Server.AnnaPassword)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Screen?.Dispose()
-        Srv.Dispose()
-    End Sub
 
     Private Shared Function Id(docId As Integer) As Guid
         Return New Guid("88888888-0000-0000-0000-00000000" & docId)
@@ -29,19 +16,16 @@ Public Class DocumentsTests
 
     ''' <summary>The company's workspace on a form, opened on the inbox with the invoice selected.</summary>
     Private Sub Open(docId As Integer)
-        M = New MasterControl_Invoices With {.Visible = False}
-        M.Initialize()
-        M.Visible = True
-        M.MenuTree.SelectDefaultNode()
-        Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1200, 800)}
-        M.Dock = DockStyle.Fill
-        Screen.Controls.Add(M)
-        Screen.Show()
-        Application.DoEvents()
-        Dim grid = CType(M.ctrlMainContents.cInvoicing.cList.Controls.Find("dg", True).Single(), Infragistics.Win.UltraWinGrid.UltraGrid)
+        M = Workspace()
+        Pick(docId)
+        Srv.Errors.Clear()
+    End Sub
+
+    ''' <summary>Makes the invoice the list's active row, as a click does.</summary>
+    Private Sub Pick(docId As Integer)
+        Dim grid = ListGrid(M)
         grid.ActiveRow = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = docId)
         Application.DoEvents()
-        Srv.Errors.Clear()
     End Sub
 
     Private Function Fields() As Dictionary(Of String, ctrlField)
@@ -58,6 +42,17 @@ Public Class DocumentsTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Runs act, which opens the duplicates window, and closes it; the invoices it listed, each as text gives it.</summary>
+    Private Shared Function DublicatesListed(act As Action, text As Func(Of ListViewItem, String)) As String()
+        Dim listed As String() = Nothing
+        OnDialog(Of frmInvoiceDubletter)(Sub(d)
+                                             listed = d.ctDub.lw.Items.Cast(Of ListViewItem).Select(text).ToArray()
+                                             d.Close()
+                                         End Sub)
+        act()
+        Return listed
+    End Function
+
     ''' <summary>Issue 16 job 4: an invoice made a duplicate of another shows the duplicate panel, whose link lists both.</summary>
     <Fact>
     Public Sub AnInvoiceWithAnotherInvoicesCreditorAndNumberShowsTheDuplicatePanel()
@@ -67,18 +62,8 @@ Public Class DocumentsTests
         Type("InvoiceNo", "77812")
         Assert.True(M.FrontFields.panelDublicates.Visible)
         Assert.Equal("1 Dublicates found", M.FrontFields.lblDublicates.Text)
-        Dim listed As String() = Nothing
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.OfType(Of frmInvoiceDubletter).FirstOrDefault(Function(x) x.Visible)
-                               If d Is Nothing Then Return
-                               t.Dispose()
-                               listed = d.ctDub.lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & i.SubItems(2).Text).ToArray()
-                               d.Close()
-                           End Sub
-        t.Start()
-        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(M.FrontFields.btnShowDublicates, {New LinkLabelLinkClickedEventArgs(M.FrontFields.btnShowDublicates.Links(0))})
-        Assert.Equal({"1003 Not in flow", "1002 In flow"}, listed)
+        Dim showLink = Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(M.FrontFields.btnShowDublicates, {New LinkLabelLinkClickedEventArgs(M.FrontFields.btnShowDublicates.Links(0))})
+        Assert.Equal({"1003 Not in flow", "1002 In flow"}, DublicatesListed(showLink, Function(i) i.Text & " " & i.SubItems(2).Text))
         Assert.Empty(Srv.Errors)
     End Sub
 
@@ -87,18 +72,8 @@ Public Class DocumentsTests
     Public Sub ToolsDuplicatesListsTheInvoicesThatShareCreditorAndNumber()
         Open(1001)
         Type("InvoiceNo", "F-2024-131")
-        Dim groups As String() = Nothing
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.OfType(Of frmInvoiceDubletter).FirstOrDefault(Function(x) x.Visible)
-                               If d Is Nothing Then Return
-                               t.Dispose()
-                               groups = d.ctDub.lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Group.Header & ": " & i.Text).ToArray()
-                               d.Close()
-                           End Sub
-        t.Start()
-        M.MainMenu.DubletterToolStripMenuItem.PerformClick()
-        Assert.Equal({"Kontorland A/S (5001) - F-2024-131: 1001", "Kontorland A/S (5001) - F-2024-131: 1004"}, groups)
+        Assert.Equal({"Kontorland A/S (5001) - F-2024-131: 1001", "Kontorland A/S (5001) - F-2024-131: 1004"},
+                     DublicatesListed(Sub() M.MainMenu.DubletterToolStripMenuItem.PerformClick(), Function(i) i.Group.Header & ": " & i.Text))
         Assert.Empty(Srv.Errors)
     End Sub
 
@@ -122,20 +97,13 @@ Public Class DocumentsTests
         Assert.True(flow.Visible)
         Assert.InRange(flow.Right, 1, flow.Parent.ClientSize.Width)
         Dim standard = S.Flow.GetStepFlowProfiles().Single(Function(p) p.Name = "Standard")
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Name = "frmFlowSelector")
-                               If f Is Nothing Then Return
-                               t.Dispose()
-                               Dim dg = CType(f.Controls.Find("FlowAll", True).Single().Controls.Find("dg", True).Single(), DataGridView)
-                               dg.CurrentCell = dg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "Standard").Cells(1)
-                               CType(f.Controls.Find("btnOk", True).Single(), Button).PerformClick()
-                           End Sub
-        t.Start()
+        OnDialog(Of Syveza.BFOnline.Controls.frmFlowSelector)(Sub(f)
+                                                                  Dim dg = CType(f.Controls.Find("FlowAll", True).Single().Controls.Find("dg", True).Single(), DataGridView)
+                                                                  dg.CurrentCell = dg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "Standard").Cells(1)
+                                                                  CType(f.Controls.Find("btnOk", True).Single(), Button).PerformClick()
+                                                              End Sub)
         CType(flow.Controls.Find("btnFlow", True).Single(), Button).PerformClick()
-        Dim grid = CType(M.ctrlMainContents.cInvoicing.cList.Controls.Find("dg", True).Single(), Infragistics.Win.UltraWinGrid.UltraGrid)
-        grid.ActiveRow = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = 1002)
-        Application.DoEvents()
+        Pick(1002)
         Assert.Equal(standard.Id, S.Invoices.GetItemRow(Id(1003))("FlowProfileId"))
         Assert.Empty(Srv.Errors)
     End Sub

@@ -26,16 +26,6 @@ Public Class FakturaTests
         Return New Entities.TreeMenuItem(t.Rows.Add(Guid.NewGuid, DBNull.Value, menuType, "Folder", action, "", False, "", False, "", DBNull.Value, "Standard", 1), S)
     End Function
 
-    ''' <summary>Shows the control on a form, so that its events fire as on screen.</summary>
-    Private Shared Function Host(c As Control) As Form
-        Dim f As New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1000, 700)}
-        c.Dock = DockStyle.Fill
-        f.Controls.Add(c)
-        f.Show()
-        Application.DoEvents()
-        Return f
-    End Function
-
     ''' <summary>An invoice field of the given database column type.</summary>
     Private Function Field(columnType As String, Optional name As String = "felt") As Entities.InvoiceField
         Dim t As New DataTable
@@ -50,19 +40,6 @@ Public Class FakturaTests
 
     Private Shared Function Shown(parent As Control, ParamArray names As String()) As String()
         Return names.Where(Function(n) parent.Controls.Find(n, True).Any(Function(c) c.Visible)).ToArray()
-    End Function
-
-    ''' <summary>The company's workspace, opened as 010's company selection opens it, on a form.</summary>
-    Private Function OpenWorkspace(ByRef m As MasterControl_Invoices) As Form
-        m = New MasterControl_Invoices With {.Visible = False}
-        m.Initialize()
-        m.Visible = True
-        m.MenuTree.SelectDefaultNode()
-        Return Host(m)
-    End Function
-
-    Private Shared Function ListGrid(m As MasterControl_Invoices) As Infragistics.Win.UltraWinGrid.UltraGrid
-        Return CType(m.ctrlMainContents.cInvoicing.cList.Controls.Find("dg", True).Single(), Infragistics.Win.UltraWinGrid.UltraGrid)
     End Function
 
     ''' <summary>

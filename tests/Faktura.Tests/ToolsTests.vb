@@ -8,35 +8,7 @@ Imports Syveza
 ''' for each test.
 ''' </summary>
 Public Class ToolsTests
-    Implements IDisposable
-
-    Private ReadOnly Srv As New Server
-    Private ReadOnly S As Session
-    Private Screen As Form
-
-    Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
-        S = Srv.SignIn(Server.Anna, Server.AnnaPassword)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Screen?.Dispose()
-        Srv.Dispose()
-    End Sub
-
-    ''' <summary>The company's workspace, opened as 010's company selection opens it, on a form.</summary>
-    Private Function Workspace() As MasterControl_Invoices
-        Dim m As New MasterControl_Invoices With {.Visible = False}
-        m.Initialize()
-        m.Visible = True
-        m.MenuTree.SelectDefaultNode()
-        Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1200, 800)}
-        m.Dock = DockStyle.Fill
-        Screen.Controls.Add(m)
-        Screen.Show()
-        Application.DoEvents()
-        Return m
-    End Function
+    Inherits FreshServerTests
 
     ''' <summary>The main menu's item of that name.</summary>
     Private Shared Function Item(m As MasterControl_Invoices, name As String) As ToolStripItem

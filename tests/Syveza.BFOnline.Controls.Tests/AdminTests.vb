@@ -7,16 +7,10 @@ Imports SyveZa.BatchFlow4.Controls.AdminLog
 ''' and jobs, against the server stand-in (fresh data for each test), signed in as Anna, the
 ''' administrator.
 ''' </summary>
-Public Class AdminTests
-    Implements IDisposable
+Partial Public Class ListJobTests
 
-    Private ReadOnly Server As New Server
     Private ReadOnly BoId As New Guid("33333333-0000-0000-0000-000000000002")
     Private ReadOnly ApproversId As New Guid("44444444-0000-0000-0000-000000000002")
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Server.Dispose()
-    End Sub
 
     Private Shared Function Find(Of T As Control)(parent As Control) As T
         For Each c As Control In parent.Controls
@@ -29,7 +23,6 @@ Public Class AdminTests
 
     <Fact>
     Public Sub UsersListTheirFlowsAndAnEditedUserIsKept()
-        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
         Using frm As New frmUsers With {.ShowInTaskbar = False}
             frm.Show()
             Application.DoEvents()
@@ -60,7 +53,6 @@ Public Class AdminTests
 
     <Fact>
     Public Sub GroupsListAndAnAddedGroupKeepsItsMembers()
-        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
         Using frm As New frmEditUserGroups With {.ShowInTaskbar = False}
             frm.Initialize()
             frm.Show()
@@ -82,7 +74,6 @@ Public Class AdminTests
 
     <Fact>
     Public Sub FolderRightsShowPerGroupAndADeniedFolderIsClosedToTheGroupsMembers()
-        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
         Dim allInvoices As New Guid("55555555-0000-0000-0000-000000000002")
         Dim view = s.ApiClient.Permissions_GetByObjectAndGroup(allInvoices, ApproversId).Single(Function(p) p.Read)
         Assert.True(view.Execute)
@@ -108,7 +99,6 @@ Public Class AdminTests
 
     <Fact>
     Public Sub AChangedTextShowsAtTheNextLoginAndATakenLanguageKeyIsRefused()
-        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
         Using frm As New frmTranslateAllLanguages With {.ShowInTaskbar = False}
             frm.Initialize()
             frm.Show()
@@ -132,7 +122,6 @@ Public Class AdminTests
 
     <Fact>
     Public Sub ReportsAndJobsAreKept()
-        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
         s.Reports.Save(New Report With {.Id = Guid.NewGuid, .KeyName = "MONTHLY_TOTALS", .Description = "Invoices per creditor"})
         Dim job As New Job(s) With {.Id = Guid.NewGuid, .Name = "Nightly export", .Active = True, .Rundate = Date.Today, .RunEvery = 6, .RunStep = SchedulInterval.Hour}
         s.Jobs.Add(job)

@@ -7,18 +7,20 @@ Imports Syveza.BFOnline.Controls
 ''' Issue 18, creditors area: 011's creditor picker and the Excel report order, against the server
 ''' stand-in with fresh data.
 ''' </summary>
-Public Class CreditorsAreaTests
-    Implements IDisposable
+Partial Public Class ListJobTests
 
-    Private ReadOnly Server As New Server
-
-    Public Sub New()
-        Server.SignIn(Server.Anna, Server.AnnaPassword)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Server.Dispose()
-    End Sub
+    ''' <summary>
+    ''' The creditor picker, opened as the search folder's button next to Kreditor opens it; the invoice
+    ''' workspace joins the creditor service to the session first.
+    ''' </summary>
+    Private Shared Function CreditorPicker() As frmCreditors
+        Dim service As New Global.BFOnline.Creditor.Creditors(SharedSession.Session)
+        Dim picker As New frmCreditors
+        picker.Initialize(True, "", True)
+        picker.Show()
+        Application.DoEvents()
+        Return picker
+    End Function
 
     ''' <summary>Clicks the button, closing each message it shows; returns the messages' captions.</summary>
     Private Shared Function Click(button As Control) As List(Of String)
@@ -38,13 +40,7 @@ Public Class CreditorsAreaTests
 
     <Fact>
     Public Sub ThePickerShowsItsColumnsAcrossTheGridAndHandsOnTheCreditorSearchedFor()
-        ' The invoice workspace joins the creditor service to the session; the picker is opened as the
-        ' search folder's button next to Kreditor opens it.
-        Dim service As New Global.BFOnline.Creditor.Creditors(SharedSession.Session)
-        Using picker As New frmCreditors
-            picker.Initialize(True, "", True)
-            picker.Show()
-            Application.DoEvents()
+        Using picker = CreditorPicker()
             Dim dg = CType(picker.Controls.Find("dg", True).Single(), DataGridView)
             Dim shown = dg.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
             Assert.Equal({"Name", "CreditorNumber", "CVR", "Address1", "ZipCode", "City", "PhoneNumber", "PaymentDays", "CurrencyCode",

@@ -5,49 +5,7 @@ Imports Syveza.BFOnline.Controls
 ''' The invoice list's search, forward and flow start against the server stand-in (fresh data for
 ''' each test); the list sits beside the folder tree, which opens the folder as the workspace does.
 ''' </summary>
-Public Class DocumentsListTests
-    Implements IDisposable
-
-    Private ReadOnly Server As New Server
-    Private Screen As Form
-    Private List As ctrlDataList
-
-    Private Sub Open(login As String, password As String, view As String, Optional serial As String = "10001")
-        Screen?.Dispose()
-        Server.SignIn(login, password, serial)
-        Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1200, 700)}
-        Dim tree As New ctrlMenuTree With {.Dock = DockStyle.Left, .SelectedViewName = view}
-        List = New ctrlDataList With {.Dock = DockStyle.Fill}
-        Screen.Controls.Add(List)
-        Screen.Controls.Add(tree)
-        Screen.Show()
-        List.Initialize()
-        tree.Initialize()
-        tree.SelectDefaultNode()
-        Application.DoEvents()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Screen?.Dispose()
-        Server.Dispose()
-    End Sub
-
-    Private Shared Function Id(docId As Integer) As Guid
-        Return New Guid("88888888-0000-0000-0000-00000000" & docId)
-    End Function
-
-    Private Shared Function Owners(docId As Integer) As String()
-        Return SharedSession.Session.Flow.GetItemOwners(Id(docId)).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("UserLogin").ToString).ToArray
-    End Function
-
-    ''' <summary>Makes the invoice's row the active and only selected one, as a click does.</summary>
-    Private Sub Pick(docId As Integer)
-        Dim grid = List.docList.Grid
-        grid.ActiveRow = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = docId)
-        grid.Selected.Rows.Clear()
-        grid.ActiveRow.Selected = True
-        Application.DoEvents()
-    End Sub
+Partial Public Class ListJobTests
 
     Private Function Listed() As Integer()
         Return List.docList.Grid.Rows.Where(Function(r) Not r.Hidden).Select(Function(r) CInt(r.Cells("DocId").Value)).ToArray()
@@ -64,7 +22,7 @@ Public Class DocumentsListTests
     ''' <summary>Issue 16 job 1: a creditor name or an invoice number typed in the quick search narrows the list; an empty search shows it all.</summary>
     <Fact>
     Public Sub QuickSearchNarrowsTheListToTheCreditorOrNumberTyped()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         QuickSearch("kontor")
         Assert.Equal({1001}, Listed())
         QuickSearch("77812")
@@ -77,23 +35,18 @@ Public Class DocumentsListTests
     ''' <summary>Issue 16 job 9: Forward hands the invoice to the user picked, who takes the current user's place; OK with no user picked keeps the dialog open.</summary>
     <Fact>
     Public Sub ForwardHandsTheInvoiceToTheUserPicked()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1002)
         Dim keptOpen As Boolean
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.OfType(Of SyveZa.BatchFlow4.Controls.Flow.FrmFlowToUser).FirstOrDefault(Function(x) x.Visible)
-                               If f Is Nothing Then Return
-                               t.Dispose()
-                               Dim ok = CType(f.AcceptButton, Button)
-                               ok.PerformClick()
-                               Application.DoEvents()
-                               keptOpen = f.Visible
-                               CallByName(f.Controls.Find("lueUsers", True).Single(), "EditValue", CallType.Set, Server.Bo)
-                               CallByName(f.Controls.Find("rgFlowType", True).Single(), "SelectedIndex", CallType.Set, 0)
-                               ok.PerformClick()
-                           End Sub
-        t.Start()
+        Answer(Of SyveZa.BatchFlow4.Controls.Flow.FrmFlowToUser)(Sub(f)
+                                                                     Dim ok = CType(f.AcceptButton, Button)
+                                                                     ok.PerformClick()
+                                                                     Application.DoEvents()
+                                                                     keptOpen = f.Visible
+                                                                     CallByName(f.Controls.Find("lueUsers", True).Single(), "EditValue", CallType.Set, Server.Bo)
+                                                                     CallByName(f.Controls.Find("rgFlowType", True).Single(), "SelectedIndex", CallType.Set, 0)
+                                                                     ok.PerformClick()
+                                                                 End Sub)
         List.btnFlowToUser.PerformClick()
         Assert.True(keptOpen)
         Assert.Equal({Server.Bo}, Owners(1002))
@@ -103,7 +56,7 @@ Public Class DocumentsListTests
     ''' <summary>Issue 16 job 10: Startflow on an invoice with no flow starts its creditor's flow, whose first approver gets it.</summary>
     <Fact>
     Public Sub StartflowStartsTheCreditorsFlowOnAnInvoiceWithNone()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1003)
         List.btnStartFlow.PerformClick()
         Assert.True(SharedSession.Session.Flow.DocumentIsInFlow(Id(1003)))
@@ -115,10 +68,9 @@ Public Class DocumentsListTests
     ''' <summary>Clicks the row with Ctrl held, as the user does; Ctrl is set in the keyboard state of Mono's X11 driver, which Control.ModifierKeys reads.</summary>
     Private Sub CtrlClick(docId As Integer)
         Dim grid = List.docList.Grid
-        Dim row = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = docId)
         Dim keys = CType(GetType(Control).Assembly.GetType("System.Windows.Forms.X11Keyboard").GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(
             GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)), Byte())
-        Dim cell = grid.GetCellDisplayRectangle(1, row.Index, False)
+        Dim cell = grid.GetCellDisplayRectangle(1, Row(docId).Index, False)
         keys(&H11) = &H80
         Try
             GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 2, cell.Y + 2, 0)})
@@ -131,7 +83,7 @@ Public Class DocumentsListTests
     ''' <summary>Issue 16 job 12: Ctrl+click adds a row to the selection (a second Ctrl+click takes it out again), and the list's actions act on every row selected.</summary>
     <Fact>
     Public Sub CtrlClickAddsARowToTheSelectionThatTheActionsActOn()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1002)
         CtrlClick(1001)
         CtrlClick(1003)
@@ -145,7 +97,6 @@ Public Class DocumentsListTests
     ''' <summary>Issue 16 job 6: the field order editor lists the folder's fields in their order; F5 moves the chosen one up (not past the top) and Save stores the new order.</summary>
     <Fact>
     Public Sub TheFieldOrderEditorMovesAFieldUpAndSavesTheOrder()
-        Dim s = Server.SignIn(Server.Anna, Server.AnnaPassword)
         Using f As New frmEditFieldSort
             f.Initialize("INBOX")
             f.Show()
@@ -194,7 +145,7 @@ Public Class DocumentsListTests
     ''' <summary>Issue 16 job 11: Move documents sends the invoice, with its document and accounting, into the inbox of the invoice company picked; a contract archive picked is refused with the server's reason.</summary>
     <Fact>
     Public Sub MoveDocumentsSendsTheInvoiceToTheInvoiceCompanyPicked()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1001)
         Assert.True(List.btnMoveDocuments.Visible)
         Assert.Equal("1001: Fjord Kontrakter - Contracts is not an invoice company." & Environment.NewLine, MoveTo("20001"))
@@ -203,7 +154,9 @@ Public Class DocumentsListTests
         Assert.Equal({1003, 1002}, Listed())
         Assert.Null(SharedSession.Session.Invoices.GetItemRow(Id(1001)))
 
-        Open(Server.Anna, Server.AnnaPassword, "INBOX", "10002")
+        Screen.Dispose()
+        Server.SignIn(Server.Anna, Server.AnnaPassword, "10002")
+        Open("INBOX")
         Assert.Equal({1}, Listed())
         Dim moved = SharedSession.Session.Invoices.GetItemRow(Id(1001))
         Assert.Equal({"F-2024-118", Server.Anna}, {moved("InvoiceNo"), moved("Owner")})

@@ -4,18 +4,23 @@ Imports Syveza.BFOnline.Controls
 
 ''' <summary>
 ''' Job 4: acting on a selected invoice from the list, against the server stand-in (fresh data for
-''' each test). The list sits on a form beside the folder tree, which opens the folder as the invoice
-''' workspace does; dialogs are answered as a user would.
+''' each test, signed in as Anna). The list sits on a form beside the folder tree, which opens the folder
+''' as the invoice workspace does; dialogs are answered as a user would.
 ''' </summary>
-Public Class ListJobTests
+Partial Public Class ListJobTests
     Implements IDisposable
 
     Private ReadOnly Server As New Server
+    Private S As Session
     Private Screen As Form
     Private List As ctrlDataList
 
-    Private Sub Open(login As String, password As String, view As String)
-        Server.SignIn(login, password)
+    Public Sub New()
+        S = Server.SignIn(Server.Anna, Server.AnnaPassword)
+    End Sub
+
+    ''' <summary>The list on a form beside the folder tree, opened on the folder of the view.</summary>
+    Private Sub Open(view As String)
         Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1600, 700)}
         Dim tree As New ctrlMenuTree With {.Dock = DockStyle.Left, .SelectedViewName = view}
         List = New ctrlDataList With {.Dock = DockStyle.Fill}
@@ -76,7 +81,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub ApproveHandsTheInvoiceToTheNextApproverAndTakesItOutOfTheInbox()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1001)
         List.btnApprove.PerformClick()
         Assert.True(Row(1001).Hidden)
@@ -87,7 +92,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub DeclineKeepsTheNoteAndSendsTheInvoiceBack()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1001)
         Answer(Of frmDeclineNote)(Sub(f)
                                       f.ctlDeclineNote.txtMessage.Text = "Wrong amount"
@@ -102,7 +107,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub AssignToMeMakesTheUserTheOnlyOwner()
-        Open(Server.Anna, Server.AnnaPassword, "ALL")
+        Open("ALL")
         Pick(1004)
         List.btnAssignMe.PerformClick()
         Assert.Equal({Server.Anna}, Owners(1004))
@@ -111,7 +116,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub AssignToAnotherUserHandsTheInvoiceToTheUserPicked()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1002)
         Answer(Of frmSelectUser)(Sub(f)
                                      f.SelUser.lw.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = Server.Bo).Selected = True
@@ -125,7 +130,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub DeleteKeepsTheNoteAndMarksTheInvoiceDeleted()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1003)
         Answer(Of frmDeleteNote)(Sub(f)
                                      f.txtNote.Text = "Sent twice"
@@ -141,7 +146,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub ArchiveMovesTheInvoiceToTheArchive()
-        Open(Server.Anna, Server.AnnaPassword, "ALL")
+        Open("ALL")
         Pick(1005)
         List.btnArchive.PerformClick()
         Assert.True(Row(1005).Hidden)
@@ -151,7 +156,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub MarkPaidEndsTheOpenFlowAndMarksTheInvoicePaid()
-        Open(Server.Anna, Server.AnnaPassword, "ALL")
+        Open("ALL")
         Pick(1004)
         List.btnPayed.PerformClick()
         Assert.True(Row(1004).Hidden)
@@ -162,7 +167,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub RefreshShowsWhatChangedOnTheServer()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         SharedSession.Session.Flow.FlowTo(Server.Anna, Id(1004), FlowToUserMethod.Add)
         List.btnRefresh.PerformClick()
         Assert.False(Row(1004).Hidden)
@@ -171,7 +176,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub ExportWritesTheListAsAWorkbook()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Dim since = Date.Now.AddSeconds(-1)
         List.btnExcel.PerformButtonClick()
         Dim file = New DirectoryInfo(Path.GetTempPath()).GetFiles("*.xlsx").Where(Function(f) f.LastWriteTime >= since).Single()
@@ -183,7 +188,7 @@ Public Class ListJobTests
 
     <Fact>
     Public Sub PropertiesShowTheInvoicesDocument()
-        Open(Server.Anna, Server.AnnaPassword, "INBOX")
+        Open("INBOX")
         Pick(1002)
         Dim shown As Entities.Document = Nothing
         Answer(Of frmFileProperties)(Sub(f)

@@ -4,14 +4,7 @@ Imports Syveza.BFOnline.Controls
 ''' Tools area, this part's leftovers against the server stand-in with fresh data: the creditor picker's editor
 ''' stores what is added or edited in it, and the approved folder's "approve in NovemberFirst" button.
 ''' </summary>
-Public Class ToolsTests
-    Implements IDisposable
-
-    Private ReadOnly Server As New Server
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Server.Dispose()
-    End Sub
+Partial Public Class ListJobTests
 
     ''' <summary>Fills in the creditor editor the picker opens next and presses its OK, as the user does.</summary>
     Private Shared Sub Fill(fields As Dictionary(Of String, String))
@@ -30,14 +23,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub ACreditorAddedOrEditedInThePickerIsStoredAndListed()
-        Server.SignIn(Server.Anna, Server.AnnaPassword)
-        ' The invoice workspace joins the creditor service to the session; the picker is opened as the search
-        ' folder's button next to Kreditor opens it.
-        Dim service As New Global.BFOnline.Creditor.Creditors(SharedSession.Session)
-        Using picker As New frmCreditors
-            picker.Initialize(True, "", True)
-            picker.Show()
-            Application.DoEvents()
+        Using picker = CreditorPicker()
             Dim dg = CType(picker.Controls.Find("dg", True).Single(), DataGridView)
             Dim tools = CType(picker.Controls.Find("ToolStrip1", True).Single(), ToolStrip)
             Fill(New Dictionary(Of String, String) From {{"txtName", "Nordisk Kaffe ApS"}, {"txtNo", "5010"}})
@@ -57,19 +43,8 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub AdministratorsApproveTheApprovedInvoicesOnTheBanksPage()
-        Server.SignIn(Server.Anna, Server.AnnaPassword)
-        Using screen As New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1200, 700)}
-            Dim tree As New ctrlMenuTree With {.Dock = DockStyle.Left, .SelectedViewName = "APPROVED"}
-            Dim list As New ctrlDataList With {.Dock = DockStyle.Fill}
-            screen.Controls.Add(list)
-            screen.Controls.Add(tree)
-            screen.Show()
-            list.Initialize()
-            tree.Initialize()
-            tree.SelectDefaultNode()
-            Application.DoEvents()
-            Assert.True(list.btnApproveInNovemberFirst.Available)
-        End Using
+        Open("APPROVED")
+        Assert.True(List.btnApproveInNovemberFirst.Available)
         ' The page the button opens (its address, the known limit under Mono, is not opened here).
         Assert.Equal("https://bank.novemberfirst.example/approve/<customerno>", SharedSession.Session.ApiClient.GetApproveUrl())
     End Sub
