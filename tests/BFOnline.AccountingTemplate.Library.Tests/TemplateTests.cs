@@ -1,6 +1,5 @@
 using System;
 using System.Linq;
-using Syveza;
 using Syveza.Tests.Shared;
 using Xunit;
 using AccountingTemplateEntity = Syveza.Entities.AccountingTemplate;
@@ -8,22 +7,8 @@ using AccountingTemplateEntity = Syveza.Entities.AccountingTemplate;
 namespace BFOnline.AccountingTemplate.Library.Tests
 {
     /// <summary>Accounting templates stored in and read back from the server stand-in, fresh data for each test.</summary>
-    public class TemplateTests : IDisposable
+    public class TemplateTests : SignedInTests
     {
-        private readonly ServerFixture _server = new ServerFixture();
-        private Session _session;
-
-        public TemplateTests()
-        {
-            _session = _server.SignIn();
-        }
-
-        public void Dispose()
-        {
-            _session.Invoices.ClearAllCache();
-            _server.Dispose();
-        }
-
         private void Store(string name, string vendor, bool active, int startDays, int? endDays, bool lineCopy)
         {
             new AccountingTemplatesClass(_session, false).Save(new AccountingTemplateEntity(ref _session)

@@ -2,10 +2,8 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Linq;
-using System.Reflection;
 using System.Windows.Forms;
 using DevExpress.XtraGrid.Views.Grid;
-using Syveza;
 using Syveza.Tests.Shared;
 using Xunit;
 
@@ -15,35 +13,26 @@ namespace BFOnline.Creditor.Tests
     /// Issue 18: the creditor editor's tabs, a new creditor, split relations and custom data, against
     /// the server stand-in with fresh data (Kontorland, 5001, splits its invoices).
     /// </summary>
-    public class CreditorsAreaTests : IDisposable
+    public partial class CreditorJobTests
     {
         static readonly Guid Kontorland = new Guid("77777777-0000-0000-0000-000000005001");
-        readonly ServerFixture _server = new ServerFixture();
-        readonly Session _session;
-
-        public CreditorsAreaTests()
-        {
-            _session = _server.SignIn();
-        }
-
-        public void Dispose()
-        {
-            _session.Invoices.ClearAllCache();
-            _session.Creditors.CachedItems = null;
-            _session.Users.CurrentUser = null;
-            _session.Translate.Language = "";
-            _server.Dispose();
-        }
 
         static CreditorControl Editor(CreditorForm form) => Ui.Get<CreditorControl>(form, "Cred");
+
+        /// <summary>Kontorland in the creditor editor, shown.</summary>
+        static CreditorForm Open()
+        {
+            var form = new CreditorForm();
+            form.Initialize(Kontorland);
+            form.Show();
+            return form;
+        }
 
         [Fact]
         public void TheInvoicesTabListsTheCreditorsInvoices()
         {
-            using (var form = new CreditorForm())
+            using (var form = Open())
             {
-                form.Initialize(Kontorland);
-                form.Show();
                 var cred = Editor(form);
                 Ui.Get<TabControl>(cred, "MyTab").SelectedTab = Ui.Get<TabPage>(cred, "TabInvoices");
                 var dg = Ui.Get<DataGridView>(cred, "dg");
@@ -57,23 +46,14 @@ namespace BFOnline.Creditor.Tests
         {
             using (var list = new CreditorsForm())
             {
-                list.Initialize(false, "");
-                list.Show();
-                var creds = (CreditorsControl)list.Controls.Find("Creds", true).Single();
+                var creds = OpenList(list);
                 var view = Ui.Get<GridView>(creds, "gridView1");
-                var timer = new Timer { Interval = 50 };
-                timer.Tick += (s, e) =>
+                Ui.Answer<CreditorForm>(editor =>
                 {
-                    var editor = Application.OpenForms.OfType<CreditorForm>().FirstOrDefault(f => f.Modal);
-                    if (editor == null) return;
-                    timer.Stop();
                     Ui.Get<TextBox>(Editor(editor), "txtName").Text = "Fjeldet Transport A/S";
                     Ui.Get<TextBox>(Editor(editor), "txtNo").Text = "5006";
                     Ui.Get<Button>(Editor(editor), "btnOK").PerformClick();
-                };
-                timer.Start();
-                Ui.Get<ToolStripButton>(creds, "BtnAdd").PerformClick();
-                timer.Dispose();
+                }, Ui.Get<ToolStripButton>(creds, "BtnAdd").PerformClick);
 
                 Assert.Equal(1, view.RowCount);
                 Assert.Equal("Fjeldet Transport A/S", view.GetRowCellValue(0, "Name"));
@@ -84,10 +64,8 @@ namespace BFOnline.Creditor.Tests
         [Fact]
         public void SplitRelationsAreListedCreatedOnceAndDeletedAndTheSplitInvoicesListed()
         {
-            using (var form = new CreditorForm())
+            using (var form = Open())
             {
-                form.Initialize(Kontorland);
-                form.Show();
                 var cred = Editor(form);
                 var splits = Ui.Get<ListView>(cred, "SplitList_Kreditor");
                 Assert.Equal(new[] { "AAR", "CPH" }, splits.Items.Cast<ListViewItem>().Select(i => i.SubItems[2].Text));

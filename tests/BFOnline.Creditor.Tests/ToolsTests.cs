@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
-using Syveza;
 using Syveza.Tests.Shared;
 using SyveZa.BatchFlow4.Controls.Travel.CaptureSetup.Controls;
 using SyveZa.BatchFlow4.Controls.Travel.CaptureSetup.Forms;
@@ -16,23 +15,11 @@ namespace BFOnline.Creditor.Tests
     /// Tools ▸ Travel capture setup (001 frmCaptureSetup) as 012's menu opens it in the invoice workspace,
     /// whose creditor service (019 Creditors) loads the session's creditors, against the server stand-in.
     /// </summary>
-    public class ToolsTests : IDisposable
+    public class ToolsTests : SignedInTests
     {
-        readonly ServerFixture _server = new ServerFixture();
-        readonly Session _session;
-
         public ToolsTests()
         {
-            _session = _server.SignIn();
             new Creditors(_session);
-        }
-
-        public void Dispose()
-        {
-            _session.Invoices.ClearAllCache();
-            _session.Users.CurrentUser = null;
-            _session.Translate.Language = "";
-            _server.Dispose();
         }
 
         static UltraCombo Vendor(frmCaptureSetup setup) => Get<UltraCombo>(Get<ctrlCreditcardSetup>(setup, "_creditcardSetup"), "cboVendor");

@@ -20,22 +20,15 @@ namespace ContractArchive.Tests
         {
             var caption = Ui.Get<UltraToolbarsManager>(One<MainMenuCtrl>(), "ultraToolbarsManager1").Tools["AddCreditor"].SharedProps.Caption;
             bool ok = false;
-            var answer = new Timer { Interval = 50 };
-            answer.Tick += (s, e) =>
+            Ui.Answer<CreditorForm>(form =>
             {
-                var form = Application.OpenForms.OfType<CreditorForm>().FirstOrDefault(f => f.Modal);
-                if (form == null) return;
-                answer.Stop();
                 var editor = Ui.Get<CreditorControl>(form, "Cred");
                 Ui.Get<TextBox>(editor, "txtName").Text = "Vestkyst Vinduespolering";
                 Ui.Get<TextBox>(editor, "txtNo").Text = "7001";
                 var button = Ui.Get<Button>(editor, "btnOK");
                 ok = button.Visible;
                 if (ok) button.PerformClick(); else form.Close();
-            };
-            answer.Start();
-            All(_master).OfType<ToolStrip>().SelectMany(s => Items(s.Items)).First(i => i.Text == caption).PerformClick();
-            answer.Dispose();
+            }, () => All(_master).OfType<ToolStrip>().SelectMany(s => Items(s.Items)).First(i => i.Text == caption).PerformClick());
 
             Assert.True(ok);
             var saved = _session.ApiClient.GetCreditorByNumber("7001");

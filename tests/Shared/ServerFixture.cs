@@ -92,4 +92,28 @@ namespace Syveza.Tests.Shared
             try { Directory.Delete(_data, true); } catch (IOException) { }
         }
     }
+
+    /// <summary>
+    /// A test class whose every test has a server stand-in of its own with fresh data and Anna signed in
+    /// to its company; after the test the shared session is signed out with no language, as the other
+    /// tests of the assembly find it, and the server stopped.
+    /// </summary>
+    public abstract class SignedInTests : IDisposable
+    {
+        protected readonly ServerFixture _server = new ServerFixture();
+        protected Session _session;
+
+        protected SignedInTests()
+        {
+            _session = _server.SignIn();
+        }
+
+        public virtual void Dispose()
+        {
+            _session.Invoices.ClearAllCache();
+            _session.Users.CurrentUser = null;
+            _session.Translate.Language = "";
+            _server.Dispose();
+        }
+    }
 }

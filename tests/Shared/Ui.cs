@@ -38,5 +38,20 @@ namespace Syveza.Tests.Shared
             try { act(); } finally { t.Dispose(); }
             return seen.Distinct().ToList();
         }
+
+        /// <summary>Runs act; the first modal form of type T it opens is handed to answer, which fills and closes it as a user does.</summary>
+        public static void Answer<T>(Action<T> answer, Action act) where T : Form
+        {
+            var t = new Timer { Interval = 50 };
+            t.Tick += (s, e) =>
+            {
+                var form = Application.OpenForms.OfType<T>().FirstOrDefault(f => f.Modal);
+                if (form == null) return;
+                t.Stop();
+                answer(form);
+            };
+            t.Start();
+            try { act(); } finally { t.Dispose(); }
+        }
     }
 }

@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using System.Linq;
 using System.Windows.Forms;
-using Syveza;
 using Syveza.BFOnline.Library.DTO.CustomList;
 using Syveza.Tests.Shared;
 using Xunit;
@@ -11,23 +10,9 @@ using AccountingTemplateEntity = Syveza.Entities.AccountingTemplate;
 namespace SyveZa.BFOnline.AccountingTemplate.Tests
 {
     /// <summary>An accounting template chosen on an invoice, against the server stand-in with fresh data.</summary>
-    public class AccountingTests : IDisposable
+    public class AccountingTests : SignedInTests
     {
         static readonly Guid Invoice = new Guid("88888888-0000-0000-0000-000000001004");
-        readonly ServerFixture _server = new ServerFixture();
-        Session _session;
-
-        public AccountingTests()
-        {
-            _session = _server.SignIn();
-        }
-
-        public void Dispose()
-        {
-            _session.Invoices.ClearAllCache();
-            _session.Users.CurrentUser = null;
-            _server.Dispose();
-        }
 
         [Fact]
         public void TheTemplateChosenOnAnInvoiceFillsItsAccountingLinesAndStartsItsFlow()

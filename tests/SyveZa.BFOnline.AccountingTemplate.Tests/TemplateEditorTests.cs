@@ -2,7 +2,6 @@ using System;
 using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
-using Syveza;
 using Syveza.Tests.Shared;
 using static Syveza.Tests.Shared.Ui;
 using Xunit;
@@ -12,26 +11,11 @@ using AccountingTemplatesClass = global::BFOnline.AccountingTemplate.Library.Acc
 namespace SyveZa.BFOnline.AccountingTemplate.Tests
 {
     /// <summary>The accounting-template editor, list and combo against the server stand-in, fresh data for each test.</summary>
-    public class TemplateEditorTests : IDisposable
+    public class TemplateEditorTests : SignedInTests
     {
-        private readonly ServerFixture _server = new ServerFixture();
-        private Session S;
-
-        public TemplateEditorTests()
-        {
-            S = _server.SignIn();
-        }
-
-        public void Dispose()
-        {
-            S.Invoices.ClearAllCache();
-            S.Users.CurrentUser = null;
-            _server.Dispose();
-        }
-
         private void Store(string name, string vendor, bool active, int startDays, int endDays)
         {
-            new AccountingTemplatesClass(S, false).Save(new AccountingTemplateEntity(ref S)
+            new AccountingTemplatesClass(_session, false).Save(new AccountingTemplateEntity(ref _session)
             {
                 Name = name, CreditorNumber = vendor, CreditorName = "Vendor", Amount = 100, Active = active,
                 StartDate = DateTime.Today.AddDays(startDays), EndDate = DateTime.Today.AddDays(endDays),
@@ -42,7 +26,7 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
         public void AnEditedTemplateAsksBeforeClosingAndSavesItsHeaderOnCtrlS()
         {
             var form = new frmAccountingTemplate();
-            form.Initialize(new AccountingTemplateEntity(ref S) { Name = "Rent", CreditorNumber = "5001" });
+            form.Initialize(new AccountingTemplateEntity(ref _session) { Name = "Rent", CreditorNumber = "5001" });
             form.Show();
             var control = Get<ctrlAccountingTemplate>(form, "ctlAccTemplate");
             Assert.False(control.ChangesMade());
@@ -51,12 +35,12 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
 
             Get<TextBox>(control, "txtName").Text = "Rent 2";
             Assert.True(control.ChangesMade());
-            Assert.Contains(S.Translate.GetText("TEMPLATE_CHANGES_MADE_CAPTION"), Assert.Single(Dialogs(() => Raise(form, "OnKeyDown", new KeyEventArgs(Keys.Escape)))));
+            Assert.Contains(_session.Translate.GetText("TEMPLATE_CHANGES_MADE_CAPTION"), Assert.Single(Dialogs(() => Raise(form, "OnKeyDown", new KeyEventArgs(Keys.Escape)))));
             Assert.True(form.Visible);
-            Assert.Empty(new AccountingTemplatesClass(S, false).Items());
+            Assert.Empty(new AccountingTemplatesClass(_session, false).Items());
 
             Raise(form, "OnKeyDown", new KeyEventArgs(Keys.Control | Keys.S));
-            var saved = Assert.Single(new AccountingTemplatesClass(S, false).Items());
+            var saved = Assert.Single(new AccountingTemplatesClass(_session, false).Items());
             Assert.Equal("Rent 2", saved.Name);
             Assert.Equal(0, saved.Amount);
             Assert.False(form.Visible);
@@ -85,7 +69,7 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
             Store("Rent", "5001", true, -1, 1);
             Store("Inactive", "5001", false, -1, 1);
             Store("Power", "5002", true, -1, 1);
-            S.Invoices.CurrentRow = S.Invoices.GetItemRow(new Guid("88888888-0000-0000-0000-000000001004"));
+            _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(new Guid("88888888-0000-0000-0000-000000001004"));
             var combo = new ctrlCBOAccountingTemplate();
             combo.Initialize();
             combo.LoadTemplates(Syveza.Enumerations.CollectionLoadOption.ForceReload);

@@ -9,29 +9,25 @@ using System.Windows.Forms;
 using Syveza.Tests.Shared;
 using DevExpress.XtraGrid;
 using DevExpress.XtraGrid.Views.Grid;
-using Syveza;
 using SyveZa.BatchFlow4.Controls.CustomList;
 using Xunit;
 
 namespace SyveZa.BatchFlow4.Controls.Tests
 {
     /// <summary>
-    /// Job 6: the accounting lines ("Kontering") of an invoice in ctrlCustomList, and the invoice's
-    /// fields as the export writes them, against the server stand-in with fresh data, set up as the
-    /// invoice workspace does when it shows an invoice.
+    /// The accounting lines ("Kontering") of an invoice in ctrlCustomList, against the server stand-in
+    /// with fresh data, set up as the invoice workspace does when it shows the invoice.
     /// </summary>
-    public class AccountingJobTests : IDisposable
+    public abstract class AccountingPaneTests : SignedInTests
     {
-        static readonly Guid Invoice = new Guid("88888888-0000-0000-0000-000000001002");
-        readonly ServerFixture _server = new ServerFixture();
-        readonly Form _form = new Form { ShowInTaskbar = false, Size = new Size(900, 400) };
-        readonly ctrlCustomList _lines = new ctrlCustomList { Dock = DockStyle.Fill };
-        readonly Session _session;
+        protected readonly Guid Invoice;
+        protected readonly Form _form = new Form { ShowInTaskbar = false, Size = new Size(900, 400) };
+        protected readonly ctrlCustomList _lines = new ctrlCustomList { Dock = DockStyle.Fill };
 
-        public AccountingJobTests()
+        protected AccountingPaneTests(Guid invoice)
         {
+            Invoice = invoice;
             Thread.CurrentThread.CurrentCulture = new CultureInfo("da-DK");
-            _session = _server.SignIn();
 
             // The inbox is open and the invoice shown; the accounting pane gets the invoice.
             var inbox = _session.TreeMenuItems.Item(new Guid("55555555-0000-0000-0000-000000000001"));
@@ -45,16 +41,39 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             Application.DoEvents();
         }
 
-        public void Dispose()
+        public override void Dispose()
         {
+            // The list sums its lines on a thread that hands back to the screen: let it end first.
+            for (int i = 0; i < 10; i++) { Application.DoEvents(); Thread.Sleep(20); }
             _form.Dispose();
-            _session.Invoices.ClearAllCache();
-            // Signed out, as the other tests of the assembly find the session: nothing reads the stopped server.
-            _session.Users.CurrentUser = null;
-            _server.Dispose();
+            base.Dispose();
         }
 
-        GridView View => (GridView)typeof(ctrlCustomList).GetField("gridView1", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(_lines);
+        protected GridView View => Ui.Get<GridView>(_lines, "gridView1");
+
+        protected DataRow[] SavedLines() => _session.ApiClient.GetCustomListLines(Invoice, "Kontering").Tables[0].Rows.Cast<DataRow>().ToArray();
+
+        /// <summary>Types the value into the focused row's cell of the column, as the user does.</summary>
+        protected void Type(string column, string value)
+        {
+            var view = View;
+            view.FocusedColumn = view.Columns[column];
+            view.ShowEditor();
+            // The list keeps the editor closed once when the new item row gets the focus.
+            if (view.ActiveEditor == null) view.ShowEditor();
+            view.ActiveEditor.EditValue = value;
+            view.ActiveEditor.IsModified = true;
+        }
+    }
+
+    /// <summary>
+    /// Job 6: the accounting lines of invoice 1002, and the invoice's fields as the export writes them.
+    /// </summary>
+    public class AccountingJobTests : AccountingPaneTests
+    {
+        public AccountingJobTests() : base(new Guid("88888888-0000-0000-0000-000000001002"))
+        {
+        }
 
         /// <summary>Types a new line into the new item row, cell by cell, and saves it.</summary>
         void AddLine(string account, string amount, string text)
@@ -63,19 +82,12 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             view.AddNewRow();
             foreach (var (column, value) in new[] { ("account", account), ("amount", amount), ("text", text) })
             {
-                view.FocusedColumn = view.Columns[column];
-                view.ShowEditor();
-                // The list keeps the editor closed once when the new item row gets the focus.
-                if (view.ActiveEditor == null) view.ShowEditor();
-                view.ActiveEditor.EditValue = value;
-                view.ActiveEditor.IsModified = true;
+                Type(column, value);
                 Assert.True(view.CloseEditor());
             }
             _lines.TrySave(false);
             Application.DoEvents();
         }
-
-        DataRow[] SavedLines() => _session.ApiClient.GetCustomListLines(Invoice, "Kontering").Tables[0].Rows.Cast<DataRow>().ToArray();
 
         [Fact]
         public void ALineTypedIntoTheListIsSaved()

@@ -1,72 +1,23 @@
 using System;
 using System.Data;
-using System.Drawing;
 using System.Globalization;
 using System.Linq;
-using System.Threading;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
 using DevExpress.XtraGrid;
-using DevExpress.XtraGrid.Views.Grid;
-using Syveza;
 using Syveza.Tests.Shared;
-using SyveZa.BatchFlow4.Controls.CustomList;
 using Xunit;
 
 namespace SyveZa.BatchFlow4.Controls.Tests
 {
-    /// <summary>
-    /// Correcting and deleting the accounting lines ("Kontering") of invoice 1001 in ctrlCustomList,
-    /// against the server stand-in with fresh data, set up as the invoice workspace does.
-    /// </summary>
-    public class AccountingLineTests : IDisposable
+    /// <summary>Correcting and deleting the accounting lines of invoice 1001.</summary>
+    public class AccountingLineTests : AccountingPaneTests
     {
-        static readonly Guid Invoice = new Guid("88888888-0000-0000-0000-000000001001");
-        readonly ServerFixture _server = new ServerFixture();
-        readonly Form _form = new Form { ShowInTaskbar = false, Size = new Size(900, 400) };
-        readonly ctrlCustomList _lines = new ctrlCustomList { Dock = DockStyle.Fill };
-        readonly Session _session;
-
-        public AccountingLineTests()
+        public AccountingLineTests() : base(new Guid("88888888-0000-0000-0000-000000001001"))
         {
-            Thread.CurrentThread.CurrentCulture = new CultureInfo("da-DK");
-            _session = _server.SignIn();
-            var inbox = _session.TreeMenuItems.Item(new Guid("55555555-0000-0000-0000-000000000001"));
-            _session.AccessControl.SecurityContext = inbox.Id;
-            _session.Invoices.TreeMenuClick(inbox);
-            _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(Invoice);
-            _form.Controls.Add(_lines);
-            _form.Show();
-            _lines.Initialize(_session, (string[])null);
-            _lines.Item = Invoice;
-            Application.DoEvents();
         }
 
-        public void Dispose()
-        {
-            // The list sums its lines on a thread that hands back to the screen: let it end first.
-            for (int i = 0; i < 10; i++) { Application.DoEvents(); Thread.Sleep(20); }
-            _form.Dispose();
-            _session.Invoices.ClearAllCache();
-            _session.Users.CurrentUser = null;
-            _server.Dispose();
-        }
-
-        GridView View => Ui.Get<GridView>(_lines, "gridView1");
         GridControl Grid => Ui.Get<GridControl>(_lines, "gridControl1");
-
-        DataRow[] SavedLines() => _session.ApiClient.GetCustomListLines(Invoice, "Kontering").Tables[0].Rows.Cast<DataRow>().ToArray();
-
-        /// <summary>Types the value into the focused row's cell of the column, as the user does.</summary>
-        void Type(string column, string value)
-        {
-            var view = View;
-            view.FocusedColumn = view.Columns[column];
-            view.ShowEditor();
-            if (view.ActiveEditor == null) view.ShowEditor();
-            view.ActiveEditor.EditValue = value;
-            view.ActiveEditor.IsModified = true;
-        }
 
         /// <summary>A left click on the cell, as the mouse gives it to the grid.</summary>
         void Click(int row, string column)

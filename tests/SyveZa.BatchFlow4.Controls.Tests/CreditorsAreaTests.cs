@@ -3,7 +3,6 @@ using System.IO;
 using System.Linq;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
-using Syveza;
 using Syveza.Tests.Shared;
 using SyveZa.BatchFlow4.Controls.Export;
 using Xunit;
@@ -11,22 +10,8 @@ using Xunit;
 namespace SyveZa.BatchFlow4.Controls.Tests
 {
     /// <summary>Issue 18, creditors area: the export of an invoice, against the server stand-in with fresh data.</summary>
-    public class CreditorsAreaTests : IDisposable
+    public class CreditorsAreaTests : SignedInTests
     {
-        readonly ServerFixture _server = new ServerFixture();
-        readonly Session _session;
-
-        public CreditorsAreaTests()
-        {
-            _session = _server.SignIn();
-        }
-
-        public void Dispose()
-        {
-            _session.Invoices.ClearAllCache();
-            _server.Dispose();
-        }
-
         [Fact]
         public void TheSavedPdfHoldsTheInvoicesHtmlSpecification()
         {

@@ -4,7 +4,6 @@ using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 using Syveza.Tests.Shared;
-using Syveza;
 using Syveza.BFOnline.Library.DTO;
 using SyveZa.BatchFlow4.Controls.OutOfOffice.Forms;
 using Xunit;
@@ -15,23 +14,9 @@ namespace SyveZa.BatchFlow4.Controls.Tests
     /// Tools ▸ Out of office: the company's users who are away, against the server stand-in with
     /// fresh data, signed in to Nordlys as its administrator.
     /// </summary>
-    public class ProfileTests : IDisposable
+    public class ProfileTests : SignedInTests
     {
         static readonly Guid Nordlys = new Guid("11111111-0000-0000-0000-000000010001");
-        readonly ServerFixture _server = new ServerFixture();
-        readonly Session _session;
-
-        public ProfileTests()
-        {
-            _session = _server.SignIn();
-        }
-
-        public void Dispose()
-        {
-            _session.Invoices.ClearAllCache();
-            _session.Users.CurrentUser = null;
-            _server.Dispose();
-        }
 
         [Fact]
         public void OutOfOfficeOverviewListsWhoIsAwayTodayWithTheDeputyAndTheirDocuments()

@@ -19,24 +19,8 @@ namespace SyveZa.BatchFlow4.Controls.Tests
     /// The tools area's screens of this part as 012's menus open them (customer information, Pleo upload,
     /// NovemberFirst payments and administration, cloud storage), against the server stand-in with fresh data.
     /// </summary>
-    public class ToolsJobTests : IDisposable
+    public class ToolsJobTests : SignedInTests
     {
-        readonly ServerFixture _server = new ServerFixture();
-        readonly Session _session;
-
-        public ToolsJobTests()
-        {
-            _session = _server.SignIn();
-        }
-
-        public void Dispose()
-        {
-            _session.Invoices.ClearAllCache();
-            _session.Users.CurrentUser = null;
-            _session.Translate.Language = "";
-            _server.Dispose();
-        }
-
         static CustomerAddress Address(frmCustomerInformation form) =>
             (CustomerAddress)((PropertyGrid)form.Controls.OfType<PropertyGrid>().Single()).SelectedObject;
 

@@ -8,7 +8,6 @@ using System.Linq;
 using System.Net;
 using System.Reflection;
 using System.Text.RegularExpressions;
-using System.Threading;
 using System.Windows.Forms;
 using Syveza.BFOnline.Library.DTO;
 using Xunit;
@@ -22,62 +21,15 @@ namespace SyveZa.BatchFlow4.Interface.Tests
     /// the verified phone, the company page's counts, quick access and keys, the own profile's out of
     /// office and mileage, against the server stand-in with fresh seed data.
     /// </summary>
-    public class ProfileJobTests : IDisposable
+    public partial class StartJobTests
     {
         static readonly Guid Nordlys = new Guid("11111111-0000-0000-0000-000000010001");
-        readonly ServerFixture _server = new ServerFixture();
-        readonly string _app = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "bf010-profile-" + Guid.NewGuid().ToString("N"))).FullName;
-        readonly LoginForm _login;
-        readonly HashSet<CompanySelectionForm> _pages = new HashSet<CompanySelectionForm>();
 
-        public ProfileJobTests()
-        {
-            System.Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(typeof(InterfaceTests).TypeHandle);
-            File.WriteAllText(Path.Combine(_app, "bfonlineserver.txt"), _server.Url + "\r\n1");
-            Session.Documents.LocalUserAppDataPath = _app;
-            Session.ApiClient.ApiUrl = Session.Configuration.GetConnectionString();
-            Session.ApiClient.LoginToken = null;
-            Session.ApiClient.Token = null;
-            typeof(Syveza.BFOnline.Library.WebApiClientClass).GetField("_restClient", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.ApiClient, null);
-            Session.Translate.Language = "";
-            // No page of a test before still listens for the workspace's logout (the session outlives the pages).
-            typeof(Syveza.Invoices).GetField("onLogoutEvent", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.Invoices, null);
-            _login = new LoginForm();
-            _login.Show();
-        }
-
-        public void Dispose()
-        {
-            // The pages' hub connections end before their server does (a lost hub is built again from the server).
-            foreach (var p in _pages) EndHub(p);
-            Page?.Dispose();
-            _login.Dispose();
-            typeof(Syveza.Exceptions).GetField("onErrorEvent", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.Exceptions, null);
-            Session.Invoices.ClearAllCache();
-            _server.Dispose();
-            Directory.Delete(_app, true);
-        }
-
-        static void Call(object owner, string method, params object[] args)
-        {
-            owner.GetType().GetMethod(method, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(owner, args);
-        }
-
-        void PumpUntil(Func<bool> done)
-        {
-            for (var end = DateTime.Now.AddSeconds(10); !done() && DateTime.Now < end; Thread.Sleep(10))
-                Application.DoEvents();
-            if (Page != null) _pages.Add(Page);
-        }
-
-        CompanySelectionForm Page => Ui.Get<CompanySelectionForm>(_login, "_frm");
         string Error => Ui.Get<LabelControl>(_login, "lblErrorText").Text;
 
         CompanySelectionForm LogIn(string email, string password)
         {
-            Ui.Get<TextEdit>(_login, "txtEmail").Text = email;
-            Ui.Get<ButtonEdit>(_login, "txtPassword").Text = password;
-            Call(_login, "loginButton_Click", _login, EventArgs.Empty);
+            TypeLogin(email, password);
             PumpUntil(() => Page != null && !_login.Visible || Error == Session.Translate.GetText("INVALID_LOGIN") || _login.Controls.OfType<PopupControl>().Any() || _login.Controls.OfType<ChangePassword>().Any());
             return Page;
         }
@@ -87,15 +39,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         {
             EndHub(page);
             _login.Show();
-        }
-
-        /// <summary>The page's hub connection ends without being built again (its error handler taken off first).</summary>
-        static void EndHub(CompanySelectionForm page)
-        {
-            var hub = Ui.Get<HubConnection>(page, "hubConnection");
-            if (hub == null) return;
-            hub.Error -= Ui.Get<Action<Exception>>(page, "hubErrorHandler");
-            hub.Stop();
         }
 
         /// <summary>The code the stand-in's SMS service last texted to the number.</summary>
@@ -108,9 +51,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         static string DialogText(CompanySelectionForm page) =>
             Ui.Get<DevExpress.XtraLayout.SimpleLabelItem>(page.Controls.OfType<DialogControl>().First(), "lblHeader").Text + " / " +
             Ui.Get<DevExpress.XtraLayout.SimpleLabelItem>(page.Controls.OfType<DialogControl>().First(), "lblMessage").Text;
-
-        static CustomerInfo Company(CompanySelectionForm page, string serial) =>
-            Ui.Get<DevExpress.Utils.Layout.TablePanel>(page, "tablePanel1").Controls.OfType<CompaniesContainer>().SelectMany(c => c.companyLists).Single(x => x.Serial == serial);
 
         [Fact]
         public void PasswordChangesKeepTheRulesTheProgramStatesAndTheNewPasswordLogsIn()

@@ -25,7 +25,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         readonly ServerFixture _server = new ServerFixture();
         readonly string _app = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "bf010-start-" + Guid.NewGuid().ToString("N"))).FullName;
         readonly LoginForm _login;
-        readonly List<CompanySelectionForm> _pages = new List<CompanySelectionForm>();
+        readonly HashSet<CompanySelectionForm> _pages = new HashSet<CompanySelectionForm>();
 
         public StartJobTests()
         {
@@ -40,20 +40,21 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Session.ApiClient.Token = null;
             typeof(Syveza.BFOnline.Library.WebApiClientClass).GetField("_restClient", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.ApiClient, null);
             Session.Translate.Language = "";
+            // No page of a test before still listens for the workspace's logout (the session outlives the pages).
+            typeof(Syveza.Invoices).GetField("onLogoutEvent", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(Session.Invoices, null);
             _login = new LoginForm();
             _login.Show();
         }
 
         public void Dispose()
         {
-            // The pages outlive their server and their test: off its error handler a lost hub is not built again
-            // from a server that is gone, and a page left in a workspace no longer answers the session's logout.
+            // The pages outlive their server and their test: a page left in a workspace no longer answers the
+            // session's logout, and its hub ends before its server does (a lost hub is built again from the server).
             foreach (var p in _pages)
             {
                 Session.Invoices.onLogout -= (Syveza.Invoices.onLogoutEventHandler)Delegate.CreateDelegate(typeof(Syveza.Invoices.onLogoutEventHandler), p,
                     typeof(CompanySelectionForm).GetMethod("Invoices_onLogout", BindingFlags.Instance | BindingFlags.NonPublic));
-                if (Get<Microsoft.AspNet.SignalR.Client.HubConnection>(p, "hubConnection") is Microsoft.AspNet.SignalR.Client.HubConnection hub)
-                    hub.Error -= Get<Action<Exception>>(p, "hubErrorHandler");
+                EndHub(p);
             }
             var page = Page;
             if (page != null) page.Dispose();
@@ -62,6 +63,15 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Session.Invoices.ClearAllCache();
             _server.Dispose();
             Directory.Delete(_app, true);
+        }
+
+        /// <summary>The page's hub connection ends without being built again (its error handler taken off first).</summary>
+        static void EndHub(CompanySelectionForm page)
+        {
+            var hub = Get<Microsoft.AspNet.SignalR.Client.HubConnection>(page, "hubConnection");
+            if (hub == null) return;
+            hub.Error -= Get<Action<Exception>>(page, "hubErrorHandler");
+            hub.Stop();
         }
 
         static T Get<T>(object owner, string field)
@@ -82,10 +92,12 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             owner.GetType().GetMethod(method, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(owner, args);
         }
 
-        static void PumpUntil(Func<bool> done, int milliseconds = 10000)
+        /// <summary>Lets the screen work until done or the time is up; the page then shown ends with the test.</summary>
+        void PumpUntil(Func<bool> done, int milliseconds = 10000)
         {
             for (var end = DateTime.Now.AddMilliseconds(milliseconds); !done() && DateTime.Now < end; Thread.Sleep(10))
                 Application.DoEvents();
+            if (Page != null) _pages.Add(Page);
         }
 
         CompanySelectionForm Page => Get<CompanySelectionForm>(_login, "_frm");
@@ -101,7 +113,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         {
             TypeLogin("anna@nordlys.example", "Anna-2024!");
             PumpUntil(() => Page != null && !_login.Visible);
-            _pages.Add(Page);
             return Page;
         }
 
