@@ -28,10 +28,11 @@ namespace SyveZa.BatchFlow4.Controls
             panel.Controls.Add(browse);
             Host(panel, "ADD_FILES");
             AddButton("CANCEL", DialogResult.Cancel);
-            AddButton("OK", DialogResult.OK, (sender, e) =>
+            // The result is set only once the file is attached: Mono closes a dialog as soon as a button sets it.
+            AcceptButton = AddButton("OK", DialogResult.None, (sender, e) =>
             {
-                if (!Attach())
-                    DialogResult = DialogResult.None;
+                if (Attach())
+                    DialogResult = DialogResult.OK;
             });
         }
 

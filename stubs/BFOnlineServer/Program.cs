@@ -54,6 +54,7 @@ app.Map("{**path}", async (HttpContext ctx) =>
         }
         if (session?.Serial != null && await Creditors.TryAnswer(ctx, path, body, store, session.Serial, dataDir)) return;
         if (session?.Serial != null && await InterCompany.TryAnswer(ctx, path, values, store, session)) return;
+        if (session?.Serial != null && await LineFiles.TryAnswer(ctx, path, values, store, session.Serial, dataDir)) return;
 
         if (await Hub.TryAnswer(ctx, path, values) || session != null && await AcrossCompanies.TryAnswer(ctx, path, values, store, session, dataDir)) return;
         if (await Account.TryAnswer(ctx, path, values, store, dataDir)) return;

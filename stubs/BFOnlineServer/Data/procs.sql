@@ -326,8 +326,6 @@ SELECT UsesInvoiceSplit, UsesNovemberFirst AS [UsesNovemberFirst:bit], '' AS Ocr
 -- proc p_getDatabase(@Serialnumber nvarchar) server
 SELECT '127.0.0.1' AS server, 0 AS port, DisplayName AS displayname, Name AS Customername FROM Customers WHERE Serial = @Serialnumber;
 -- proc p_GetCurrencyRates server
-SELECT 'DKK' AS Code, 100.0 AS [ExchangeRate:decimal], 'Danske kroner' AS Description
-UNION ALL SELECT 'EUR', 746.0, 'Euro' UNION ALL SELECT 'USD', 690.0, 'US dollar';
+SELECT Code, ExchangeRate, Description FROM CurrencyRates ORDER BY Code;
 -- proc p_GetCurrencyRate(@Code nvarchar) server
-SELECT * FROM (SELECT 'DKK' AS Code, 100.0 AS [ExchangeRate:decimal], 'Danske kroner' AS Description
-               UNION ALL SELECT 'EUR', 746.0, 'Euro' UNION ALL SELECT 'USD', 690.0, 'US dollar') WHERE Code = @Code;
+SELECT Code, ExchangeRate, Description FROM CurrencyRates WHERE Code = @Code;

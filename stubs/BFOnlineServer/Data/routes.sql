@@ -117,8 +117,9 @@ SELECT Id, Name, NoSelectivAccounting AS NoSelectiveAccounting, Description FROM
 SELECT EXISTS (SELECT 1 FROM UserGroupMembers m JOIN Users u ON u.Id = m.UserId WHERE m.GroupId = @groupId AND u.UserId = @CurrentUserId);
 -- route GET User/UseSelectivAccounting check company
 SELECT 0;
--- route POST User/{userId}/ValidateGroupMembership ok company
-SELECT 1;
+-- After a change of a user's groups: the user is one of the company's.
+-- route POST User/{userId}/ValidateGroupMembership check company
+SELECT EXISTS (SELECT 1 FROM Users WHERE Id = @userId);
 -- route GET Document/GetCountryCodes list company
 SELECT Code, Country FROM srv.CountryCodes ORDER BY Country;
 -- route GET Document/GetDocumentTypes list company
@@ -129,8 +130,11 @@ SELECT Id, Name, Label, DefaultListProfile, Visible FROM DocumentTypes WHERE Id 
 SELECT Id, ItemId, Created, Filename, OcrDone, ParentFolderId, OrgFilename AS OrgFileName, OrgFilename AS DisplayName,
        (SELECT count(*) FROM Notes n WHERE n.Regarding = d.ItemId) AS NoteCount, DocVersion AS Version, Uploader, CheckOutDate, CheckOutUser, CheckOutPath, FileData
   FROM Documents d WHERE Id = @id;
+-- The file of an accounting line is a document of the line (LineFiles.cs stores it).
 -- route GET document/{id}/HasLineFile scalar company
-SELECT 0 AS [Result:bit];
+SELECT EXISTS (SELECT 1 FROM Documents WHERE ItemId = @lineId) AS [Result:bit];
+-- route GET document/{id}/GetDocumentLineFile object company
+SELECT Id, ItemId, Created, Filename, OrgFilename AS OrigFilename, Uploader FROM Documents WHERE ItemId = @lineId ORDER BY Created DESC LIMIT 1;
 -- route GET Document/{id}/ValidatePaymentFlowProfile list company
 SELECT 1 WHERE 0;
 -- route POST Document/SaveUserColumnSettings ok company

@@ -65,6 +65,9 @@ CREATE TABLE ServerConfiguration (KeyName NVARCHAR(200) COLLATE NOCASE PRIMARY K
 
 CREATE TABLE CountryCodes (Code NVARCHAR(5) PRIMARY KEY, Country NVARCHAR(100));
 
+-- The currencies' exchange rates: the price of 100 units in Danish kroner (004 ExchangeRate).
+CREATE TABLE CurrencyRates (Code NVARCHAR(5) COLLATE NOCASE PRIMARY KEY, ExchangeRate DECIMAL(18,4), Description NVARCHAR(100));
+
 CREATE TABLE LoginLog (
   Id INTEGER PRIMARY KEY AUTOINCREMENT,
   UserId UNIQUEIDENTIFIER COLLATE NOCASE,

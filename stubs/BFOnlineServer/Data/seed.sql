@@ -27,6 +27,8 @@ INSERT INTO Languages (Id, Description, Culture) VALUES ('UK', 'English', 'en'),
 INSERT INTO ServerConfiguration (KeyName, KeyValue) VALUES ('ApiUrl', ''), ('AllwaysMasterApi', '0'), ('HUB_CONNECTION_URL', '{ServerUrl}'),
   ('SURVEY_LINK_DK', ''), ('UpdateUrl', '');
 INSERT INTO CountryCodes (Code, Country) VALUES ('DK', 'Denmark'), ('SE', 'Sweden'), ('NO', 'Norway'), ('DE', 'Germany'), ('GB', 'United Kingdom');
+INSERT INTO CurrencyRates (Code, ExchangeRate, Description) VALUES ('DKK', 100, 'Danske kroner'), ('EUR', 746, 'Euro'), ('USD', 690, 'US dollar'),
+  ('SEK', 65, 'Swedish kronor'), ('NOK', 64, 'Norwegian kroner'), ('GBP', 870, 'Pound sterling');
 INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('ACCEPTED', 'UK', 'Accepted'),
 ('ACCESS_CREATE', 'UK', 'Access create'),
