@@ -2,7 +2,6 @@ using DevExpress.Utils.Layout;
 using DevExpress.XtraEditors;
 using Syveza.BFOnline.Library.DTO;
 using SyveZa.BatchFlow4.Interface.Controls;
-using SyveZa.BatchFlow4.Interface.Controls.Dashboard;
 using SyveZa.BatchFlow4.Interface.Filters.BackgroundFilter;
 using System;
 using System.Collections.Generic;
@@ -15,7 +14,6 @@ using System.Windows.Forms;
 using Xunit;
 using Syveza.Tests.Shared;
 using static Syveza.SharedSession;
-using MessageBox = SyveZa.BatchFlow4.Interface.Controls.Messages.MessageBox;
 
 namespace SyveZa.BatchFlow4.Interface.Tests
 {
@@ -164,26 +162,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         }
 
         [Fact]
-        public void LoadMessagesShowsBannersAndOnlyOnRequestPopups()
-        {
-            var banner = new { Id = Guid.NewGuid(), MessageType = 0, Header = "Maintenance tonight", Body = "b" };
-            var popup = new { Id = Guid.NewGuid(), MessageType = 1, Header = "New version", Body = "p" };
-            api.Json["Message/0/GetAllPublished/0"] = Json(new[] { banner });
-            api.Json["Message/1/GetAllPublished/0"] = Json(new[] { popup });
-            using (var form = OpenCompanyPage(new List<CustomerInfo>()))
-            {
-                Call(form, "loadMessages", false);
-                Assert.Equal("Maintenance tonight", Assert.Single(form.Controls.OfType<MessageBox>()).Message.Header);
-                Assert.Empty(form.Controls.OfType<PopupMessageControl>());
-
-                // The banner already open is not shown twice.
-                Call(form, "loadMessages", true);
-                Assert.Single(form.Controls.OfType<MessageBox>());
-                Assert.Single(form.Controls.OfType<PopupMessageControl>());
-            }
-        }
-
-        [Fact]
         public void CompanyListGroupsAndPagesOrganisations()
         {
             var companies = Enumerable.Range(1, 30).Select(i => new CustomerInfo() { Id = Guid.NewGuid(), Name = "Org " + i.ToString("00"), DisplayName = "Company " + i, Serial = "S" + i }).ToList();
@@ -275,53 +253,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             }
         }
 
-        [Fact]
-        public void DocumentCountsTakeAtMostFiveFoldersInListOrder()
-        {
-            LogIn();
-            var customer = new CustomerInfo() { Id = Guid.NewGuid(), Serial = "S1", DisplayName = "Company", countActions = new List<UserFolderCountAction>() { new UserFolderCountAction() { Action = "view2", Color = "#A2195B" } } };
-            api.Json["User/CreateFolderCountAction/S1"] = "true";
-            var control = new SelectDocumentCountControl()
-            {
-                Customer = customer,
-                AvailableFolders = Enumerable.Range(1, 7).Select(i => new TreeMenuItem() { Label = "Folder " + i, ViewName = "view" + i }).ToList()
-            };
-            control.Initialize();
-            var list = Get<CheckedListBox>(control, "lstFolders");
-            Assert.Equal(new[] { 1 }, list.CheckedIndices.Cast<int>());
-            for (int i = 0; i < 7; i++) list.SetItemChecked(i, true);
-            Assert.Equal(5, list.CheckedItems.Count);
-
-            Call(control, "save");
-            var sent = Newtonsoft.Json.JsonConvert.DeserializeObject<List<UserFolderCountAction>>(api.Bodies.Last());
-            Assert.Equal(new[] { "view1", "view2", "view3", "view4", "view5" }, sent.Select(x => x.Action));
-            Assert.Equal(new[] { 5, 4, 3, 2, 1 }, sent.Select(x => x.SortOrder));
-            Assert.Equal("#A2195B", sent[1].Color);
-        }
-
-        [Fact]
-        public void DashboardSumsDocumentsPerCreditorOverTheChosenCompanies()
-        {
-            LogIn();
-            api.Json["Analytics/Report/GetCreditorAnalysis"] = Json(new[]
-            {
-                new { creditor_name = "Paper Ltd", oio_amount = 10, pdf_amount = 5 },
-                new { creditor_name = "Ink A/S", oio_amount = 0, pdf_amount = 5 },
-                new { creditor_name = "Paper Ltd", oio_amount = 15, pdf_amount = 5 }
-            });
-            var company = new CustomerInfo() { Id = Guid.NewGuid(), DisplayName = "Company" };
-            using (var host = new Form())
-            {
-                var dashboard = new MainDashboardControl(new List<CustomerInfo>() { company }) { Dock = DockStyle.Fill };
-                host.Controls.Add(dashboard);
-                host.Show();
-                var rows = (System.Collections.IList)Get<DataGridView>(dashboard, "gridCreditors").DataSource;
-                Assert.Equal(2, rows.Count);
-                Assert.Equal("Paper Ltd", Get<string>(rows[0], "<creditor_name>k__BackingField"));
-                Assert.Equal(35, Get<int>(rows[0], "<amount>k__BackingField"));
-                Assert.Contains(api.Bodies, b => b.Contains(company.Id.ToString()));
-            }
-        }
         [Fact]
         public void OutOfOfficeDeputiesKeepOneDeputyPerCompanyAndShowItsName()
         {

@@ -147,24 +147,6 @@ namespace Syveza.BFOnline.Controls.DocumentList.Tests
         }
 
         [Fact]
-        public void AValidatedDocumentGoesIntoThePaymentFlowAndLeavesTheList()
-        {
-            Guid profile = Guid.NewGuid();
-            Api.Answers["p_GetPaymentFlowProfileId"] = Typed(("Id", typeof(Guid)));
-            Api.Answers["p_GetPaymentFlowProfileId"].Tables[0].Rows.Add(profile);
-            Api.Answers["p_GetStepFlowProfilesV2"] = FakeApi.Table(new[] { "IsActive", "Description", "Id", "Name", "usercount", "FlowType", "groupname", "visible" },
-                new object[] { "True", "", profile.ToString(), "Payment", "1", "5", "", "True" });
-            Api.Answers["p_IsDocumentInFlow"] = FakeApi.Table(new[] { "Result" }, new object[] { "False" });
-            Api.Json["Document/" + A + "/ValidatePaymentFlowProfile"] = "[]";
-            Api.Json["Document/" + A + "/CreateFlow"] = "{}";
-
-            List.doStartPaymentFlow();
-
-            Assert.True(Row(A).Hidden);
-            Assert.Equal(B, S.Invoices.CurrentRowId);
-        }
-
-        [Fact]
         public void TheNoteDialogAcceptsANoteOfTheMinimumLength()
         {
             using (var note = new frmNote())

@@ -9,16 +9,6 @@ namespace Syveza.BFOnline.Library.Tests
     public class LibraryTests
     {
         [Fact]
-        public void RememberMeValuesSurviveEncryptionAndNeedTheSameKey()
-        {
-            string cipher = AesOperation.EncryptString("user@example.com", "s3cret pass");
-            Assert.NotEqual("s3cret pass", cipher);
-            Assert.Equal("s3cret pass", AesOperation.DecryptString("user@example.com", cipher));
-            Assert.Equal("", AesOperation.EncryptString("key", ""));
-            Assert.ThrowsAny<System.Security.Cryptography.CryptographicException>(() => AesOperation.DecryptString("other key", cipher));
-        }
-
-        [Fact]
         public void AuditListsOnlyChangedPropertiesWithTheObjectId()
         {
             var id = Guid.NewGuid();

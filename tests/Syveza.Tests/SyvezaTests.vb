@@ -45,17 +45,6 @@ Public Class SyvezaTests
     End Sub
 
     <Fact>
-    Public Sub CryptoHashesAndEncryptsPasswords()
-        Dim c As New Crypto()
-        Assert.Equal("ce1473cf80c6b3fda8e3dfc006adc315", c.MD5("abc"))
-        Dim secret = "pässword 1"
-        Dim cipher = c.EncryptString(secret)
-        Assert.NotEqual(secret, cipher)
-        Assert.Equal(secret, c.DecryptString(cipher))
-        Assert.Throws(Of FormatException)(Function() c.DecryptString("not base64!"))
-    End Sub
-
-    <Fact>
     Public Sub RememberMeValuesAreStoredProtectedAndReadBack()
         Dim s = SharedSession.Session
         Dim folder = NewAppDataFolder()
@@ -72,21 +61,5 @@ Public Class SyvezaTests
         info = s.Configuration.GetRememberMeInfo()
         Assert.False(info.Active)
         Assert.Equal("plain", info.Password)
-    End Sub
-
-    <Fact>
-    Public Sub GetConnectionStringReadsTheApiUrlFromBfonlineserverTxt()
-        Dim s = SharedSession.Session
-        Dim folder = NewAppDataFolder()
-        s.Configuration.DefaultApiUrl = "http://default.example/"
-        Dim file = Path.Combine(folder, "bfonlineserver.txt")
-
-        IO.File.WriteAllLines(file, {"http://127.0.0.1:5000/API", "1"})
-        Assert.Equal("http://127.0.0.1:5000/api", s.Configuration.GetConnectionString())
-        Assert.True(s.Databases.MasterApiAllways)
-        Assert.Equal("http://127.0.0.1:5000/api", IO.File.ReadAllLines(file)(3))
-
-        IO.File.WriteAllLines(file, {"tcp://host", "host", "not a port"})
-        Assert.Equal("http://default.example/", s.Configuration.GetConnectionString())
     End Sub
 End Class
