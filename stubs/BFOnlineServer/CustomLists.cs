@@ -1,7 +1,8 @@
 // Stand-in for the BFOnline API's custom lists ("CustomList/..." routes, e.g. the accounting lines
 // of the "Kontering" profile), as 016 WebApiClientClass calls them. A list profile is a row of
 // ListProfiles (SelectSQL, UpSertProc, DeleteProc) with its ListColumns (DefaultValue, Mandatory,
-// LookupListSQL, ValidateSQL); the lines are what those statements read and write.
+// LookupListSQL, ValidateSQL); the lines are what those statements read and write. A typed field's
+// mappings ("MenuTree/GetFieldMapping") are its rows of ListColumnMappings.
 using System.Data;
 using System.Text.Json;
 using System.Text.RegularExpressions;
@@ -16,6 +17,7 @@ static class CustomLists
     static readonly Regex Validate = new(@"^api/CustomList/([^/]+)/ValidateRow/[^/]*/[^/]*$", RegexOptions.IgnoreCase);
     static readonly Regex Delete = new(@"^api/CustomList/([^/]+)/Delete/([^/]+)$", RegexOptions.IgnoreCase);
     static readonly Regex Combo = new(@"^api/CustomList/([^/]+)/GetComboData/([^/]+)$", RegexOptions.IgnoreCase);
+    static readonly Regex Mapping = new(@"^api/MenuTree/GetFieldMapping$", RegexOptions.IgnoreCase);
 
     /// <summary>Answers a custom-list request; false when the path is none of these.</summary>
     public static async Task<bool> TryAnswer(HttpContext ctx, string path, Dictionary<string, object> values, Store store, string serial)
@@ -56,6 +58,11 @@ static class CustomLists
         {
             using var c = store.OpenCompany(serial);
             json = ValidateRow(store, c, m.Groups[1].Value, Fields(values));
+        }
+        else if (Mapping.IsMatch(path))
+        {
+            using var c = store.OpenCompany(serial);
+            json = FieldMapping(store, c, values);
         }
         else return false;
 
@@ -129,12 +136,39 @@ static class CustomLists
             if ((bool)col["mandatory"] && empty) error = "CustomList_Column_Validation_Mandatory_Error";
             else if (!empty && col["ValidateSQL"] is string sql && sql.Length > 0)
             {
-                var args = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
-                sql = Regex.Replace(sql, @"'?\$(\w+)\$'?", p => { args["f_" + p.Groups[1].Value] = fields.GetValueOrDefault(p.Groups[1].Value)?.ToString(); return "@f_" + p.Groups[1].Value; });
-                if (store.Run(c, TSql.ToSqlite(sql), args).Tables[0].Rows.Count == 0) error = "ACCOUNTING_VALUE_NOT_ALLOWED_IN_COLUMN";
+                if (RunWithFields(store, c, sql, fields).Rows.Count == 0) error = "ACCOUNTING_VALUE_NOT_ALLOWED_IN_COLUMN";
             }
             if (error != null) errors.Add(new { Name = name.ToLowerInvariant(), Value = value, ErrorMessage = error });
         }
         return errors;
+    }
+
+    /// <summary>
+    /// The values mapped from a typed field: for each mapping of the list column of that name, its GetValueSQL
+    /// (fields sent as $Column$) gives the GetValueColumn of its first row for the destination column.
+    /// </summary>
+    static object FieldMapping(Store store, SqliteConnection c, Dictionary<string, object> values)
+    {
+        var fields = Fields(values);
+        var mapped = new List<object>();
+        var mappings = store.Run(c, @"SELECT d.Columnname, m.GetValueSQL, m.GetValueColumn FROM ListColumnMappings m
+                                       JOIN ListColumns s ON s.Id = m.ListColumnId JOIN ListColumns d ON d.Id = m.DestinationColumn
+                                      WHERE s.Columnname = @name COLLATE NOCASE",
+            new Dictionary<string, object> { ["name"] = values.GetValueOrDefault("FieldName") }).Tables[0];
+        foreach (DataRow map in mappings.Rows)
+        {
+            var found = RunWithFields(store, c, (string)map["GetValueSQL"], fields);
+            if (found.Rows.Count > 0) mapped.Add(new { Name = (string)map["Columnname"], Value = found.Rows[0][(string)map["GetValueColumn"]].ToString() });
+        }
+        return new { DocumentId = values.GetValueOrDefault("DocumentId"), FieldName = values.GetValueOrDefault("FieldName"),
+                     FieldValue = values.GetValueOrDefault("FieldValue"), fields = mapped };
+    }
+
+    /// <summary>A column's SQL run with $Column$ standing for a field of the line.</summary>
+    static DataTable RunWithFields(Store store, SqliteConnection c, string sql, Dictionary<string, object> fields)
+    {
+        var args = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
+        sql = Regex.Replace(sql, @"'?\$(\w+)\$'?", p => { args["f_" + p.Groups[1].Value] = fields.GetValueOrDefault(p.Groups[1].Value)?.ToString(); return "@f_" + p.Groups[1].Value; });
+        return store.Run(c, TSql.ToSqlite(sql), args).Tables[0];
     }
 }

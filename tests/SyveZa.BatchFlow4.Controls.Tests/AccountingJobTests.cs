@@ -100,6 +100,16 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void ATypedAccountFillsTheColumnOfTheLineItIsMappedTo()
+        {
+            // The seed maps the Account column to Text: the account's name.
+            View.AddNewRow();
+            Type("account", "2750");
+            Assert.True(View.CloseEditor());
+            Assert.Equal("Electricity and heating", View.GetFocusedRowCellValue("text"));
+        }
+
+        [Fact]
         public void ALineWithAnAccountOutsideTheChartIsRefused()
         {
             AddLine("9999", "100", "Unknown");

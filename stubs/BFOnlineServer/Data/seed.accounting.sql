@@ -29,3 +29,8 @@ INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, so
 INSERT INTO Features (Id, KeyValue, Name) VALUES (newid(), 'CUSTOMLIST_TEMPLATE_PUBLIC', 'CUSTOMLIST_TEMPLATE_PUBLIC');
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'CUSTOMLIST_TEMPLATE_PUBLIC';
+
+-- A typed account fills the line's text with the account's name (a mapping of the Account column).
+INSERT INTO ListColumnMappings (Id, ListColumnId, SourceColumn, DestinationColumn, GetValueColumn, GetValueSQL) VALUES
+  ('cccccccc-0000-0000-0000-000000000021', 'cccccccc-0000-0000-0000-000000000014', 'cccccccc-0000-0000-0000-000000000014',
+   'cccccccc-0000-0000-0000-000000000016', 'AccountName', 'SELECT AccountName FROM Accounts WHERE AccountNo = ''$Account$''');
