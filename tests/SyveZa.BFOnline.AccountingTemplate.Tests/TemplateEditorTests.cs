@@ -47,6 +47,25 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
         }
 
         [Fact]
+        public void TheInvoicesTabOfATemplateListsTheInvoicesThatUseIt()
+        {
+            Store("Paper", "5003", true, -1, 1);
+            var template = Assert.Single(new AccountingTemplatesClass(_session, false).Items());
+            var invoice = _session.Invoices.GetItemRow(new Guid("88888888-0000-0000-0000-000000001005"));
+            invoice["TemplateId"] = template.id;
+            _session.Invoices.SaveRow(invoice);
+
+            var form = new frmAccountingTemplate();
+            form.Initialize(template);
+            form.Show();
+            var control = Get<ctrlAccountingTemplate>(form, "ctlAccTemplate");
+            control.MyTab.SelectedTab = control.TabInvoices;
+            Assert.Equal(new object[] { 1005 }, control.dg.Rows.Cast<DataGridViewRow>().Select(r => r.Cells["DocId"].Value));
+            Assert.False(control.dg.Columns["id"].Visible);
+            form.Dispose();
+        }
+
+        [Fact]
         public void TheSearchListShowsTheActiveTemplatesAndHandsOverTheChosenOne()
         {
             Store("Rent", "V1", true, -1, 1);

@@ -94,9 +94,11 @@ VALUES (@Id, getdate(), @Name, @CreditorNumber, @CreditorName, coalesce(@Amount,
        Private = excluded.Private, Active = excluded.Active;
 -- proc p_Templates_delete(@id uniqueidentifier)
 DELETE FROM Templates WHERE Id = @id;
--- The invoices that name the template (the editor's Invoices tab).
+-- The invoices that name the template (the editor's Invoices tab, which reads its columns id and flowprofileid in this case).
 -- proc p_Templates_GetInvoices(@id uniqueidentifier)
-SELECT i.* FROM Items i WHERE i.TemplateId = @id ORDER BY i.DocId DESC;
+SELECT i.Id AS id, i.DocId, i.Created, i.Kreditor, i.KreditorNo, i.InvoiceNo, i.InvoiceDate, i.PaymentDate, i.Forfalds_dato, i.Belob, i.CurrencyCode,
+       i.IsCreditNote, i.Owner, i.Note, i.FlowStatus, i.FlowProfileId AS flowprofileid, i.TemplateId
+  FROM Items i WHERE i.TemplateId = @id ORDER BY i.DocId DESC;
 -- proc p_Template_GetInvoices(@id uniqueidentifier)
 SELECT i.* FROM Items i WHERE i.TemplateId = @id ORDER BY i.DocId DESC;
 -- A template's line written to an invoice: the standard columns, then (same id) the user-defined ones.
