@@ -28,6 +28,9 @@ Public Class Accounting
   Public Sub FireOnAmuntChanged(ByVal value As Double)
     RaiseEvent onAmountChanged(value)
   End Sub
+  Public Sub FireOnReloadAccounting()
+    RaiseEvent onReloadAccounting()
+  End Sub
 
   ''' <summary>
   ''' True adds the dimension to the user's must-account list and False removes it. Each change is

@@ -320,6 +320,7 @@ namespace BFOnline.AccountingTemplate.Library
                     // Coding lines are copied before the flow profile is set, and they are copied
                     // even when the template has no valid flow profile.
                     this.CreateAccountingInItem(ItemId, curTemplate, ir.Amount);
+                    _session.Accounting.FireOnReloadAccounting();
 
                     if (curFlowProfile != null)
                     {

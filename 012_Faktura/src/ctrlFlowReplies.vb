@@ -52,6 +52,8 @@ Public Class ctrlFlowReplies
     End Sub
 
     Private Sub LoadData()
+        ' Mono's grid regenerates its columns when its handle is created; the handle is made before binding.
+        Dim handle As IntPtr = Me.dg.Handle
         Me.dg.DataSource = Syveza.SharedSession.Session.Flow.GetFlowReplies(Me._FlowId).Tables(0)
         ' Column names must match the returned table; a missing one throws and is caught in
         ' Initialize.

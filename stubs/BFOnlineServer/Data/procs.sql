@@ -197,7 +197,12 @@ SELECT f.FlowProfileId, f.Id AS CurrentFlowId FROM Items i JOIN Flows f ON f.Id 
 -- proc p_GetFlow(@FlowId uniqueidentifier)
 SELECT FlowProfileId, DocumentId, Created, Ended, EndResult AS Endresult, CurrentStep, FlowVersion FROM Flows WHERE Id = @FlowId;
 -- proc p_GetFlowRepliesV2(@FlowId uniqueidentifier)
-SELECT FlowId, Flowreply, DocumentId, FlowProfileId, FlowIndex, UserLogin, Created FROM FlowReplies WHERE FlowId = @FlowId ORDER BY Created;
+-- Who replied, when the step reached them (the flow's start or the reply before), when they replied, and the days between.
+SELECT FlowId, Flowreply, DocumentId, FlowProfileId, FlowIndex, UserLogin AS Replyname, CAST(julianday(Created) - julianday(Received) AS INT) AS [Age:int],
+       Received AS [recievedate:datetime], Created AS [replydate:datetime]
+  FROM (SELECT r.*, coalesce(lag(r.Created) OVER (ORDER BY r.Created), f.Created) AS Received
+          FROM FlowReplies r JOIN Flows f ON f.Id = r.FlowId WHERE r.FlowId = @FlowId)
+ ORDER BY Created;
 -- proc p_GetStatusFlowItem(@flowId uniqueidentifier)
 SELECT r.FlowIndex, r.UserLogin, r.Flowreply, r.Created FROM FlowReplies r WHERE r.FlowId = @flowId ORDER BY r.Created;
 -- proc p_StepFlowHasUserAcceptedBefore(@DocumentId uniqueidentifier, @UserName nvarchar)
