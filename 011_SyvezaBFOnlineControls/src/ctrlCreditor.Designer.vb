@@ -190,7 +190,8 @@ Partial Class ctrlCreditor
         Me.GrpCreditor.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom)  _
             Or System.Windows.Forms.AnchorStyles.Left)  _
             Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
-        Me.GrpCreditor.AutoSize = true
+        ' Not AutoSize (nor the address and contact groups): Mono grows an AutoSize group box around its docked table.
+        Me.GrpCreditor.AutoSize = false
         Me.GrpCreditor.Controls.Add(Me.TableLayoutPanel5)
         Me.GrpCreditor.Location = New System.Drawing.Point(3, 3)
         Me.GrpCreditor.Name = "GrpCreditor"
@@ -356,7 +357,7 @@ Partial Class ctrlCreditor
         Me.grpAddress.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom)  _
             Or System.Windows.Forms.AnchorStyles.Left)  _
             Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
-        Me.grpAddress.AutoSize = true
+        Me.grpAddress.AutoSize = false
         Me.grpAddress.Controls.Add(Me.TableLayoutPanel6)
         Me.grpAddress.Location = New System.Drawing.Point(3, 132)
         Me.grpAddress.Name = "grpAddress"
@@ -566,7 +567,7 @@ Partial Class ctrlCreditor
         '
         Me.grpContact.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left)  _
             Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
-        Me.grpContact.AutoSize = true
+        Me.grpContact.AutoSize = false
         Me.grpContact.Controls.Add(Me.TableLayoutPanel7)
         Me.grpContact.Location = New System.Drawing.Point(3, 263)
         Me.grpContact.Name = "grpContact"

@@ -86,4 +86,52 @@ Partial Public Class ListJobTests
             Assert.Contains("77812", sheet)
         End Using
     End Sub
+
+    ''' <summary>Kontorland in 011's creditor editor, as the picker's Edit opens it.</summary>
+    Private Shared Function KontorlandEditor() As frmCreditor
+        Dim service As New Global.BFOnline.Creditor.Creditors(SharedSession.Session)
+        Dim editor As New frmCreditor With {.ShowInTaskbar = False}
+        editor.Initialize(New Guid("77777777-0000-0000-0000-000000005001"))
+        editor.Show()
+        Application.DoEvents()
+        Return editor
+    End Function
+
+    <Fact>
+    Public Sub TheEditorsSplitDialogAddsRelationsWithTheCompanyUserAndRefusesATakenSplitId()
+        Dim captions As New List(Of String)
+        Using editor = KontorlandEditor()
+            For Each relation In {({"Bo Holm", "KBH"}), ({"Cecilie Dahl", "ODE"}), ({"Dan Krogh", "AAR"})}
+                Using dialog As New frmAddSplitRelationCreditor(Guid.Empty, editor.Cred)
+                    dialog.Show()
+                    dialog.UserCombo.SelectedItem = relation(0)
+                    dialog.FlowCombo.SelectedItem = "Standard"
+                    dialog.SplitTextBox.Text = relation(1)
+                    captions.AddRange(Click(dialog.AddBtn))
+                End Using
+            Next
+            Assert.Equal({"Anna Berg AAR", "Bo Holm CPH", "Bo Holm KBH", "Cecilie Dahl ODE"},
+                         editor.Cred.SplitList_Kreditor.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(2).Text))
+        End Using
+        Assert.Equal({SharedSession.Session.Translate.GetText("ERRORS")}, captions)
+        Dim stored = SharedSession.Session.Invoices.ExecuteSQL("SELECT u.UserLogin FROM SplitRelations r JOIN Users u ON u.Id = r.UserId WHERE r.SplitId IN ('KBH', 'ODE') ORDER BY r.SplitId").Tables(0)
+        Assert.Equal({Server.Bo, "cecilie@nordlys.example"}, stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString))
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorShowsAndStoresTheAddressContactAndCurrency()
+        Using editor = KontorlandEditor()
+            Dim page = editor.Cred.MyTab.TabPages(0)
+            For Each field As Control In {editor.Cred.txtAdr1, editor.Cred.txtConName, editor.Cred.CboCur}
+                Assert.True(page.ClientRectangle.Contains(page.RectangleToClient(field.RectangleToScreen(field.ClientRectangle))), field.Name)
+            Next
+            Assert.Equal("Industrivej 4", editor.Cred.txtAdr1.Text)
+            editor.Cred.txtAdr2.Text = "Bygning B"
+            editor.Cred.txtConName.Text = "Mette Lund"
+            editor.Cred.CboCur.SetSelectedByCode("EUR")
+            editor.Cred.btnOK.PerformClick()
+        End Using
+        Dim stored = SharedSession.Session.Invoices.ExecuteSQL("SELECT Address2, ContactName, CurrencyCode FROM Creditors WHERE CreditorNumber = '5001'").Tables(0).Rows(0)
+        Assert.Equal({"Bygning B", "Mette Lund", "EUR"}, stored.ItemArray.Select(Function(v) v.ToString))
+    End Sub
 End Class

@@ -23,9 +23,11 @@ SELECT coalesce(c.Name, r.VendorNo) AS Creditor, f.Name AS Flow, r.SplitId, r.Id
 -- How many of the creditor's relations already use the split id.
 -- proc p_checkSplitID(@SplitId nvarchar, @VendorNo nvarchar)
 SELECT count(*) AS [Count] FROM SplitRelations WHERE SplitId = @SplitId AND VendorNo = @VendorNo;
--- A new relation (@split_Id empty) or the relation @split_Id changed.
+-- A new relation (@split_Id empty) or the relation @split_Id changed. The user is stored as the company user,
+-- whether the caller passes it (019) or the global user it stands for (011).
 -- proc p_createSplitRelation(@VendorNo nvarchar, @UserId uniqueidentifier, @SplitId nvarchar, @flowId uniqueidentifier, @split_Id uniqueidentifier)
-INSERT INTO SplitRelations (Id, VendorNo, UserId, SplitId, FlowId) VALUES (idornew(@split_Id), @VendorNo, @UserId, @SplitId, @flowId)
+INSERT INTO SplitRelations (Id, VendorNo, UserId, SplitId, FlowId)
+  VALUES (idornew(@split_Id), @VendorNo, coalesce((SELECT Id FROM Users WHERE UserId = @UserId), @UserId), @SplitId, @flowId)
 ON CONFLICT (Id) DO UPDATE SET VendorNo = excluded.VendorNo, UserId = excluded.UserId, SplitId = excluded.SplitId, FlowId = excluded.FlowId;
 -- proc p_deleteSplitRelation(@SplitId uniqueidentifier)
 DELETE FROM SplitRelations WHERE Id = @SplitId;
