@@ -142,4 +142,44 @@ Partial Public Class ListJobTests
         s.Jobs.ClearCache()
         Assert.Empty(s.Jobs.Items())
     End Sub
+
+    ''' <summary>The group's window as Security ▸ Groups opens it.</summary>
+    Private Function GroupWindow(groupId As Guid) As frmUserGroup
+        Dim frm As New frmUserGroup With {.ShowInTaskbar = False}
+        frm.initialize(s.AccessControl.Usergroups.GetGroup(groupId))
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub AGroupsSecurityTabListsTheApplicationRightsAndATickedOneIsKept()
+        Using frm = GroupWindow(ApproversId)
+            Dim rows = frm.ctFeatures.PanelFeatures.Controls.OfType(Of ctrlAccessFeature).ToList()
+            Assert.Contains("CREDITORS", rows.Select(Function(r) r.lblFeature.Text))
+            Dim scan = rows.Single(Function(r) r.lblFeature.Text = "SCAN")
+            Assert.False(scan.chkExecute.Checked)
+            scan.chkRead.Checked = True
+            scan.chkExecute.Checked = True
+            frm.btnOk.PerformClick()
+        End Using
+        ' Bo, one of the approvers, may scan at his next login.
+        s = Server.SignIn(Server.Bo, Server.BoPassword)
+        Assert.True(CType(s.AccessControl.Permissions.GetPermission("SCAN"), AccessProfile).Execute)
+    End Sub
+
+    <Fact>
+    Public Sub SelectAllOnAGroupsAccountingTabIsKeptForThatGroup()
+        Using frm = GroupWindow(ApproversId)
+            Find(Of ctrlAccountingSelectiveItems)(frm).btnAllSelected.PerformClick()
+        End Using
+        s.Invoices.ClearAllCache()
+        For Each group In {ApproversId, New Guid("cd565d75-4f98-4004-80bb-5e5d1848bd9f")}
+            Using frm = GroupWindow(group)
+                Dim items = Find(Of ctrlAccountingSelectiveItems)(frm)
+                Assert.Equal(group = ApproversId, items.btnAllSelected.Checked)
+                Assert.Equal(group <> ApproversId, items.lw.Enabled)
+            End Using
+        Next
+    End Sub
 End Class

@@ -7,7 +7,7 @@ UPDATE Customers SET UsesInvoiceSplit = 1 WHERE Serial = '10001';
 -- flow offered; the CSV export's decimal sign and separator.
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('DefaultCurrency', 'DKK'), ('USE_EXCEL_REPORTS', '1'), ('SPLIT_ALL_FLOWS', '1'),
   ('CSV_DECIMAL', ','), ('CSV_SEPERATOR', ';');
-INSERT INTO Features (Id, KeyValue, Name) VALUES (newid(), 'SPLITINVOISEVIEW', 'SPLITINVOISEVIEW');
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'SPLITINVOISEVIEW', 'SPLITINVOISEVIEW', 2);
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'SPLITINVOISEVIEW';
 -- The search folder (the search window, and from it 011's creditor picker), seen by administrators.

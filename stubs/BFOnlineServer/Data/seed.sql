@@ -723,10 +723,12 @@ INSERT INTO UserGroups (Id, Name, Description) VALUES
 INSERT INTO UserGroupMembers (GroupId, UserId) VALUES
   ('44444444-0000-0000-0000-000000000001', '33333333-0000-0000-0000-000000000001'),
   ('44444444-0000-0000-0000-000000000002', '33333333-0000-0000-0000-000000000002');
-INSERT INTO Features (Id, KeyValue, Name)
-  SELECT newid(), column1, column1 FROM (VALUES ('ACCEPT'), ('ADDFILES'), ('ADMIN'), ('Accounting'), ('CREDITORS'), ('DECLINE'), ('EDITPERMISSIONS'),
-    ('ERPEXPORT'), ('EXCELREPORTS'), ('FLOWSTATUS'), ('ORDERCOLUMNS'), ('OUTOFOFFICE'), ('READONLY'), ('RESETROW'), ('SCAN'), ('SHOWLOGS'),
-    ('SHOWVENDORINVOICES'), ('STARTFLOW'), ('TEMPLATES'));
+-- The rights the program asks of the whole application (AccessControl.Permissions.GetPermission) are of type
+-- APPLICATION (2), those it asks of a folder (ACCEPT, DECLINE, Accounting) stay 0.
+INSERT INTO Features (Id, KeyValue, Name, FeatureType)
+  SELECT newid(), column1, column1, column2 FROM (VALUES ('ACCEPT', 0), ('ADDFILES', 2), ('ADMIN', 2), ('Accounting', 0), ('CREDITORS', 2), ('DECLINE', 0),
+    ('EDITPERMISSIONS', 2), ('ERPEXPORT', 2), ('EXCELREPORTS', 2), ('FLOWSTATUS', 2), ('ORDERCOLUMNS', 2), ('OUTOFOFFICE', 2), ('READONLY', 2),
+    ('RESETROW', 2), ('SCAN', 2), ('SHOWLOGS', 2), ('SHOWVENDORINVOICES', 2), ('STARTFLOW', 2), ('TEMPLATES', 2));
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue <> 'READONLY';
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
@@ -838,7 +840,7 @@ INSERT INTO Users (Id, UserId, UserLogin, DisplayName, Email) VALUES
   ('33333333-0000-0000-0000-000000020001', '22222222-0000-0000-0000-000000000001', 'anna@nordlys.example', 'Anna Berg', 'anna@nordlys.example');
 INSERT INTO UserGroups (Id, Name, Description) VALUES ('44444444-0000-0000-0000-000000020001', 'Administrators', 'All rights');
 INSERT INTO UserGroupMembers (GroupId, UserId) VALUES ('44444444-0000-0000-0000-000000020001', '33333333-0000-0000-0000-000000020001');
-INSERT INTO Features (Id, KeyValue, Name) SELECT newid(), column1, column1 FROM (VALUES ('ADMIN'), ('ERPEXPORT'), ('STARTFLOW'), ('CREDITORS'));
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, column1, 2 FROM (VALUES ('ADMIN'), ('ERPEXPORT'), ('STARTFLOW'), ('CREDITORS'));
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000020001', Id, 1, 1, 1, 1, 1 FROM Features;
 -- 002 ContractList reads the folder with this fixed id.
