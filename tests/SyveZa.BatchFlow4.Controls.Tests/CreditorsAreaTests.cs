@@ -44,5 +44,20 @@ namespace SyveZa.BatchFlow4.Controls.Tests
                 }
             }
         }
+
+        [Fact]
+        public void TheExportDialogKeepsItsButtonsOnTheScreen()
+        {
+            // The dialog as the list's Save opens it; each caption it sets lays it out once more, and so does one more pass here.
+            using (var export = new frmExport("Save?", "Save", new UltraGridRow[0], false, true))
+            {
+                export.Show();
+                int height = export.Height;
+                export.PerformLayout();
+                Assert.Equal(height, export.Height);
+                foreach (var button in new[] { Ui.Get<Button>(export, "Button_OK"), Ui.Get<Button>(export, "Button_Cancel") })
+                    Assert.True(Screen.FromControl(export).WorkingArea.Contains(button.RectangleToScreen(button.ClientRectangle)));
+            }
+        }
     }
 }

@@ -175,7 +175,8 @@ partial class frmExport
     // 
     // GroupBox_Include
     // 
-    GroupBox_Include.AutoSize = true;
+    // Not AutoSize (nor the orientation group): Mono grows an AutoSize group box around its docked table on every layout pass.
+    GroupBox_Include.AutoSize = false;
     GroupBox_Include.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink;
     GroupBox_Include.Controls.Add(TableLayoutPanel_Include);
     GroupBox_Include.Dock = System.Windows.Forms.DockStyle.Fill;
@@ -268,7 +269,7 @@ partial class frmExport
     // 
     // GroupBox_Orientation
     // 
-    GroupBox_Orientation.AutoSize = true;
+    GroupBox_Orientation.AutoSize = false;
     GroupBox_Orientation.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink;
     GroupBox_Orientation.Controls.Add(TableLayoutPanel_Orientation);
     GroupBox_Orientation.Dock = System.Windows.Forms.DockStyle.Fill;
