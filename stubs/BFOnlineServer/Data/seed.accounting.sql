@@ -26,7 +26,7 @@ INSERT INTO Configuration (KeyName, KeyValue) VALUES ('AllowTemplates', '1'), ('
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
   SELECT column1, 'TemplateId', 'Template', 'CBOTEMPL', 0, 12, 0, 'LEFT' FROM (VALUES ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
 -- Custom-list templates may be made public (for the accounting templates to use).
-INSERT INTO Features (Id, KeyValue, Name) VALUES (newid(), 'CUSTOMLIST_TEMPLATE_PUBLIC', 'CUSTOMLIST_TEMPLATE_PUBLIC');
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'CUSTOMLIST_TEMPLATE_PUBLIC', 'CUSTOMLIST_TEMPLATE_PUBLIC', 2);
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'CUSTOMLIST_TEMPLATE_PUBLIC';
 

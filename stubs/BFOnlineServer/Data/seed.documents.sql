@@ -42,7 +42,7 @@ INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityW
 -- Each invoice folder's field profile is its own view (the field order editor lists the view's fields).
 UPDATE MenuItems SET profilename = action WHERE menutype = 'LIST' AND action IN ('INBOX', 'ALL', 'APPROVED', 'PAID', 'ARCHIVE', 'DELETED');
 -- The e-invoice notice: the administrators may see and send it; Kontorland's invoice 1004 came as OIOUBL.
-INSERT INTO Features (Id, KeyValue, Name) VALUES (newid(), 'OIONotification', 'OIONotification');
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) VALUES (newid(), 'OIONotification', 'OIONotification', 2);
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue = 'OIONotification';
 UPDATE Documents SET EInvoiceType = 0 WHERE ItemId = '88888888-0000-0000-0000-000000001004';
@@ -105,7 +105,7 @@ INSERT INTO MenuItems (id, parent, menutype, label, action, Query, CountQuery, s
   ('55555555-0000-0000-0000-000000100001', '55555555-0000-0000-0000-000000100000', 'LIST', 'Inbox', 'INBOX',
    'SELECT i.* FROM Items i WHERE i.FlowStatus IN (0, 1, 3) AND i.Id IN (SELECT DocumentId FROM Owners WHERE UserLogin = ''%LOGIN%'') ORDER BY i.DocId DESC', NULL, 1, 1),
   ('55555555-0000-0000-0000-000000100002', '55555555-0000-0000-0000-000000100000', 'LIST', 'All invoices', 'ALL', 'SELECT i.* FROM Items i WHERE i.FlowStatus <> 6 ORDER BY i.DocId DESC', NULL, 2, 1);
-INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, column1, column2 FROM (VALUES ('ADMIN', 0), ('Accounting', 0), ('VIEW', 3), ('ACCEPT', 3), ('DECLINE', 3));
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, column1, column2 FROM (VALUES ('ADMIN', 2), ('Accounting', 0), ('VIEW', 3), ('ACCEPT', 3), ('DECLINE', 3));
 INSERT INTO GroupSecurity (GroupId, FeatureId, ObjectId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000100001', f.Id, m.id, 1, 1, 1, 1, 1 FROM Features f CROSS JOIN (SELECT id FROM MenuItems UNION ALL SELECT NULL) m;
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)

@@ -40,7 +40,7 @@ UPDATE Configuration SET UserEditable = 1, Category = 'Approval', Description = 
 UPDATE Configuration SET UserEditable = 1, Category = 'Folders', Description = 'Rows shown per folder (0: all)' WHERE KeyName = 'treeitem_rowcount';
 -- The ledger accounts NovemberFirst books to (Administration > Novemberfirst administration).
 INSERT INTO Accounts (AccountNo, AccountName) VALUES ('5910', 'Bank, NovemberFirst'), ('7220', 'Bank fees'), ('7240', 'Exchange rate differences');
-INSERT INTO Features (Id, KeyValue, Name) SELECT newid(), column1, column1 FROM (VALUES ('PLEOUPLOAD'), ('TRAVELSETUP'));
+INSERT INTO Features (Id, KeyValue, Name, FeatureType) SELECT newid(), column1, column1, 2 FROM (VALUES ('PLEOUPLOAD'), ('TRAVELSETUP'));
 INSERT INTO GroupSecurity (GroupId, FeatureId, SecurityRead, SecurityWrite, SecurityDelete, SecurityExecute, SecurityCreate)
   SELECT '44444444-0000-0000-0000-000000000001', Id, 1, 1, 1, 1, 1 FROM Features WHERE KeyValue IN ('PLEOUPLOAD', 'TRAVELSETUP');
 -- Approved invoices can be sent to payment (the list's retry payment button) and approved at the bank (its approve in
