@@ -1231,7 +1231,7 @@ Public Class ctrldocument
     ''' "180" and "270" rotate the view. A missing table, row or column, DBNull or any other value
     ''' gives no rotation.
     ''' </summary>
-    Private Sub gd_PageChanged()
+    Private Sub gd_PageChanged() Handles dv.CurrentPageChanged
         Try
             If _Documents.Count <= 0 Then Exit Sub
             Dim Attr As DataSet = SharedSession.Session.Invoices.ExecuteSp("p_GetDocumentAttribute",

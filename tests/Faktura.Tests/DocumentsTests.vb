@@ -107,4 +107,43 @@ Public Class DocumentsTests
         Assert.Equal(standard.Id, S.Invoices.GetItemRow(Id(1003))("FlowProfileId"))
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>Issue 24 job 1: files of an invoice's Files tab renamed and deleted are stored so, listed so and written in its history.</summary>
+    <Fact>
+    Public Sub FilesRenamedAndDeletedInTheFilesTabAreStoredListedAndInTheHistory()
+        For Each name In {"offer.pdf", "delivery.png", "receipt.pdf"}
+            Dim file = IO.Path.Combine(Srv.DataFolder, name)
+            IO.File.WriteAllText(file, name)
+            S.Invoices.ImportNewFiles({file}, False, Id(1003))
+        Next
+        Open(1003)
+        M.FrontFields.TabControl1.SelectedTab = M.FrontFields.TabFiles
+        Dim tab = M.FrontFields.ctFiles
+        Dim item = Function(name As String) tab.lw.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = name)
+        item("offer.pdf").Selected = True
+        GetType(ListView).GetMethod("OnAfterLabelEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tab.lw, {New LabelEditEventArgs(0, "offer 2024.pdf")})
+        tab.lw.SelectedItems.Clear()
+        item("delivery.png").Selected = True
+        item("receipt.pdf").Selected = True
+        OnDialog(Of Form)(Sub(box) box.DialogResult = DialogResult.OK)
+        tab.btnDelete.PerformClick()
+        Assert.Equal({"offer 2024.pdf"}, tab.lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Assert.Equal({"offer 2024.pdf"}, S.Documents.GetDocumentsInFolder(Id(1003), True).Select(Function(d) d.OrgFilename))
+        Dim history = S.Flow.GetHistory(Id(1003)).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("Besked").ToString).ToList()
+        Assert.Subset(New HashSet(Of String)(history), New HashSet(Of String) From {"offer.pdf → offer 2024.pdf", "delivery.png Deleted", "receipt.pdf Deleted"})
+        Assert.Empty(Srv.Errors)
+    End Sub
+
+    ''' <summary>Issue 24 job 2: a page rotated in the document pane shows rotated again when the user comes back to the invoice.</summary>
+    <Fact>
+    Public Sub ARotatedPageShowsRotatedOnComingBackToTheInvoice()
+        Open(1003)
+        Dim pane = M.ctrlMainContents.cInvoicing.cDoc
+        CType(pane.Controls.Find("ToolBar", True).Single(), ToolStrip).Items("btnRotate").PerformClick()
+        Pick(1002)
+        Pick(1003)
+        Dim viewer = pane.Controls.Find("dv", True).OfType(Of SyveZa.Batchflow4.Controls.DocumentViewer.ctrlDocumentViewer).Single()
+        Assert.Equal(SyveZa.Batchflow4.Controls.DocumentViewer.Rotations.Rotate90, viewer.ViewRotation)
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class

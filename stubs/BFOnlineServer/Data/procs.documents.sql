@@ -39,6 +39,12 @@ INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) SELECT
 -- proc p_AddNewDocumentAsAttachment(@Id uniqueidentifier, @Filename nvarchar, @OrgFilename nvarchar, @Uploader nvarchar, @ParentFolder uniqueidentifier)
 INSERT INTO Documents (Id, ItemId, Created, Filename, OrgFilename, Uploader, ParentFolderId)
   VALUES (@Id, '00000000-0000-0000-0000-000000000000', getdate(), @Filename, @OrgFilename, (SELECT UserLogin FROM Users WHERE Id = @Uploader), @ParentFolder);
+-- A file of an invoice's Files tab: deleted with the values kept for its pages, or renamed as the tab lists it.
+-- proc p_RemoveDocument(@Id uniqueidentifier)
+DELETE FROM DocumentAttributes WHERE DocumentId = @Id;
+DELETE FROM Documents WHERE Id = @Id;
+-- proc p_EditDocument(@Id uniqueidentifier, @Filename nvarchar)
+UPDATE Documents SET OrgFilename = @Filename WHERE Id = @Id;
 -- proc p_Documents_GetFolder(@FolderId uniqueidentifier)
 SELECT Id AS id FROM Documents WHERE ParentFolderId = @FolderId ORDER BY Created;
 -- proc p_GetDocumentByFileName(@OrgFilename nvarchar, @FolderId uniqueidentifier)
