@@ -193,4 +193,38 @@ Public Class ToolsTests
         Assert.Single(add("kasper", "lund@nordlys.example", "Secret-24"))
         Assert.False(S.GlobalUsers.EmailExists("lund@nordlys.example"))
     End Sub
+
+    ''' <summary>Issue 26 job 2: Tools ▸ Split invoice lists the split invoices under their parent invoice's header.</summary>
+    <Fact>
+    Public Sub ToolsSplitInvoiceListsTheSplitInvoicesUnderTheirParentsHeader()
+        Dim m = Workspace()
+        Dim groups As String() = Nothing
+        OnDialog(Of Syveza.BFOnline.Controls.frmShowSplitInvoices)(Sub(f)
+                                                                       Dim list = CType(f.Controls.Find("SplitInvoicesList", True).Single(), ListView)
+                                                                       groups = list.Groups.Cast(Of ListViewGroup)().Select(Function(g) g.Header & ": " & String.Join(", ", g.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))).ToArray()
+                                                                       f.Close()
+                                                                   End Sub)
+        Item(m, "SplitInvoices").PerformClick()
+        Dim invoiceDate = CDate(S.Invoices.GetItemRow(New Guid("88888888-0000-0000-0000-000000001000"))("InvoiceDate")).ToString("MM/dd/yyyy")
+        Assert.Equal({"5001 - Kontorland A/S - " & invoiceDate & " - F-2024-117: 1001, 1004"}, groups)
+        Assert.Empty(Srv.Errors)
+    End Sub
+
+    ''' <summary>Issue 26 job 7: Reset item empties the invoice's data and takes away its flow, owners and accounting lines.</summary>
+    <Fact>
+    Public Sub ResetItemEmptiesTheInvoicesDataAndTakesAwayItsFlowOwnersAndAccounting()
+        Dim invoice As New Guid("88888888-0000-0000-0000-000000001001")
+        Using frm As New frmResetItem
+            frm.Show()
+            frm.txtDocId.Text = "1001"
+            Assert.Equal({"Reset Item"}, Answering(DialogResult.Yes, Sub() frm.btnOk.PerformClick()))
+        End Using
+        Dim row = S.Invoices.GetItemRow(invoice)
+        Assert.Equal(FlowStatus.NotInFlow, CType(row("FlowStatus"), FlowStatus))
+        Assert.All({"Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "Belob", "FlowId", "CurrentFlowId"}, Sub(c) Assert.IsType(Of DBNull)(row(c)))
+        Assert.Equal(Guid.Empty, S.Flow.GetLastFlowByItemId(invoice))
+        Assert.Empty(S.Flow.GetItemOwners(invoice).Tables(0).Rows)
+        Assert.Equal(0, S.Accounting.GetTotalAmount(invoice))
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class

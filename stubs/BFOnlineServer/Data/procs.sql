@@ -93,8 +93,14 @@ UPDATE EditColumns SET sortorder = @SortOrder WHERE Id = @Id;
 -- proc p_GetTableColumnNames(@TableName nvarchar)
 SELECT name, lower(CASE WHEN instr(type, '(') > 0 THEN substr(type, 1, instr(type, '(') - 1) ELSE type END) AS type
   FROM pragma_table_info(@TableName);
+-- Read by name, and by place in the split invoices' header (011 frmShowSplitInvoices): 4 creditor no., 8 creditor,
+-- 21 invoice date, 5 invoice no.
 -- proc p_GetItemRowById(@Id uniqueidentifier)
-SELECT i.*, (SELECT count(*) FROM Owners o WHERE o.DocumentId = i.Id) AS Antal FROM Items i WHERE i.Id = @Id;
+SELECT i.Id, i.DocId, i.Created, i.Forfalds_dato, i.KreditorNo, i.InvoiceNo, i.LockedDate, i.PaymentDate, i.Kreditor, i.Belob, i.CurrencyCode,
+       i.IsCreditNote, i.ERP_Export, i.Owner, i.DocumentType, i.Note, i.FlowStatus, i.FlowId, i.CurrentFlowId, i.AccountingStatus, i.LockedBy,
+       i.InvoiceDate, i.PaperflowId, i.FlowProfileId, i.ContractNo, i.ContractId, i.VendorName, i.Description, i.StartDate, i.ExpireDate,
+       i.RenegotiationDate, i.TerminationDate, i.ContractValue, i.TemplateId, (SELECT count(*) FROM Owners o WHERE o.DocumentId = i.Id) AS Antal
+  FROM Items i WHERE i.Id = @Id;
 -- The invoice fields the program edits; each parameter is filled from the row column of its name.
 -- A contract's fields too; a contract made in the archive's editor (002 ItemDetails.Create)
 -- comes with a new id and is added, with the next document and contract numbers.
@@ -223,8 +229,16 @@ UPDATE Flows SET Ended = getdate(), EndResult = @Result WHERE Id = @FlowId AND E
 -- Deleted (6), paid (8), archived (9) and the other final states leave every inbox.
 UPDATE Items SET FlowStatus = @Status WHERE Id = @ItemId;
 DELETE FROM Owners WHERE DocumentId = @ItemId AND @Status NOT IN (0, 1, 3, 5);
+-- Everything on the item as it came in: its fields emptied, its flows with their replies, owners and accounting lines gone.
 -- proc p_ResetItem(@DocId int)
-UPDATE Items SET FlowStatus = 0, CurrentFlowId = NULL, FlowId = NULL WHERE DocId = @DocId;
+DELETE FROM FlowReplies WHERE DocumentId IN (SELECT Id FROM Items WHERE DocId = @DocId);
+DELETE FROM Flows WHERE DocumentId IN (SELECT Id FROM Items WHERE DocId = @DocId);
+DELETE FROM Owners WHERE DocumentId IN (SELECT Id FROM Items WHERE DocId = @DocId);
+DELETE FROM Accounting WHERE ItemId IN (SELECT Id FROM Items WHERE DocId = @DocId);
+UPDATE Items SET Kreditor = NULL, KreditorNo = NULL, InvoiceNo = NULL, InvoiceDate = NULL, PaymentDate = NULL, Forfalds_dato = NULL, Belob = NULL,
+       CurrencyCode = (SELECT KeyValue FROM Configuration WHERE KeyName = 'DefaultCurrency'), IsCreditNote = 0, ERP_Export = 0, Owner = NULL,
+       DocumentType = 0, Note = '', FlowStatus = 0, FlowId = NULL, CurrentFlowId = NULL, AccountingStatus = NULL, FlowProfileId = NULL, TemplateId = NULL
+ WHERE DocId = @DocId;
 -- proc p_AddTransferLog(@documentId uniqueidentifier, @EventId int, @username nvarchar, @message nvarchar)
 INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), @EventId, @username, coalesce(@message, ''));
 -- proc p_gethistoryV2(@DocumentId uniqueidentifier)
