@@ -32,6 +32,7 @@ namespace SyveZa.BatchFlow4.Interface
             {
                 if (new ThreadExceptionDialog(e.Exception).ShowDialog() == DialogResult.Abort) { Application.Exit(); Environment.Exit(0); }
             };
+            Application.EnableVisualStyles();
             Application.Run(new LoginForm());
         }
     }
