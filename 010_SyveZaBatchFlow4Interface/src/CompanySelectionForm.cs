@@ -1257,7 +1257,6 @@ namespace SyveZa.BatchFlow4.Interface
             Syveza.SharedSession.Session.Invoices.onLogout -= Invoices_onLogout;
 
             mainWindow.Visible = true;
-            Focus();
 
             CleanUp();
         }

@@ -86,6 +86,14 @@ namespace DevExpress.XtraEditors
             if (IconOptions.Image != null && Icon == null) { }
             base.OnLoad(e);
         }
+        /// <summary>Windows moves the focus off a control taken from its form; under Mono the focus stays on it and the
+        /// form's keys (KeyPreview) go nowhere. Once the caller is done (it may show or enable the page again first),
+        /// the form gives the focus to its active control, or to the first one it can select.</summary>
+        protected override void OnControlRemoved(ControlEventArgs e)
+        {
+            base.OnControlRemoved(e);
+            if (e.Control.ContainsFocus) BeginInvoke((Action)(() => { if (ActiveControl == null) SelectNextControl(null, true, true, true, true); Focus(); }));
+        }
     }
     public class FormIconOptions
     {

@@ -171,20 +171,43 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Assert.True(Session.ApiClient.GetCompanies().Single(c => c.Serial == "20001").QuickAccess);
         }
 
+        /// <summary>Whether Ctrl+F and Ctrl+D act once: a child of the page holds the focus, so the page's KeyDown gets them
+        /// (KeyPreview); with the page itself focused its PreviewKeyDown acts too and the filter opens and closes at once.</summary>
+        static bool TakesKeys(CompanySelectionForm page)
+        {
+            Application.DoEvents();
+            return page.ContainsFocus && !page.Focused;
+        }
+
+        /// <summary>A click on the button: it takes the focus, then acts.</summary>
+        static void Press(SimpleButton button)
+        {
+            button.Focus();
+            button.PerformClick();
+        }
+
         [Fact]
-        public void KeysReachTheCompanyPageAfterAWorkspace()
+        public void KeysReachTheCompanyPageAfterAPopupABannerADialogAndAWorkspace()
         {
             var page = LogIn("anna@nordlys.example", "Anna-2024!");
+            PumpUntil(() => page.Controls.OfType<PopupMessageControl>().Any() && Banners(page).Any(b => b.Visible));
+            page.Activate();
+            Press(page.Controls.OfType<PopupMessageControl>().Single().Controls.OfType<FlowLayoutPanel>().Single().Controls.OfType<SimpleButton>().Single());
+            Assert.True(TakesKeys(page), "after the popup");
+            Press(Get<SimpleButton>(Banners(page).Single(), "simpleButton1"));
+            Assert.True(TakesKeys(page), "after the banner");
+            Call(page, "CtrlContainer_handleEditActionCountsClicked", page, new CompanyClickedEventArgs() { customerInfo = Company(page, "20001") });
+            Press(Get<SimpleButton>(page.Controls.OfType<DialogControl>().Single(), "btnOkModal"));
+            Assert.True(TakesKeys(page), "after a dialog");
+
             Call(page, "CtrlContainer_handleCompanyClicked", page, new CompanyClickedEventArgs() { customerInfo = Company(page, "20001"), viewNameToOpen = "" });
             // The workspace is open and the page connected to the hub for its company.
             Func<bool, bool> connected = company => Ui.Get<HubConnection>(page, "hubConnection") is HubConnection hub
                 && hub.State == ConnectionState.Connected && hub.Headers.ContainsKey("Serial") == company;
             PumpUntil(() => page.Controls.OfType<ContractArchive.MasterControl>().Any() && connected(true));
-            page.Activate();
-            Application.DoEvents();
+            Assert.True(page.Controls.OfType<ContractArchive.MasterControl>().Single().ContainsFocus, "in the workspace");
             Session.Invoices.Logout();
-            Application.DoEvents();
-            Assert.True(page.ContainsFocus);
+            Assert.True(TakesKeys(page), "after a workspace");
             // The page connects to the hub again without the company, as after every workspace.
             PumpUntil(() => connected(false));
         }
