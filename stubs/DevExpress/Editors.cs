@@ -1026,7 +1026,7 @@ namespace DevExpress.XtraEditors
             var fore = selected && !AppearanceSelected.ForeColor.IsEmpty ? AppearanceSelected.ForeColor : ForeColor;
             var textRect = new Rectangle(e.Bounds.X + 6, e.Bounds.Y, e.Bounds.Width - 12, e.Bounds.Height);
             // context buttons at the right
-            hotButtons.RemoveAll(k => hotIndex[hotButtons.IndexOf(k)] == e.Index);
+            for (int k = hotButtons.Count - 1; k >= 0; k--) if (hotIndex[k] == e.Index) { hotButtons.RemoveAt(k); hotIndex.RemoveAt(k); }
             int right = e.Bounds.Right - 6;
             for (int i = ContextButtons.Count - 1; i >= 0; i--)
             {

@@ -213,6 +213,36 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         }
 
         [Fact]
+        public void EachBoxOfACompanyRowDoesItsOwnActionAfterTheListIsDrawnAgain()
+        {
+            var page = LogIn("anna@nordlys.example", "Anna-2024!");
+            var list = Get<ImageListBoxControl>(Containers(page)[0], "imageListBoxControl1");
+            int index = Enumerable.Range(0, list.Items.Count).Single(i => ((CustomerInfo)list.GetItem(i)).Serial == "10001");
+            var drawn = Get<List<KeyValuePair<System.Drawing.Rectangle, DevExpress.Utils.ContextItem>>>(list, "hotButtons");
+            // After the list was drawn again (as on the way back from a workspace), Nordlys's row is drawn once more and a
+            // box is clicked where it was drawn; the plain row click would open the company after its delay.
+            Action<string> click = name =>
+            {
+                list.Refresh();
+                var before = drawn.Select(b => b.Value).ToList();
+                using (var image = new System.Drawing.Bitmap(list.Width, list.Height))
+                using (var g = System.Drawing.Graphics.FromImage(image))
+                    Ui.Raise(list, "OnDrawItem", new DrawItemEventArgs(g, list.Font, list.GetItemRectangle(index), index, DrawItemState.None));
+                var box = drawn.Single(b => b.Value.Name == name && !before.Contains(b.Value)).Key;
+                Ui.Raise(list, "OnMouseClick", new MouseEventArgs(MouseButtons.Left, 1, box.X + 2, box.Y + 2, 0));
+                PumpUntil(() => false, 500);
+            };
+            click("editCountsButton");
+            var editor = Assert.Single(page.Controls.OfType<SelectDocumentCountControl>());
+            Assert.Equal("Edit visible folders - Nordlys A/S - Invoices", Get<Label>(editor, "lblHeader").Text);
+            Press(editor.Controls.OfType<SimpleButton>().Single(b => b.Text == "Cancel"));
+            click("favoriteContextButton");
+            Assert.False(Company(page, "10001").isFavorite);
+            Assert.False(Company(page, "10002").isFavorite);
+            Assert.Empty(page.Controls.OfType<Faktura.MasterControl_Invoices>());
+        }
+
+        [Fact]
         public void OwnOutOfOfficeAndMileageAreKeptAndTheUserListShowsThem()
         {
             var page = LogIn("anna@nordlys.example", "Anna-2024!");
