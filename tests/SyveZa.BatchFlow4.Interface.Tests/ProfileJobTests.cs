@@ -243,6 +243,29 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         }
 
         [Fact]
+        public void DanishAfterAWorkspaceAndEnglishAgainShowTheirTextsWithoutAnErrorWindow()
+        {
+            var page = LogIn("anna@nordlys.example", "Anna-2024!");
+            Open(page, "10001");
+            PumpUntil(() => page.Controls.OfType<Faktura.MasterControl_Invoices>().Any());
+            Session.Invoices.Logout();
+            var texts = new List<string>();
+            var windows = Ui.Dialogs(() =>
+            {
+                foreach (var language in new[] { "DK", "UK" })
+                {
+                    Call(page, "loadProfileSettingsPage");
+                    var profile = Get<DevExpress.Utils.Layout.TablePanel>(page, "tablePanel1").Controls.OfType<ProfileSettings>().Single();
+                    Get<LookUpEdit>(profile, "lookupLanguage").EditValue = language;
+                    Call(profile, "btnSaveChanges_Click", profile, EventArgs.Empty);
+                    texts.Add(Get<SimpleButton>(page, "btnCompanies").Text + " / " + Get<SimpleButton>(page, "btnSettings").Text);
+                }
+            });
+            Assert.Empty(windows);
+            Assert.Equal(new[] { "Virksomheder / Indstillinger", "Companies / Settings" }, texts);
+        }
+
+        [Fact]
         public void OwnOutOfOfficeAndMileageAreKeptAndTheUserListShowsThem()
         {
             var page = LogIn("anna@nordlys.example", "Anna-2024!");
