@@ -86,6 +86,14 @@ namespace DevExpress.XtraEditors
             if (IconOptions.Image != null && Icon == null) { }
             base.OnLoad(e);
         }
+        /// <summary>Windows moves the focus off a control taken from its form; under Mono the focus stays on it and the
+        /// form's keys (KeyPreview) go nowhere. Once the caller is done (it may show or enable the page again first),
+        /// the form gives the focus to its active control, or to the first one it can select.</summary>
+        protected override void OnControlRemoved(ControlEventArgs e)
+        {
+            base.OnControlRemoved(e);
+            if (e.Control.ContainsFocus) BeginInvoke((Action)(() => { if (ActiveControl == null) SelectNextControl(null, true, true, true, true); Focus(); }));
+        }
     }
     public class FormIconOptions
     {
@@ -1018,7 +1026,7 @@ namespace DevExpress.XtraEditors
             var fore = selected && !AppearanceSelected.ForeColor.IsEmpty ? AppearanceSelected.ForeColor : ForeColor;
             var textRect = new Rectangle(e.Bounds.X + 6, e.Bounds.Y, e.Bounds.Width - 12, e.Bounds.Height);
             // context buttons at the right
-            hotButtons.RemoveAll(k => hotIndex[hotButtons.IndexOf(k)] == e.Index);
+            for (int k = hotButtons.Count - 1; k >= 0; k--) if (hotIndex[k] == e.Index) { hotButtons.RemoveAt(k); hotIndex.RemoveAt(k); }
             int right = e.Bounds.Right - 6;
             for (int i = ContextButtons.Count - 1; i >= 0; i--)
             {

@@ -171,22 +171,98 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Assert.True(Session.ApiClient.GetCompanies().Single(c => c.Serial == "20001").QuickAccess);
         }
 
+        /// <summary>Whether Ctrl+F and Ctrl+D act once: a child of the page holds the focus, so the page's KeyDown gets them
+        /// (KeyPreview); with the page itself focused its PreviewKeyDown acts too and the filter opens and closes at once.</summary>
+        static bool TakesKeys(CompanySelectionForm page)
+        {
+            Application.DoEvents();
+            return page.ContainsFocus && !page.Focused;
+        }
+
+        /// <summary>A click on the button: it takes the focus, then acts.</summary>
+        static void Press(SimpleButton button)
+        {
+            button.Focus();
+            button.PerformClick();
+        }
+
         [Fact]
-        public void KeysReachTheCompanyPageAfterAWorkspace()
+        public void KeysReachTheCompanyPageAfterAPopupABannerADialogAndAWorkspace()
         {
             var page = LogIn("anna@nordlys.example", "Anna-2024!");
+            PumpUntil(() => page.Controls.OfType<PopupMessageControl>().Any() && Banners(page).Any(b => b.Visible));
+            page.Activate();
+            Press(page.Controls.OfType<PopupMessageControl>().Single().Controls.OfType<FlowLayoutPanel>().Single().Controls.OfType<SimpleButton>().Single());
+            Assert.True(TakesKeys(page), "after the popup");
+            Press(Get<SimpleButton>(Banners(page).Single(), "simpleButton1"));
+            Assert.True(TakesKeys(page), "after the banner");
+            Call(page, "CtrlContainer_handleEditActionCountsClicked", page, new CompanyClickedEventArgs() { customerInfo = Company(page, "20001") });
+            Press(Get<SimpleButton>(page.Controls.OfType<DialogControl>().Single(), "btnOkModal"));
+            Assert.True(TakesKeys(page), "after a dialog");
+
             Call(page, "CtrlContainer_handleCompanyClicked", page, new CompanyClickedEventArgs() { customerInfo = Company(page, "20001"), viewNameToOpen = "" });
             // The workspace is open and the page connected to the hub for its company.
             Func<bool, bool> connected = company => Ui.Get<HubConnection>(page, "hubConnection") is HubConnection hub
                 && hub.State == ConnectionState.Connected && hub.Headers.ContainsKey("Serial") == company;
             PumpUntil(() => page.Controls.OfType<ContractArchive.MasterControl>().Any() && connected(true));
-            page.Activate();
-            Application.DoEvents();
+            Assert.True(page.Controls.OfType<ContractArchive.MasterControl>().Single().ContainsFocus, "in the workspace");
             Session.Invoices.Logout();
-            Application.DoEvents();
-            Assert.True(page.ContainsFocus);
+            Assert.True(TakesKeys(page), "after a workspace");
             // The page connects to the hub again without the company, as after every workspace.
             PumpUntil(() => connected(false));
+        }
+
+        [Fact]
+        public void EachBoxOfACompanyRowDoesItsOwnActionAfterTheListIsDrawnAgain()
+        {
+            var page = LogIn("anna@nordlys.example", "Anna-2024!");
+            var list = Get<ImageListBoxControl>(Containers(page)[0], "imageListBoxControl1");
+            int index = Enumerable.Range(0, list.Items.Count).Single(i => ((CustomerInfo)list.GetItem(i)).Serial == "10001");
+            var drawn = Get<List<KeyValuePair<System.Drawing.Rectangle, DevExpress.Utils.ContextItem>>>(list, "hotButtons");
+            // After the list was drawn again (as on the way back from a workspace), Nordlys's row is drawn once more and a
+            // box is clicked where it was drawn; the plain row click would open the company after its delay.
+            Action<string> click = name =>
+            {
+                list.Refresh();
+                var before = drawn.Select(b => b.Value).ToList();
+                using (var image = new System.Drawing.Bitmap(list.Width, list.Height))
+                using (var g = System.Drawing.Graphics.FromImage(image))
+                    Ui.Raise(list, "OnDrawItem", new DrawItemEventArgs(g, list.Font, list.GetItemRectangle(index), index, DrawItemState.None));
+                var box = drawn.Single(b => b.Value.Name == name && !before.Contains(b.Value)).Key;
+                Ui.Raise(list, "OnMouseClick", new MouseEventArgs(MouseButtons.Left, 1, box.X + 2, box.Y + 2, 0));
+                PumpUntil(() => false, 500);
+            };
+            click("editCountsButton");
+            var editor = Assert.Single(page.Controls.OfType<SelectDocumentCountControl>());
+            Assert.Equal("Edit visible folders - Nordlys A/S - Invoices", Get<Label>(editor, "lblHeader").Text);
+            Press(editor.Controls.OfType<SimpleButton>().Single(b => b.Text == "Cancel"));
+            click("favoriteContextButton");
+            Assert.False(Company(page, "10001").isFavorite);
+            Assert.False(Company(page, "10002").isFavorite);
+            Assert.Empty(page.Controls.OfType<Faktura.MasterControl_Invoices>());
+        }
+
+        [Fact]
+        public void DanishAfterAWorkspaceAndEnglishAgainShowTheirTextsWithoutAnErrorWindow()
+        {
+            var page = LogIn("anna@nordlys.example", "Anna-2024!");
+            Open(page, "10001");
+            PumpUntil(() => page.Controls.OfType<Faktura.MasterControl_Invoices>().Any());
+            Session.Invoices.Logout();
+            var texts = new List<string>();
+            var windows = Ui.Dialogs(() =>
+            {
+                foreach (var language in new[] { "DK", "UK" })
+                {
+                    Call(page, "loadProfileSettingsPage");
+                    var profile = Get<DevExpress.Utils.Layout.TablePanel>(page, "tablePanel1").Controls.OfType<ProfileSettings>().Single();
+                    Get<LookUpEdit>(profile, "lookupLanguage").EditValue = language;
+                    Call(profile, "btnSaveChanges_Click", profile, EventArgs.Empty);
+                    texts.Add(Get<SimpleButton>(page, "btnCompanies").Text + " / " + Get<SimpleButton>(page, "btnSettings").Text);
+                }
+            });
+            Assert.Empty(windows);
+            Assert.Equal(new[] { "Virksomheder / Indstillinger", "Companies / Settings" }, texts);
         }
 
         [Fact]
