@@ -64,6 +64,12 @@ namespace DevExpress.XtraGrid
         public void ForceInitialize() { }
         public void BeginInit() { }
         public void EndInit() { (mainView as ColumnView)?.Bind(); }
+        // A changed row is posted before the focus leaves it, and keeps the focus when the view refuses it.
+        protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
+        {
+            if (rowIndex >= 0 && rowIndex != CurrentCellAddress.Y && mainView is GridView v && !v.LeaveRow()) return false;
+            return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+        }
         // The view handles Enter, Tab and arrows itself.
         protected override bool ProcessDialogKey(Keys keyData)
         {

@@ -343,6 +343,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         DataRowView pendingNew;
         /// <summary>A new item row: InitNewRow waits until its first editor opens, as the grid does.</summary>
         bool pendingInit;
+        /// <summary>An existing row whose values were changed: it is posted when the focus leaves it.</summary>
+        object changedRow;
         public GridView() { }
         public GridView(GridControl grid) { GridControl = grid; }
         public GridOptionsBehavior OptionsBehavior { get; } = new GridOptionsBehavior();
@@ -483,7 +485,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.SelectionChanged += (s, e) => SelectionChanged?.Invoke(this, new Data.SelectionChangedEventArgs(CollectionChangeAction.Refresh, FocusedRowHandle));
             g.ColumnWidthChanged += (s, e) => { var c = ColumnOf(e.Column); if (c != null) ColumnWidthChanged?.Invoke(this, new ColumnEventArgs(c)); };
             g.ColumnDisplayIndexChanged += (s, e) => { var c = ColumnOf(e.Column); if (updating == 0 && !syncing && c != null) ColumnPositionChanged?.Invoke(c, EventArgs.Empty); };
-            g.Scroll += (s, e) => CloseEditor();
+            g.Scroll += (s, e) => { CloseEditor(); Unscroll(); };
             g.DataError += (s, e) => e.ThrowException = false;
             // The empty area below the rows stands for the new item row: a click there adds a row,
             // focuses the cell of the column above the click and opens its editor, as a click on a
@@ -556,10 +558,11 @@ namespace DevExpress.XtraGrid.Views.Grid
                     else if (c.AppearanceCell.TextOptions.HAlignment == HorzAlignment.Center) c.dgv.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
                     else if (type != null && !(c.ColumnEdit is RepositoryItemLookUpEditBase) && (type == typeof(decimal) || type == typeof(double) || type == typeof(int) || type == typeof(float) || type == typeof(long))) c.dgv.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
                 }
-                int order = 0;
-                // Columns fixed to the left come first, those fixed to the right last.
-                foreach (var c in Columns.Where(c => c.Visible).OrderBy(c => c.Fixed == FixedStyle.Left ? 0 : c.Fixed == FixedStyle.Right ? 2 : 1).ThenBy(c => c.VisibleIndex < 0 ? int.MaxValue : c.VisibleIndex).ThenBy(c => Columns.IndexOf(c)))
-                    if (c.dgv.DisplayIndex != order) c.dgv.DisplayIndex = Math.Min(order++, g.Columns.Count - 1); else order++;
+                // Columns fixed to the left come first, those fixed to the right last, hidden ones after them. Mono's grid
+                // sorts its columns by DisplayIndex and a tie by Index, so each column in turn is put past the last one.
+                var order = Columns.Where(c => c.Visible).OrderBy(c => c.Fixed == FixedStyle.Left ? 0 : c.Fixed == FixedStyle.Right ? 2 : 1).ThenBy(c => c.VisibleIndex < 0 ? int.MaxValue : c.VisibleIndex).ThenBy(c => Columns.IndexOf(c)).Select(c => c.dgv).ToList();
+                if (!order.SequenceEqual(g.Columns.Cast<DataGridViewColumn>().OrderBy(d => d.DisplayIndex).Take(order.Count)))
+                    foreach (var d in order.Concat(g.Columns.Cast<DataGridViewColumn>().Where(d => !d.Visible)).ToList()) d.DisplayIndex = g.Columns.Count;
                 g.ColumnHeadersVisible = OptionsView.ShowColumnHeaders;
                 ShowFindPanel(g);
                 g.MultiSelect = OptionsSelection.MultiSelect;
@@ -648,7 +651,10 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (!OptionsView.ColumnAutoWidth || first < 0) return;
             if (g.FirstDisplayedScrollingColumnIndex != first) g.FirstDisplayedScrollingColumnIndex = first;
             if (g.HorizontalScrollingOffset != 0) g.HorizontalScrollingOffset = 0;
+            // Mono's grid draws from a first column of its own, which a cell focused past the right edge moves on.
+            if (MonoFirstColumn?.GetValue(g) is int i && i != 0) { MonoFirstColumn.SetValue(g, 0); g.Invalidate(); }
         }
+        static readonly System.Reflection.FieldInfo MonoFirstColumn = typeof(DataGridView).GetField("first_col_index", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
         /// <summary>The column that the next row focus goes to (a click below the rows).</summary>
         GridColumn nextColumn;
         int FirstVisibleColumnIndex() => GridControl.Columns.Cast<DataGridViewColumn>().Where(c => c.Visible).OrderBy(c => c.DisplayIndex).Select(c => c.Index).DefaultIfEmpty(-1).First();
@@ -801,6 +807,7 @@ namespace DevExpress.XtraGrid.Views.Grid
                 if (p == null || p.IsReadOnly) return;
                 p.SetValue(row, ConvertTo(value, Nullable.GetUnderlyingType(p.PropertyType) ?? p.PropertyType));
             }
+            if (rowHandle >= 0) changedRow = row;
             RefreshRow(rowHandle);
             CellValueChanged?.Invoke(this, new CellValueChangedEventArgs(rowHandle, column, value));
         }
@@ -865,11 +872,27 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (!CloseEditor()) return false;
             if (pendingNew != null) { EndNewRow(); return pendingNew == null; }
             var row = GetFocusedRow();
-            if (row == null) return true;
-            var e = new ValidateRowEventArgs(FocusedRowHandle, row);
+            return row == null || PostRow(FocusedRowHandle, row);
+        }
+        /// <summary>Before the focus leaves a row: its editor closes, and the row is posted if it was changed; a refused row keeps the focus.</summary>
+        internal bool LeaveRow()
+        {
+            CloseEditor();
+            int handle = FocusedRowHandle;
+            if (changedRow == null || GetFocusedRow() != changedRow || PostRow(handle, changedRow)) return true;
+            // Mono's grid still selects the row clicked.
+            GridControl.BeginInvoke(new MethodInvoker(() => FocusedRowHandle = handle));
+            return false;
+        }
+        /// <summary>Validates an existing row, ends its edit and raises RowUpdated.</summary>
+        bool PostRow(int handle, object row)
+        {
+            var e = new ValidateRowEventArgs(handle, row);
             ValidateRow?.Invoke(this, e);
-            if (!e.Valid) { InvalidRowException?.Invoke(this, new InvalidRowExceptionEventArgs(FocusedRowHandle, row, e.ErrorText)); return false; }
-            RowUpdated?.Invoke(this, new RowObjectEventArgs(FocusedRowHandle, row));
+            if (!e.Valid) { InvalidRowException?.Invoke(this, new InvalidRowExceptionEventArgs(handle, row, e.ErrorText)); return false; }
+            changedRow = null;
+            (row as DataRowView)?.EndEdit();
+            RowUpdated?.Invoke(this, new RowObjectEventArgs(handle, row));
             return true;
         }
         public void CancelUpdateCurrentRow()
@@ -877,16 +900,19 @@ namespace DevExpress.XtraGrid.Views.Grid
             HideEditor();
             if (pendingNew != null) { var p = pendingNew; pendingNew = null; p.CancelEdit(); ResetRows(); lastRow = FocusedRowHandle; }
         }
-        /// <summary>Binds the grid to the list again, keeping the focused row (Mono's grid can keep a stale row after a pending row is ended).</summary>
+        /// <summary>Binds the grid to the list again, keeping the focused row and column (Mono's grid can keep a stale row after a pending row is ended).</summary>
         void ResetRows()
         {
             var g = GridControl;
             if (g == null || list == null || g.Rows.Count == list.Count) return;
             int row = g.CurrentCell?.RowIndex ?? -1;
             int lr = lastRow;
+            var column = FocusedColumn;
+            // Mono's binding of the same list would keep its position on a row that is gone.
+            g.BindingContext = new BindingContext();
             ((DataGridView)g).DataSource = null;
             ((DataGridView)g).DataSource = list;
-            if (row >= 0 && row < g.Rows.Count) FocusedRowHandle = HandleOf(row);
+            if (row >= 0 && row < g.Rows.Count) { nextColumn = column; FocusedRowHandle = HandleOf(row); }
             lastRow = lr;
         }
         public void DeleteRow(int rowHandle)

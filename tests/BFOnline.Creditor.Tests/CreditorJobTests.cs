@@ -55,5 +55,29 @@ namespace BFOnline.Creditor.Tests
                 Assert.Equal("Industrivej 6", _session.ApiClient.GetCreditorByNumber("5001").Address1);
             }
         }
+
+        [Fact]
+        public void AfterTheLastCreditorIsDeletedTheListStillTakesClicksAndRefreshes()
+        {
+            using (var list = new CreditorsForm())
+            {
+                var creds = OpenList(list);
+                var view = Ui.Get<GridView>(creds, "gridView1");
+                var grid = view.GridControl;
+                view.FocusedRowHandle = 3;
+                var last = (string)view.GetRowCellValue(3, "CreditorNumber");
+                Ui.Answer<Form>(box => box.DialogResult = DialogResult.Yes, Ui.Get<ToolStripButton>(creds, "btnDelete").PerformClick);
+                Assert.Null(_session.ApiClient.GetCreditorByNumber(last));
+
+                // A click on the first row selects it.
+                var cell = grid.GetCellDisplayRectangle(1, 0, false);
+                Ui.Raise(grid, "OnMouseDown", new MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0));
+                Assert.Equal(0, view.FocusedRowHandle);
+
+                Ui.Get<ToolStripButton>(creds, "btnUpdate").PerformClick();
+                Assert.Equal(3, view.RowCount);
+                Assert.Equal(3, grid.Rows.Count);
+            }
+        }
     }
 }

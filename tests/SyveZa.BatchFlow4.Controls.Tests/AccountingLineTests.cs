@@ -104,6 +104,28 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void AnEditedLineIsStoredWhenTheLinesAreSavedAndWhenAnotherLineIsClicked()
+        {
+            var view = View;
+            view.FocusedRowHandle = 0;
+            Type("amount", "10000");
+            _lines.TrySave(false);   // as Approve does first
+
+            view.AddNewRow();
+            foreach (var (column, value) in new[] { ("account", "2750"), ("amount", "2500"), ("text", "Fees") })
+            {
+                Type(column, value);
+                Assert.True(view.CloseEditor());
+            }
+            Assert.True(view.UpdateCurrentRow());
+            view.FocusedRowHandle = 1;
+            Type("amount", "2400");
+            Click(0, "text");
+
+            Assert.Equal(new[] { "2200:10000", "2750:2400" }, SavedLines().Select(l => l["account"] + ":" + Convert.ToDecimal(l["amount"]).ToString("0", CultureInfo.InvariantCulture)));
+        }
+
+        [Fact]
         public void ARefusedLineCorrectedIsSavedWhenAnotherLineIsClicked()
         {
             var view = View;

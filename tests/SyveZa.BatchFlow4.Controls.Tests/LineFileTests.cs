@@ -23,6 +23,29 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void TheAttachButtonStandsFirstInViewAndTheDeleteButtonLastAfterTheFocusMovesAlongTheLine()
+        {
+            // At this width the columns filled to it come out a pixel wider than the grid.
+            _form.Width = 1070;
+            Application.DoEvents();
+            var view = View;
+            var grid = view.GridControl;
+            view.FocusedRowHandle = 0;
+            view.FocusedColumn = view.Columns["text"];
+            view.FocusedColumn = view.Columns["DeleteRow"];
+
+            int y = grid.GetCellDisplayRectangle(0, 0, false).Y + 5;
+            Assert.Equal("DeleteRow", view.CalcHitInfo(grid.ClientSize.Width - 5, y).Column.FieldName);
+            Assert.Equal("AttachFile", view.CalcHitInfo(5, y).Column.FieldName);
+
+            // A click on the attach cell shows its button, which opens the dialog.
+            var e = new MouseEventArgs(MouseButtons.Left, 1, 5, y, 0);
+            foreach (var m in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" }) Ui.Raise(grid, m, e);
+            var button = (DevExpress.XtraEditors.ButtonEdit)view.ActiveEditor;
+            Assert.Equal(new[] { "AttachFileDialog: " + _session.Translate.GetText("ADD_FILES") }, Ui.Dialogs(() => button.PerformClick(button.Properties.Buttons[0])));
+        }
+
+        [Fact]
         public void AFileAttachedToALineIsKeptForTheLineAfterAMissingFileIsRefused()
         {
             string receipt = Path.Combine(_server.Data, "receipt.png");
