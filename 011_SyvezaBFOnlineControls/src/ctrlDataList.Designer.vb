@@ -948,6 +948,7 @@ Partial Class ctrlDataList
         '
         'docList
         '
+        Me.docList.ContextMenuStrip = Me.ctxList
         Me.docList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.docList.LastWhere = ""
         Me.docList.Location = New System.Drawing.Point(0, 128)

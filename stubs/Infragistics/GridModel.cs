@@ -68,6 +68,9 @@ namespace Infragistics.Win.UltraWinGrid
 
         internal IGridHost Host { get; }
         internal void LayoutChanged() { Host?.LayoutChanged(); }
+        /// <summary>The thread that made the grid, and that thread's context, which runs the work handed to it.</summary>
+        internal int Thread { get; } = System.Threading.Thread.CurrentThread.ManagedThreadId;
+        internal System.Threading.SynchronizationContext Context { get; } = System.Threading.SynchronizationContext.Current;
 
         public Appearance Appearance { get; set; } = new Appearance();
         public UltraGridOverride Override { get; }
@@ -501,11 +504,23 @@ namespace Infragistics.Win.UltraWinGrid
 
         public UltraGridRow Row { get; }
         public UltraGridColumn Column { get; }
-        /// <summary>The value in the bound list; setting it writes the list (a DataRow directly).</summary>
+        /// <summary>The value in the bound list; setting it writes the list (a DataRow directly). Set from
+        /// another thread than the grid's, the write is handed to the grid's thread (under Mono a caller's
+        /// InvokeRequired is false while its control has no handle of its own, so a worker's write gets here).</summary>
         public object Value
         {
             get => Column.GetValue(Row.ListObject);
-            set { Column.SetValue(Row.ListObject, value); Row.Band.Host?.DataChanged(); }
+            set
+            {
+                var layout = Row.Band.Layout;
+                if (layout.Thread != System.Threading.Thread.CurrentThread.ManagedThreadId)
+                {
+                    layout.Context.Post(v => Value = v, value);
+                    return;
+                }
+                Column.SetValue(Row.ListObject, value);
+                Row.Band.Host?.DataChanged();
+            }
         }
 
         public string Text => Column.Text(Value);
