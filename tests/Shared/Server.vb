@@ -73,6 +73,8 @@ Public NotInheritable Class Server
         s.Users.CurrentUser = s.Users.GetCompanyUserById(user.Id)
         s.Users.CurrentUser.UserInfo = user
         s.Configuration.Check()
+        ' The user settings (the start folder among them) are kept for one login: a test's user starts with the fresh server's.
+        s.UserSettings.LoadSettings(New Global.Syveza.BFOnline.Library.DTO.CompanyUser With {.UserLogin = "-"})
         s.Configuration.DatabaseType = DatabaseType.INVOICES
         s.Exceptions.SuppressErrors = False
         RemoveHandler s.Exceptions.onError, AddressOf Reported

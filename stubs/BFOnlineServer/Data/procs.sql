@@ -280,7 +280,7 @@ SELECT Id, SourceColumn, DestinationColumn, GetValueColumn, GetValueSQL, Execute
 SELECT CASE WHEN EXISTS (SELECT 1 FROM Accounts WHERE AccountNo = @Account) THEN 1 ELSE raiseerror('Unknown account ' || coalesce(@Account, '')) END AS Checked;
 INSERT INTO Accounting (Id, ItemId, LineNo, Account, Amount, Text, OwnerName)
 VALUES (idornew(@Id), @ItemId, coalesce(@LineNo, (SELECT coalesce(max(LineNo), 0) + 1 FROM Accounting WHERE ItemId = @ItemId)), @Account, @Amount, coalesce(@Text, ''), coalesce(@OwnerName, ''))
-  ON CONFLICT (Id) DO UPDATE SET Account = excluded.Account, Amount = excluded.Amount, Text = excluded.Text, LineNo = excluded.LineNo;
+  ON CONFLICT (Id) DO UPDATE SET Account = excluded.Account, Amount = excluded.Amount, Text = excluded.Text, LineNo = coalesce(@LineNo, Accounting.LineNo);
 SELECT 1 AS Result;
 -- proc p_Accounting_Delete(@Id uniqueidentifier)
 DELETE FROM Accounting WHERE Id = @Id;
