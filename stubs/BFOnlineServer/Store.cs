@@ -67,7 +67,7 @@ sealed class Store
 
     public bool CompanyExists(string serial) => File.Exists(CompanyFile(serial));
 
-    static SqliteConnection Open(string file, string attach)
+    SqliteConnection Open(string file, string attach)
     {
         var c = new SqliteConnection(new SqliteConnectionStringBuilder { DataSource = file, Pooling = false }.ToString());
         c.Open();
@@ -86,6 +86,13 @@ sealed class Store
         // A new Guid where the caller sent none or Guid.Empty.
         c.CreateFunction("idornew", (string id) => string.IsNullOrEmpty(id) || id == Guid.Empty.ToString() ? Guid.NewGuid().ToString() : id);
         c.CreateFunction<string, object>("raiseerror", message => throw new InvalidOperationException(message));
+        // SQL Server's Database Mail: the mail is written to DATA/mail/ as the other mails are (Account.cs).
+        c.CreateFunction("sendmail", (string to, string subject, string body) =>
+        {
+            Account.Write(_data, "mail", "sendemail-" + Guid.NewGuid().ToString("N")[..8] + ".eml",
+                $"From: noreply@batchflow.example\r\nTo: {to}\r\nSubject: {subject}\r\nContent-Type: text/html; charset=utf-8\r\n\r\n{body}\r\n");
+            return to;
+        });
         using (var cmd = c.CreateCommand())
         {
             cmd.CommandText = "PRAGMA busy_timeout = 5000;" + (attach != null ? "ATTACH DATABASE $f AS srv;" : "");

@@ -134,13 +134,26 @@ Partial Public Class ListJobTests
         s.Reports.ClearCache()
         s.Jobs.ClearCache()
         Assert.Equal("Invoices per creditor", s.Reports.Item("monthly_totals").Description)
-        Dim kept = s.Jobs.Items().Single()
+        Dim kept = s.Jobs.Items().Single(Function(j) j.Id = job.Id)
         Assert.Equal(6, kept.RunEvery)
         kept.TaskList.JobId = kept.Id
         Assert.Equal("Mail the totals", kept.TaskList.Items().Single().Displayname)
         s.Jobs.Remove(kept)
         s.Jobs.ClearCache()
-        Assert.Empty(s.Jobs.Items())
+        Assert.DoesNotContain(s.Jobs.Items(), Function(j) j.Id = job.Id)
+    End Sub
+
+    <Fact>
+    Public Sub TheSeededEmailReportJobMailsEachRowOfItsSql()
+        ' Run scheduler (ctrlJobs.btnSched): the weekly inbox reminder mails each user with invoices in the inbox.
+        s.Jobs.ExecuteScheduler(True)
+        Dim mails = IO.Directory.GetFiles(IO.Path.Combine(Server.DataFolder, "mail")).Select(Function(f) IO.File.ReadAllText(f)).ToList()
+        Assert.Equal(2, mails.Count)
+        Dim anna = mails.Single(Function(m) m.Contains("To: anna@nordlys.example"))
+        Assert.Contains("Subject: Your inbox in Nordlys A/S - Invoices: 3 invoice(s) to approve", anna)
+        Assert.Contains("<p>Dear Anna Berg,</p>", anna)
+        Assert.Contains(mails, Function(m) m.Contains("To: bo@nordlys.example") AndAlso m.Contains("Dear Bo Holm"))
+        Assert.Empty(Server.Errors)
     End Sub
 
     ''' <summary>The group's window as Security ▸ Groups opens it.</summary>

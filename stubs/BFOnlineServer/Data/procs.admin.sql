@@ -162,3 +162,7 @@ VALUES (@Id, @Name, coalesce(@Active, 0), @SQL, @SubjectReportKey, @SubjectParam
 -- proc p_TaskEmailReport_Delete(@Id uniqueidentifier)
 DELETE FROM Tasks WHERE TaskId = @Id;
 DELETE FROM TaskEmailReports WHERE Id = @Id;
+-- The mail of a job's e-mail report task (004 Reports.SendEmail, through ExecuteServerDB): Database Mail on the
+-- server, sendmail() here, which writes it as an .eml in the stand-in's mail/ folder (Store.cs).
+-- proc p_SendEmail(@SendTo nvarchar, @Subject nvarchar, @Message nvarchar) server
+SELECT sendmail(@SendTo, @Subject, @Message) AS SentTo;
