@@ -289,7 +289,7 @@ namespace BFOnline.AccountingTemplate.Library
 
         /// <summary>
         /// Keeps the in-memory current row in step with the database, so a later save of the row
-        /// does not write back the old profile.
+        /// does not write back the old profile, and the Flow field shows the new profile.
         /// </summary>
         private void SetItemFlowId(Guid itemId, Guid flowProfileId)
         {
@@ -298,6 +298,7 @@ namespace BFOnline.AccountingTemplate.Library
                 _session.Invoices.CurrentRow["FlowProfileId"] = flowProfileId;
             }
             UpdateFlowProfileIdIdDB(itemId, flowProfileId);
+            _session.Invoices.FireonFlowProfileChange(flowProfileId);
         }
 
         /// <summary>

@@ -33,6 +33,8 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
 
             // The invoice's template field (012 CtrlField) offers the creditor's templates and, once one is chosen, has it run.
             _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(Invoice);
+            Guid shown = Guid.Empty;
+            _session.Invoices.onFlowProfileChange += id => shown = id; // what the Flow field's combo waits for
             using (var form = new Form())
             {
                 var combo = new ctrlCBOAccountingTemplate();
@@ -46,6 +48,7 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
             Assert.Equal("2200", line["account"]);
             Assert.Equal(8900m, line["amount"]);
             Assert.Equal(standard.Id, _session.Flow.GetStepFlowProfileByItemId(Invoice).Id);
+            Assert.Equal(standard.Id, shown);
             Assert.Equal(new[] { "anna@nordlys.example" }, _session.Flow.GetItemOwners(Invoice).Tables[0].Rows.Cast<DataRow>().Select(r => r["UserLogin"].ToString()));
         }
     }

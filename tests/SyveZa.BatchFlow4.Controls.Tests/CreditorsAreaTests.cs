@@ -12,16 +12,15 @@ namespace SyveZa.BatchFlow4.Controls.Tests
     /// <summary>Issue 18, creditors area: the export of an invoice, against the server stand-in with fresh data.</summary>
     public class CreditorsAreaTests : SignedInTests
     {
-        [Fact]
-        public void TheSavedPdfHoldsTheInvoicesHtmlSpecification()
+        // The invoice's row of the list, handed to the export as the list's Save hands the selected rows; the saved PDF.
+        UglyToad.PdfPig.PdfDocument Save(string docId)
         {
-            // Invoice 1005's row of the list, handed to the export as the list's Save hands the selected rows.
             using (var form = new Form { ShowInTaskbar = false })
             {
                 var list = new UltraGrid();
                 form.Controls.Add(list);
                 form.Show();
-                list.DataSource = _session.Invoices.GetItemRowById(new Guid("88888888-0000-0000-0000-000000001005")).Table;
+                list.DataSource = _session.Invoices.GetItemRowById(new Guid("88888888-0000-0000-0000-00000000" + docId)).Table;
                 using (var export = new frmExport("Save?", "Save", new[] { list.Rows[0] }, false, true))
                 {
                     export.Shown += (s, e) => Ui.Get<Button>(export, "Button_OK").PerformClick();
@@ -35,14 +34,28 @@ namespace SyveZa.BatchFlow4.Controls.Tests
                     Assert.False(export.ExportToZIP);
                     var saved = new MemoryStream();
                     export.Result.SaveToStream(saved);
-                    using (var pdf = UglyToad.PdfPig.PdfDocument.Open(saved.ToArray()))
-                    {
-                        string text = string.Join(" ", pdf.GetPages().SelectMany(p => p.GetWords()).Select(w => w.Text));
-                        Assert.Contains("Specification of invoice 9920", text);
-                        Assert.Contains("Total DKK 1,240.00", text);
-                    }
+                    return UglyToad.PdfPig.PdfDocument.Open(saved.ToArray());
                 }
             }
+        }
+
+        [Fact]
+        public void TheSavedPdfHoldsTheInvoicesHtmlSpecification()
+        {
+            using (var pdf = Save("1005"))
+            {
+                string text = string.Join(" ", pdf.GetPages().SelectMany(p => p.GetWords()).Select(w => w.Text));
+                Assert.Contains("Specification of invoice 9920", text);
+                Assert.Contains("Total DKK 1,240.00", text);
+            }
+        }
+
+        [Fact]
+        public void TheSavedPdfOfAnImageInvoiceHoldsItsImagePage()
+        {
+            // 1006's document is a PNG, read from the cache by its "\" path.
+            using (var pdf = Save("1006"))
+                Assert.Single(pdf.GetPages(), p => p.GetImages().Any());
         }
 
         [Fact]

@@ -489,7 +489,8 @@ public partial class frmExport: System.Windows.Forms.Form
         case ".PNG":
           using (MemoryStream ms = new MemoryStream())
           {
-            using (System.Drawing.Image I = System.Drawing.Image.FromFile(Document.LocalReadonlyFilePath))
+            // Read through the managed file API, which maps the program's "\" paths under Mono (libgdiplus does not).
+            using (System.Drawing.Image I = System.Drawing.Image.FromStream(new MemoryStream(File.ReadAllBytes(Document.LocalReadonlyFilePath))))
             {
               using (var da = GeneratePDF(I))
               {
