@@ -141,6 +141,7 @@ Public Class ctrlAccessFeature
     End Sub
 
     Private Sub ctrlAccessFeature_Leave(sender As Object, e As EventArgs) Handles Me.Leave
+        RaiseEvent onLeaveFeature()
     End Sub
 
 End Class

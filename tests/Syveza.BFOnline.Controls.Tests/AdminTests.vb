@@ -97,6 +97,37 @@ Partial Public Class ListJobTests
         Assert.DoesNotContain("All invoices", shown)
     End Sub
 
+    ''' <summary>Folder ▸ Permissions on Approved, as the folder tree opens it.</summary>
+    Private Function FolderRights() As frmObjectPermissions
+        Dim frm As New frmObjectPermissions With {.ShowInTaskbar = False}
+        frm.Initialize(New Guid("55555555-0000-0000-0000-000000000003"))
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>Picks the group alone, as a click does (the list takes the focus first); returns the VIEW row.</summary>
+    Private Shared Function PickGroup(frm As frmObjectPermissions, group As String) As ctrlAccessFeature
+        frm.ctAccess.lwGroups.Focus()
+        frm.ctAccess.lwGroups.SelectedItems.Clear()
+        frm.ctAccess.lwGroups.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = group).Selected = True
+        Return frm.ctAccess.ctAccess.PanelFeatures.Controls.OfType(Of ctrlAccessFeature).Single(Function(r) r.lblFeature.Text = "VIEW")
+    End Function
+
+    <Fact>
+    Public Sub FolderRightsTickedForOneGroupAreKeptWhenAnotherGroupIsPicked()
+        Using frm = FolderRights()
+            Dim view = PickGroup(frm, "All folders")
+            view.chkRead.Focus()
+            view.chkRead.Checked = True
+            PickGroup(frm, "Approvers")
+            frm.btnSave.PerformClick()
+        End Using
+        Using frm = FolderRights()
+            Assert.True(PickGroup(frm, "All folders").chkRead.Checked)
+            Assert.False(PickGroup(frm, "Approvers").chkRead.Checked)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AChangedTextShowsAtTheNextLoginAndATakenLanguageKeyIsRefused()
         Using frm As New frmTranslateAllLanguages With {.ShowInTaskbar = False}
