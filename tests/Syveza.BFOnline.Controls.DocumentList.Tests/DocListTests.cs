@@ -147,6 +147,19 @@ namespace Syveza.BFOnline.Controls.DocumentList.Tests
         }
 
         [Fact]
+        public void TheColumnsStandInTheirStoredPositions()
+        {
+            var rows = Api.Answers["p_GetListByQuery"].Tables[0];
+            for (int i = 0; i < 14; i++) rows.Columns.Add("Extra" + i); // more than 16 columns, as an invoice list has
+            var stored = Typed(("columnname", typeof(string)), ("displayindex", typeof(int)), ("ObjectId", typeof(Guid)), ("Visible", typeof(bool)), ("Width", typeof(int)));
+            foreach (var c in new[] { ("DocId", 1), ("Kreditor", 2), ("Belob", 0) }) stored.Tables[0].Rows.Add(c.Item1, c.Item2, Item.Id, true, 100);
+            Api.Answers["p_UserColumnSettings_Load"] = stored;
+            S.Invoices.TreeMenuClick(Item);
+            var shown = List.Grid.Columns.Cast<DataGridViewColumn>().Where(c => c.Visible).OrderBy(c => c.DisplayIndex).Select(c => c.HeaderText);
+            Assert.Equal(new[] { "Belob", "Doc. no.", "Creditor" }, shown);
+        }
+
+        [Fact]
         public void TheNoteDialogAcceptsANoteOfTheMinimumLength()
         {
             using (var note = new frmNote())
