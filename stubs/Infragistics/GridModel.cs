@@ -388,7 +388,6 @@ namespace Infragistics.Win.UltraWinGrid
         public Appearance Appearance { get; set; } = new Appearance();
         public string Caption { get => _caption ?? Column.Key; set { _caption = value; Column.Changed(); } }
         public int VisiblePosition { get => _visiblePosition; set { _visiblePosition = value; Column.Changed(); } }
-        internal void SetPositionFromView(int position) { _visiblePosition = position; }
         public Size SizeResolved => new Size(Column.Width, 20);
     }
 
