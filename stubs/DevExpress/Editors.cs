@@ -92,8 +92,18 @@ namespace DevExpress.XtraEditors
         protected override void OnControlRemoved(ControlEventArgs e)
         {
             base.OnControlRemoved(e);
-            if (e.Control.ContainsFocus) BeginInvoke((Action)(() => { if (ActiveControl == null) SelectNextControl(null, true, true, true, true); Focus(); }));
+            if (e.Control.ContainsFocus) BeginInvoke((Action)(() => FocusActiveControl(this)));
         }
+        /// <summary>Windows activates a visible owned form of a form hidden with the focus, and that form gives the focus to
+        /// its active control; under Mono the focus stayed in the hidden form, as when a remembered login hides the login
+        /// window that owns the company page it has just shown.</summary>
+        protected override void OnVisibleChanged(EventArgs e)
+        {
+            base.OnVisibleChanged(e);
+            var owned = Visible || !ContainsFocus ? null : OwnedForms.FirstOrDefault(f => f.Visible);
+            if (owned != null) { owned.Activate(); FocusActiveControl(owned); }
+        }
+        static void FocusActiveControl(Form f) { if (f.ActiveControl == null) f.SelectNextControl(null, true, true, true, true); f.Focus(); }
     }
     public class FormIconOptions
     {

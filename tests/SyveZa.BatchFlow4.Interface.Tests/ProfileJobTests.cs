@@ -213,6 +213,24 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         }
 
         [Fact]
+        public void KeysReachTheCompanyPageAfterARememberedLogin()
+        {
+            Get<CheckEdit>(_login, "rmbMeChk").Checked = true;
+            EndHub(LogIn("anna@nordlys.example", "Anna-2024!"));
+            // The next start logs in by itself while its login window is being shown, then hides that window.
+            var login = new LoginForm();
+            login.Show();
+            var page = (CompanySelectionForm)null;
+            PumpUntil(() => (page = Get<CompanySelectionForm>(login, "_frm")) != null && !login.Visible && page.Controls.OfType<PopupMessageControl>().Any());
+            _pages.Add(page);
+            Assert.True(TakesKeys(page), "after the login");
+            Press(page.Controls.OfType<PopupMessageControl>().Single().Controls.OfType<FlowLayoutPanel>().Single().Controls.OfType<SimpleButton>().Single());
+            Assert.True(TakesKeys(page), "after the popup");
+            page.Dispose();
+            login.Dispose();
+        }
+
+        [Fact]
         public void EachBoxOfACompanyRowDoesItsOwnActionAfterTheListIsDrawnAgain()
         {
             var page = LogIn("anna@nordlys.example", "Anna-2024!");
