@@ -251,6 +251,30 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         }
 
         [Fact]
+        public void AQuickDoubleClickOpensTheArchiveOnceAndItsCtrlNShowsAnEmptyEditor()
+        {
+            var page = LogIn();
+            var list = Get<ImageListBoxControl>(Containers(page).Single(c => c.companyLists.Any(x => x.Serial == "20001")), "imageListBoxControl1");
+            var row = list.GetItemRectangle(Enumerable.Range(0, list.Items.Count).Single(i => ((CustomerInfo)list.GetItem(i)).Serial == "20001"));
+            // Both clicks come within the 100 ms that the first click's open waits.
+            Ui.Raise(list, "OnMouseClick", new MouseEventArgs(MouseButtons.Left, 1, row.X + 20, row.Y + 5, 0));
+            Ui.Raise(list, "OnMouseDoubleClick", new MouseEventArgs(MouseButtons.Left, 2, row.X + 20, row.Y + 5, 0));
+            PumpUntil(() => page.Controls.OfType<ContractArchive.MasterControl>().Any());
+            PumpUntil(() => false, 1000);
+            var master = page.Controls.OfType<ContractArchive.MasterControl>().First();   // the one in front
+            var contracts = Get<Control>(master, "contractList1");
+            var grid = Get<Control>(contracts, "dg");
+            grid.Focus();
+
+            // Ctrl+N as the focused list's key: the form hands it to the menu's "New Ctrl+N".
+            object[] key = { Message.Create(grid.Handle, 0x100, (IntPtr)(int)Keys.N, IntPtr.Zero), Keys.Control | Keys.N };
+            Assert.True((bool)typeof(Control).GetMethod("ProcessCmdKey", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(grid, key));
+            Assert.True(Get<Control>(master, "itemDetails1").Visible);
+            Assert.False(contracts.Visible);
+            Assert.Single(page.Controls.OfType<ContractArchive.MasterControl>());
+        }
+
+        [Fact]
         public void UserAndProfilePagesTakeTheirOwnHeightOnTheCompanyPage()
         {
             var page = LogIn();

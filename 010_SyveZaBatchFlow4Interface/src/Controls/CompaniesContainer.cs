@@ -85,6 +85,9 @@ namespace SyveZa.BatchFlow4.Interface.Controls
         {
             ImageListBoxControl imageListBoxControl = sender as ImageListBoxControl;
             int index = imageListBoxControl.IndexFromPoint(e.Location);
+            // The double-click opens the company itself, so the click its first press queued is
+            // dropped; within the queue's 100 ms it would open the company a second time.
+            companyIndexQueue = -1;
             
             if (index != -1)
             {
@@ -578,8 +581,8 @@ namespace SyveZa.BatchFlow4.Interface.Controls
         /// </summary>
         private void ExecuteQueue()
         {
-            // -1 means the click hit no item. handleContextFirst is true when a context button
-            // took the click, so the company is not opened a second time.
+            // -1 means the click hit no item, or a double-click opened the company. handleContextFirst
+            // is true when a context button took the click, so the company is not opened a second time.
             if (companyIndexQueue != -1 && handleContextFirst == false)
             {
                 if (companyLists[companyIndexQueue] != null)
