@@ -924,7 +924,8 @@ namespace DevExpress.XtraGrid.Views.Grid
             RowDeleting?.Invoke(this, e);
             if (e.Cancel) return;
             CloseEditor();
-            if (row is DataRowView drv) drv.Delete(); else list.Remove(row);
+            // The find box shows a filtered copy of the list: the row leaves the data source too.
+            if (row is DataRowView drv) drv.Delete(); else { list.Remove(row); if (source != list) source.Remove(row); }
             ResetRows();
             RowDeleted?.Invoke(this, new Data.RowDeletedEventArgs(rowHandle, row));
         }

@@ -57,6 +57,21 @@ namespace BFOnline.Creditor.Tests
         }
 
         [Fact]
+        public void ACreditorDeletedUnderTheFindBoxStaysGoneOnceTheBoxIsCleared()
+        {
+            using (var list = new CreditorsForm())
+            {
+                var creds = OpenList(list);
+                var view = Ui.Get<GridView>(creds, "gridView1");
+                view.ApplyFindFilter("papir");
+                Ui.Answer<Form>(box => box.DialogResult = DialogResult.Yes, Ui.Get<ToolStripButton>(creds, "btnDelete").PerformClick);
+                view.ApplyFindFilter("");
+                Assert.Equal(3, view.RowCount);
+                Assert.DoesNotContain("Papirhuset I/S", Enumerable.Range(0, view.RowCount).Select(i => view.GetRowCellValue(i, "Name")));
+            }
+        }
+
+        [Fact]
         public void AfterTheLastCreditorIsDeletedTheListStillTakesClicksAndRefreshes()
         {
             using (var list = new CreditorsForm())
