@@ -545,9 +545,9 @@ Partial Public Class ctrlDataList
                         Return
                     End If
                 End If
-                ' The flow id is looked up before CreateFlow runs, so it is the existing flow
-                ' that gets cancelled.
-                CancelSelectedFlow(SharedSession.Session.Flow.GetFlowIdByItemId(docId))
+                ' CancelFlow takes the document's id and ends its open flow, so that CreateFlow
+                ' can start one of the document's profile.
+                CancelSelectedFlow(docId)
                 SharedSession.Session.Flow.CreateFlow(docId)
                 docList.HideDocumentRow(docId)
             Else

@@ -65,6 +65,20 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
+    ''' <summary>Issue 35 item 3: Startflow on an invoice already in a flow ends that flow and starts one of the profile chosen on the invoice.</summary>
+    <Fact>
+    Public Sub StartflowOnAnInvoiceInAFlowEndsItAndStartsTheProfileChosen()
+        Open("INBOX")
+        Pick(1001)
+        Dim director As New Guid("66666666-0000-0000-0000-000000000002")
+        S.Invoices.CurrentRow("FlowProfileId") = director
+        S.Invoices.SaveRowNow()
+        List.btnStartFlow.PerformClick()
+        Assert.Equal("Director", SharedSession.Session.Flow.GetActiveFlowsAsDataset().Tables(0).Select("DocId = 1001").Single()("Flow"))
+        Assert.Equal({Server.Bo}, Owners(1001))
+        Assert.Empty(Server.Errors)
+    End Sub
+
     ''' <summary>Clicks the row with Ctrl held, as the user does; Ctrl is set in the keyboard state of Mono's X11 driver, which Control.ModifierKeys reads.</summary>
     Private Sub CtrlClick(docId As Integer)
         Dim grid = List.docList.Grid
