@@ -65,7 +65,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 35 item 3: Startflow on an invoice already in a flow ends that flow and starts one of the profile chosen on the invoice.</summary>
+    ''' <summary>Issue 35 item 3: Startflow on an invoice already in a flow keeps the change's note, ends that flow and starts one of the profile chosen on the invoice.</summary>
     <Fact>
     Public Sub StartflowOnAnInvoiceInAFlowEndsItAndStartsTheProfileChosen()
         Open("INBOX")
@@ -73,7 +73,12 @@ Partial Public Class ListJobTests
         Dim director As New Guid("66666666-0000-0000-0000-000000000002")
         S.Invoices.CurrentRow("FlowProfileId") = director
         S.Invoices.SaveRowNow()
+        Answer(Of frmDeleteNote)(Sub(f)
+                                     f.txtNote.Text = "Over budget"
+                                     f.btnOK.PerformClick()
+                                 End Sub)
         List.btnStartFlow.PerformClick()
+        Assert.Contains("Over budget", Notes(1001))
         Assert.Equal("Director", SharedSession.Session.Flow.GetActiveFlowsAsDataset().Tables(0).Select("DocId = 1001").Single()("Flow"))
         Assert.Equal({Server.Bo}, Owners(1001))
         Assert.Empty(Server.Errors)

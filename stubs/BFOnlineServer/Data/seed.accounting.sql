@@ -23,6 +23,8 @@ UPDATE ListProfiles SET UseTemplate = 1 WHERE Name = 'Kontering';
 -- Accounting templates: the Templates menu, a template field on the invoice in the folders beside the inbox (choosing
 -- one fills the accounting lines), and the template's flow started at once.
 INSERT INTO Configuration (KeyName, KeyValue) VALUES ('AllowTemplates', '1'), ('Flow_Autostart', '1');
+-- Startflow on an invoice already in a flow asks for a note on the change (011 ctrlDataList.beginFlow).
+INSERT INTO Configuration (KeyName, KeyValue) VALUES ('ChangeFlow_AddNote', '1');
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, sortorder, showinlist, TextAlign)
   SELECT column1, 'TemplateId', 'Template', 'CBOTEMPL', 0, 12, 0, 'LEFT' FROM (VALUES ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
 -- Custom-list templates may be made public (for the accounting templates to use).
