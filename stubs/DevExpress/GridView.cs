@@ -375,7 +375,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             var cols = GroupedColumns;
             var groups = new List<List<int>>();
             var byKey = new Dictionary<string, List<int>>();
-            for (int r = 0; cols.Count > 0 && r < RowCount; r++)
+            for (int r = 0; cols.Count > 0 && r < DataRowCount; r++)
             {
                 var key = string.Join("\u0001", cols.Select(c => Convert.ToString(GetRowCellValue(r, c))));
                 if (!byKey.TryGetValue(key, out var rows)) { byKey[key] = rows = new List<int>(); groups.Add(rows); }
@@ -610,9 +610,10 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (pendingNew != null && list != null && rowIndex < list.Count && ReferenceEquals(list[rowIndex], pendingNew)) return GridControl.NewItemRowHandle;
             return rowIndex;
         }
-        public int RowCount => list == null ? 0 : list.Count - (pendingNew != null ? 1 : 0);
-        public int DataRowCount => RowCount;
-        public bool IsValidRowHandle(int rowHandle) => rowHandle == GridControl.NewItemRowHandle ? pendingNew != null : rowHandle >= 0 && rowHandle < RowCount || IsGroupRow(rowHandle);
+        /// <summary>The rows shown, the new item row among them when the grid shows one (as XtraGrid counts); DataRowCount counts the data rows.</summary>
+        public int RowCount => DataRowCount + (CanAddRows ? 1 : 0);
+        public int DataRowCount => list == null ? 0 : list.Count - (pendingNew != null ? 1 : 0);
+        public bool IsValidRowHandle(int rowHandle) => rowHandle == GridControl.NewItemRowHandle ? pendingNew != null : rowHandle >= 0 && rowHandle < DataRowCount || IsGroupRow(rowHandle);
         public bool IsGroupRow(int rowHandle) => Group(rowHandle) != null;
         public int GetDataSourceRowIndex(int rowHandle) => RowIndex(rowHandle);
         public object GetRow(int rowHandle)
@@ -1116,10 +1117,10 @@ namespace DevExpress.XtraGrid.Views.Grid
         void MoveRow(int delta)
         {
             int h = FocusedRowHandle;
-            if (h == GridControl.NewItemRowHandle) { if (delta < 0) FocusedRowHandle = RowCount - 1; return; }
-            if (delta > 0 && h == RowCount - 1 && CanAddRows) { AddNewRow(); return; }
+            if (h == GridControl.NewItemRowHandle) { if (delta < 0) FocusedRowHandle = DataRowCount - 1; return; }
+            if (delta > 0 && h == DataRowCount - 1 && CanAddRows) { AddNewRow(); return; }
             int n = h + delta;
-            if (n >= 0 && n < RowCount) FocusedRowHandle = n;
+            if (n >= 0 && n < DataRowCount) FocusedRowHandle = n;
         }
         /// <summary>Moves to the next (or previous) editable column; past the last one, to the next row.</summary>
         void Step(bool nextColumn, bool back)
@@ -1132,7 +1133,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             {
                 int h = FocusedRowHandle;
                 if (h == GridControl.NewItemRowHandle) { if (UpdateCurrentRow() && CanAddRows) AddNewRow(); }
-                else if (h + 1 < RowCount) FocusedRowHandle = h + 1;
+                else if (h + 1 < DataRowCount) FocusedRowHandle = h + 1;
                 else if (CanAddRows) AddNewRow();
                 FocusedColumn = cols[0];
             }
@@ -1150,7 +1151,7 @@ namespace DevExpress.XtraGrid.Views.Grid
                 return false;
             }
             if (key == Keys.F2 || (key == Keys.Enter && (keyData & Keys.Modifiers) == 0 && OptionsBehavior.Editable && CanEdit(FocusedColumn))) { ShowEditor(); return editor != null || key == Keys.F2; }
-            if (key == Keys.Down && FocusedRowHandle == RowCount - 1 && CanAddRows) { AddNewRow(); return true; }
+            if (key == Keys.Down && FocusedRowHandle == DataRowCount - 1 && CanAddRows) { AddNewRow(); return true; }
             if (key == Keys.Tab && OptionsNavigation.UseTabKey) { Step(true, (keyData & Keys.Shift) != 0); return true; }
             return false;
         }

@@ -53,7 +53,8 @@ Public Class AccountingTests
         Dim m = Workspace()
         OpenInAllInvoices(m, 1004)
         Dim accounting = m.ctrlMainContents.cInvoicing.Accounting_Main
-        Assert.Equal(1, accounting.GetRowCount())
+        Dim view As Object = CType(accounting.Controls.Find("gridControl1", True).Single(), Object).MainView
+        Assert.Equal(1, view.DataRowCount)
         Dim field = m.FrontFields.Fields.FieldControls.Cast(Of ctrlField).Single(Function(f) f.Field.ColumnName = "TemplateId")
         Dim combo As Object = field.cboTemplate.Controls.Find("CboTemplate", True).Single()
         Screen.Activate()
@@ -61,8 +62,7 @@ Public Class AccountingTests
         Application.DoEvents()
         combo.SelectedIndex = 1
 
-        Assert.Equal(2, accounting.GetRowCount())
-        Dim view As Object = CType(accounting.Controls.Find("gridControl1", True).Single(), Object).MainView
+        Assert.Equal(2, view.DataRowCount)
         Assert.Equal({"3100", "2200"}, {view.GetRowCellValue(0, "account"), view.GetRowCellValue(1, "account")})
     End Sub
 

@@ -5,7 +5,10 @@ using System.Linq;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
 using DevExpress.XtraGrid;
+using Syveza.BFOnline.Library.DTO.CustomList;
 using Syveza.Tests.Shared;
+using SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls;
+using SyveZa.BatchFlow4.Controls.CustomListTemplate.Forms;
 using Xunit;
 
 namespace SyveZa.BatchFlow4.Controls.Tests
@@ -85,6 +88,25 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void AListTemplateWithOneLineIsSavedInItsEditorAndAnEmptyOneIsRefused()
+        {
+            // 1001 has one line, 1003 none; the editor opens the template made from them, as after its create dialog.
+            var kontering = _session.ApiClient.GetListProfileByName("Kontering");
+            foreach (var (source, saved) in new[] { (Invoice, true), (new Guid("88888888-0000-0000-0000-000000001003"), false) })
+            {
+                var template = _session.ApiClient.CustomList_Template_Add(new TemplateHeader { Name = "Kontorland " + saved, IsPublic = true, Profile = kontering.Id, VendorNo = "5001" }, source);
+                using (var editor = new frmEditCustomlistTemplate(template))
+                {
+                    editor.Show();
+                    Application.DoEvents();
+                    var warnings = Ui.Dialogs(() => Ui.Get<SimpleButton>(Ui.Get<ctrlEditTemplate>(editor, "_editTemplate"), "btnClose").PerformClick());
+                    Assert.Equal(saved ? DialogResult.OK : DialogResult.None, editor.DialogResult);
+                    Assert.Equal(saved ? 0 : 1, warnings.Count);
+                }
+            }
+        }
+
+        [Fact]
         public void TheDeleteButtonOfALineDeletesItOnceTheUserSaysYes()
         {
             var view = View;
@@ -100,7 +122,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             Answer(DialogResult.Yes);
             button.PerformClick(button.Properties.Buttons[0]);
             Assert.Empty(SavedLines());
-            Assert.Equal(0, view.RowCount);
+            Assert.Equal(0, view.DataRowCount);
         }
 
         [Fact]
