@@ -74,13 +74,14 @@ sealed class Store
         // Names the callers' T-SQL uses.
         c.CreateFunction("newid", () => Guid.NewGuid().ToString());
         c.CreateFunction("getdate", () => DateTime.Now.ToString(DateFormat, Inv));
-        c.CreateFunction("isnull", (object a, object b) => a ?? b);
         c.CreateFunction("len", (string s) => s == null ? (long?)null : s.TrimEnd().Length);
         c.CreateFunction("left", (string s, long n) => s == null ? null : s.Substring(0, (int)Math.Min(n, s.Length)));
         c.CreateFunction("right", (string s, long n) => s == null ? null : s.Substring(s.Length - (int)Math.Min(n, s.Length)));
         c.CreateFunction("year", (string d) => ParseDate(d)?.Year);
         c.CreateFunction("month", (string d) => ParseDate(d)?.Month);
         c.CreateFunction("day", (string d) => ParseDate(d)?.Day);
+        // DATEDIFF(day, a, b), as TSql writes it: the day boundaries crossed from a to b.
+        c.CreateFunction("datediff", (string a, string b) => (ParseDate(b)?.Date - ParseDate(a)?.Date)?.Days);
         c.CreateFunction("hashpassword", (string p) => Passwords.Hash(p));
         c.CreateFunction("verifypassword", (string p, string hash) => Passwords.Verify(p, hash));
         // A new Guid where the caller sent none or Guid.Empty.

@@ -24,6 +24,12 @@ static class TSql
         sql = Regex.Replace(sql, @"\bTRUNCATE\s+TABLE\b", "DELETE FROM", I);
         // bit compared with 'True'/'False'
         sql = Regex.Replace(sql, @"(=|<>|!=)\s*'(true|false)'", m => m.Groups[1].Value + (m.Groups[2].Value.Equals("true", StringComparison.OrdinalIgnoreCase) ? " 1" : " 0"), I);
+        // ISNULL is a keyword in SQLite; DATEDIFF(day, a, b) is Store's datediff(a, b)
+        sql = Regex.Replace(sql, @"\bISNULL\s*\(", "ifnull(", I);
+        sql = Regex.Replace(sql, @"\bDATEDIFF\s*\(\s*day\s*,", "datediff(", I);
+        // '...' + x: a + beside a string literal joins text (each literal is matched whole, so a + inside one stays)
+        sql = Regex.Replace(sql, @"(\+\s*)?('(?:[^']|'')*')(\s*\+)?",
+            m => (m.Groups[1].Success ? "|| " : "") + m.Groups[2].Value + (m.Groups[3].Success ? " ||" : ""));
         return MoveTop(sql);
     }
 

@@ -2,7 +2,7 @@ Imports Syveza.BFOnline.Controls
 
 ''' <summary>
 ''' Tools area, this part's leftovers against the server stand-in with fresh data: the creditor picker's editor
-''' stores what is added or edited in it, and the approved folder's "approve in NovemberFirst" button.
+''' stores what is added or edited in it, the approved folder's "approve in NovemberFirst" button, and the search window.
 ''' </summary>
 Partial Public Class ListJobTests
 
@@ -47,5 +47,23 @@ Partial Public Class ListJobTests
         Assert.True(List.btnApproveInNovemberFirst.Available)
         ' The page the button opens (its address, the known limit under Mono, is not opened here).
         Assert.Equal("https://bank.novemberfirst.example/approve/<customerno>", SharedSession.Session.ApiClient.GetApproveUrl())
+    End Sub
+
+    <Fact>
+    Public Sub SearchFindsTheInvoicesOfTheCreditorAndDateGiven()
+        Using f As New frmSuperSearch()
+            f.Initialize("ALL")
+            f.Show()
+            Dim fields = f.ctFields.InvoicefieldControls.ToDictionary(Function(c) c.iField.ColumnName)
+            Dim found = Function() f.dg.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells("DocId").Value)).ToArray
+            fields("KreditorNo").txtText.Text = "5003"
+            f.btnSearch.PerformClick()
+            Assert.Equal({1005, 1003}, found())
+            ' One date finds the invoices dated the day before it (1003 is dated 4 days ago).
+            fields("InvoiceDate").dt1.Value = Date.Today.AddDays(-3)
+            f.btnSearch.PerformClick()
+            Assert.Equal({1003}, found())
+        End Using
+        Assert.Empty(Server.Errors)
     End Sub
 End Class
