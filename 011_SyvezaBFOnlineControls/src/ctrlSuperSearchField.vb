@@ -112,7 +112,8 @@ Public Class ctrlSuperSearchField
             ' Decimal commas become dots for the query, so 12,5 is returned as 12.5.
             Return txtNum1.Text.Replace(",", ".")
         Else
-            Return ""
+            ' Anything else typed is handed on, for the search to refuse; an empty box gives "".
+            Return txtNum1.Text.Trim()
         End If
     End Function
 
@@ -120,7 +121,7 @@ Public Class ctrlSuperSearchField
         If IsNumeric(txtnum2.Text) Then
             Return txtnum2.Text.Replace(",", ".")
         Else
-            Return ""
+            Return txtnum2.Text.Trim()
         End If
     End Function
 

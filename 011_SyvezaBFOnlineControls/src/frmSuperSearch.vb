@@ -181,6 +181,8 @@ Public Class frmSuperSearch
             If ds.Tables.Count = 0 Then
                 Exit Sub
             End If
+            ' Mono's grid regenerates its columns when its handle is created; the handle is made before binding.
+            Dim handle As IntPtr = dg.Handle
             dg.DataSource = ds.Tables(0)
             ' Must run after DataSource is set, because the grid's columns come from the bound
             ' table.

@@ -50,7 +50,7 @@ Partial Public Class ListJobTests
     End Sub
 
     <Fact>
-    Public Sub SearchFindsTheInvoicesOfTheCreditorAndDateGiven()
+    Public Sub SearchFindsTheInvoicesOfTheCreditorAndDateGivenAndRefusesAnAmountThatIsNoNumber()
         Using f As New frmSuperSearch()
             f.Initialize("ALL")
             f.Show()
@@ -63,6 +63,16 @@ Partial Public Class ListJobTests
             fields("InvoiceDate").dt1.Value = Date.Today.AddDays(-3)
             f.btnSearch.PerformClick()
             Assert.Equal({1003}, found())
+            ' A mistake in an amount: the search says so and lists nothing.
+            Dim said As String = Nothing
+            fields("Belob").txtNum1.Text = "abc"
+            Answer(Of Form)(Sub(box)
+                                said = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+                                box.Close()
+                            End Sub)
+            f.btnSearch.PerformClick()
+            Assert.Contains("Invalid number: abc", said)
+            Assert.Empty(found())
         End Using
         Assert.Empty(Server.Errors)
     End Sub
