@@ -187,6 +187,8 @@ Public Class frmSuperSearch
             ' Must run after DataSource is set, because the grid's columns come from the bound
             ' table.
             HandleColumns()
+            ' Mono spreads a Fill grid's width over its columns in its layout, not when a column is hidden.
+            dg.PerformLayout()
 
             ctDoc.ClearDocument()
 
