@@ -18,6 +18,10 @@ Public Class DocumentsTests
     Private Sub Open(docId As Integer)
         M = Workspace()
         Pick(docId)
+        ' The fields, history and files of the invoice are shown by the field panel's one-second timer.
+        Do While M.FrontFields.DelayedData.Enabled
+            Application.DoEvents()
+        Loop
         Srv.Errors.Clear()
     End Sub
 
