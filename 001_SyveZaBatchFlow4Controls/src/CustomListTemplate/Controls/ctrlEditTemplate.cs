@@ -110,8 +110,8 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
 
         public bool hasTemplateLines()
         {
-            // The grid's row count includes its new item row, so more than one row means at least
-            // one line; an empty template cannot be saved.
+            // More than one row is required; a count of one or less counts as having no lines, so
+            // an empty template cannot be saved.
             if (ctrlCustomList1.GetRowCount() > 1)
                 return true;
             else
