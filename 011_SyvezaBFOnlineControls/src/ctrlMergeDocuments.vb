@@ -36,12 +36,14 @@ Public Class ctrlMergeDocuments
             Dim SafeFilter As String = If(Filter, "").Replace("'", "''")
             Dim Query = String.Format("WHERE Kreditor LIKE '%{0}%' OR InvoiceNo LIKE '%{0}%' OR docid LIKE '%{0}%'", SafeFilter)
             ' The saved query already filters, so the search terms are joined with AND and kept in
-            ' parentheses to stop the ORs widening its own conditions.
-            If _menuItem.Query.ToUpper.Contains("WHERE") Then Query = String.Format("AND (Kreditor LIKE '%{0}%' OR InvoiceNo LIKE '%{0}%' OR docid LIKE '%{0}%' OR KreditorNo LIKE '%{0}%')", SafeFilter)
+            ' parentheses to stop the ORs widening its own conditions. They are joined to the query
+            ' without its ORDER BY, which would otherwise come before them.
+            If _menuItem.QueryNoOrder.ToUpper.Contains("WHERE") Then Query = String.Format("AND (Kreditor LIKE '%{0}%' OR InvoiceNo LIKE '%{0}%' OR docid LIKE '%{0}%' OR KreditorNo LIKE '%{0}%')", SafeFilter)
 
             Dim FullQuery As String = _menuItem.Query
-            If Filter <> Nothing AndAlso Filter <> "" Then FullQuery = String.Format("{0} {1}", _menuItem.Query, Query)
-            ' Newest first, unless the saved query's text contains ORDER BY anywhere.
+            If Filter <> Nothing AndAlso Filter <> "" Then FullQuery = String.Format("{0} {1}", _menuItem.QueryNoOrder, Query)
+            ' Newest first, unless the query's text contains ORDER BY anywhere (the saved query without a
+            ' filter keeps its own).
             If Not FullQuery.ToUpper.Contains("ORDER BY") Then FullQuery = String.Format("{0} {1}", FullQuery, "ORDER BY Created DESC")
             _ds = SharedSession.Session.Invoices.GetListByQuery(FullQuery)
 

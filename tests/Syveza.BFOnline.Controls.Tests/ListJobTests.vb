@@ -174,6 +174,23 @@ Partial Public Class ListJobTests
         Assert.Equal(4, List.docList.RowCount)
     End Sub
 
+    ''' <summary>Issue 38 job 1: the merge dialog's search finds the creditor's invoices (the filter once came after the folder's ORDER BY).</summary>
+    <Fact>
+    Public Sub MergeDocumentsSearchFindsTheCreditorsInvoices()
+        Open("INBOX")
+        Pick(1003)
+        Dim found As String() = Nothing
+        Answer(Of frmMergeDocuments)(Sub(f)
+                                         f.ctrlMerge.txtDocumentFilter.Text = "kontor"
+                                         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ctrlMerge.txtDocumentFilter, {New KeyEventArgs(Keys.Enter)})
+                                         found = f.ctrlMerge.lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray
+                                         f.ctrlMerge.btnCancel.PerformClick()
+                                     End Sub)
+        List.ToolStripButton_Merge.PerformClick()
+        Assert.Equal({"1004", "1001"}, found)
+        Assert.Empty(Server.Errors)
+    End Sub
+
     <Fact>
     Public Sub ExportWritesTheListAsAWorkbook()
         Open("INBOX")
