@@ -53,10 +53,10 @@ namespace SyveZa.BatchFlow4.Controls.Tests
 
         protected DataRow[] SavedLines() => _session.ApiClient.GetCustomListLines(Invoice, "Kontering").Tables[0].Rows.Cast<DataRow>().ToArray();
 
-        /// <summary>Types the value into the focused row's cell of the column, as the user does.</summary>
-        protected void Type(string column, string value)
+        /// <summary>Types the value into the focused row's cell of the column, as the user does (in this pane's list unless another view is given).</summary>
+        protected void Type(string column, string value, GridView view = null)
         {
-            var view = View;
+            view = view ?? View;
             view.FocusedColumn = view.Columns[column];
             view.ShowEditor();
             // The list keeps the editor closed once when the new item row gets the focus.

@@ -91,17 +91,28 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         public void AListTemplateWithOneLineIsSavedInItsEditorAndAnEmptyOneIsRefused()
         {
             // 1001 has one line, 1003 none; the editor opens the template made from them, as after its create dialog.
+            // Last, 1003's with a line typed and not left before Save and close.
             var kontering = _session.ApiClient.GetListProfileByName("Kontering");
-            foreach (var (source, saved) in new[] { (Invoice, true), (new Guid("88888888-0000-0000-0000-000000001003"), false) })
+            var empty = new Guid("88888888-0000-0000-0000-000000001003");
+            foreach (var (source, typed, saved) in new[] { (Invoice, false, true), (empty, false, false), (empty, true, true) })
             {
-                var template = _session.ApiClient.CustomList_Template_Add(new TemplateHeader { Name = "Kontorland " + saved, IsPublic = true, Profile = kontering.Id, VendorNo = "5001" }, source);
+                var template = _session.ApiClient.CustomList_Template_Add(new TemplateHeader { Name = "Kontorland " + saved + typed, IsPublic = true, Profile = kontering.Id, VendorNo = "5001" }, source);
                 using (var editor = new frmEditCustomlistTemplate(template))
                 {
                     editor.Show();
                     Application.DoEvents();
-                    var warnings = Ui.Dialogs(() => Ui.Get<SimpleButton>(Ui.Get<ctrlEditTemplate>(editor, "_editTemplate"), "btnClose").PerformClick());
+                    var edit = Ui.Get<ctrlEditTemplate>(editor, "_editTemplate");
+                    if (typed)
+                    {
+                        var view = Ui.Get<DevExpress.XtraGrid.Views.Grid.GridView>(Ui.Get<Control>(edit, "ctrlCustomList1"), "gridView1");
+                        view.AddNewRow();
+                        Type("account", "2200", view);
+                        Type("amount", "1500", view);
+                    }
+                    var warnings = Ui.Dialogs(() => Ui.Get<SimpleButton>(edit, "btnClose").PerformClick());
                     Assert.Equal(saved ? DialogResult.OK : DialogResult.None, editor.DialogResult);
                     Assert.Equal(saved ? 0 : 1, warnings.Count);
+                    if (typed) Assert.Equal("2200", Assert.Single(_session.ApiClient.GetCustomListLines(template.Id, "Kontering").Tables[0].Rows.Cast<DataRow>())["account"]);
                 }
             }
         }

@@ -45,6 +45,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
 
         public bool SaveAndClose()
         {
+            ctrlCustomList1.TrySave(true);
             if (!hasTemplateLines())
             {
                 MessageBox.Show(Syveza.SharedSession.Session.Translate.GetText("CANT_CREATE_EMPTY_TEMPLATE"), Syveza.SharedSession.Session.Translate.GetText("WARNING"));
