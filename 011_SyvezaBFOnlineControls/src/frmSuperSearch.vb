@@ -88,7 +88,7 @@ Public Class frmSuperSearch
                     Dim d2 As String = c.GetDate2().Replace("'", "''")
 
                     If d1 <> "" And d2 = "" Then
-                        sqlmain.AppendLine("DATEDIFF(day," & c.iField.ColumnName & ",'" & d1 & "') = 1 AND ")
+                        sqlmain.AppendLine("DATEDIFF(day," & c.iField.ColumnName & ",'" & d1 & "') = 0 AND ")
                     End If
 
                     If d1 = "" And d2 <> "" Then
@@ -96,7 +96,7 @@ Public Class frmSuperSearch
                     End If
 
                     If d1 <> "" And d2 <> "" Then
-                        sqlmain.AppendLine(c.iField.ColumnName & " BETWEEN '" & d1 & " 00:00:01' AND '" & d2 & " 23:59:59' AND ")
+                        sqlmain.AppendLine(c.iField.ColumnName & " BETWEEN '" & d1 & " 00:00:00' AND '" & d2 & " 23:59:59' AND ")
                     End If
 
 

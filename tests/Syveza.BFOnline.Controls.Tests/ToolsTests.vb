@@ -59,8 +59,12 @@ Partial Public Class ListJobTests
             fields("KreditorNo").txtText.Text = "5003"
             f.btnSearch.PerformClick()
             Assert.Equal({1005, 1003}, found())
-            ' One date finds the invoices dated the day before it (1003 is dated 4 days ago).
-            fields("InvoiceDate").dt1.Value = Date.Today.AddDays(-3)
+            ' One date finds the invoices dated that day (1003 is dated 4 days ago), and so does a range that starts on it.
+            fields("InvoiceDate").dt1.Value = Date.Today.AddDays(-4)
+            f.btnSearch.PerformClick()
+            Assert.Equal({1003}, found())
+            Assert.StartsWith("1 rows found in ", f.lblSearchTime.Text)
+            fields("InvoiceDate").dt2.Value = Date.Today.AddDays(-1)
             f.btnSearch.PerformClick()
             Assert.Equal({1003}, found())
             ' A mistake in an amount: the search says so and lists nothing.

@@ -23,7 +23,7 @@ INSERT INTO SplitRelations (Id, VendorNo, UserId, SplitId, FlowId) VALUES
   ('dddddddd-0000-0000-0000-000000000001', '5001', '33333333-0000-0000-0000-000000000001', 'AAR', '66666666-0000-0000-0000-000000000001'),
   ('dddddddd-0000-0000-0000-000000000002', '5001', '33333333-0000-0000-0000-000000000002', 'CPH', '66666666-0000-0000-0000-000000000002');
 INSERT INTO Items (Id, DocId, Created, Kreditor, KreditorNo, InvoiceNo, InvoiceDate, PaymentDate, Belob, CurrencyCode, IsCreditNote, Owner, FlowStatus, PaperflowId) VALUES
-  ('88888888-0000-0000-0000-000000001000', 1000, datetime('now', '-7 days'), 'Kontorland A/S', '5001', 'F-2024-117', date('now', '-9 days'), date('now', '+21 days'),
+  ('88888888-0000-0000-0000-000000001000', 1000, datetime('now', '-7 days'), 'Kontorland A/S', '5001', 'F-2024-117', datetime('now', '-9 days', 'start of day'), datetime('now', '+21 days', 'start of day'),
    21400.00, 'DKK', 0, NULL, 6, 'PF-2024-000117');
 INSERT INTO SplitInvoices (ItemId, ParentId, SplitId) VALUES
   ('88888888-0000-0000-0000-000000001001', '88888888-0000-0000-0000-000000001000', 'AAR'),

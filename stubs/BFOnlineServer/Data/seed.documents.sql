@@ -14,7 +14,7 @@ INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, so
   SELECT column1, 'Forfalds_dato', 'Due date', 'DATE', 0, 11, 0, 'LEFT' FROM (VALUES ('INBOX'), ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED'));
 -- An invoice whose document is an image (PNG), in Bo's inbox.
 INSERT INTO Items (Id, DocId, Created, Kreditor, KreditorNo, InvoiceNo, InvoiceDate, PaymentDate, Belob, CurrencyCode, Owner, FlowStatus) VALUES
-  ('88888888-0000-0000-0000-000000001006', 1006, datetime('now', '-2 days'), 'Hanse Papier GmbH', '5004', '4650', date('now', '-2 days'), date('now', '+43 days'), 412.00, 'EUR', 'bo@nordlys.example', 0);
+  ('88888888-0000-0000-0000-000000001006', 1006, datetime('now', '-2 days'), 'Hanse Papier GmbH', '5004', '4650', datetime('now', '-2 days', 'start of day'), datetime('now', '+43 days', 'start of day'), 412.00, 'EUR', 'bo@nordlys.example', 0);
 INSERT INTO Owners (DocumentId, UserLogin) VALUES ('88888888-0000-0000-0000-000000001006', 'bo@nordlys.example');
 INSERT INTO Documents (Id, ItemId, Created, Filename, OrgFilename, Uploader, OcrText, FileData) VALUES
   ('aaaaaaaa-0000-0000-0000-000000001006', '88888888-0000-0000-0000-000000001006', datetime('now', '-2 days'), 'invoice-1006.png', 'invoice-1006.png', 'scanner', '', readfile('invoice-1006.png'));

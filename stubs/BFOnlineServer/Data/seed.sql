@@ -557,7 +557,7 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('SCAN_DOC', 'UK', 'Scan doc'),
 ('SCHEDULE', 'UK', 'Schedule'),
 ('SEARCH', 'UK', 'Search'),
-('SEARCHDURATION', 'UK', 'Searchduration'),
+('SEARCHDURATION', 'UK', '$1 rows found in $2 seconds'),
 ('SEARCH_CREDITORS_PLACEHOLDER', 'UK', 'Search creditors placeholder'),
 ('SEARCH_DOCUMENTS', 'UK', 'Search documents'),
 ('SEARCH_FLOWS_PLACEHOLDER', 'UK', 'Search flows placeholder'),
@@ -788,12 +788,13 @@ INSERT INTO Creditors (Id, CreditorNumber, CVR, Name, Address1, ZipCode, City, C
 INSERT INTO Accounts (AccountNo, AccountName) VALUES ('2200', 'Office supplies'), ('2750', 'Electricity and heating'), ('2800', 'Postage and fees'),
   ('3100', 'Furniture'), ('5820', 'Creditors');
 
+-- An invoice's dates are kept at midnight, as SQL Server keeps a date in a datetime column (and as the stand-in stores one it is sent).
 INSERT INTO Items (Id, DocId, Created, Kreditor, KreditorNo, InvoiceNo, InvoiceDate, PaymentDate, Belob, CurrencyCode, IsCreditNote, Owner, FlowStatus, FlowId, CurrentFlowId) VALUES
-  ('88888888-0000-0000-0000-000000001001', 1001, datetime('now', '-6 days'), 'Kontorland A/S', '5001', 'F-2024-118', date('now', '-8 days'), date('now', '+22 days'), 12500.00, 'DKK', 0, 'anna@nordlys.example', 1, '99999999-0000-0000-0000-000000001001', '99999999-0000-0000-0000-000000001001'),
-  ('88888888-0000-0000-0000-000000001002', 1002, datetime('now', '-5 days'), 'Elvaerket ApS', '5002', '77812', date('now', '-7 days'), date('now', '+7 days'), 3480.50, 'DKK', 0, 'anna@nordlys.example', 1, '99999999-0000-0000-0000-000000001002', '99999999-0000-0000-0000-000000001002'),
-  ('88888888-0000-0000-0000-000000001003', 1003, datetime('now', '-4 days'), 'Papirhuset I/S', '5003', 'K-311', date('now', '-4 days'), date('now', '+26 days'), -750.00, 'DKK', 1, 'anna@nordlys.example', 0, NULL, NULL),
-  ('88888888-0000-0000-0000-000000001004', 1004, datetime('now', '-3 days'), 'Kontorland A/S', '5001', 'F-2024-131', date('now', '-3 days'), date('now', '+27 days'), 8900.00, 'DKK', 0, 'bo@nordlys.example', 1, '99999999-0000-0000-0000-000000001004', '99999999-0000-0000-0000-000000001004'),
-  ('88888888-0000-0000-0000-000000001005', 1005, datetime('now', '-20 days'), 'Papirhuset I/S', '5003', '9920', date('now', '-21 days'), date('now', '+9 days'), 1240.00, 'DKK', 0, NULL, 4, '99999999-0000-0000-0000-000000001005', '99999999-0000-0000-0000-000000001005');
+  ('88888888-0000-0000-0000-000000001001', 1001, datetime('now', '-6 days'), 'Kontorland A/S', '5001', 'F-2024-118', datetime('now', '-8 days', 'start of day'), datetime('now', '+22 days', 'start of day'), 12500.00, 'DKK', 0, 'anna@nordlys.example', 1, '99999999-0000-0000-0000-000000001001', '99999999-0000-0000-0000-000000001001'),
+  ('88888888-0000-0000-0000-000000001002', 1002, datetime('now', '-5 days'), 'Elvaerket ApS', '5002', '77812', datetime('now', '-7 days', 'start of day'), datetime('now', '+7 days', 'start of day'), 3480.50, 'DKK', 0, 'anna@nordlys.example', 1, '99999999-0000-0000-0000-000000001002', '99999999-0000-0000-0000-000000001002'),
+  ('88888888-0000-0000-0000-000000001003', 1003, datetime('now', '-4 days'), 'Papirhuset I/S', '5003', 'K-311', datetime('now', '-4 days', 'start of day'), datetime('now', '+26 days', 'start of day'), -750.00, 'DKK', 1, 'anna@nordlys.example', 0, NULL, NULL),
+  ('88888888-0000-0000-0000-000000001004', 1004, datetime('now', '-3 days'), 'Kontorland A/S', '5001', 'F-2024-131', datetime('now', '-3 days', 'start of day'), datetime('now', '+27 days', 'start of day'), 8900.00, 'DKK', 0, 'bo@nordlys.example', 1, '99999999-0000-0000-0000-000000001004', '99999999-0000-0000-0000-000000001004'),
+  ('88888888-0000-0000-0000-000000001005', 1005, datetime('now', '-20 days'), 'Papirhuset I/S', '5003', '9920', datetime('now', '-21 days', 'start of day'), datetime('now', '+9 days', 'start of day'), 1240.00, 'DKK', 0, NULL, 4, '99999999-0000-0000-0000-000000001005', '99999999-0000-0000-0000-000000001005');
 INSERT INTO Owners (DocumentId, UserLogin) VALUES
   ('88888888-0000-0000-0000-000000001001', 'anna@nordlys.example'), ('88888888-0000-0000-0000-000000001002', 'anna@nordlys.example'),
   ('88888888-0000-0000-0000-000000001003', 'anna@nordlys.example'), ('88888888-0000-0000-0000-000000001004', 'bo@nordlys.example');
