@@ -345,6 +345,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         bool pendingInit;
         /// <summary>An existing row whose values were changed: it is posted when the focus leaves it.</summary>
         object changedRow;
+        /// <summary>The row that ValidateRow is raised for: SetColumnError marks it, not the focused row.</summary>
+        int validatingRow = GridControl.InvalidRowHandle;
         public GridView() { }
         public GridView(GridControl grid) { GridControl = grid; }
         public GridOptionsBehavior OptionsBehavior { get; } = new GridOptionsBehavior();
@@ -477,6 +479,13 @@ namespace DevExpress.XtraGrid.Views.Grid
             g.MouseDown += (s, e) => { MouseDown?.Invoke(this, DXMouseEventArgs.GetMouseArgs(e)); if (e.Button == MouseButtons.Right) ShowMenu(e.Location); };
             g.MouseUp += (s, e) => MouseUp?.Invoke(this, DXMouseEventArgs.GetMouseArgs(e));
             g.MouseMove += (s, e) => MouseMove?.Invoke(this, e);
+            // Mono's grid hides a cell's error tooltip only when the mouse moves on inside that cell, and the tooltip stays
+            // over every later window: it goes when the mouse is off the cells with an error, or its row or the grid goes.
+            g.MouseMove += (s, e) => { var h = g.HitTest(e.X, e.Y); if (h.Type != DataGridViewHitTestType.Cell || g[h.ColumnIndex, h.RowIndex].ErrorText.Length == 0) HideErrorTip(); };
+            g.MouseLeave += (s, e) => HideErrorTip();
+            g.RowsRemoved += (s, e) => HideErrorTip();
+            g.VisibleChanged += (s, e) => HideErrorTip();
+            g.HandleDestroyed += (s, e) => HideErrorTip();
             g.GotFocus += (s, e) => GotFocus?.Invoke(this, e);
             g.LostFocus += (s, e) => LostFocus?.Invoke(this, e);
             g.CellFormatting += OnCellFormatting;
@@ -852,7 +861,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         {
             var row = pendingNew;
             var e = new ValidateRowEventArgs(GridControl.NewItemRowHandle, row);
-            ValidateRow?.Invoke(this, e);
+            RaiseValidateRow(e);
             if (!e.Valid)
             {
                 var ie = new InvalidRowExceptionEventArgs(GridControl.NewItemRowHandle, row, e.ErrorText);
@@ -889,12 +898,18 @@ namespace DevExpress.XtraGrid.Views.Grid
         bool PostRow(int handle, object row)
         {
             var e = new ValidateRowEventArgs(handle, row);
-            ValidateRow?.Invoke(this, e);
+            RaiseValidateRow(e);
             if (!e.Valid) { InvalidRowException?.Invoke(this, new InvalidRowExceptionEventArgs(handle, row, e.ErrorText)); return false; }
             changedRow = null;
             (row as DataRowView)?.EndEdit();
             RowUpdated?.Invoke(this, new RowObjectEventArgs(handle, row));
             return true;
+        }
+        void RaiseValidateRow(ValidateRowEventArgs e)
+        {
+            validatingRow = e.RowHandle;
+            try { ValidateRow?.Invoke(this, e); }
+            finally { validatingRow = GridControl.InvalidRowHandle; }
         }
         public void CancelUpdateCurrentRow()
         {
@@ -936,12 +951,21 @@ namespace DevExpress.XtraGrid.Views.Grid
         public void SetColumnError(GridColumn column, string errorText) { SetColumnError(column, errorText, ErrorType.Default); }
         public void SetColumnError(GridColumn column, string errorText, ErrorType errorType)
         {
-            int i = RowIndex(FocusedRowHandle);
+            int handle = validatingRow != GridControl.InvalidRowHandle ? validatingRow : FocusedRowHandle;
+            int i = RowIndex(handle);
             var g = GridControl;
             if (g == null || i < 0 || i >= g.Rows.Count) return;
             if (column?.dgv != null) g.Rows[i].Cells[column.dgv.Index].ErrorText = errorText ?? "";
             else g.Rows[i].ErrorText = errorText ?? "";
-            if (editor != null && editColumn == column) editor.ErrorText = errorText;
+            if (editor != null && editRow == handle && editColumn == column) editor.ErrorText = errorText;
+        }
+        static readonly System.Reflection.FieldInfo monoErrorTipCell = typeof(DataGridView).GetField("tooltip_currently_showing", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+        static readonly System.Reflection.MethodInfo monoLeftErrorIcon = typeof(DataGridView).GetMethod("MouseLeftErrorIcon", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+        /// <summary>Hides Mono's error tooltip of the grid, as its own "mouse left the error icon" does.</summary>
+        void HideErrorTip()
+        {
+            var g = GridControl;
+            if (g != null && monoErrorTipCell?.GetValue(g) != null) monoLeftErrorIcon?.Invoke(g, new object[] { null });
         }
         public void ClearColumnErrors()
         {

@@ -159,6 +159,10 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             }
             Assert.False(view.UpdateCurrentRow());
             Assert.True(view.HasColumnErrors);
+            // Clicking another line refuses it again: the mark stays on the refused line, not the one clicked.
+            Click(0, "account");
+            Assert.Equal("", Grid.Rows[0].Cells["account"].ErrorText);
+            Assert.NotEqual("", Grid.Rows[1].Cells["account"].ErrorText);
 
             Type("account", "2750");
             Click(0, "text");
