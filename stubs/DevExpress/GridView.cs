@@ -860,6 +860,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         void CommitNewRow()
         {
             var row = pendingNew;
+            // Once the click that moved on has ended the row's edit, Mono's grid shows it twice: the mark goes on the row the list holds.
+            ResetRows();
             var e = new ValidateRowEventArgs(GridControl.NewItemRowHandle, row);
             RaiseValidateRow(e);
             if (!e.Valid)
@@ -967,11 +969,14 @@ namespace DevExpress.XtraGrid.Views.Grid
             var g = GridControl;
             if (g != null && monoErrorTipCell?.GetValue(g) != null) monoLeftErrorIcon?.Invoke(g, new object[] { null });
         }
+        /// <summary>Clears the errors of the row being validated, else of the focused row (another row keeps its mark).</summary>
         public void ClearColumnErrors()
         {
             var g = GridControl;
-            if (g == null) return;
-            foreach (DataGridViewRow r in g.Rows) { r.ErrorText = ""; foreach (DataGridViewCell c in r.Cells) c.ErrorText = ""; }
+            int i = RowIndex(validatingRow != GridControl.InvalidRowHandle ? validatingRow : FocusedRowHandle);
+            if (g == null || i < 0 || i >= g.Rows.Count) return;
+            var r = g.Rows[i];
+            r.ErrorText = ""; foreach (DataGridViewCell c in r.Cells) c.ErrorText = "";
         }
         public bool HasColumnErrors { get { var g = GridControl; return g != null && g.Rows.Cast<DataGridViewRow>().Any(r => r.Cells.Cast<DataGridViewCell>().Any(c => c.ErrorText.Length > 0)); } }
 

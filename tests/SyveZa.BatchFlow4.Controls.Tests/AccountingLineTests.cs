@@ -163,17 +163,14 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         {
             var view = View;
             view.AddNewRow();
-            foreach (var (column, value) in new[] { ("account", "9999"), ("amount", "250"), ("text", "Fees") })
-            {
-                Type(column, value);
-                Assert.True(view.CloseEditor());
-            }
-            Assert.False(view.UpdateCurrentRow());
-            Assert.True(view.HasColumnErrors);
-            // Clicking another line refuses it again: the mark stays on the refused line, not the one clicked.
-            Click(0, "account");
+            Type("account", "9999");
+            Assert.True(view.CloseEditor());
+            Type("amount", "250");
+            // Clicking another line with the amount still in its editor refuses the line: the mark stands on it, not on the one clicked.
+            Click(0, "amount");
             Assert.Equal("", Grid.Rows[0].Cells["account"].ErrorText);
             Assert.NotEqual("", Grid.Rows[1].Cells["account"].ErrorText);
+            Assert.False(view.UpdateCurrentRow());
 
             Type("account", "2750");
             Click(0, "text");
