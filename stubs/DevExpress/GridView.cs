@@ -345,8 +345,9 @@ namespace DevExpress.XtraGrid.Views.Grid
         bool pendingInit;
         /// <summary>An existing row whose values were changed: it is posted when the focus leaves it.</summary>
         object changedRow;
-        /// <summary>The row that ValidateRow is raised for: SetColumnError marks it, not the focused row.</summary>
+        /// <summary>The row that ValidateRow is raised for: SetColumnError and ClearColumnErrors work on it, not on the focused row.</summary>
         int validatingRow = GridControl.InvalidRowHandle;
+        int ErrorRowHandle => validatingRow != GridControl.InvalidRowHandle ? validatingRow : FocusedRowHandle;
         public GridView() { }
         public GridView(GridControl grid) { GridControl = grid; }
         public GridOptionsBehavior OptionsBehavior { get; } = new GridOptionsBehavior();
@@ -953,7 +954,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         public void SetColumnError(GridColumn column, string errorText) { SetColumnError(column, errorText, ErrorType.Default); }
         public void SetColumnError(GridColumn column, string errorText, ErrorType errorType)
         {
-            int handle = validatingRow != GridControl.InvalidRowHandle ? validatingRow : FocusedRowHandle;
+            int handle = ErrorRowHandle;
             int i = RowIndex(handle);
             var g = GridControl;
             if (g == null || i < 0 || i >= g.Rows.Count) return;
@@ -973,7 +974,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         public void ClearColumnErrors()
         {
             var g = GridControl;
-            int i = RowIndex(validatingRow != GridControl.InvalidRowHandle ? validatingRow : FocusedRowHandle);
+            int i = RowIndex(ErrorRowHandle);
             if (g == null || i < 0 || i >= g.Rows.Count) return;
             var r = g.Rows[i];
             r.ErrorText = ""; foreach (DataGridViewCell c in r.Cells) c.ErrorText = "";
