@@ -917,7 +917,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         public void CancelUpdateCurrentRow()
         {
             HideEditor();
-            if (pendingNew != null) { var p = pendingNew; pendingNew = null; p.CancelEdit(); ResetRows(); lastRow = FocusedRowHandle; }
+            if (pendingNew != null) { var p = pendingNew; pendingNew = null; p.CancelEdit(); if (p.Row.RowState == DataRowState.Added) p.Row.Table.Rows.Remove(p.Row); ResetRows(); lastRow = FocusedRowHandle; }
         }
         /// <summary>Binds the grid to the list again, keeping the focused row and column (Mono's grid can keep a stale row after a pending row is ended).</summary>
         void ResetRows()
@@ -1180,6 +1180,8 @@ namespace DevExpress.XtraGrid.Views.Grid
                 if (key == Keys.Enter || (key == Keys.Tab && OptionsNavigation.UseTabKey)) { if (CloseEditor()) Step(key == Keys.Tab || OptionsNavigation.EnterMoveNextColumn, (keyData & Keys.Shift) != 0); return true; }
                 return false;
             }
+            // With no editor open, Escape drops the new row being added.
+            if (key == Keys.Escape && pendingNew != null) { CancelUpdateCurrentRow(); return true; }
             if (key == Keys.F2 || (key == Keys.Enter && (keyData & Keys.Modifiers) == 0 && OptionsBehavior.Editable && CanEdit(FocusedColumn))) { ShowEditor(); return editor != null || key == Keys.F2; }
             if (key == Keys.Down && FocusedRowHandle == DataRowCount - 1 && CanAddRows) { AddNewRow(); return true; }
             if (key == Keys.Tab && OptionsNavigation.UseTabKey) { Step(true, (keyData & Keys.Shift) != 0); return true; }

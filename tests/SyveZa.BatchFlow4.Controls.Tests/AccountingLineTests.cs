@@ -178,5 +178,30 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             Assert.Equal(new[] { "2200", "2750" }, SavedLines().Select(l => (string)l["account"]).OrderBy(a => a));
             Assert.False(view.HasColumnErrors);
         }
+
+        [Fact]
+        public void ARefusedNewLineIsDroppedByEscThenEscAgain()
+        {
+            var view = View;
+            view.AddNewRow();
+            Type("account", "9999");
+            Assert.True(view.CloseEditor());
+            Type("amount", "250");
+            Click(0, "amount");
+            Type("account", "9999");
+
+            // Esc as the keyboard gives it, to the open editor else the grid: it closes the editor, drops the line, then does nothing.
+            var esc = typeof(Control).GetMethod("ProcessDialogKey", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+            esc.Invoke(view.ActiveEditor, new object[] { Keys.Escape });
+            Assert.Null(view.ActiveEditor);
+            Assert.True(view.HasColumnErrors);
+            for (int i = 0; i < 2; i++) esc.Invoke(Grid, new object[] { Keys.Escape });
+            Application.DoEvents();
+
+            Assert.False(view.HasColumnErrors);
+            Assert.Equal(1, Grid.Rows.Count);
+            Assert.Equal(0, view.FocusedRowHandle);
+            Assert.Equal(new[] { "2200" }, SavedLines().Select(l => (string)l["account"]));
+        }
     }
 }
