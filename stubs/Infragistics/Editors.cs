@@ -87,12 +87,14 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>Date editor: a TextBox that reads and writes its text as a date in the current
-    /// culture. Value is null while the text is no date.</summary>
+    /// culture. Value is null while the text is no date; on leaving, such a text gives way to the
+    /// last date (or empty text), as the masked editor refuses it.</summary>
     public class UltraDateTimeEditor : TextBox, ISupportInitialize
     {
         private DateTime _minDate = new DateTime(1753, 1, 1);
         private DateTime _maxDate = new DateTime(9998, 12, 31);
         private EmbeddableEditorBase _editor;
+        private string _lastText = string.Empty;
 
         public string MaskInput { get; set; }
         public string FormatString { get; set; }
@@ -132,7 +134,8 @@ namespace Infragistics.Win.UltraWinEditors
         }
 
         public event EventHandler ValueChanged;
-        protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); ValueChanged?.Invoke(this, e); }
+        protected override void OnTextChanged(EventArgs e) { if (Text.Trim() == "" || Value != null) _lastText = Text; base.OnTextChanged(e); ValueChanged?.Invoke(this, e); }
+        protected override void OnLeave(EventArgs e) { if (Text.Trim() != "" && Value == null) Text = _lastText; base.OnLeave(e); }
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
     }

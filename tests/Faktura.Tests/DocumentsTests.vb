@@ -81,6 +81,23 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
+    ''' <summary>Issue 41 item 4: a text that is no date typed in Invoice date and left keeps the stored date, unlogged; an emptied box clears it.</summary>
+    <Fact>
+    Public Sub TextThatIsNoDateInInvoiceDateKeepsTheStoredDateAndAnEmptiedBoxClearsIt()
+        Open(1002)
+        Dim stored = S.Invoices.GetItemRow(Id(1002))("InvoiceDate")
+        For Each typed In {"abc", "12/0", ""}
+            Screen.Activate()
+            Fields()("InvoiceDate").cDato.Focus()
+            Fields()("InvoiceDate").cDato.Text = typed
+            Fields()("InvoiceNo").oTxt.Focus()
+            Application.DoEvents()
+            Assert.Equal(If(typed = "", DBNull.Value, stored), S.Invoices.GetItemRow(Id(1002))("InvoiceDate"))
+        Next
+        Assert.Single(S.Flow.GetHistory(Id(1002)).Tables(0).Rows.Cast(Of DataRow).Where(Function(r) r("Besked").ToString.StartsWith("Invoice date")))
+        Assert.Empty(Srv.Errors)
+    End Sub
+
     ''' <summary>Issue 16 job 5: a creditor picked for the invoice fills its name, number, currency and due date.</summary>
     <Fact>
     Public Sub ACreditorPickedFillsTheInvoicesCreditorCurrencyAndDueDate()
