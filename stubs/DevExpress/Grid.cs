@@ -70,6 +70,8 @@ namespace DevExpress.XtraGrid
             if (rowIndex >= 0 && rowIndex != CurrentCellAddress.Y && mainView is GridView v && !v.LeaveRow()) return false;
             return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
         }
+        // A header sorts on a left click only (Mono's grid sorts on any button; the right one opens the column menu).
+        protected override void OnColumnHeaderMouseClick(DataGridViewCellMouseEventArgs e) { if (e.Button == MouseButtons.Left) base.OnColumnHeaderMouseClick(e); }
         // The view handles Enter, Tab and arrows itself.
         protected override bool ProcessDialogKey(Keys keyData)
         {
@@ -198,7 +200,7 @@ namespace DevExpress.XtraGrid.Columns
         public FixedStyle Fixed { get; set; }
         public ShowButtonModeEnum ShowButtonMode { get; set; }
         public void BestFit() { dgv?.DataGridView?.AutoResizeColumn(dgv.Index); }
-        public override string ToString() => Caption;
+        public override string ToString() => Caption.Length > 0 ? Caption : FieldName;
     }
     public enum FixedStyle { None, Left, Right }
     public enum ShowButtonModeEnum { Default, ShowAlways }
@@ -210,7 +212,7 @@ namespace DevExpress.XtraGrid.Columns
         public GridColumn this[string fieldName] => this.FirstOrDefault(c => string.Equals(c.FieldName, fieldName, StringComparison.Ordinal)) ?? this.FirstOrDefault(c => string.Equals(c.FieldName, fieldName, StringComparison.OrdinalIgnoreCase));
         public GridColumn ColumnByFieldName(string fieldName) => this[fieldName];
         public GridColumn Add() { var c = new GridColumn(); Add(c); return c; }
-        public GridColumn AddVisible(string fieldName) => AddVisible(fieldName, fieldName);
+        public GridColumn AddVisible(string fieldName) => AddVisible(fieldName, ""); // XtraGrid gives it no caption
         public GridColumn AddVisible(string fieldName, string caption)
         {
             var c = new GridColumn { FieldName = fieldName, Caption = caption };

@@ -368,7 +368,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         public string ViewCaption { get; set; }
         public bool ActiveFilterEnabled { get; set; } = true;
         public string FindFilterText { get; private set; } = "";
-        public Form CustomizationForm => null;
+        /// <summary>The open column chooser (null while it is closed).</summary>
+        public Form CustomizationForm { get; private set; }
         public string PaintStyleName { get; set; }
         // ----- groups: the rows with the same values in the grouped columns (GroupIndex) form a group, whose
         // handle counts down from -1 in the order the groups first come; its values show in a band above its first row.
@@ -1039,9 +1040,22 @@ namespace DevExpress.XtraGrid.Views.Grid
             var hit = CalcHitInfo(p);
             var type = hit.HitTest == ViewInfo.GridHitTest.Column ? GridMenuType.Column : hit.InRow ? GridMenuType.Row : GridMenuType.User;
             var menu = new Utils.Menu.DXPopupMenu();
+            // XtraGrid's column menu, captions from the (program's) localizer, tagged with their ids.
+            Utils.Menu.DXMenuItem Item(Localization.GridStringId id, Action click) => new Utils.Menu.DXMenuItem(Localization.GridLocalizer.Active.GetLocalizedString(id), (s, a) => click()) { Tag = id };
+            if (type == GridMenuType.Column) menu.Items.AddRange(new[] { Item(Localization.GridStringId.MenuColumnHideColumn, () => SetColumnVisible(hit.Column, false)), Item(Localization.GridStringId.MenuColumnColumnCustomization, ShowCustomization) });
             var e = new PopupMenuShowingEventArgs(type, menu, hit) { Point = p };
             PopupMenuShowing(this, e);
             if (e.Allow && menu.Items.Count > 0) menu.ShowPopup(GridControl, p);
+        }
+        /// <summary>The user hides or shows a column: XtraGrid raises ColumnPositionChanged, the column the sender, as its VisibleIndex changes.</summary>
+        internal void SetColumnVisible(GridColumn column, bool visible) { column.Visible = visible; ColumnPositionChanged?.Invoke(column, EventArgs.Empty); }
+        void ShowCustomization()
+        {
+            if (CustomizationForm != null) { CustomizationForm.Activate(); return; }
+            CustomizationForm = new Customization.CustomizationForm(this);
+            CustomizationForm.FormClosed += (s, e) => CustomizationForm = null;
+            CustomizationForm.Show(GridControl.FindForm());
+            ShowCustomizationForm?.Invoke(this, EventArgs.Empty);
         }
 
         // ----- in-cell editing -----

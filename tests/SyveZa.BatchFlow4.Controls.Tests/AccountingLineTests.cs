@@ -3,8 +3,10 @@ using System.Data;
 using System.Globalization;
 using System.Linq;
 using System.Windows.Forms;
+using DevExpress.Utils.Menu;
 using DevExpress.XtraEditors;
 using DevExpress.XtraGrid;
+using DevExpress.XtraGrid.Views.Grid;
 using Syveza.BFOnline.Library.DTO.CustomList;
 using Syveza.Tests.Shared;
 using SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls;
@@ -29,6 +31,19 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             var e = new MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0);
             foreach (var m in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" }) Ui.Raise(Grid, m, e);
             Application.DoEvents();
+        }
+
+        /// <summary>A right-click on the column's header, as the mouse gives it to the grid; returns the items the column menu shows (the menu is not drawn).</summary>
+        DXMenuItem[] RightClickHeader(string column)
+        {
+            DXMenuItem[] items = null;
+            PopupMenuShowingEventHandler keep = (s, e) => { items = e.Menu.Items.Where(i => i.Visible).ToArray(); e.Allow = false; };
+            View.PopupMenuShowing += keep;
+            var r = Grid.GetCellDisplayRectangle(Grid.Columns[column].Index, -1, false);
+            var m = new MouseEventArgs(MouseButtons.Right, 1, r.X + 5, r.Y + 5, 0);
+            foreach (var on in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" }) Ui.Raise(Grid, on, m);
+            View.PopupMenuShowing -= keep;
+            return items;
         }
 
         /// <summary>Answers the next message box the program shows with the given button.</summary>
@@ -115,6 +130,35 @@ namespace SyveZa.BatchFlow4.Controls.Tests
                     if (typed) Assert.Equal("2200", Assert.Single(_session.ApiClient.GetCustomListLines(template.Id, "Kontering").Tables[0].Rows.Cast<DataRow>())["account"]);
                 }
             }
+        }
+
+        [Fact]
+        public void TextHiddenFromItsHeaderMenuIsStoredHiddenAndTheColumnChooserShowsItAgain()
+        {
+            // Hide is not offered on a mandatory column nor on the captionless delete column; a right-click sorts nothing.
+            Assert.Equal(new[] { "Customize columns" }, RightClickHeader("account").Select(i => i.Caption));
+            Assert.Equal(new[] { "Customize columns" }, RightClickHeader("DeleteRow").Select(i => i.Caption));
+            var menu = RightClickHeader("text");
+            Assert.Equal(new[] { "Hide column", "Customize columns" }, menu.Select(i => i.Caption));
+            Assert.Null(Grid.SortedColumn);
+            var stored = new Func<bool>(() => _session.EditColumnProperties.GetProperties(_session.Invoices.CurrentTreeItem).Single(p => p.ColumnName.EndsWith("_text")).Visible);
+            var choose = new Action<DXMenuItem>(i => ((EventHandler)typeof(DXMenuItem).GetField("Click", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(i))(i, EventArgs.Empty));
+
+            choose(menu[0]);
+            Assert.False(View.Columns["text"].Visible);
+            Assert.False(stored());
+
+            // The chooser, titled by the program, lists Text; a double-click shows it again; leaving the invoices closes it.
+            choose(menu[1]);
+            Assert.Equal(_session.Translate.GetText("ACCOUNTING_CUSTOMIZATION_FORM"), View.CustomizationForm.Text);
+            var hidden = View.CustomizationForm.Controls.OfType<ListBox>().Single();
+            Assert.Equal(new[] { "Text" }, hidden.Items.Cast<object>().Select(c => c.ToString()));
+            hidden.SelectedIndex = 0;
+            Ui.Raise(hidden, "OnDoubleClick", EventArgs.Empty);
+            Assert.True(View.Columns["text"].Visible);
+            Assert.True(stored());
+            _lines.HideCustomizationForm();
+            Assert.Null(View.CustomizationForm);
         }
 
         [Fact]
