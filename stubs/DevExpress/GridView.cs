@@ -337,7 +337,7 @@ namespace DevExpress.XtraGrid.Views.Grid
     {
         int lastRow = GridControl.InvalidRowHandle;
         GridColumn lastColumn;
-        BaseEdit editor; int editRow; GridColumn editColumn; bool closing;
+        BaseEdit editor; int editRow; GridColumn editColumn; bool closing, posting;
         /// <summary>The editor that the grid's last key down opened: its key press is typed into it.</summary>
         BaseEdit keyEditor;
         DataRowView pendingNew;
@@ -1094,14 +1094,23 @@ namespace DevExpress.XtraGrid.Views.Grid
         }
         public override bool PostEditor()
         {
-            if (editor == null || !editor.IsModified) return true;
+            if (editor == null || !editor.IsModified || posting) return true;
+            var ed = editor;
             var e = new BaseContainerValidateEditorEventArgs(editor.EditValue);
             ValidatingEditor?.Invoke(this, e);
             string error = e.Valid ? null : e.ErrorText ?? "Invalid value";
             if (error == null)
             {
+                // A sorted list moves the row as it is written. Mono's grid keeps its current cell at the old place, on another row,
+                // and leaving the row closes this editor (while posting the value is not written again); the focus follows the row
+                // before CellValueChanged.
+                ListChangedEventHandler follow = (s, a) => { if (a.ListChangedType == ListChangedType.ItemMoved) FocusedRowHandle = HandleOf(a.NewIndex); };
+                var bl = list as IBindingList;
+                if (bl != null) bl.ListChanged += follow;
+                posting = true;
                 try { SetRowCellValue(editRow, editColumn, e.Value); }
                 catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is ArgumentException || ex is OverflowException) { error = ex.Message; }
+                finally { posting = false; if (bl != null) bl.ListChanged -= follow; }
             }
             if (error != null)
             {
@@ -1111,7 +1120,7 @@ namespace DevExpress.XtraGrid.Views.Grid
                 editor.ErrorText = ie.ErrorText;
                 return false;
             }
-            editor.IsModified = false;
+            ed.IsModified = false;
             return true;
         }
         public bool CloseEditor()

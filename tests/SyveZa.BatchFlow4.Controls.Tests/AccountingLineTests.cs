@@ -159,6 +159,24 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void AnAccountEditedInTheSortedLinesIsStoredOnItsOwnLine()
+        {
+            var view = View;
+            view.AddNewRow();
+            Type("account", "3100");
+            Assert.True(view.CloseEditor());
+            Type("amount", "100");
+            Assert.True(view.UpdateCurrentRow());
+            Click(-1, "account");   // sorted by account: 2200 (line 1), 3100 (line 2)
+
+            view.FocusedRowHandle = 0;
+            Type("account", "7220");
+            Click(1, "text");       // line 2
+
+            Assert.Equal(new[] { "1:7220", "2:3100" }, SavedLines().Select(l => l["lineno"] + ":" + l["account"]).OrderBy(l => l));
+        }
+
+        [Fact]
         public void ARefusedLineCorrectedIsSavedWhenAnotherLineIsClicked()
         {
             var view = View;
