@@ -110,7 +110,10 @@ namespace Infragistics.Win.UltraWinEditors
         {
             get
             {
-                if (DateTime.TryParse(Text, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out DateTime d)) return d;
+                // A masked editor takes a whole date only (a half-typed one is no date).
+                DateTime d;
+                if (MaskInput != null ? DateTime.TryParseExact(Text, new[] { "d", "g", "G" }, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out d)
+                    : DateTime.TryParse(Text, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out d)) return d;
                 return null;
             }
             set

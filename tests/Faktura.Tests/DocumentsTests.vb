@@ -86,7 +86,7 @@ Public Class DocumentsTests
     Public Sub TextThatIsNoDateInInvoiceDateKeepsTheStoredDateAndAnEmptiedBoxClearsIt()
         Open(1002)
         Dim stored = S.Invoices.GetItemRow(Id(1002))("InvoiceDate")
-        For Each typed In {"abc", "12/0", ""}
+        For Each typed In {"abc", "12/2", ""}
             Screen.Activate()
             Fields()("InvoiceDate").cDato.Focus()
             Fields()("InvoiceDate").cDato.Text = typed
