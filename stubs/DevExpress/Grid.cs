@@ -70,6 +70,16 @@ namespace DevExpress.XtraGrid
             if (rowIndex >= 0 && rowIndex != CurrentCellAddress.Y && mainView is GridView v && !v.LeaveRow()) return false;
             return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
         }
+        // A press on a cell takes the focus first, which posts an open editor's value: in a sorted list that can move the
+        // rows, and the focus goes to the row pressed where it now stands (leaving the edited row posts it).
+        protected override void WndProc(ref Message m)
+        {
+            var hit = m.Msg == 0x0201 ? HitTest((short)(long)m.LParam, (short)((long)m.LParam >> 16)) : null;
+            var pressed = hit?.Type == DataGridViewHitTestType.Cell ? Rows[hit.RowIndex].DataBoundItem : null;
+            base.WndProc(ref m);
+            var row = pressed == null || hit.RowIndex < Rows.Count && Rows[hit.RowIndex].DataBoundItem == pressed ? null : Rows.Cast<DataGridViewRow>().FirstOrDefault(r => r.DataBoundItem == pressed);
+            if (row != null && CurrentCell != null) try { CurrentCell = row.Cells[CurrentCell.ColumnIndex]; } catch (InvalidOperationException) { }
+        }
         // A header sorts on a left click only (Mono's grid sorts on any button; the right one opens the column menu).
         protected override void OnColumnHeaderMouseClick(DataGridViewCellMouseEventArgs e) { if (e.Button == MouseButtons.Left) base.OnColumnHeaderMouseClick(e); }
         // The view handles Enter, Tab and arrows itself.

@@ -24,12 +24,13 @@ namespace SyveZa.BatchFlow4.Controls.Tests
 
         GridControl Grid => Ui.Get<GridControl>(_lines, "gridControl1");
 
-        /// <summary>A left click on the cell, as the mouse gives it to the grid.</summary>
+        /// <summary>A left click on the cell, as the window system gives it to the grid (the press first takes the focus).</summary>
         void Click(int row, string column)
         {
             var r = Grid.GetCellDisplayRectangle(Grid.Columns.Cast<DataGridViewColumn>().Single(c => c.DataPropertyName == column).Index, row, false);
-            var e = new MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0);
-            foreach (var m in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" }) Ui.Raise(Grid, m, e);
+            var wndProc = typeof(Control).GetMethod("WndProc", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+            foreach (var (msg, buttons) in new[] { (0x201, 1), (0x202, 0) })
+                wndProc.Invoke(Grid, new object[] { Message.Create(Grid.Handle, msg, (IntPtr)buttons, (IntPtr)((r.Y + 5) << 16 | (r.X + 5))) });
             Application.DoEvents();
         }
 
@@ -215,8 +216,9 @@ namespace SyveZa.BatchFlow4.Controls.Tests
 
             view.FocusedRowHandle = 0;
             Type("account", "7220");
-            Click(1, "text");       // line 2
+            Click(1, "text");       // line 2, which the sort has moved up as line 1 went down
 
+            Assert.Equal("3100", view.GetFocusedRowCellValue("account"));
             Assert.Equal(new[] { "1:7220", "2:3100" }, SavedLines().Select(l => l["lineno"] + ":" + l["account"]).OrderBy(l => l));
         }
 
