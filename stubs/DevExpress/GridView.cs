@@ -856,7 +856,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         void EndNewRow()
         {
             if (!pendingInit) { CommitNewRow(); return; }
-            if (pendingNew.Row.RowState == DataRowState.Added) pendingNew.Row.Table.Rows.Remove(pendingNew.Row);
             CancelUpdateCurrentRow();
         }
         void CommitNewRow()

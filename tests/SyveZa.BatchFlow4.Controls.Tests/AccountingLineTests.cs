@@ -222,16 +222,22 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             Assert.Equal(new[] { "1:7220", "2:3100" }, SavedLines().Select(l => l["lineno"] + ":" + l["account"]).OrderBy(l => l));
         }
 
+        /// <summary>A new line with an account that is not allowed, refused by a click on line 1 with its amount still in the editor.</summary>
+        void RefuseNewLine()
+        {
+            View.AddNewRow();
+            Type("account", "9999");
+            Assert.True(View.CloseEditor());
+            Type("amount", "250");
+            Click(0, "amount");
+        }
+
         [Fact]
         public void ARefusedLineCorrectedIsSavedWhenAnotherLineIsClicked()
         {
             var view = View;
-            view.AddNewRow();
-            Type("account", "9999");
-            Assert.True(view.CloseEditor());
-            Type("amount", "250");
-            // Clicking another line with the amount still in its editor refuses the line: the mark stands on it, not on the one clicked.
-            Click(0, "amount");
+            // The mark stands on the refused line, not on the one clicked.
+            RefuseNewLine();
             Assert.Equal("", Grid.Rows[0].Cells["account"].ErrorText);
             Assert.NotEqual("", Grid.Rows[1].Cells["account"].ErrorText);
             Assert.False(view.UpdateCurrentRow());
@@ -247,11 +253,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         public void ARefusedNewLineIsDroppedByEscThenEscAgain()
         {
             var view = View;
-            view.AddNewRow();
-            Type("account", "9999");
-            Assert.True(view.CloseEditor());
-            Type("amount", "250");
-            Click(0, "amount");
+            RefuseNewLine();
             Type("account", "9999");
 
             // Esc as the keyboard gives it, to the open editor else the grid: it closes the editor, drops the line, then does nothing.
