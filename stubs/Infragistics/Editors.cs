@@ -87,8 +87,10 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>Date editor: a TextBox that reads and writes its text as a date in the current
-    /// culture. Value is null while the text is no date; on leaving, such a text gives way to the
-    /// last date (or empty text), as the masked editor refuses it.</summary>
+    /// culture, masked by its short date. Value is null while the text is no whole date between
+    /// MinDate and MaxDate; on leaving, a partial date gets the parts that AutoFillDate fills from
+    /// today, and other such text gives way to the date that stood when the box was entered or
+    /// that the program set since (or empty text), as the masked editor refuses it.</summary>
     public class UltraDateTimeEditor : TextBox, ISupportInitialize
     {
         private DateTime _minDate = new DateTime(1753, 1, 1);
@@ -110,10 +112,8 @@ namespace Infragistics.Win.UltraWinEditors
         {
             get
             {
-                // A masked editor takes a whole date only (a half-typed one is no date).
-                DateTime d;
-                if (MaskInput != null ? DateTime.TryParseExact(Text, new[] { "d", "g", "G" }, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out d)
-                    : DateTime.TryParse(Text, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out d)) return d;
+                // The masked editor takes a whole date only (a half-typed one is no date).
+                if (DateTime.TryParseExact(Text, new[] { "d", "g", "G" }, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out DateTime d) && InRange(d)) return d;
                 return null;
             }
             set
@@ -126,7 +126,40 @@ namespace Infragistics.Win.UltraWinEditors
                         : (MaskInput != null && MaskInput.Contains("hh")) ? "g" : "d";
                     Text = d.ToString(format, CultureInfo.CurrentCulture);
                 }
+                _lastText = Text;
             }
+        }
+
+        /// <summary>Within MinDate..MaxDate, to the minute shown: a box without time compares dates.</summary>
+        private bool InRange(DateTime d)
+        {
+            bool time = MaskInput != null && MaskInput.Contains("hh");
+            return d >= (time ? _minDate : _minDate.Date) && d <= _maxDate;
+        }
+
+        /// <summary>The date that a partial text gives with the parts AutoFillDate fills from today:
+        /// Year fills the year of a month and day, MonthAndYear also the month and year of a day
+        /// alone; null when the text is no such partial date or the date is out of range.</summary>
+        private object AutoFilled()
+        {
+            DateTimeFormatInfo format = CultureInfo.CurrentCulture.DateTimeFormat;
+            string[] parts = Text.Trim().Split(new[] { format.DateSeparator }, StringSplitOptions.None);
+            int[] n = new int[parts.Length];
+            for (int i = 0; i < parts.Length; i++)
+                if (!int.TryParse(parts[i], NumberStyles.None, CultureInfo.CurrentCulture, out n[i])) return null;
+            DateTime today = DateTime.Today;
+            bool monthFirst = format.ShortDatePattern.IndexOf('M') < format.ShortDatePattern.IndexOf('d');
+            int day, month;
+            if (parts.Length == 2 && (AutoFillDate == AutoFillDate.Year || AutoFillDate == AutoFillDate.MonthAndYear))
+            {
+                month = monthFirst ? n[0] : n[1];
+                day = monthFirst ? n[1] : n[0];
+            }
+            else if (parts.Length == 1 && AutoFillDate == AutoFillDate.MonthAndYear) { month = today.Month; day = n[0]; }
+            else return null;
+            if (month < 1 || month > 12 || day < 1 || day > DateTime.DaysInMonth(today.Year, month)) return null;
+            DateTime filled = new DateTime(today.Year, month, day);
+            return InRange(filled) ? (object)filled : null;
         }
 
         /// <summary>The date shown, or MinDate while the editor is empty.</summary>
@@ -137,8 +170,17 @@ namespace Infragistics.Win.UltraWinEditors
         }
 
         public event EventHandler ValueChanged;
-        protected override void OnTextChanged(EventArgs e) { if (Text.Trim() == "" || Value != null) _lastText = Text; base.OnTextChanged(e); ValueChanged?.Invoke(this, e); }
-        protected override void OnLeave(EventArgs e) { if (Text.Trim() != "" && Value == null) Text = _lastText; base.OnLeave(e); }
+        protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); ValueChanged?.Invoke(this, e); }
+        protected override void OnLeave(EventArgs e)
+        {
+            if (Text.Trim() != "" && Value == null)
+            {
+                object filled = AutoFilled();
+                if (filled != null) Value = filled; else Text = _lastText;
+            }
+            _lastText = Text;
+            base.OnLeave(e);
+        }
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
     }

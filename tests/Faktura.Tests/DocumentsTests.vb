@@ -81,20 +81,22 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 41 item 4: a text that is no date typed in Invoice date and left keeps the stored date, unlogged; an emptied box clears it.</summary>
+    ''' <summary>Issues 41 item 4 and 44: a text that is no date typed in Invoice date and left keeps the date that stood, unlogged, even after the box was emptied first; a month and day get the current year (AutoFillDate); an emptied box clears it.</summary>
     <Fact>
-    Public Sub TextThatIsNoDateInInvoiceDateKeepsTheStoredDateAndAnEmptiedBoxClearsIt()
+    Public Sub TextThatIsNoDateInInvoiceDateKeepsTheStoredDateAMonthAndDayGetTheYearAndAnEmptiedBoxClearsIt()
         Open(1002)
         Dim stored = S.Invoices.GetItemRow(Id(1002))("InvoiceDate")
-        For Each typed In {"abc", "12/2", ""}
+        For Each visit In {({"abc"}, stored), ({"", "abc"}, stored), ({Today.ToString("MM/dd")}, CObj(Today)), ({""}, CObj(DBNull.Value))}
             Screen.Activate()
             Fields()("InvoiceDate").cDato.Focus()
-            Fields()("InvoiceDate").cDato.Text = typed
+            For Each typed In visit.Item1
+                Fields()("InvoiceDate").cDato.Text = typed
+            Next
             Fields()("InvoiceNo").oTxt.Focus()
             Application.DoEvents()
-            Assert.Equal(If(typed = "", DBNull.Value, stored), S.Invoices.GetItemRow(Id(1002))("InvoiceDate"))
+            Assert.Equal(visit.Item2, S.Invoices.GetItemRow(Id(1002))("InvoiceDate"))
         Next
-        Assert.Single(S.Flow.GetHistory(Id(1002)).Tables(0).Rows.Cast(Of DataRow).Where(Function(r) r("Besked").ToString.StartsWith("Invoice date")))
+        Assert.Equal(2, S.Flow.GetHistory(Id(1002)).Tables(0).Rows.Cast(Of DataRow).Count(Function(r) r("Besked").ToString.StartsWith("Invoice date")))
         Assert.Empty(Srv.Errors)
     End Sub
 

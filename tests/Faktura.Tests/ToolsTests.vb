@@ -227,4 +227,22 @@ Public Class ToolsTests
         Assert.Equal(0, S.Accounting.GetTotalAmount(invoice))
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>Issue 44 item 3: Files ▸ Date delimiter takes no date after today, its latest: on leaving, the date that stood stands again, and Save stores it.</summary>
+    <Fact>
+    Public Sub TheDateDelimiterRefusesADateAfterTodayAndSaveStoresTheDateThatStood()
+        Dim m = Workspace()
+        Dim stood As Object = Nothing
+        OnDialog(Of frmSetFromInvoiceDate)(Sub(f)
+                                                f.useInvoiceLoadDate.Checked = True
+                                                stood = f.invoiceLoadDate.Value
+                                                f.invoiceLoadDate.Focus()
+                                                f.invoiceLoadDate.Text = Today.AddDays(1).ToString("MM/dd/yyyy")
+                                                f.Button1.Focus()
+                                                f.Button1.PerformClick()
+                                            End Sub)
+        Item(m, "ChnageLoadDateToolStripMenuItem").PerformClick()
+        Assert.Equal(CDate(stood), CDate(S.Users.getSearchSetting(S.Users.CurrentUser.Id, "INVOICES_DATE_DELIMITER")))
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class

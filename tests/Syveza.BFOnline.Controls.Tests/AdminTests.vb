@@ -174,6 +174,29 @@ Partial Public Class ListJobTests
         Assert.DoesNotContain(s.Jobs.Items(), Function(j) j.Id = job.Id)
     End Sub
 
+    ''' <summary>Issue 44 item 2: a bad time typed over a job's run date gives way on leaving to the date and time that stood, and Ok stores them unchanged.</summary>
+    <Fact>
+    Public Sub ARunDateWithABadTimeGivesWayToTheStoredOneAndOkKeepsIt()
+        Dim job = s.Jobs.Items().Single(Function(j) j.Name = "Weekly inbox reminder")
+        Dim stored = job.Rundate
+        Using frm As New frmJobEdit With {.ShowInTaskbar = False}
+            frm.Initialize(job)
+            frm.Show()
+            frm.Activate()
+            frm.ctJob.RunDate.Focus()
+            frm.ctJob.RunDate.Text = ""
+            For Each key In "12/19/2026 25:00"
+                frm.ctJob.RunDate.Text &= key
+            Next
+            frm.ctJob.txtName.Focus()
+            Application.DoEvents()
+            frm.ctJob.btnOK.PerformClick()
+        End Using
+        s.Jobs.ClearCache()
+        Assert.Equal(stored, s.Jobs.Items().Single(Function(j) j.Id = job.Id).Rundate)
+        Assert.Empty(Server.Errors)
+    End Sub
+
     <Fact>
     Public Sub TheSeededEmailReportJobMailsEachRowOfItsSql()
         ' Run scheduler (ctrlJobs.btnSched): the weekly inbox reminder mails each user with invoices in the inbox.
