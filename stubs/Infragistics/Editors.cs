@@ -123,24 +123,22 @@ namespace Infragistics.Win.UltraWinEditors
                 {
                     DateTime d = Convert.ToDateTime(value, CultureInfo.CurrentCulture);
                     string format = !string.IsNullOrEmpty(FormatString) ? FormatString
-                        : (MaskInput != null && MaskInput.Contains("hh")) ? "g" : "d";
+                        : ShowsTime ? "g" : "d";
                     Text = d.ToString(format, CultureInfo.CurrentCulture);
                 }
                 _lastText = Text;
             }
         }
 
-        /// <summary>Within MinDate..MaxDate, to the minute shown: a box without time compares dates.</summary>
-        private bool InRange(DateTime d)
-        {
-            bool time = MaskInput != null && MaskInput.Contains("hh");
-            return d >= (time ? _minDate : _minDate.Date) && d <= _maxDate;
-        }
+        private bool ShowsTime => MaskInput != null && MaskInput.Contains("hh");
+
+        /// <summary>Within MinDate..MaxDate; a box without time compares MinDate's day.</summary>
+        private bool InRange(DateTime d) => d >= (ShowsTime ? _minDate : _minDate.Date) && d <= _maxDate;
 
         /// <summary>The date that a partial text gives with the parts AutoFillDate fills from today:
         /// Year fills the year of a month and day, MonthAndYear also the month and year of a day
         /// alone; null when the text is no such partial date or the date is out of range.</summary>
-        private object AutoFilled()
+        private DateTime? AutoFilled()
         {
             DateTimeFormatInfo format = CultureInfo.CurrentCulture.DateTimeFormat;
             string[] parts = Text.Trim().Split(new[] { format.DateSeparator }, StringSplitOptions.None);
@@ -159,7 +157,7 @@ namespace Infragistics.Win.UltraWinEditors
             else return null;
             if (month < 1 || month > 12 || day < 1 || day > DateTime.DaysInMonth(today.Year, month)) return null;
             DateTime filled = new DateTime(today.Year, month, day);
-            return InRange(filled) ? (object)filled : null;
+            return InRange(filled) ? filled : (DateTime?)null;
         }
 
         /// <summary>The date shown, or MinDate while the editor is empty.</summary>
@@ -175,8 +173,8 @@ namespace Infragistics.Win.UltraWinEditors
         {
             if (Text.Trim() != "" && Value == null)
             {
-                object filled = AutoFilled();
-                if (filled != null) Value = filled; else Text = _lastText;
+                DateTime? filled = AutoFilled();
+                if (filled != null) Value = filled.Value; else Text = _lastText;
             }
             _lastText = Text;
             base.OnLeave(e);
