@@ -106,16 +106,6 @@ namespace ContractArchive.Tests
             Assert.Equal(1200.50m, row["ContractValue"]);
         }
 
-        static readonly MethodInfo WndProc = typeof(Control).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance);
-
-        /// <summary>A left click as the window system gives it to the control (the press first takes the focus).</summary>
-        static void Click(Control c, int x, int y)
-        {
-            foreach (var (msg, buttons) in new[] { (0x201, 1), (0x202, 0) })
-                WndProc.Invoke(c, new object[] { Message.Create(c.Handle, msg, (IntPtr)buttons, (IntPtr)(y << 16 | x)) });
-            Application.DoEvents();
-        }
-
         /// <summary>A key as the window system gives it: to the window holding the focus, whose form sees it first.
         /// Ctrl is held in the keyboard state of Mono's X11 driver, which Control.ModifierKeys reads.</summary>
         static void Press(Keys key)
@@ -128,7 +118,7 @@ namespace ContractArchive.Tests
             try
             {
                 var m = Message.Create(focused.Handle, 0x100, (IntPtr)(int)(key & Keys.KeyCode), IntPtr.Zero);
-                if (!focused.PreProcessMessage(ref m)) WndProc.Invoke(focused, new object[] { m });
+                if (!focused.PreProcessMessage(ref m)) typeof(Control).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(focused, new object[] { m });
             }
             finally { keys[0x11] = 0; }
             Application.DoEvents();
@@ -139,7 +129,7 @@ namespace ContractArchive.Tests
         {
             var first = All(One<DesktopAlarmControl>()).OfType<AlarmItemControl>().First();
             var box = All(first).OfType<UltraCheckEditor>().Single();
-            Click(box, 3, 3);
+            Ui.Click(box, 3, 3);
 
             Assert.Single(Alarms);
             var fresh = new DesktopAlarmControl();
@@ -149,7 +139,7 @@ namespace ContractArchive.Tests
             // The box held the focus as it left the window; a click on C-100 takes it for the list.
             var grid = One<UltraGrid>();
             var cell = grid.GetCellDisplayRectangle(grid.Columns["ContractNo"].Index, 0, false);
-            Click(grid, cell.X + 5, cell.Y + 5);
+            Ui.Click(grid, cell.X + 5, cell.Y + 5);
             Press(Keys.Down);
             Assert.Equal("C-101", grid.ActiveRow.Cells["ContractNo"].Value);
             Press(Keys.Control | Keys.N);

@@ -21,6 +21,15 @@ namespace Syveza.Tests.Shared
             c.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(c, new object[] { e });
         }
 
+        /// <summary>A left click at x, y, as the window system gives it to the control (the press first takes the focus).</summary>
+        public static void Click(Control c, int x, int y)
+        {
+            var wndProc = typeof(Control).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance);
+            foreach (var (msg, buttons) in new[] { (0x201, 1), (0x202, 0) })
+                wndProc.Invoke(c, new object[] { Message.Create(c.Handle, msg, (IntPtr)buttons, (IntPtr)(y << 16 | x)) });
+            Application.DoEvents();
+        }
+
         /// <summary>Runs act, closing each modal dialog it opens; returns each dialog's type and caption.</summary>
         public static List<string> Dialogs(Action act)
         {

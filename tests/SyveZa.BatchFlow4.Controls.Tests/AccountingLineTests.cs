@@ -28,10 +28,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         void Click(int row, string column)
         {
             var r = Grid.GetCellDisplayRectangle(Grid.Columns.Cast<DataGridViewColumn>().Single(c => c.DataPropertyName == column).Index, row, false);
-            var wndProc = typeof(Control).GetMethod("WndProc", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
-            foreach (var (msg, buttons) in new[] { (0x201, 1), (0x202, 0) })
-                wndProc.Invoke(Grid, new object[] { Message.Create(Grid.Handle, msg, (IntPtr)buttons, (IntPtr)((r.Y + 5) << 16 | (r.X + 5))) });
-            Application.DoEvents();
+            Ui.Click(Grid, r.X + 5, r.Y + 5);
         }
 
         /// <summary>A right-click on the column's header, as the mouse gives it to the grid; returns the items the column menu shows (the menu is not drawn).</summary>
