@@ -104,7 +104,7 @@ SELECT i.Id, i.DocId, i.Created, i.Forfalds_dato, i.KreditorNo, i.InvoiceNo, i.L
 -- The invoice fields the program edits; each parameter is filled from the row column of its name.
 -- A contract's fields too; a contract made in the archive's editor (002 ItemDetails.Create)
 -- comes with a new id and is added, with the next document and contract numbers.
--- proc p_SaveItemRow(@Id uniqueidentifier, @Kreditor nvarchar, @KreditorNo nvarchar, @InvoiceNo nvarchar, @InvoiceDate datetime, @PaymentDate datetime, @Forfalds_dato datetime, @Belob decimal, @CurrencyCode nvarchar, @IsCreditNote bit, @Note nvarchar, @DocumentType int, @FlowProfileId uniqueidentifier, @ContractNo nvarchar, @VendorName nvarchar, @Description nvarchar, @StartDate datetime, @ExpireDate datetime, @RenegotiationDate datetime, @TerminationDate datetime, @ContractValue decimal, @TemplateId uniqueidentifier)
+-- proc p_SaveItemRow(@Id uniqueidentifier, @Kreditor nvarchar, @KreditorNo nvarchar, @InvoiceNo nvarchar, @InvoiceDate datetime, @PaymentDate datetime, @Forfalds_dato datetime, @Belob decimal, @CurrencyCode nvarchar, @IsCreditNote bit, @Note nvarchar, @DocumentType int, @FlowProfileId uniqueidentifier, @ContractNo nvarchar, @VendorName nvarchar, @Description nvarchar, @StartDate datetime, @ExpireDate datetime, @RenegotiationDate datetime, @TerminationDate datetime, @ContractValue decimal, @TemplateId uniqueidentifier, @CVR nvarchar, @Department nvarchar)
 INSERT OR IGNORE INTO Items (Id, DocId, Created, ContractId)
   SELECT @Id, coalesce(max(DocId), 0) + 1, getdate(), CASE WHEN @ContractNo IS NOT NULL THEN coalesce(max(ContractId), 0) + 1 END FROM Items HAVING @Id IS NOT NULL;
 UPDATE Items SET Kreditor = @Kreditor, KreditorNo = @KreditorNo, InvoiceNo = @InvoiceNo, InvoiceDate = @InvoiceDate, PaymentDate = @PaymentDate, Forfalds_dato = @Forfalds_dato,
@@ -114,6 +114,8 @@ UPDATE Items SET Kreditor = @Kreditor, KreditorNo = @KreditorNo, InvoiceNo = @In
 UPDATE Items SET ContractNo = @ContractNo, VendorName = @VendorName, Description = @Description, StartDate = @StartDate, ExpireDate = @ExpireDate,
        RenegotiationDate = @RenegotiationDate, TerminationDate = @TerminationDate, ContractValue = @ContractValue
  WHERE Id = @Id;
+-- The columns the field lookup lists fill (schema-company.lists.sql).
+UPDATE Items SET CVR = @CVR, Department = @Department WHERE Id = @Id;
 -- proc p_SetERPExportFlag(@ItemId uniqueidentifier)
 UPDATE Items SET ERP_Export = 1 WHERE Id = @ItemId;
 -- proc p_GetItemsRowById(@iD uniqueidentifier)
@@ -244,6 +246,7 @@ UPDATE Items SET Kreditor = NULL, KreditorNo = NULL, InvoiceNo = NULL, InvoiceDa
        CurrencyCode = (SELECT KeyValue FROM Configuration WHERE KeyName = 'DefaultCurrency'), IsCreditNote = 0, ERP_Export = 0, Owner = NULL,
        DocumentType = 0, Note = '', FlowStatus = 0, FlowId = NULL, CurrentFlowId = NULL, AccountingStatus = NULL, FlowProfileId = NULL, TemplateId = NULL
  WHERE DocId = @DocId;
+UPDATE Items SET CVR = NULL, Department = NULL WHERE DocId = @DocId;
 -- proc p_AddTransferLog(@documentId uniqueidentifier, @EventId int, @username nvarchar, @message nvarchar)
 INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), @EventId, @username, coalesce(@message, ''));
 -- proc p_gethistoryV2(@DocumentId uniqueidentifier)
