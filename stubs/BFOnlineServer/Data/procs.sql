@@ -99,7 +99,8 @@ SELECT name, lower(CASE WHEN instr(type, '(') > 0 THEN substr(type, 1, instr(typ
 SELECT i.Id, i.DocId, i.Created, i.Forfalds_dato, i.KreditorNo, i.InvoiceNo, i.LockedDate, i.PaymentDate, i.Kreditor, i.Belob, i.CurrencyCode,
        i.IsCreditNote, i.ERP_Export, i.Owner, i.DocumentType, i.Note, i.FlowStatus, i.FlowId, i.CurrentFlowId, i.AccountingStatus, i.LockedBy,
        i.InvoiceDate, i.PaperflowId, i.FlowProfileId, i.ContractNo, i.ContractId, i.VendorName, i.Description, i.StartDate, i.ExpireDate,
-       i.RenegotiationDate, i.TerminationDate, i.ContractValue, i.TemplateId, (SELECT count(*) FROM Owners o WHERE o.DocumentId = i.Id) AS Antal
+       i.RenegotiationDate, i.TerminationDate, i.ContractValue, i.TemplateId, (SELECT count(*) FROM Owners o WHERE o.DocumentId = i.Id) AS Antal,
+       i.CVR, i.Department
   FROM Items i WHERE i.Id = @Id;
 -- The invoice fields the program edits; each parameter is filled from the row column of its name.
 -- A contract's fields too; a contract made in the archive's editor (002 ItemDetails.Create)
