@@ -17,7 +17,7 @@ Partial Public Class DocumentsTests
 
     ''' <summary>The names of the rows the lookup list shows.</summary>
     Private Shared Function Listed(d As frmSearchView) As String()
-        Return d.SearchView.dg.Rows.Select(Function(r) CStr(r.Cells("Name").Value)).ToArray()
+        Return d.SearchView.dg.Rows.Select(Function(r) CStr(r.Cells("name").Value)).ToArray()
     End Function
 
     ''' <summary>Issue 50 job 1: the CVR number's button opens the creditors; typing filters them, Enter writes the pick's CVR number, creditor number and creditor into the invoice, which stand after a reload; Cancel changes nothing.</summary>

@@ -7,5 +7,5 @@ INSERT INTO Departments (Code, Name, City) VALUES
 INSERT INTO EditColumns (ViewName, ColumnName, Label, ColumnType, IsReadonly, SearchListName, SearchListReturnColumn, ComboViewName, sortorder, showinlist, TextAlign)
   SELECT v.column1, f.column1, f.column2, f.column3, 0, f.column4, f.column5, f.column6, f.column7, 0, 'LEFT'
     FROM (VALUES ('INBOX'), ('ALL'), ('APPROVED'), ('PAID'), ('ARCHIVE'), ('DELETED')) v
-   CROSS JOIN (VALUES ('CVR', 'CVR no.', 'SEARCH', 'Creditors', 'CVR=CVR,KreditorNo=Number,Kreditor=Name', '', 13),
+   CROSS JOIN (VALUES ('CVR', 'CVR no.', 'SEARCH', 'Creditors', 'CVR=CVR,KreditorNo=Number,Kreditor=name', '', 13),
      ('Department', 'Department', 'COMBOLIST', '', '', 'Departments', 14)) f;
