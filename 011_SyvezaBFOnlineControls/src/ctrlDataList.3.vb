@@ -351,7 +351,7 @@ Partial Public Class ctrlDataList
             ' Show or hide approve and payment control
             btnApproveAndPay.Visible = _CurrentMenuItem.Permissions("ACCEPT_AND_PAY").Execute
             ' Hide button if current user is not a member of payment users group
-            If btnApproveAndPay.Visible Then
+            If btnApproveAndPay.Available Then
                 Dim PaymentGroup As Guid = StringToGuid(Session.Configuration.GetKeyValue("NovemberFirst_PaymentGroup"))
                 If Not Session.ApiClient.UserIsMemberOfGroup(PaymentGroup) Then
                     btnApproveAndPay.Visible = False

@@ -27,7 +27,7 @@ Partial Public Class ListJobTests
             frm.Show()
             Application.DoEvents()
             Dim bo = Find(Of ListView)(frm).Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = Server.Bo)
-            Assert.Equal("Director, Standard", bo.SubItems(4).Text)
+            Assert.Equal("Director, Payment Flow - November First, Standard", bo.SubItems(4).Text)
         End Using
 
         Dim user = s.Users.GetById(BoId)

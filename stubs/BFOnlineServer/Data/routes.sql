@@ -135,8 +135,12 @@ SELECT Id, ItemId, Created, Filename, OcrDone, ParentFolderId, OrgFilename AS Or
 SELECT EXISTS (SELECT 1 FROM Documents WHERE ItemId = @lineId) AS [Result:bit];
 -- route GET document/{id}/GetDocumentLineFile object company
 SELECT Id, ItemId, Created, Filename, OrgFilename AS OrigFilename, Uploader FROM Documents WHERE ItemId = @lineId ORDER BY Created DESC LIMIT 1;
+-- The rules the invoice fails in the payment flow's context (016 ValidationContext.PaymentFlow, 8): each rule's text in the
+-- user's language and whether it only warns; any other keeps the invoice out of the payment flow.
 -- route GET Document/{id}/ValidatePaymentFlowProfile list company
-SELECT 1 WHERE 0;
+SELECT r.Optional, coalesce((SELECT t.Text FROM srv.Translations t JOIN srv.Users u ON u.LanguageKey = t.LanguageKey
+                             WHERE u.Id = @CurrentUserId AND t.KeyName = f.MessageKey), f.MessageKey) AS Message
+  FROM FailedValidations f JOIN ValidationRules r ON r.RuleNo = f.RuleNo WHERE f.ItemId = @id AND (f.Contexts & 8) <> 0 ORDER BY f.RuleNo;
 -- route POST Document/SaveUserColumnSettings ok company
 DELETE FROM UserColumnSettings WHERE UserId = (SELECT Id FROM Users WHERE UserId = @CurrentUserId)
    AND ObjectId IN (SELECT json_extract(value, '$.ObjectID') FROM json_each(@body));
@@ -156,7 +160,8 @@ SELECT lc.Id, lc.ListProfileId, lc.Columnname AS ColumnName, lc.DefaultValue, lc
 SELECT 1;
 
 -- ============================================================ approval flow
--- Start a flow: the profile's first approver owns the invoice.
+-- Start a flow: the profile's first approver owns the invoice. In the payment flow (IsPaymentFlow) the invoice is
+-- in payment flow (FlowStatus 17) and the payment flow's start is logged.
 -- route GET Document/{documentId}/CreateFlow object company
 DROP TABLE IF EXISTS temp.NewFlow;
 CREATE TEMP TABLE NewFlow AS
@@ -165,13 +170,14 @@ CREATE TEMP TABLE NewFlow AS
      AND NOT EXISTS (SELECT 1 FROM Items i JOIN Flows f ON f.Id = i.CurrentFlowId WHERE i.Id = @documentId AND f.Ended IS NULL);
 INSERT INTO Flows (Id, FlowProfileId, DocumentId, Created, CurrentStep, StartedBy)
   SELECT Id, @profileId, @documentId, getdate(), 0, @CurrentLogin FROM temp.NewFlow;
-UPDATE Items SET CurrentFlowId = (SELECT Id FROM temp.NewFlow), FlowId = (SELECT Id FROM temp.NewFlow), FlowStatus = 1,
+UPDATE Items SET CurrentFlowId = (SELECT Id FROM temp.NewFlow), FlowId = (SELECT Id FROM temp.NewFlow),
+       FlowStatus = CASE WHEN (SELECT IsPaymentFlow FROM StepFlowProfiles WHERE Id = @profileId) THEN 17 ELSE 1 END,
        Owner = (SELECT FirstUser FROM temp.NewFlow)
  WHERE Id = @documentId AND EXISTS (SELECT 1 FROM temp.NewFlow);
 DELETE FROM Owners WHERE DocumentId = @documentId AND EXISTS (SELECT 1 FROM temp.NewFlow);
 INSERT INTO Owners (DocumentId, UserLogin) SELECT @documentId, FirstUser FROM temp.NewFlow;
 INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message)
-  SELECT @documentId, getdate(), 9, @CurrentLogin, p.Name FROM temp.NewFlow JOIN StepFlowProfiles p ON p.Id = @profileId;
+  SELECT @documentId, getdate(), CASE WHEN p.IsPaymentFlow THEN 29 ELSE 9 END, @CurrentLogin, p.Name FROM temp.NewFlow JOIN StepFlowProfiles p ON p.Id = @profileId;
 INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) SELECT @documentId, getdate(), 1, FirstUser, '' FROM temp.NewFlow;
 SELECT p.Id, p.Name, p.IsActive AS Active, p.Description, p.FlowType, p.ApproveCount AS FinalApproveCount, p.RejectCount, p.MinFlowCount,
        p.Groupname AS GroupName, p.Visible
