@@ -88,7 +88,8 @@ Public Class DocumentsTests
     <Fact>
     Public Sub ExportQueuesTheInvoiceForTheIntegrationAndMergedInvoicesBecomeAttachments()
         Dim api = S.ApiClient
-        Assert.Equal({New List(Of Integer) From {2, 0}}, api.Token.integrations)
+        ' The token names e-conomic for invoices (document type 0) and the Match integration (5); the export queues the invoice's.
+        Assert.Equal({New List(Of Integer) From {2, 0}, New List(Of Integer) From {2, 5}}, api.Token.integrations)
         Assert.True(api.ExportItems(New List(Of BFOnline.Library.DTO.ExportRequestDTO) From {New BFOnline.Library.DTO.ExportRequestDTO(Id(1001), False, Nothing)}))
         Dim status = api.GetExportStatus(Id(1001)).Single()
         Assert.Equal({IntegrationType.ECONOMIC, ExportState.ExportReady}, {CType(status.IntegrationTypeId, Object), status.Status})
