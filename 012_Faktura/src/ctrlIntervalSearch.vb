@@ -4,8 +4,9 @@
 Public Class ctrlIntervalSearch
     Inherits UserControl
 
-    Friend fldFrom As New ctrlSearchField With {.Dock = DockStyle.Top}
-    Friend fldTo As New ctrlSearchField With {.Dock = DockStyle.Top}
+    ' Each field is as high as its editor once Init has set it, as ctrlSearchFields lays its fields out.
+    Friend fldFrom As New ctrlSearchField With {.Dock = DockStyle.Top, .Height = 0}
+    Friend fldTo As New ctrlSearchField With {.Dock = DockStyle.Top, .Height = 0}
 
     Public Sub New()
         Controls.Add(fldTo)
@@ -18,6 +19,8 @@ Public Class ctrlIntervalSearch
     Public Sub Init(ByVal Field As Syveza.Entities.InvoiceField, ByVal Caption As String, ByVal Value As Object)
         fldFrom.SetField(Field, False)
         fldTo.SetField(Field, False)
+        fldFrom.Height = fldFrom.ControlHeight
+        fldTo.Height = fldTo.ControlHeight
         fldFrom.Caption = Syveza.SharedSession.Session.Translate.GetText("FROM")
         fldTo.Caption = Syveza.SharedSession.Session.Translate.GetText("TO")
         If Value IsNot Nothing Then fldFrom.Value = Value
