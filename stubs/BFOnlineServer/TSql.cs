@@ -24,6 +24,10 @@ static class TSql
         sql = Regex.Replace(sql, @"\bTRUNCATE\s+TABLE\b", "DELETE FROM", I);
         // bit compared with 'True'/'False'
         sql = Regex.Replace(sql, @"(=|<>|!=)\s*'(true|false)'", m => m.Groups[1].Value + (m.Groups[2].Value.Equals("true", StringComparison.OrdinalIgnoreCase) ? " 1" : " 0"), I);
+        // 'M/D/YYYY hh:mm:ss' compared with <, <=, > or >= is a date (012 ctrlSearchField's date range): the store's
+        // sortable 'yyyy-MM-dd hh:mm:ss', without the fraction, so that a stored midnight written without one is in range
+        sql = Regex.Replace(sql, @"(?<!<)([<>]=?)\s*'(\d{1,2})/(\d{1,2})/(\d{4}) (\d{1,2}):(\d\d):(\d\d)'", m =>
+            $"{m.Groups[1].Value} '{m.Groups[4].Value}-{m.Groups[2].Value.PadLeft(2, '0')}-{m.Groups[3].Value.PadLeft(2, '0')} {m.Groups[5].Value.PadLeft(2, '0')}:{m.Groups[6].Value}:{m.Groups[7].Value}'");
         // ISNULL is a keyword in SQLite; DATEDIFF(day, a, b) is Store's datediff(a, b)
         sql = Regex.Replace(sql, @"\bISNULL\s*\(", "ifnull(", I);
         sql = Regex.Replace(sql, @"\bDATEDIFF\s*\(\s*day\s*,", "datediff(", I);

@@ -120,7 +120,7 @@ Partial Public Class ListJobTests
             f.Initialize("INBOX")
             f.Show()
             Dim lw = f.FieldSorter.lw
-            Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "PaymentDate", "Belob", "CurrencyCode", "IsCreditNote", "Note", "Forfalds_dato", "FlowProfileId"},
+            Assert.Equal({"DocId", "Kreditor", "KreditorNo", "InvoiceNo", "InvoiceDate", "PaymentDate", "Belob", "CurrencyCode", "IsCreditNote", "Note", "Forfalds_dato", "FlowProfileId", "DocumentType"},
                          lw.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
             Dim press = Sub(k As Keys) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lw, {New KeyEventArgs(k)})
             lw.Items(0).Selected = True
