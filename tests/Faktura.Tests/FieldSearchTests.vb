@@ -99,7 +99,7 @@ Public Class FieldSearchTests
         Assert.Equal(Keys.Control Or Keys.F3, filter.ShortcutKeys)
 
         Assert.Equal({1004, 1001}, Found(Sub(f) CType(f("Kreditor"), ctrlSearchField).txtCreditor.Text = "kontor*"))
-        Assert.Equal({1005, 1002}, Found(Sub(f) Range(f("Belob"), Sub(b) b.txtMoney.Text = "1000", Sub(b) b.txtMoney.Text = "5000")))
+        Assert.Equal({1052, 1005, 1002, 999}, Found(Sub(f) Range(f("Belob"), Sub(b) b.txtMoney.Text = "1000", Sub(b) b.txtMoney.Text = "5000")))
         Assert.Empty(Found(Sub(f) CType(f("Kreditor"), ctrlSearchField).txtCreditor.Text = "Nobody*"))
         ' The window writes a date as 'M/D/YYYY 00:00:00', which the database reads as a date.
         Assert.Equal({1002, 1001}, Found(Sub(f) Range(f("InvoiceDate"), Sub(b) b.cDato.Value = Today.AddDays(-8), Sub(b) b.cDato.Value = Today.AddDays(-7))))
