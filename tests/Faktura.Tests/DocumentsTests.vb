@@ -18,18 +18,18 @@ Public Class DocumentsTests
     Private Sub Open(docId As Integer)
         M = Workspace()
         Pick(docId)
-        ' The fields, history and files of the invoice are shown by the field panel's one-second timer.
-        Do While M.FrontFields.DelayedData.Enabled
-            Application.DoEvents()
-        Loop
         Srv.Errors.Clear()
     End Sub
 
-    ''' <summary>Makes the invoice the list's active row, as a click does.</summary>
+    ''' <summary>Makes the invoice the list's active row, as a click does, and waits for the field panel to show it.</summary>
     Private Sub Pick(docId As Integer)
         Dim grid = ListGrid(M)
         grid.ActiveRow = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = docId)
         Application.DoEvents()
+        ' The fields, history and files of the invoice are shown by the field panel's one-second timer.
+        Do While M.FrontFields.DelayedData.Enabled
+            Application.DoEvents()
+        Loop
     End Sub
 
     Private Function Fields() As Dictionary(Of String, ctrlField)

@@ -6,14 +6,7 @@ Imports Syveza
 ''' Issue 50, gaps 3 to 5, against the server stand-in with fresh data for each test: the document type picked in
 ''' the invoice's fields, the search window of the main menu (F3), and the approval path under the fields.
 ''' </summary>
-Public Class FieldSearchTests
-    Inherits FreshServerTests
-
-    Private M As MasterControl_Invoices
-
-    Private Shared Function Id(docId As Integer) As Guid
-        Return New Guid("88888888-0000-0000-0000-00000000" & docId)
-    End Function
+Partial Public Class DocumentsTests
 
     ''' <summary>Clicks the folder of that caption in the workspace's tree, which loads its list.</summary>
     Private Sub Folder(caption As String)
@@ -22,24 +15,13 @@ Public Class FieldSearchTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Makes the invoice the list's active row, as a click does, and waits for the field panel to show it.</summary>
-    Private Sub Pick(docId As Integer)
-        Dim grid = ListGrid(M)
-        grid.ActiveRow = grid.Rows.Single(Function(r) CInt(r.Cells("DocId").Value) = docId)
-        Application.DoEvents()
-        Do While M.FrontFields.DelayedData.Enabled
-            Application.DoEvents()
-        Loop
-    End Sub
-
-    Private Function Listed() As Integer()
+    Private Function ListedInvoices() As Integer()
         Return ListGrid(M).Rows.Select(Function(r) CInt(r.Cells("DocId").Value)).ToArray()
     End Function
 
     ''' <summary>The drop-down list of the invoice's Document type field.</summary>
     Private Function DocumentTypeList() As ComboBox
-        Dim field = M.FrontFields.Fields.FieldControls.Cast(Of ctrlField).Single(Function(c) c.Field.ColumnName = "DocumentType")
-        Return field.cboDocType.Controls.Find("lookUpList", True).Single().Controls.OfType(Of ComboBox).Single()
+        Return Fields()("DocumentType").cboDocType.Controls.Find("lookUpList", True).Single().Controls.OfType(Of ComboBox).Single()
     End Function
 
     ''' <summary>Gap 3: a document type picked from the field's list is stored on leaving it and stands after the folder is loaded again.</summary>
@@ -53,7 +35,7 @@ Public Class FieldSearchTests
         Screen.Activate()
         types.Focus()
         types.SelectedIndex = types.Items.IndexOf("CREDITNOTE")
-        M.FrontFields.Fields.FieldControls.Cast(Of ctrlField).Single(Function(c) c.Field.ColumnName = "InvoiceNo").oTxt.Focus()
+        Fields()("InvoiceNo").oTxt.Focus()
         Application.DoEvents()
         Assert.Equal(5, S.Invoices.GetItemRow(Id(1003))("DocumentType"))
 
@@ -71,7 +53,7 @@ Public Class FieldSearchTests
                                          w.btnSearch.PerformClick()
                                      End Sub)
         M.MainMenu.btnSearch.PerformClick()
-        Return Listed()
+        Return ListedInvoices()
     End Function
 
     ''' <summary>Gives the box a range in its range window, as the user types it there.</summary>

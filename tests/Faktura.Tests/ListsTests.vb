@@ -8,9 +8,7 @@ Partial Public Class DocumentsTests
 
     ''' <summary>The invoice again as the store keeps it: the folder All invoices lists it anew.</summary>
     Private Function Reloaded(docId As Integer) As Dictionary(Of String, ctrlField)
-        Dim tree = CType(M.MenuTree.Controls.Find("Tree", True).Single(), TreeView)
-        tree.SelectedNode = tree.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "All invoices")
-        Application.DoEvents()
+        Folder("All invoices")
         Pick(docId)
         Return Fields()
     End Function

@@ -19,17 +19,21 @@ Partial Public Class ListJobTests
         S = Server.SignIn(Server.Anna, Server.AnnaPassword)
     End Sub
 
-    ''' <summary>The list on a form beside the folder tree, opened on the folder of the view.</summary>
-    Private Sub Open(view As String)
+    ''' <summary>
+    ''' The list on a form beside the folder tree, opened on the folder of the view; loaded before the form is shown,
+    ''' as the workspace opens its start folder (010 CompanySelectionForm), where loadedBeforeShown is set.
+    ''' </summary>
+    Private Sub Open(view As String, Optional loadedBeforeShown As Boolean = False)
         Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1600, 700)}
         Dim tree As New ctrlMenuTree With {.Dock = DockStyle.Left, .SelectedViewName = view}
         List = New ctrlDataList With {.Dock = DockStyle.Fill}
         Screen.Controls.Add(List)
         Screen.Controls.Add(tree)
-        Screen.Show()
+        If Not loadedBeforeShown Then Screen.Show()
         List.Initialize()
         tree.Initialize()
         tree.SelectDefaultNode()
+        If loadedBeforeShown Then Screen.Show()
         Application.DoEvents()
     End Sub
 

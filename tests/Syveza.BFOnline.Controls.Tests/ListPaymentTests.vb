@@ -65,17 +65,7 @@ Partial Public Class ListJobTests
     ''' <summary>Issue 51 job 3: Approve and pay is offered to a payment approver alone; it approves the invoice and puts it into the payment flow.</summary>
     <Fact>
     Public Sub ApproveAndPayApprovesTheInvoiceAndPutsItIntoThePaymentFlow()
-        ' The workspace opens its start folder before it is shown (010 CompanySelectionForm), the inbox here.
-        Screen = New Form With {.ShowInTaskbar = False, .Size = New Drawing.Size(1600, 700)}
-        Dim tree As New ctrlMenuTree With {.Dock = DockStyle.Left}
-        List = New ctrlDataList With {.Dock = DockStyle.Fill}
-        Screen.Controls.Add(List)
-        Screen.Controls.Add(tree)
-        List.Initialize()
-        tree.Initialize()
-        tree.SelectDefaultNode()
-        Screen.Show()
-        Application.DoEvents()
+        Open("INBOX", loadedBeforeShown:=True)
         Assert.Equal({1003, 1002, 1001}, Listed())
         Assert.False(List.btnApproveAndPay.Available)
 

@@ -7,13 +7,14 @@ Imports Syveza.BFOnline.Controls
 Partial Public Class ListJobTests
 
     ''' <summary>The list beside the folder tree, with the document pane below it, which shows the invoice picked.</summary>
-    Private Sub OpenWithDocumentPane(view As String)
+    Private Function OpenWithDocumentPane(view As String) As ctrlDocument
         Open(view)
         Dim pane As New ctrlDocument With {.Dock = DockStyle.Bottom, .Height = 250}
         Screen.Controls.Add(pane)
         pane.Initialize(Guid.Empty, False)
         Application.DoEvents()
-    End Sub
+        Return pane
+    End Function
 
     ''' <summary>Clicks the button and returns the address that the Match window it opened shows, closing the window.</summary>
     Private Shared Function MatchWindowAddress(button As ToolStripItem) As String
