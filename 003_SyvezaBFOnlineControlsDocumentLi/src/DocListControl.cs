@@ -350,19 +350,20 @@ namespace Syveza.BFOnline.Controls.DocumentList
             StartPaymentFlow(GetSelectedRows());
         }
 
-        /// <summary>Approves each selected document without export and starts its payment flow.</summary>
+        /// <summary>Approves each selected document without export and starts the payment flow of those whose approval accepted them.</summary>
         public void DoApproveAndStartPaymentFlow()
         {
-            List<Guid> documents = GetSelectedRows();
+            List<Guid> approved = new List<Guid>();
             try
             {
-                foreach (Guid id in documents) Session.Flow.ApproveDocument(id, true);
+                foreach (Guid id in GetSelectedRows())
+                    if (Session.Flow.ApproveDocument(id, true) == FlowStatus.FlowAccepted) approved.Add(id);
             }
             catch (Exception ex)
             {
                 Session.Exceptions.Report("DocListControl.DoApproveAndStartPaymentFlow(): " + ex.Message, ex);
             }
-            StartPaymentFlow(documents);
+            StartPaymentFlow(approved);
         }
 
         /// <summary>

@@ -62,7 +62,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 51 job 3: Approve and pay is offered to a payment approver alone; it approves the invoice and puts it into the payment flow.</summary>
+    ''' <summary>Issue 51 job 3: Approve and pay is offered to a payment approver alone; it approves the invoice and puts it into the payment flow; one whose approval is refused stays out (issue 55).</summary>
     <Fact>
     Public Sub ApproveAndPayApprovesTheInvoiceAndPutsItIntoThePaymentFlow()
         Open("INBOX", loadedBeforeShown:=True)
@@ -72,12 +72,14 @@ Partial Public Class ListJobTests
         Screen.Dispose()
         Server.SignIn(Server.Bo, Server.BoPassword)
         Open("INBOX")
-        Pick(1004)
+        PickAll(1004, 1006)
         Assert.True(List.btnApproveAndPay.Available)
         List.btnApproveAndPay.PerformClick()
-        Assert.Equal(FlowStatus.InPaymentFlow, Status(1004))
+        Assert.Equal({FlowStatus.InPaymentFlow, FlowStatus.NotInFlow}, {Status(1004), Status(1006)})
         Assert.Equal({Server.Bo}, Owners(1004))
+        Assert.Equal({Server.Bo}, Owners(1006))
         Assert.Equal("Payment Flow - November First", PaymentFlowStarted(1004))
+        Assert.Null(PaymentFlowStarted(1006))
         List.btnRefresh.PerformClick()
         Assert.Equal({1006}, Listed())
         Assert.Empty(Server.Errors)
