@@ -627,11 +627,23 @@ namespace Infragistics.Win.UltraWinGrid
         public FilterComparisionOperator ComparisionOperator { get; }
         public object CompareValue { get; }
 
-        /// <summary>The condition as a DataView filter over the column's text.</summary>
+        /// <summary>The condition as a DataView filter over the column's text. A date column's text is the one its
+        /// cell shows (the column's format, else the date as the view draws it in the current culture), which a
+        /// filter expression cannot make: Contains keeps the list's dates whose text contains the text typed, or
+        /// which the text names as a whole date.</summary>
         internal string Expression(UltraGridColumn column)
         {
             string text = "Convert(" + UltraGridBand.Bracket(column.Key) + ", 'System.String')";
             string v = Convert.ToString(CompareValue, CultureInfo.InvariantCulture) ?? string.Empty;
+            if (column.DataType == typeof(DateTime) && ComparisionOperator == FilterComparisionOperator.Contains && column.Band.Source?.List is DataView view)
+            {
+                bool whole = DateTime.TryParse(v, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out DateTime typed);
+                var dates = view.Table.Rows.Cast<DataRow>().Where(r => r.RowState != DataRowState.Deleted).Select(r => r[column.Key]).OfType<DateTime>()
+                    .Distinct().Where(d => whole && d == typed || (string.IsNullOrEmpty(column.Format) ? TypeDescriptor.GetConverter(d).ConvertToString(null,
+                        CultureInfo.CurrentCulture, d) : d.ToString(column.Format, CultureInfo.CurrentCulture)).IndexOf(v, StringComparison.CurrentCultureIgnoreCase) >= 0)
+                    .Select(d => "#" + d.ToString("yyyy-MM-dd'T'HH:mm:ss.fffffff", CultureInfo.InvariantCulture) + "#").ToList();
+                return dates.Count == 0 ? "false" : UltraGridBand.Bracket(column.Key) + " IN (" + string.Join(", ", dates) + ")";
+            }
             string like = v.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]");
             string literal = "'" + v.Replace("'", "''") + "'";
             switch (ComparisionOperator)

@@ -33,5 +33,16 @@ namespace ContractArchive.Tests
             Filter("VendorName", null);
             Assert.Equal(new object[] { "C-101" }, ContractNumbers);
         }
+
+        [Fact]
+        public void ADateTypedAsTheListShowsItInPartOrAsAWholeDateFindsItsContract()
+        {
+            var culture = System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture;   // as start.sh runs (C.UTF-8): the list shows yyyy-MM-dd
+            var expires = System.DateTime.Today.AddDays(265);   // C-101's
+            Filter("ExpireDate", expires.ToString("yyyy-MM", culture));
+            Assert.Equal(new object[] { "C-101" }, ContractNumbers);
+            Filter("ExpireDate", expires.ToString("M/d/yyyy", culture));
+            Assert.Equal(new object[] { "C-101" }, ContractNumbers);
+        }
     }
 }
