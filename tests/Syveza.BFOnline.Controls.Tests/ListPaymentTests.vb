@@ -24,11 +24,12 @@ Partial Public Class ListJobTests
             Where(Function(r) CInt(r("EventId")) = HistoryEvent.PaymentFlowStarted).Select(Function(r) r("Besked").ToString).SingleOrDefault
     End Function
 
-    ''' <summary>Issue 51 job 1: Cancel flow asks first; No changes nothing, Yes ends the flows of the selected invoices and the list shows they left.</summary>
+    ''' <summary>Issue 51 job 1: Cancel flow asks first; No changes nothing, Yes ends the flows of the selected invoices and the list shows they left;
+    ''' the history says so only where a flow ran (1003 has none, issue 55).</summary>
     <Fact>
     Public Sub CancelFlowEndsTheFlowsOfTheSelectedInvoicesOnceConfirmed()
         Open("INBOX")
-        PickAll(1001, 1002)
+        PickAll(1001, 1002, 1003)
         Assert.True(List.btnCancelFlow.Available)
         Answer(Of Form)(Sub(box) box.DialogResult = DialogResult.No)
         List.btnCancelFlow.PerformClick()
@@ -38,6 +39,8 @@ Partial Public Class ListJobTests
         List.btnCancelFlow.PerformClick()
         Assert.Equal({FlowStatus.FlowCancelled, FlowStatus.FlowCancelled}, {Status(1001), Status(1002)})
         Assert.False(SharedSession.Session.Flow.DocumentIsInFlow(Id(1001)))
+        Assert.Equal({1, 0}, {1001, 1003}.Select(Function(d) SharedSession.Session.Flow.GetHistory(Id(d)).Tables(0).Rows.Cast(Of DataRow).
+            Count(Function(r) CInt(r("EventId")) = HistoryEvent.FlowCancelled)))
         Assert.Equal({1003}, Listed())
         Assert.Empty(Server.Errors)
     End Sub

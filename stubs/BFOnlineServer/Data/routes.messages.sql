@@ -73,12 +73,14 @@ DELETE FROM UserGroupMembers WHERE UserId IN (SELECT Id FROM temp.Removed);
 UPDATE Users SET Enabled = 0 WHERE Id IN (SELECT Id FROM temp.Removed);
 SELECT EXISTS (SELECT 1 FROM temp.Removed);
 -- The same, after the user's inbox documents go to another user (DocumentUser) or to the first user
--- of a flow profile (DocumentFlow), and another user (ReplacementUser) takes their place in the flow profiles.
+-- of a flow profile (DocumentFlow) as it stands once another user (ReplacementUser) takes their place in the
+-- flow profiles (without one, the next user of the profile).
 -- route POST User/{userId}/RemoveAndReplaceUser check companyid:companyId
 DROP TABLE IF EXISTS temp.Removed;
 CREATE TEMP TABLE Removed AS SELECT u.Id, u.UserId, u.UserLogin,
        coalesce((SELECT UserLogin FROM Users WHERE Id = @DocumentUser AND Enabled = 1),
-                (SELECT UserLogin FROM StepFlowProfileUsers WHERE StepFlowProfileId = @DocumentFlow ORDER BY FlowIndex LIMIT 1)) AS DocumentsTo,
+                (SELECT coalesce(nullif(p.UserLogin, u.UserLogin), r.UserLogin) FROM StepFlowProfileUsers p LEFT JOIN Users r ON r.Id = @ReplacementUser AND r.Enabled = 1
+                  WHERE p.StepFlowProfileId = @DocumentFlow AND (p.UserLogin <> u.UserLogin OR r.UserLogin IS NOT NULL) ORDER BY p.FlowIndex LIMIT 1)) AS DocumentsTo,
        (SELECT UserLogin FROM Users WHERE Id = @ReplacementUser AND Enabled = 1) AS ReplacedBy
   FROM Users u JOIN srv.UserCompanies uc ON uc.UserId = u.UserId AND uc.CustomerId = @companyId
  WHERE u.UserId = @userId AND EXISTS (SELECT 1 FROM srv.UserCompanies WHERE UserId = @CurrentUserId AND CustomerId = @companyId AND IsAdmin = 1);

@@ -246,8 +246,8 @@ SELECT 'Not an owner of the document' WHERE NOT EXISTS (SELECT 1 FROM temp.Allow
 
 -- route POST Document/{documentId}/CancelFlow ok company
 UPDATE Flows SET Ended = getdate(), EndResult = 2 WHERE Id = (SELECT CurrentFlowId FROM Items WHERE Id = @documentId) AND Ended IS NULL;
+INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) SELECT @documentId, getdate(), 8, @CurrentLogin, '' WHERE changes() > 0;
 UPDATE Items SET FlowStatus = 2 WHERE Id = @documentId AND FlowStatus = 1;
-INSERT INTO TransferLog (DocumentId, Created, EventId, Username, Message) VALUES (@documentId, getdate(), 8, @CurrentLogin, '');
 
 -- ============================================================ creditors
 -- route GET Creditor/GetCreditors list company
