@@ -389,6 +389,7 @@ Partial Public Class ctrlDataList
 
             btnMatch.Visible = False ' will get updated correctly later
             SetReadonlyButtons()
+            ToolStrip1.PerformLayout() ' Mono leaves a button that came back from the overflow at its place there; a second layout puts it on the strip
         Catch ex As Exception
             Session.Exceptions.Report("ctrlList.ShowButtons():" & ex.Message, ex)
         End Try

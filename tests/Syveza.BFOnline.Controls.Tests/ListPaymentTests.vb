@@ -42,6 +42,19 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
+    ''' <summary>Issue 54: after a reload that ends with buttons in the overflow, Decline and Delete stand on the toolbar after the icon buttons.</summary>
+    <Fact>
+    Public Sub AfterCancelFlowReloadsTheListDeclineAndDeleteStandAfterTheIconButtons()
+        Open("INBOX")
+        Screen.Width = 1350 ' the list as wide as in the workspace, so that the reload ends with buttons in the overflow
+        PickAll(1001, 1002)
+        Answer(Of Form)(Sub(box) box.DialogResult = DialogResult.Yes)
+        List.btnCancelFlow.PerformClick()
+        Assert.Equal(ToolStripItemPlacement.Overflow, List.btnCancelFlow.Placement)
+        Assert.True(List.btnDecline.Bounds.Left >= List.ToolStripButton_Merge.Bounds.Right, List.btnDecline.Bounds.ToString)
+        Assert.True(List.btnDelete.Bounds.Left >= List.btnDecline.Bounds.Right, List.btnDelete.Bounds.ToString)
+    End Sub
+
     ''' <summary>Issue 51 job 2: Start payment flow puts the approved invoices into the payment flow, whose first user gets them; one that breaks the payment rule is named and stays.</summary>
     <Fact>
     Public Sub StartPaymentFlowSendsTheApprovedInvoicesOnAndKeepsOneThatBreaksThePaymentRule()
