@@ -9,6 +9,8 @@ Public Class ctrlAccountingSelectiveItems
     Private _ItemsLoaded As Boolean = False
 
     Public Sub Initialize(AccDim As Syveza.Entities.AccountingSelDimension, groupId As Guid)
+        ' Mono lays a ToolStripTextBox out at its preferred width, 0: the minimum keeps the designer's width.
+        SearchTextBox.Control.MinimumSize = New Size(200, 0)
         _AccDim = AccDim
         _GroupId = groupId
 

@@ -10,6 +10,8 @@ Public Class ctrlFlowSelector_DG
     ''' Call this before LoadList, which writes into the table MakeDS creates.
     ''' </summary>
     Public Sub Initialize() 
+        ' Mono lays a ToolStripTextBox out at its preferred width, 0: the minimum keeps the designer's width.
+        txtSearch.Control.MinimumSize = New Size(250, 0)
         SetCaptions()
         MakeDS()
     End Sub

@@ -13,6 +13,8 @@ Public Class ctrlUsergroups
 
     Public Sub New()
         InitializeComponent()
+        ' Mono lays a ToolStripTextBox out at its preferred width, 0: the minimum keeps the designer's width.
+        txtSearchBox.Control.MinimumSize = New Size(138, 0)
     End Sub
 
     ''' <summary>

@@ -13,6 +13,8 @@ Public Class ctrlUsers
     End Sub
 
     Private Sub initialize()
+        ' Mono lays a ToolStripTextBox out at its preferred width, 0: the minimum keeps the designer's width.
+        txtSearchBox.Control.MinimumSize = New Size(150, 0)
         ' Only users with the SHOWLOGS permission may see the user log
         If CType(SharedSession.Session.AccessControl.Permissions.GetPermission("SHOWLOGS"), Entities.AccessProfile).Read = True Then
             CtrlAdminLog1.InitializeData(AdminLogActionType.UserPermission, False)
