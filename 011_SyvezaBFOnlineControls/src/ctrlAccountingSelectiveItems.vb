@@ -9,8 +9,9 @@ Public Class ctrlAccountingSelectiveItems
     Private _ItemsLoaded As Boolean = False
 
     Public Sub Initialize(AccDim As Syveza.Entities.AccountingSelDimension, groupId As Guid)
-        ' Mono lays a ToolStripTextBox out at its preferred width, 0: the minimum keeps the designer's width.
+        ' Mono lays a ToolStripTextBox out at its text's width (0 when empty): the designer's width is kept.
         SearchTextBox.Control.MinimumSize = New Size(200, 0)
+        SearchTextBox.Control.MaximumSize = SearchTextBox.Control.MinimumSize
         _AccDim = AccDim
         _GroupId = groupId
 

@@ -10,8 +10,9 @@ Public Class ctrlFlowSelector_DG
     ''' Call this before LoadList, which writes into the table MakeDS creates.
     ''' </summary>
     Public Sub Initialize() 
-        ' Mono lays a ToolStripTextBox out at its preferred width, 0: the minimum keeps the designer's width.
+        ' Mono lays a ToolStripTextBox out at its text's width (0 when empty): the designer's width is kept.
         txtSearch.Control.MinimumSize = New Size(250, 0)
+        txtSearch.Control.MaximumSize = txtSearch.Control.MinimumSize
         SetCaptions()
         MakeDS()
     End Sub

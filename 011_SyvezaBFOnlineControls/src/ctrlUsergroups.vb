@@ -13,8 +13,9 @@ Public Class ctrlUsergroups
 
     Public Sub New()
         InitializeComponent()
-        ' Mono lays a ToolStripTextBox out at its preferred width, 0: the minimum keeps the designer's width.
+        ' Mono lays a ToolStripTextBox out at its text's width (0 when empty): the designer's width is kept.
         txtSearchBox.Control.MinimumSize = New Size(138, 0)
+        txtSearchBox.Control.MaximumSize = txtSearchBox.Control.MinimumSize
     End Sub
 
     ''' <summary>

@@ -13,8 +13,9 @@ Public Class ctrlUsers
     End Sub
 
     Private Sub initialize()
-        ' Mono lays a ToolStripTextBox out at its preferred width, 0: the minimum keeps the designer's width.
+        ' Mono lays a ToolStripTextBox out at its text's width (0 when empty): the designer's width is kept.
         txtSearchBox.Control.MinimumSize = New Size(150, 0)
+        txtSearchBox.Control.MaximumSize = txtSearchBox.Control.MinimumSize
         ' Only users with the SHOWLOGS permission may see the user log
         If CType(SharedSession.Session.AccessControl.Permissions.GetPermission("SHOWLOGS"), Entities.AccessProfile).Read = True Then
             CtrlAdminLog1.InitializeData(AdminLogActionType.UserPermission, False)

@@ -112,22 +112,36 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 16: the invoice's own flow field lies inside the field panel; a flow chosen with its "..." button is saved with the invoice.</summary>
+    ''' <summary>Issue 16: the invoice's own flow field lies inside the field panel; a flow chosen with its "..." button is saved with the invoice.
+    ''' Issue 58: the selector's search box, laid out at its designer width, filters the flows as one types.</summary>
     <Fact>
-    Public Sub AFlowChosenInTheInvoicesFlowFieldIsSavedWithTheInvoice()
+    Public Sub AFlowFoundWithTheSelectorsSearchAndChosenInTheInvoicesFlowFieldIsSavedWithTheInvoice()
         Open(1003)
         Dim flow = Fields()("FlowProfileId").cboFlow
         Assert.True(flow.Visible)
         Assert.InRange(flow.Right, 1, flow.Parent.ClientSize.Width)
         Dim standard = S.Flow.GetStepFlowProfiles().Single(Function(p) p.Name = "Standard")
+        Dim seen As New List(Of String)
         OnDialog(Of Syveza.BFOnline.Controls.frmFlowSelector)(Sub(f)
-                                                                  Dim dg = CType(f.Controls.Find("FlowAll", True).Single().Controls.Find("dg", True).Single(), DataGridView)
+                                                                  Dim all = f.Controls.Find("FlowAll", True).Single()
+                                                                  Dim dg = CType(all.Controls.Find("dg", True).Single(), DataGridView)
+                                                                  Dim strip = CType(all.Controls.Find("ToolStrip1", True).Single(), ToolStrip)
+                                                                  Dim search = CType(strip.Items("txtSearch"), ToolStripTextBox)
+                                                                  Dim names = Function() String.Join(", ", dg.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+                                                                  seen.Add(search.Width.ToString)
+                                                                  For Each typed In {"stan", "zzq"}
+                                                                      search.Text = typed
+                                                                      seen.Add(names())
+                                                                  Next
+                                                                  strip.Items("btnClearSearch").PerformClick()
+                                                                  seen.Add(names())
                                                                   dg.CurrentCell = dg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "Standard").Cells(1)
                                                                   CType(f.Controls.Find("btnOk", True).Single(), Button).PerformClick()
                                                               End Sub)
         CType(flow.Controls.Find("btnFlow", True).Single(), Button).PerformClick()
         Pick(1002)
         Assert.Equal(standard.Id, S.Invoices.GetItemRow(Id(1003))("FlowProfileId"))
+        Assert.Equal({"250", "Standard", "", "Director, Standard"}, seen)
         Assert.Empty(Srv.Errors)
     End Sub
 

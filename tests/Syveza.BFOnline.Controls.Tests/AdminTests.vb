@@ -219,6 +219,64 @@ Partial Public Class ListJobTests
         Return frm
     End Function
 
+    ''' <summary>Issue 58: a toolbar's search box is laid out at its designer width (Mono's own width is 0); the text typed in it and Enter.</summary>
+    Private Shared Sub Search(box As ToolStripTextBox, width As Integer, text As String)
+        Assert.Equal(width, box.Width)
+        box.Text = text
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box.TextBox, {New KeyEventArgs(Keys.Enter)})
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub TheUsersSearchBoxListsTheUsersWhoseNameOrLoginHoldsTheText()
+        Using frm As New frmUsers With {.ShowInTaskbar = False}
+            frm.Show()
+            Application.DoEvents()
+            Dim names = Function() Find(Of ListView)(frm).Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToList()
+            Dim everyone = names()
+            Search(Find(Of ctrlUsers)(frm).txtSearchBox, 150, "dahl")
+            Assert.Equal({"cecilie@nordlys.example"}, names())
+            Search(Find(Of ctrlUsers)(frm).txtSearchBox, 150, "zzq")
+            Assert.Empty(names())
+            Search(Find(Of ctrlUsers)(frm).txtSearchBox, 150, "")
+            Assert.Equal(everyone, names())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheGroupsSearchBoxListsTheGroupsWhoseNameHoldsTheText()
+        Using frm As New frmEditUserGroups With {.ShowInTaskbar = False}
+            frm.Initialize()
+            frm.Show()
+            Application.DoEvents()
+            Dim groups = Function() Find(Of DataGridView)(frm).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Name").Value.ToString).ToList()
+            Search(Find(Of ctrlUsergroups)(frm).txtSearchBox, 138, "PROV")
+            Assert.Equal({"Approvers"}, groups())
+            Search(Find(Of ctrlUsergroups)(frm).txtSearchBox, 138, "zzq")
+            Assert.Empty(groups())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheAccountingTabsSearchKeepsTheRowsHoldingTheTextAndClearShowsAll()
+        Using frm = GroupWindow(ApproversId)
+            frm.TabControl1.SelectedTab = frm.TabAccounting
+            Application.DoEvents()
+            Dim items = Find(Of ctrlAccountingSelectiveItems)(frm)
+            Dim accounts = Function() items.lw.Rows.Select(Function(r) r.Cells(1).Value.ToString).ToList()
+            Dim all = accounts()
+            Search(items.SearchTextBox, 200, "AND")
+            Assert.Equal({"2750", "2800"}, accounts())
+            items.SearchTextBox.Text = "furn"
+            items.SearchButton.PerformClick()
+            Assert.Equal({"3100"}, accounts())
+            Search(items.SearchTextBox, 200, "zzq")
+            Assert.Empty(accounts())
+            items.ClearButton.PerformClick()
+            Assert.Equal(all, accounts())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AGroupsSecurityTabListsTheApplicationRightsAndATickedOneIsKept()
         Using frm = GroupWindow(ApproversId)
