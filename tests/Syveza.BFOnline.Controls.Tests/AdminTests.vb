@@ -277,6 +277,38 @@ Partial Public Class ListJobTests
         End Using
     End Sub
 
+    ''' <summary>Issue 61: a tick on a group's Accounting tab goes to the row clicked, which the sort then moves up among the ticked rows; the grid shows what is stored.</summary>
+    <Fact>
+    Public Sub ATickOnTheAccountingTabTicksTheRowClickedAloneAndIsStored()
+        Using frm = GroupWindow(ApproversId)
+            frm.TabControl1.SelectedTab = frm.TabAccounting
+            Application.DoEvents()
+            Dim items = Find(Of ctrlAccountingSelectiveItems)(frm)
+            Dim grid As DataGridView = items.lw
+            Dim ticked = Function() grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) CBool(r.Cells(0).EditedFormattedValue)).Select(Function(r) r.Cells(1).Value.ToString).ToList()
+            Dim stored = Function() S.AccountingSelective.GetDimensions().Single().GetItemsByGroup(ApproversId).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("item").ToString).ToList()
+            Dim tick = Sub(account As String)
+                           Dim cell = grid.GetCellDisplayRectangle(0, grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(1).Value.ToString = account).Index, False)
+                           Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                           For Each m In {(&H201, 1), (&H202, 0)}
+                               wndProc.Invoke(grid, {Windows.Forms.Message.Create(grid.Handle, m.Item1, New IntPtr(m.Item2), New IntPtr((cell.Y + cell.Height \ 2) << 16 Or (cell.X + cell.Width \ 2)))})
+                           Next
+                           Application.DoEvents()
+                       End Sub
+            tick("3100")
+            Assert.Equal({"3100"}, ticked())
+            Assert.Equal({"3100"}, stored())
+            Search(items.SearchTextBox, 200, "bank")
+            tick("7220")
+            Assert.Equal({"7220"}, ticked())
+            items.ClearButton.PerformClick()
+            Assert.Equal({"3100", "7220"}, ticked())
+            tick("3100")
+            Assert.Equal({"7220"}, ticked())
+            Assert.Equal({"7220"}, stored())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AGroupsSecurityTabListsTheApplicationRightsAndATickedOneIsKept()
         Using frm = GroupWindow(ApproversId)
