@@ -31,6 +31,8 @@ namespace SyveZa.BatchFlow4.Controls.FieldControls
         private bool _showUpDown;
         private bool _showTime; // show hours/minutes/seconds
 
+        private Microsoft.Win32.UserPreferenceChangedEventHandler _userPreferenceChangedHandler;
+
         #endregion
 
         #region Properties
@@ -112,13 +114,16 @@ namespace SyveZa.BatchFlow4.Controls.FieldControls
 
             // A language or locale change clears the cached culture data first, so the mask and
             // tooltip are rebuilt from the current regional settings.
+            var self = new WeakReference(this);
             Session.Translate.OnLanguageChangedByThread += delegate
             {
+                var picker = self.Target as BFCustomDatePicker;
+                if (picker == null || picker.IsDisposed) return;
                 System.Globalization.CultureInfo.CurrentCulture.ClearCachedData();
-                InitCultureSettings();
+                picker.InitCultureSettings();
             };
 
-            Microsoft.Win32.SystemEvents.UserPreferenceChanged += delegate (object sender,
+            _userPreferenceChangedHandler = delegate (object sender,
                 Microsoft.Win32.UserPreferenceChangedEventArgs e)
             {
                 if (e.Category == Microsoft.Win32.UserPreferenceCategory.Locale)
@@ -127,6 +132,7 @@ namespace SyveZa.BatchFlow4.Controls.FieldControls
                     InitCultureSettings();
                 }
             };
+            Microsoft.Win32.SystemEvents.UserPreferenceChanged += _userPreferenceChangedHandler;
 
             InitCultureSettings();
         }
@@ -134,6 +140,16 @@ namespace SyveZa.BatchFlow4.Controls.FieldControls
         private void BFCustomDatePicker_GotFocus(object sender, EventArgs e)
         {
             Editor.SelectAll();
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && _userPreferenceChangedHandler != null)
+            {
+                Microsoft.Win32.SystemEvents.UserPreferenceChanged -= _userPreferenceChangedHandler;
+                _userPreferenceChangedHandler = null;
+            }
+            base.Dispose(disposing);
         }
 
         #endregion
