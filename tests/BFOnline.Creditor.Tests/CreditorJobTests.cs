@@ -9,7 +9,7 @@ using Xunit;
 namespace BFOnline.Creditor.Tests
 {
     /// <summary>
-    /// Job 7: creditors as 012's main menu opens them (Creditors, Search: the list not in search mode),
+    /// Creditors as 012's main menu opens them (Creditors, Search: the list not in search mode),
     /// against the server stand-in with fresh data.
     /// </summary>
     public partial class CreditorJobTests : SignedInTests

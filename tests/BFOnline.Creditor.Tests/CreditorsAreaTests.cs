@@ -10,7 +10,7 @@ using Xunit;
 namespace BFOnline.Creditor.Tests
 {
     /// <summary>
-    /// Issue 18: the creditor editor's tabs, a new creditor, split relations and custom data, against
+    /// The creditor editor's tabs, a new creditor, split relations and custom data, against
     /// the server stand-in with fresh data (Kontorland, 5001, splits its invoices).
     /// </summary>
     public partial class CreditorJobTests

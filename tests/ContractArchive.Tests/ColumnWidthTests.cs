@@ -8,7 +8,7 @@ namespace ContractArchive.Tests
 {
     public partial class ContractJobTests
     {
-        /// <summary>Issue 24 job 6: a column's width dragged by its header's border is stored for the user and shown when the list opens again.</summary>
+        /// <summary>A column's width dragged by its header's border is stored for the user and shown when the list opens again.</summary>
         [Fact]
         public void AColumnWidthDraggedIsStoredAndKeptWhenTheListOpensAgain()
         {

@@ -14,7 +14,7 @@ using Xunit;
 namespace ContractArchive.Tests
 {
     /// <summary>
-    /// Job 8: the contract archive company 20001, opened as the company selection opens it, against
+    /// The contract archive company 20001, opened as the company selection opens it, against
     /// the server stand-in with fresh data.
     /// </summary>
     public partial class ContractJobTests : IDisposable

@@ -9,7 +9,7 @@ using Xunit;
 
 namespace ContractArchive.Tests
 {
-    /// <summary>Issue 20, creditors area: the archive's Creditors ▸ Add.</summary>
+    /// <summary>Creditors area: the archive's Creditors ▸ Add.</summary>
     public partial class ContractJobTests
     {
         static IEnumerable<ToolStripItem> Items(ToolStripItemCollection items) =>

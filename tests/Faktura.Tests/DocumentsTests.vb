@@ -57,7 +57,7 @@ Public Class DocumentsTests
         Return listed
     End Function
 
-    ''' <summary>Issue 16 job 4: an invoice made a duplicate of another shows the duplicate panel, whose link lists both.</summary>
+    ''' <summary>An invoice made a duplicate of another shows the duplicate panel, whose link lists both.</summary>
     <Fact>
     Public Sub AnInvoiceWithAnotherInvoicesCreditorAndNumberShowsTheDuplicatePanel()
         Open(1003)
@@ -71,7 +71,7 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 19 job 8: Tools ▸ Duplicates lists every invoice that has a duplicate, in one group per creditor and number.</summary>
+    ''' <summary>Tools ▸ Duplicates lists every invoice that has a duplicate, in one group per creditor and number.</summary>
     <Fact>
     Public Sub ToolsDuplicatesListsTheInvoicesThatShareCreditorAndNumber()
         Open(1001)
@@ -81,7 +81,7 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issues 41 item 4 and 44: a text that is no date typed in Invoice date and left keeps the date that stood, unlogged, even after the box was emptied first; a month and day get the current year (AutoFillDate); an emptied box clears it.</summary>
+    ''' <summary>A text that is no date typed in Invoice date and left keeps the date that stood, unlogged, even after the box was emptied first; a month and day get the current year (AutoFillDate); an emptied box clears it.</summary>
     <Fact>
     Public Sub TextThatIsNoDateInInvoiceDateKeepsTheStoredDateAMonthAndDayGetTheYearAndAnEmptiedBoxClearsIt()
         Open(1002)
@@ -100,7 +100,7 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 16 job 5: a creditor picked for the invoice fills its name, number, currency and due date.</summary>
+    ''' <summary>A creditor picked for the invoice fills its name, number, currency and due date.</summary>
     <Fact>
     Public Sub ACreditorPickedFillsTheInvoicesCreditorCurrencyAndDueDate()
         Open(1002)
@@ -112,8 +112,8 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 16: the invoice's own flow field lies inside the field panel; a flow chosen with its "..." button is saved with the invoice.
-    ''' Issue 58: the selector's search box, laid out at its designer width, filters the flows as one types.</summary>
+    ''' <summary>The invoice's own flow field lies inside the field panel; a flow chosen with its "..." button is saved with the invoice.
+    ''' The selector's search box, laid out at its designer width, filters the flows as one types.</summary>
     <Fact>
     Public Sub AFlowFoundWithTheSelectorsSearchAndChosenInTheInvoicesFlowFieldIsSavedWithTheInvoice()
         Open(1003)
@@ -145,7 +145,7 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 24 job 1: files of an invoice's Files tab renamed and deleted are stored so, listed so and written in its history.</summary>
+    ''' <summary>Files of an invoice's Files tab renamed and deleted are stored so, listed so and written in its history.</summary>
     <Fact>
     Public Sub FilesRenamedAndDeletedInTheFilesTabAreStoredListedAndInTheHistory()
         For Each name In {"offer.pdf", "delivery.png", "receipt.pdf"}
@@ -171,7 +171,7 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 24 job 2: a page rotated in the document pane shows rotated again when the user comes back to the invoice.</summary>
+    ''' <summary>A page rotated in the document pane shows rotated again when the user comes back to the invoice.</summary>
     <Fact>
     Public Sub ARotatedPageShowsRotatedOnComingBackToTheInvoice()
         Open(1003)

@@ -43,7 +43,7 @@ Public Class FakturaTests
     End Function
 
     ''' <summary>
-    ''' Job 3: the company opens on its inbox: the list holds the user's inbox invoices, the first is
+    ''' The company opens on its inbox: the list holds the user's inbox invoices, the first is
     ''' selected, its fields show its values and the viewer its PDF.
     ''' </summary>
     <Fact>
@@ -70,7 +70,7 @@ Public Class FakturaTests
     End Sub
 
     ''' <summary>
-    ''' Job 5: an invoice field edited in the field panel is saved when the user leaves it, and the
+    ''' An invoice field edited in the field panel is saved when the user leaves it, and the
     ''' history tab shows the change.
     ''' </summary>
     <Fact>

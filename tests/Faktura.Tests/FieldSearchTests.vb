@@ -3,7 +3,7 @@ Imports Faktura
 Imports Syveza
 
 ''' <summary>
-''' Issue 50, gaps 3 to 5, against the server stand-in with fresh data for each test: the document type picked in
+''' Against the server stand-in with fresh data for each test: the document type picked in
 ''' the invoice's fields, the search window of the main menu (F3), and the approval path under the fields.
 ''' </summary>
 Partial Public Class DocumentsTests
@@ -24,7 +24,7 @@ Partial Public Class DocumentsTests
         Return Fields()("DocumentType").cboDocType.Controls.Find("lookUpList", True).Single().Controls.OfType(Of ComboBox).Single()
     End Function
 
-    ''' <summary>Gap 3: a document type picked from the field's list is stored on leaving it and stands after the folder is loaded again.</summary>
+    ''' <summary>A document type picked from the field's list is stored on leaving it and stands after the folder is loaded again.</summary>
     <Fact>
     Public Sub ADocumentTypePickedInTheFieldsStandsAfterTheFolderIsLoadedAgain()
         M = Workspace()
@@ -68,7 +68,7 @@ Partial Public Class DocumentsTests
     End Sub
 
     ''' <summary>
-    ''' Gap 4: Search (F3) in All invoices finds the invoices of a creditor's name, of an amount range and of an
+    ''' Search (F3) in All invoices finds the invoices of a creditor's name, of an amount range and of an
     ''' invoice date range, and none for a name no invoice has; the list's own filter has moved to Ctrl+F3.
     ''' </summary>
     <Fact>
@@ -88,7 +88,7 @@ Partial Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Gap 5: the approval path under the fields names who approved an invoice in a flow, and nobody for one not in a flow.</summary>
+    ''' <summary>The approval path under the fields names who approved an invoice in a flow, and nobody for one not in a flow.</summary>
     <Fact>
     Public Sub TheApprovalPathNamesTheApproversOfAnInvoiceInAFlowAndNobodyForOneNotInAFlow()
         M = Workspace()

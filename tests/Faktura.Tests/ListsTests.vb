@@ -18,7 +18,7 @@ Partial Public Class DocumentsTests
         Return d.SearchView.dg.Rows.Select(Function(r) CStr(r.Cells("name").Value)).ToArray()
     End Function
 
-    ''' <summary>Issue 50 job 1: the CVR number's button opens the creditors; typing filters them, Enter writes the pick's CVR number, creditor number and creditor into the invoice, which stand after a reload; Cancel changes nothing.</summary>
+    ''' <summary>The CVR number's button opens the creditors; typing filters them, Enter writes the pick's CVR number, creditor number and creditor into the invoice, which stand after a reload; Cancel changes nothing.</summary>
     <Fact>
     Public Sub ACreditorPickedInTheCvrLookupListFillsTheInvoiceAndStandsAfterAReload()
         Open(1003)
@@ -49,7 +49,7 @@ Partial Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 50 job 2: the department's drop-down lists the departments' names, and a name picked stands after a reload.</summary>
+    ''' <summary>The department's drop-down lists the departments' names, and a name picked stands after a reload.</summary>
     <Fact>
     Public Sub TheDepartmentDropDownListsTheDepartmentsAndAPickedOneStandsAfterAReload()
         Open(1001)

@@ -1,7 +1,7 @@
 Imports Faktura
 
 ''' <summary>
-''' Issue 51, gap 6: Administration ▸ Match administration opens the Match web app's settings in its window, on the
+''' Administration ▸ Match administration opens the Match web app's settings in its window, on the
 ''' address the program builds from the seeded MATCH_INTERFACE_URL (the WebView2 stand-in shows it, renders no page).
 ''' </summary>
 Public Class MatchTests

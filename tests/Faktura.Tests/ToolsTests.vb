@@ -194,7 +194,7 @@ Public Class ToolsTests
         Assert.False(S.GlobalUsers.EmailExists("lund@nordlys.example"))
     End Sub
 
-    ''' <summary>Issue 26 job 2: Tools ▸ Split invoice lists the split invoices under their parent invoice's header.</summary>
+    ''' <summary>Tools ▸ Split invoice lists the split invoices under their parent invoice's header.</summary>
     <Fact>
     Public Sub ToolsSplitInvoiceListsTheSplitInvoicesUnderTheirParentsHeader()
         Dim m = Workspace()
@@ -210,7 +210,7 @@ Public Class ToolsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 26 job 7: Reset item empties the invoice's data and takes away its flow, owners and accounting lines.</summary>
+    ''' <summary>Reset item empties the invoice's data and takes away its flow, owners and accounting lines.</summary>
     <Fact>
     Public Sub ResetItemEmptiesTheInvoicesDataAndTakesAwayItsFlowOwnersAndAccounting()
         Dim invoice As New Guid("88888888-0000-0000-0000-000000001001")
@@ -228,7 +228,7 @@ Public Class ToolsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>Issue 44 item 3: Files ▸ Date delimiter takes no date after today, its latest: on leaving, the date that stood stands again, and Save stores it.</summary>
+    ''' <summary>Files ▸ Date delimiter takes no date after today, its latest: on leaving, the date that stood stands again, and Save stores it.</summary>
     <Fact>
     Public Sub TheDateDelimiterRefusesADateAfterTodayAndSaveStoresTheDateThatStood()
         Dim m = Workspace()

@@ -67,7 +67,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
     }
 
     /// <summary>
-    /// Job 6: the accounting lines of invoice 1002, and the invoice's fields as the export writes them.
+    /// The accounting lines of invoice 1002, and the invoice's fields as the export writes them.
     /// </summary>
     public class AccountingJobTests : AccountingPaneTests
     {

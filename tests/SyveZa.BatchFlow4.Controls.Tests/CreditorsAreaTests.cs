@@ -9,7 +9,7 @@ using Xunit;
 
 namespace SyveZa.BatchFlow4.Controls.Tests
 {
-    /// <summary>Issue 18, creditors area: the export of an invoice, against the server stand-in with fresh data.</summary>
+    /// <summary>Creditors area: the export of an invoice, against the server stand-in with fresh data.</summary>
     public class CreditorsAreaTests : SignedInTests
     {
         // The invoice's row of the list, handed to the export as the list's Save hands the selected rows; the saved PDF.

@@ -127,7 +127,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             foreach (var (lookup, name) in new[] { ("lookupDocuments", "Payment Flow - November First"), ("lookupReplacement", "Anna Berg") })
                 Get<LookUpEdit>(remove, lookup).EditValue = ((System.Collections.Generic.List<DTO.ListInfo>)Get<LookUpEdit>(remove, lookup).Properties.DataSource).Single(x => x.Name == name).Id;
             Call(remove, "remove");
-            // Issue 55: Bo was the flow's first user; his invoices go to Anna, who took his place, not back to him.
+            // Bo was the flow's first user; his invoices go to Anna, who took his place, not back to him.
             Assert.True(Syveza.SharedSession.Session.ApiClient.ValidateCompanyLogin("10001"));
             Assert.Equal(new[] { "anna@nordlys.example", "anna@nordlys.example" }, new[] { 1004, 1006 }.Select(d =>
                 (string)Syveza.SharedSession.Session.Flow.GetItemOwners(new Guid("88888888-0000-0000-0000-00000000" + d)).Tables[0].Rows[0]["UserLogin"]));

@@ -17,7 +17,7 @@ using static Syveza.SharedSession;
 namespace SyveZa.BatchFlow4.Interface.Tests
 {
     /// <summary>
-    /// Issue 14 from the login window: password changes, the forgotten password, SMS two-factor and
+    /// From the login window: password changes, the forgotten password, SMS two-factor and
     /// the verified phone, the company page's counts, quick access and keys, the own profile's out of
     /// office and mileage, against the server stand-in with fresh seed data.
     /// </summary>

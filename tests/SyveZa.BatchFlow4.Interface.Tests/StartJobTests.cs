@@ -17,7 +17,7 @@ using static Syveza.SharedSession;
 namespace SyveZa.BatchFlow4.Interface.Tests
 {
     /// <summary>
-    /// Jobs 1, 2, 3 and 9 from the start: the login window, the company page and the workspace it
+    /// From the start: the login window, the company page and the workspace it
     /// hosts, against the server stand-in with fresh seed data.
     /// </summary>
     public partial class StartJobTests : IDisposable

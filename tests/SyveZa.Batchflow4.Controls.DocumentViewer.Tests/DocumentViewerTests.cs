@@ -78,7 +78,7 @@ namespace SyveZa.Batchflow4.Controls.DocumentViewer.Tests
                 png.Save(file, System.Drawing.Imaging.ImageFormat.Png);
             }
 
-            // The cache path as 004 Document joins it, with "\" (issue 16 job 2).
+            // The cache path as 004 Document joins it, with "\".
             _viewer.ShowDocument(_dir + @"\scan.png");
 
             Assert.Equal(1, _viewer.PageCount);

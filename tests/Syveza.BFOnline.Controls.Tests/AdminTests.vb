@@ -3,7 +3,7 @@ Imports Syveza.Entities
 Imports SyveZa.BatchFlow4.Controls.AdminLog
 
 ''' <summary>
-''' Issue 19 jobs 1-5 (Administration menu): users, groups, folder security, translations, reports
+''' The Administration menu: users, groups, folder security, translations, reports
 ''' and jobs, against the server stand-in (fresh data for each test), signed in as Anna, the
 ''' administrator.
 ''' </summary>
@@ -174,7 +174,7 @@ Partial Public Class ListJobTests
         Assert.DoesNotContain(s.Jobs.Items(), Function(j) j.Id = job.Id)
     End Sub
 
-    ''' <summary>Issue 44 item 2: a bad time typed over a job's run date gives way on leaving to the date and time that stood, and Ok stores them unchanged.</summary>
+    ''' <summary>A bad time typed over a job's run date gives way on leaving to the date and time that stood, and Ok stores them unchanged.</summary>
     <Fact>
     Public Sub ARunDateWithABadTimeGivesWayToTheStoredOneAndOkKeepsIt()
         Dim job = s.Jobs.Items().Single(Function(j) j.Name = "Weekly inbox reminder")
@@ -219,7 +219,7 @@ Partial Public Class ListJobTests
         Return frm
     End Function
 
-    ''' <summary>Issue 58: a toolbar's search box is laid out at its designer width (Mono's own width is 0); the text typed in it and Enter.</summary>
+    ''' <summary>A toolbar's search box is laid out at its designer width (Mono's own width is 0); the text typed in it and Enter.</summary>
     Private Shared Sub Search(box As ToolStripTextBox, width As Integer, text As String)
         Assert.Equal(width, box.Width)
         box.Text = text
@@ -277,7 +277,7 @@ Partial Public Class ListJobTests
         End Using
     End Sub
 
-    ''' <summary>Issue 61: a tick on a group's Accounting tab goes to the row clicked, which the sort then moves up among the ticked rows; the grid shows what is stored.</summary>
+    ''' <summary>A tick on a group's Accounting tab goes to the row clicked, which the sort then moves up among the ticked rows; the grid shows what is stored.</summary>
     <Fact>
     Public Sub ATickOnTheAccountingTabTicksTheRowClickedAloneAndIsStored()
         Using frm = GroupWindow(ApproversId)

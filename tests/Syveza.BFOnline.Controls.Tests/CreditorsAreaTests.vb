@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports Syveza.BFOnline.Controls
 
 ''' <summary>
-''' Issue 18, creditors area: 011's creditor picker and the Excel report order, against the server
+''' Creditors area: 011's creditor picker and the Excel report order, against the server
 ''' stand-in with fresh data.
 ''' </summary>
 Partial Public Class ListJobTests

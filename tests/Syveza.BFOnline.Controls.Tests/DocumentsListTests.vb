@@ -19,7 +19,7 @@ Partial Public Class ListJobTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Issue 16 job 1: a creditor name or an invoice number typed in the quick search narrows the list; an empty search shows it all.</summary>
+    ''' <summary>A creditor name or an invoice number typed in the quick search narrows the list; an empty search shows it all.</summary>
     <Fact>
     Public Sub QuickSearchNarrowsTheListToTheCreditorOrNumberTyped()
         Open("INBOX")
@@ -32,7 +32,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 16 job 9: Forward hands the invoice to the user picked, who takes the current user's place; OK with no user picked keeps the dialog open.</summary>
+    ''' <summary>Forward hands the invoice to the user picked, who takes the current user's place; OK with no user picked keeps the dialog open.</summary>
     <Fact>
     Public Sub ForwardHandsTheInvoiceToTheUserPicked()
         Open("INBOX")
@@ -53,7 +53,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 16 job 10: Startflow on an invoice with no flow starts its creditor's flow, whose first approver gets it.</summary>
+    ''' <summary>Startflow on an invoice with no flow starts its creditor's flow, whose first approver gets it.</summary>
     <Fact>
     Public Sub StartflowStartsTheCreditorsFlowOnAnInvoiceWithNone()
         Open("INBOX")
@@ -65,7 +65,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 35 item 3: Startflow on an invoice already in a flow keeps the change's note, ends that flow and starts one of the profile chosen on the invoice.</summary>
+    ''' <summary>Startflow on an invoice already in a flow keeps the change's note, ends that flow and starts one of the profile chosen on the invoice.</summary>
     <Fact>
     Public Sub StartflowOnAnInvoiceInAFlowEndsItAndStartsTheProfileChosen()
         Open("INBOX")
@@ -99,7 +99,7 @@ Partial Public Class ListJobTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Issue 16 job 12: Ctrl+click adds a row to the selection (a second Ctrl+click takes it out again), and the list's actions act on every row selected.</summary>
+    ''' <summary>Ctrl+click adds a row to the selection (a second Ctrl+click takes it out again), and the list's actions act on every row selected.</summary>
     <Fact>
     Public Sub CtrlClickAddsARowToTheSelectionThatTheActionsActOn()
         Open("INBOX")
@@ -113,7 +113,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 16 job 6: the field order editor lists the folder's fields in their order; F5 moves the chosen one up (not past the top) and Save stores the new order.</summary>
+    ''' <summary>The field order editor lists the folder's fields in their order; F5 moves the chosen one up (not past the top) and Save stores the new order.</summary>
     <Fact>
     Public Sub TheFieldOrderEditorMovesAFieldUpAndSavesTheOrder()
         Using f As New frmEditFieldSort
@@ -161,7 +161,7 @@ Partial Public Class ListJobTests
         Return shown
     End Function
 
-    ''' <summary>Issue 16 job 11: Move documents sends the invoice, with its document and accounting, into the inbox of the invoice company picked; a contract archive picked is refused with the server's reason.</summary>
+    ''' <summary>Move documents sends the invoice, with its document and accounting, into the inbox of the invoice company picked; a contract archive picked is refused with the server's reason.</summary>
     <Fact>
     Public Sub MoveDocumentsSendsTheInvoiceToTheInvoiceCompanyPicked()
         Open("INBOX")

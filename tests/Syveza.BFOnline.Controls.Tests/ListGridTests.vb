@@ -19,7 +19,7 @@ Partial Public Class ListJobTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Issue 24 job 3: after sorting by two headers the active and selected row is still the invoice shown, the actions act on it, and a row hidden before stays hidden.</summary>
+    ''' <summary>After sorting by two headers the active and selected row is still the invoice shown, the actions act on it, and a row hidden before stays hidden.</summary>
     <Fact>
     Public Sub SortingByTwoHeadersKeepsTheShownInvoiceActiveAndHiddenRowsHidden()
         Open("ALL")
@@ -38,7 +38,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 24 job 4: a right click in the list opens the list's menu, whose Mark gives the selected invoice the mark picked.</summary>
+    ''' <summary>A right click in the list opens the list's menu, whose Mark gives the selected invoice the mark picked.</summary>
     <Fact>
     Public Sub ARightClickOpensTheListsMenuWhoseMarkMarksTheInvoice()
         Open("INBOX")
@@ -55,7 +55,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 24 job 5: an accounting status reported from a worker thread, as the accounting lines report theirs, is written into the list's row on the list's own thread.</summary>
+    ''' <summary>An accounting status reported from a worker thread, as the accounting lines report theirs, is written into the list's row on the list's own thread.</summary>
     <Fact>
     Public Sub AnAccountingStatusReportedFromAWorkerIsWrittenOnTheListsThread()
         Open("INBOX")

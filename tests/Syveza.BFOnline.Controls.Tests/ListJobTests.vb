@@ -3,7 +3,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports Syveza.BFOnline.Controls
 
 ''' <summary>
-''' Job 4: acting on a selected invoice from the list, against the server stand-in (fresh data for
+''' Acting on a selected invoice from the list, against the server stand-in (fresh data for
 ''' each test, signed in as Anna). The list sits on a form beside the folder tree, which opens the folder
 ''' as the invoice workspace does; dialogs are answered as a user would.
 ''' </summary>
@@ -178,7 +178,7 @@ Partial Public Class ListJobTests
         Assert.Equal(4, List.docList.RowCount)
     End Sub
 
-    ''' <summary>Issue 38 job 1: the merge dialog's search finds the creditor's invoices (the filter once came after the folder's ORDER BY).</summary>
+    ''' <summary>The merge dialog's search finds the creditor's invoices (the filter once came after the folder's ORDER BY).</summary>
     <Fact>
     Public Sub MergeDocumentsSearchFindsTheCreditorsInvoices()
         Open("INBOX")

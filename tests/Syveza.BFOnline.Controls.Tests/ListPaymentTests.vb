@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Syveza.BFOnline.Controls
 
 ''' <summary>
-''' The invoice list's cancel flow and payment flow buttons (issue 51) against the server stand-in (fresh data for each
+''' The invoice list's cancel flow and payment flow buttons against the server stand-in (fresh data for each
 ''' test); the list sits beside the folder tree, which opens the folder as the workspace does.
 ''' </summary>
 Partial Public Class ListJobTests
@@ -24,8 +24,8 @@ Partial Public Class ListJobTests
             Where(Function(r) CInt(r("EventId")) = HistoryEvent.PaymentFlowStarted).Select(Function(r) r("Besked").ToString).SingleOrDefault
     End Function
 
-    ''' <summary>Issue 51 job 1: Cancel flow asks first; No changes nothing, Yes ends the flows of the selected invoices and the list shows they left;
-    ''' the history says so only where a flow ran (1003 has none, issue 55).</summary>
+    ''' <summary>Cancel flow asks first; No changes nothing, Yes ends the flows of the selected invoices and the list shows they left;
+    ''' the history says so only where a flow ran (1003 has none).</summary>
     <Fact>
     Public Sub CancelFlowEndsTheFlowsOfTheSelectedInvoicesOnceConfirmed()
         Open("INBOX")
@@ -45,7 +45,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 54: after a reload that ends with buttons in the overflow, Decline and Delete stand on the toolbar after the icon buttons.</summary>
+    ''' <summary>After a reload that ends with buttons in the overflow, Decline and Delete stand on the toolbar after the icon buttons.</summary>
     <Fact>
     Public Sub AfterCancelFlowReloadsTheListDeclineAndDeleteStandAfterTheIconButtons()
         Open("INBOX")
@@ -58,7 +58,7 @@ Partial Public Class ListJobTests
         Assert.True(List.btnDelete.Bounds.Left >= List.btnDecline.Bounds.Right, List.btnDelete.Bounds.ToString)
     End Sub
 
-    ''' <summary>Issue 51 job 2: Start payment flow puts the approved invoices into the payment flow, whose first user gets them; one that breaks the payment rule is named and stays.</summary>
+    ''' <summary>Start payment flow puts the approved invoices into the payment flow, whose first user gets them; one that breaks the payment rule is named and stays.</summary>
     <Fact>
     Public Sub StartPaymentFlowSendsTheApprovedInvoicesOnAndKeepsOneThatBreaksThePaymentRule()
         Open("APPROVED")
@@ -78,7 +78,7 @@ Partial Public Class ListJobTests
         Assert.Empty(Server.Errors)
     End Sub
 
-    ''' <summary>Issue 51 job 3: Approve and pay is offered to a payment approver alone; it approves the invoice and puts it into the payment flow; one whose approval is refused stays out (issue 55).</summary>
+    ''' <summary>Approve and pay is offered to a payment approver alone; it approves the invoice and puts it into the payment flow; one whose approval is refused stays out.</summary>
     <Fact>
     Public Sub ApproveAndPayApprovesTheInvoiceAndPutsItIntoThePaymentFlow()
         Open("INBOX", loadedBeforeShown:=True)

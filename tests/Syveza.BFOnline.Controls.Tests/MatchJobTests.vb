@@ -1,7 +1,7 @@
 Imports Syveza.BFOnline.Controls
 
 ''' <summary>
-''' Issue 51, gaps 5 and 6: the list's Requisition view and Match buttons open the Match web app's window on the
+''' The list's Requisition view and Match buttons open the Match web app's window on the
 ''' address the program builds from the seeded MATCH_INTERFACE_URL (the WebView2 stand-in shows it, renders no page).
 ''' </summary>
 Partial Public Class ListJobTests

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Syveza.BFOnline.Controls
 
 ''' <summary>
-''' Issue 51 gap 4: the document pane's OCR optimisation request, against the server stand-in (fresh data,
+''' The document pane's OCR optimisation request, against the server stand-in (fresh data,
 ''' signed in as Anna). The invoice list and the document pane sit beside the folder tree: a row made active shows
 ''' its invoice in the pane.
 ''' </summary>

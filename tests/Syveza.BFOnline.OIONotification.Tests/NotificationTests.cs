@@ -30,7 +30,7 @@ namespace Syveza.BFOnline.OIONotification.Tests
             return new OIONotificationClass(S);
         }
 
-        /// <summary>Issue 16 job 8: the notice is offered for a paper invoice of a creditor who can send e-invoices, in the format the creditor can send.</summary>
+        /// <summary>The notice is offered for a paper invoice of a creditor who can send e-invoices, in the format the creditor can send.</summary>
         [Fact]
         public void TheNoticeIsOfferedForAPaperInvoiceOfACreditorWhoCanSendEInvoices()
         {

@@ -29,7 +29,7 @@ Public Class DocumentsTests
     End Function
 
     ''' <summary>
-    ''' Issue 16 job 3: an uploaded file becomes a new invoice in the uploader's inbox whose document
+    ''' An uploaded file becomes a new invoice in the uploader's inbox whose document
     ''' comes back from the archive; a file attached to an invoice is listed in its folder and comes back too.
     ''' </summary>
     <Fact>
@@ -60,7 +60,7 @@ Public Class DocumentsTests
     End Sub
 
     ''' <summary>
-    ''' Issue 16 job 7: the seeded data rules refuse an invoice without a number in a flow, with the verdict
+    ''' The seeded data rules refuse an invoice without a number in a flow, with the verdict
     ''' first and one formatted, translated line per failed rule; without Force they run only in the contexts
     ''' the DOCUMENT_VALIDATION setting names (6: flow and export), and bad arguments are refused.
     ''' </summary>
@@ -81,7 +81,7 @@ Public Class DocumentsTests
     End Sub
 
     ''' <summary>
-    ''' Issue 16 job 11: an invoice sent to the ERP export is queued for the company's integration (the token
+    ''' An invoice sent to the ERP export is queued for the company's integration (the token
     ''' names it) and a re-export queues it again; invoices merged into another become its attachments and leave
     ''' the lists.
     ''' </summary>
