@@ -270,7 +270,7 @@ async Task ExecuteDb(HttpContext ctx, string body, Session session, bool server)
                 if (store.Procs.TryGetValue(spName, out var proc)) ds = store.Run(c, proc.Sql, values);
                 else
                 {
-                    // A procedure that no job reaches answers one empty table.
+                    // A procedure not written here answers one empty table.
                     Console.WriteLine($"stand-in: procedure {spName} is not written; empty answer");
                     ds = new DataSet("NewDataSet");
                     ds.Tables.Add("Table");

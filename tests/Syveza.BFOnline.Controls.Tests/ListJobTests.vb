@@ -178,7 +178,7 @@ Partial Public Class ListJobTests
         Assert.Equal(4, List.docList.RowCount)
     End Sub
 
-    ''' <summary>The merge dialog's search finds the creditor's invoices (the filter once came after the folder's ORDER BY).</summary>
+    ''' <summary>The merge dialog's search finds the creditor's invoices (the filter is joined to the folder's query without its ORDER BY).</summary>
     <Fact>
     Public Sub MergeDocumentsSearchFindsTheCreditorsInvoices()
         Open("INBOX")
