@@ -10,10 +10,8 @@ namespace Syveza.BFOnline.Library
 		public CustomerIntegration(int integrationTypeInt, int integrationDocumentTypeInt)
         {
             // Casts do not check range; unknown numbers become unnamed enum values.
-            IntegrationTypeConversion integrationTypeResult = (IntegrationTypeConversion)integrationTypeInt;
-            IntegrationDocumentType integrationDocumentTypeResult = (IntegrationDocumentType)integrationDocumentTypeInt;
-            IntegrationType = integrationTypeResult;
-            IntegrationDocumentType = integrationDocumentTypeResult;
+            IntegrationType = (IntegrationTypeConversion)integrationTypeInt;
+            IntegrationDocumentType = (IntegrationDocumentType)integrationDocumentTypeInt;
         }
 
         public IntegrationTypeConversion IntegrationType { get; set; }
