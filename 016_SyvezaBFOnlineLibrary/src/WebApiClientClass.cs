@@ -361,7 +361,6 @@ namespace Syveza.BFOnline.Library
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
                     Token = JsonConvert.DeserializeObject<TokenData>(response.Content);
-                    Token = Token;
                     _restClient = new RestClient(this._apiUrl);
 
                     //Parse Intergration Types
