@@ -2283,7 +2283,7 @@ namespace Syveza.BFOnline.Library
             }
         }
 
-        private string SerializeDataSet(DbExecuteInfo executeInfo)
+        private string SerializeInfo(DbExecuteInfo executeInfo)
         {
             using (var writer = new StringWriter())
             {
