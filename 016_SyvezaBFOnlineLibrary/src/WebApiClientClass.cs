@@ -508,9 +508,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    User rq = JsonConvert.DeserializeObject<User>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<User>(response.Content);
                 }
                 else
                     return null;
@@ -530,9 +528,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<User> rq = JsonConvert.DeserializeObject<List<User>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<User>>(response.Content);
                 }
                 else
                     return null;
@@ -552,9 +548,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<CompanyUser> rq = JsonConvert.DeserializeObject<List<CompanyUser>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<CompanyUser>>(response.Content);
                 }
                 else
                     return new List<CompanyUser>();
@@ -575,9 +569,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<DTO.FlowProfile> rq = JsonConvert.DeserializeObject<List<DTO.FlowProfile>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<DTO.FlowProfile>>(response.Content);
                 }
                 else
                     return new List<DTO.FlowProfile>();
@@ -598,9 +590,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    DTO.FlowProfile rq = JsonConvert.DeserializeObject<DTO.FlowProfile>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<DTO.FlowProfile>(response.Content);
                 }
                 else
                     return null;
@@ -620,9 +610,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    MileageSettingsInfo rq = JsonConvert.DeserializeObject<MileageSettingsInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<MileageSettingsInfo>(response.Content);
                 }
                 else
                     return new MileageSettingsInfo();
@@ -708,9 +696,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<OoOUserListInfo> rq = JsonConvert.DeserializeObject<List<OoOUserListInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<OoOUserListInfo>>(response.Content);
                 }
                 else
                     return null;
@@ -731,9 +717,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    CompanyDeputyInfo rq = JsonConvert.DeserializeObject<CompanyDeputyInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<CompanyDeputyInfo>(response.Content);
                 }
                 else
                     return null;
@@ -779,9 +763,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    OutOfOfficeInfo rq = JsonConvert.DeserializeObject<OutOfOfficeInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<OutOfOfficeInfo>(response.Content);
                 }
                 else
                     return null;
@@ -804,9 +786,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    OutOfOfficeInfo rq = JsonConvert.DeserializeObject<OutOfOfficeInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<OutOfOfficeInfo>(response.Content);
                 }
                 else
                     return null;
@@ -878,9 +858,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    CompanyUser rq = JsonConvert.DeserializeObject<CompanyUser>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<CompanyUser>(response.Content);
                 }
                 else
                     return null;
@@ -902,9 +880,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    CompanyUser rq = JsonConvert.DeserializeObject<CompanyUser>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<CompanyUser>(response.Content);
                 }
                 else
                     return null;
@@ -927,9 +903,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<CustomerInfo> rq = JsonConvert.DeserializeObject<List<CustomerInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<CustomerInfo>>(response.Content);
                 }
                 else
                     return null;
@@ -954,9 +928,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<DTO.Reports.ReportCreditorAnalysis> rq = JsonConvert.DeserializeObject<List<DTO.Reports.ReportCreditorAnalysis>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<DTO.Reports.ReportCreditorAnalysis>>(response.Content);
                 }
                 else
                     return null;
@@ -982,9 +954,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<DTO.Reports.ReportDocumentUsage> rq = JsonConvert.DeserializeObject<List<DTO.Reports.ReportDocumentUsage>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<DTO.Reports.ReportDocumentUsage>>(response.Content);
                 }
                 else
                     return null;
@@ -1009,9 +979,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<DTO.Reports.ReportDocumentCapture> rq = JsonConvert.DeserializeObject<List<DTO.Reports.ReportDocumentCapture>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<DTO.Reports.ReportDocumentCapture>>(response.Content);
                 }
                 else
                     return null;
@@ -1032,9 +1000,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<CustomerInfo> rq = JsonConvert.DeserializeObject<List<CustomerInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<CustomerInfo>>(response.Content);
                 }
                 else
                     return null;
@@ -1059,9 +1025,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<CustomerInfo> rq = JsonConvert.DeserializeObject<List<CustomerInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<CustomerInfo>>(response.Content);
                 }
                 else
                     return null;
@@ -1082,9 +1046,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<UserFolderCountAction> rq = JsonConvert.DeserializeObject<List<UserFolderCountAction>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<UserFolderCountAction>>(response.Content);
                 }
             }
             return null;
@@ -1102,9 +1064,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<TreeMenuItem> rq = JsonConvert.DeserializeObject<List<TreeMenuItem>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<TreeMenuItem>>(response.Content);
                 }
             }
             return null;
@@ -1143,8 +1103,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    List<bool> rq = JsonConvert.DeserializeObject<List<bool>>(response.Content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<bool>>(response.Content);
                 }
             }
             return null;
@@ -1162,9 +1121,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<DocumentCount> rq = JsonConvert.DeserializeObject<List<DocumentCount>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<DocumentCount>>(response.Content);
                 }
             }
             return null;
@@ -1182,9 +1139,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<DocumentCount> rq = JsonConvert.DeserializeObject<List<DocumentCount>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<DocumentCount>>(response.Content);
                 }
             }
             return null;
@@ -1202,9 +1157,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    DocumentCount rq = JsonConvert.DeserializeObject<DocumentCount>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<DocumentCount>(response.Content);
                 }
             }
             return null;
@@ -1222,9 +1175,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<UserGroup> rq = JsonConvert.DeserializeObject<List<UserGroup>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<UserGroup>>(response.Content);
                 }
                 else
                     return new List<UserGroup>();
@@ -1351,9 +1302,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<ExpenseInfo> rq = JsonConvert.DeserializeObject<List<ExpenseInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<ExpenseInfo>>(response.Content);
                 }
                 else
                     return new List<ExpenseInfo>();
@@ -1375,9 +1324,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<ExpenseInfo> rq = JsonConvert.DeserializeObject<List<ExpenseInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<ExpenseInfo>>(response.Content);
                 }
                 else
                     return new List<ExpenseInfo>();
@@ -1403,9 +1350,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<CreditorInfo> rq = JsonConvert.DeserializeObject<List<CreditorInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<CreditorInfo>>(response.Content);
                 }
                 else
                     return new List<CreditorInfo>();
@@ -1430,9 +1375,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    CreditorInfo rq = JsonConvert.DeserializeObject<CreditorInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<CreditorInfo>(response.Content);
                 }
                 else
                     return null;
@@ -1461,9 +1404,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    CreditorInfo rq = JsonConvert.DeserializeObject<CreditorInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<CreditorInfo>(response.Content);
                 }
                 else
                     return null;
@@ -1487,9 +1428,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    CreditorInfo rq = JsonConvert.DeserializeObject<CreditorInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<CreditorInfo>(response.Content);
                 }
                 else
                     return null;
@@ -1513,9 +1452,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    CreditorInfo rq = JsonConvert.DeserializeObject<CreditorInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<CreditorInfo>(response.Content);
                 }
             }
             return null;
@@ -1551,9 +1488,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    RisikaAssessment rq = JsonConvert.DeserializeObject<RisikaAssessment>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<RisikaAssessment>(response.Content);
                 }
                 else
                     return new RisikaAssessment();
@@ -1576,9 +1511,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    ExpenseInfo rq = JsonConvert.DeserializeObject<ExpenseInfo>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<ExpenseInfo>(response.Content);
                 }
                 else
                     return null;
@@ -1651,9 +1584,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    bool rq = JsonConvert.DeserializeObject<bool>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<bool>(response.Content);
                 }
                 else
                     return false;
@@ -1826,9 +1757,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<TravelDimension> rq = JsonConvert.DeserializeObject<List<TravelDimension>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<TravelDimension>>(response.Content);
                 }
                 else
                     return null;
@@ -1850,9 +1779,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<TravelDimensionItem> rq = JsonConvert.DeserializeObject<List<TravelDimensionItem>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<TravelDimensionItem>>(response.Content);
                 }
                 else
                     return null;
@@ -1887,9 +1814,7 @@ namespace Syveza.BFOnline.Library
 
             if (response.StatusCode == HttpStatusCode.OK)
             {
-                string content = response.Content;
-                List<ServerDatabaseInfo> rq = JsonConvert.DeserializeObject<List<ServerDatabaseInfo>>(content);
-                return rq;
+                return JsonConvert.DeserializeObject<List<ServerDatabaseInfo>>(response.Content);
             }
             else
                 return null;
@@ -1922,9 +1847,7 @@ namespace Syveza.BFOnline.Library
 
             if (response.StatusCode == HttpStatusCode.OK)
             {
-                string content = response.Content;
-                ServerInfo rq = JsonConvert.DeserializeObject<ServerInfo>(content);
-                return rq;
+                return JsonConvert.DeserializeObject<ServerInfo>(response.Content);
             }
             else
                 return null;
@@ -1956,8 +1879,7 @@ namespace Syveza.BFOnline.Library
 
             if (response.StatusCode == HttpStatusCode.OK)
             {
-                string rq = JsonConvert.DeserializeObject<string>(response.Content);
-                return rq;
+                return JsonConvert.DeserializeObject<string>(response.Content);
             }
             else
                 return "";
@@ -1979,8 +1901,7 @@ namespace Syveza.BFOnline.Library
 
             if (response.StatusCode == HttpStatusCode.OK)
             {
-                string rq = JsonConvert.DeserializeObject<string>(response.Content);
-                return rq;
+                return JsonConvert.DeserializeObject<string>(response.Content);
             }
             else
                 return null;
@@ -2002,8 +1923,7 @@ namespace Syveza.BFOnline.Library
 
             if (response.StatusCode == HttpStatusCode.OK)
             {
-                string rq = JsonConvert.DeserializeObject<string>(response.Content);
-                return rq;
+                return JsonConvert.DeserializeObject<string>(response.Content);
             }
             else
                 return null;
@@ -2026,8 +1946,7 @@ namespace Syveza.BFOnline.Library
 
             if (response.StatusCode == HttpStatusCode.OK)
             {
-                string rq = JsonConvert.DeserializeObject<string>(response.Content);
-                return rq;
+                return JsonConvert.DeserializeObject<string>(response.Content);
             }
             else
                 return null;
@@ -2052,8 +1971,7 @@ namespace Syveza.BFOnline.Library
 
             if (response.StatusCode == HttpStatusCode.OK)
             {
-                string rq = JsonConvert.DeserializeObject<string>(response.Content);
-                return rq;
+                return JsonConvert.DeserializeObject<string>(response.Content);
             }
             else
                 return null;
@@ -2129,9 +2047,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content.Replace("System.Private.CoreLib", "mscorlib");
-                    DataSet result = DeserializeXML(content);
-                    return result;
+                    return DeserializeXML(response.Content.Replace("System.Private.CoreLib", "mscorlib"));
                 }
                 else
                     return new DataSet("EMPTY");
@@ -2224,9 +2140,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content.Replace("System.Private.CoreLib", "mscorlib");
-                    DataSet result = DeserializeXML(content);
-                    return result;
+                    return DeserializeXML(response.Content.Replace("System.Private.CoreLib", "mscorlib"));
                 }
                 else
                     return new DataSet("EMPTY");
@@ -2260,9 +2174,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    DataSet result = DeserializeXML(content);
-                    return result;
+                    return DeserializeXML(response.Content);
                 }
                 else
                     return new DataSet("EMPTY");
@@ -2298,8 +2210,7 @@ namespace Syveza.BFOnline.Library
             XmlSerializer ser = new XmlSerializer(typeof(DataSet));
             using (TextReader reader = new StringReader(content))
             {
-                DataSet result = (DataSet)ser.Deserialize(reader);
-                return result;
+                return (DataSet)ser.Deserialize(reader);
             }
         }
 
@@ -2637,8 +2548,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    return JsonConvert.DeserializeObject<List<User_Create_Template_DTO>>(content);
+                    return JsonConvert.DeserializeObject<List<User_Create_Template_DTO>>(response.Content);
                 }
                 else
                     return null;
@@ -2660,8 +2570,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    return JsonConvert.DeserializeObject<List<User_Create_Template_DTO>>(content);
+                    return JsonConvert.DeserializeObject<List<User_Create_Template_DTO>>(response.Content);
                 }
                 else
                     return null;
@@ -2683,8 +2592,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    return JsonConvert.DeserializeObject<List<UserGroup>>(content);
+                    return JsonConvert.DeserializeObject<List<UserGroup>>(response.Content);
                 }
                 else
                     return null;
@@ -2706,8 +2614,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    return JsonConvert.DeserializeObject<List<UserGroup>>(content);
+                    return JsonConvert.DeserializeObject<List<UserGroup>>(response.Content);
                 }
                 else
                     return null;
@@ -2886,9 +2793,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<ValidationMessage> rq = JsonConvert.DeserializeObject<List<ValidationMessage>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<ValidationMessage>>(response.Content);
                 }
                 else
                     return new List<ValidationMessage>();
@@ -2911,9 +2816,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<CountryCode> rq = JsonConvert.DeserializeObject<List<CountryCode>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<CountryCode>>(response.Content);
                 }
                 else
                     return new List<CountryCode>();
@@ -2935,9 +2838,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<PleoOwner> rq = JsonConvert.DeserializeObject<List<PleoOwner>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<PleoOwner>>(response.Content);
                 }
                 else
                     return new List<PleoOwner>();
@@ -2963,9 +2864,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<PleoOwnerSaveResult> rq = JsonConvert.DeserializeObject<List<PleoOwnerSaveResult>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<PleoOwnerSaveResult>>(response.Content);
                 }
                 else
                     return new List<PleoOwnerSaveResult>();
@@ -3025,8 +2924,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    Syveza.BFOnline.Library.DTO.FileInfo rq = JsonConvert.DeserializeObject<Syveza.BFOnline.Library.DTO.FileInfo>(response.Content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<Syveza.BFOnline.Library.DTO.FileInfo>(response.Content);
                 }
                 else
                     return null;
@@ -3298,8 +3196,7 @@ namespace Syveza.BFOnline.Library
                     request.RequestFormat = DataFormat.Json;
                     IRestResponse response = _restClient.Execute(request);
                     jsonResult = response.Content;
-                    T result = JsonConvert.DeserializeObject<T>(jsonResult);
-                    return result;
+                    return JsonConvert.DeserializeObject<T>(jsonResult);
                 }
                 catch (Exception e)
                 {
@@ -3340,8 +3237,7 @@ namespace Syveza.BFOnline.Library
                     request.RequestFormat = DataFormat.Json;
                     IRestResponse response = _restClient.Execute(request);
                     jsonResult = response.Content;
-                    T result = JsonConvert.DeserializeObject<T>(jsonResult);
-                    return result;
+                    return JsonConvert.DeserializeObject<T>(jsonResult);
                 }
                 catch (Exception e)
                 {
@@ -3377,8 +3273,7 @@ namespace Syveza.BFOnline.Library
                 request.RequestFormat = DataFormat.Json;
                 IRestResponse response = _restClient.Execute(request);
                 jsonResult = response.Content;
-                T result = JsonConvert.DeserializeObject<T>(jsonResult);
-                return result;
+                return JsonConvert.DeserializeObject<T>(jsonResult);
             }
             catch (Exception e)
             {
@@ -3401,9 +3296,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<MessageDTO> rq = JsonConvert.DeserializeObject<List<MessageDTO>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<MessageDTO>>(response.Content);
                 }
                 else
                     return null;
@@ -3425,9 +3318,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<MessageDTO> rq = JsonConvert.DeserializeObject<List<MessageDTO>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<MessageDTO>>(response.Content);
                 }
                 else
                     return null;
@@ -3449,9 +3340,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<MessageDTO> rq = JsonConvert.DeserializeObject<List<MessageDTO>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<MessageDTO>>(response.Content);
                 }
                 else
                     return null;
@@ -3495,9 +3384,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<PermissionGroupInfo> rq = JsonConvert.DeserializeObject<List<PermissionGroupInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<PermissionGroupInfo>>(response.Content);
                 }
                 else
                     return null;
@@ -3709,8 +3596,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    DTO.CustomList.FieldMapping rq = JsonConvert.DeserializeObject<DTO.CustomList.FieldMapping>(response.Content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<DTO.CustomList.FieldMapping>(response.Content);
                 }
                 else
                     return null;
@@ -3760,9 +3646,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content.Replace("System.Private.CoreLib", "mscorlib");
-                    DataSet result = DeserializeXML(content);
-                    return result;
+                    return DeserializeXML(response.Content.Replace("System.Private.CoreLib", "mscorlib"));
                 }
                 else
                     return new DataSet("EMPTY");
@@ -3832,9 +3716,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content.Replace("System.Private.CoreLib", "mscorlib");
-                    DataSet result = DeserializeXML(content);
-                    return result;
+                    return DeserializeXML(response.Content.Replace("System.Private.CoreLib", "mscorlib"));
                 }
                 else
                     return new DataSet("EMPTY");
@@ -3860,9 +3742,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content.Replace("System.Private.CoreLib", "mscorlib");
-                    DataSet result = DeserializeXML(content);
-                    return result;
+                    return DeserializeXML(response.Content.Replace("System.Private.CoreLib", "mscorlib"));
                 }
                 else
                     return new DataSet("EMPTY");
@@ -3937,8 +3817,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    List<FieldValidationResult> rq = JsonConvert.DeserializeObject<List<FieldValidationResult>>(response.Content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<FieldValidationResult>>(response.Content);
                 }
                 else
                     return new List<FieldValidationResult>();
@@ -3963,8 +3842,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    TemplateHeader rq = JsonConvert.DeserializeObject<TemplateHeader>(response.Content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<TemplateHeader>(response.Content);
                 }
                 else
                     return null;
@@ -3986,8 +3864,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    DTO.CustomList.TemplateHeader rq = JsonConvert.DeserializeObject<DTO.CustomList.TemplateHeader>(response.Content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<DTO.CustomList.TemplateHeader>(response.Content);
                 }
                 else
                     return null;
@@ -4009,8 +3886,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    DTO.CustomList.TemplateHeader rq = JsonConvert.DeserializeObject<DTO.CustomList.TemplateHeader>(response.Content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<DTO.CustomList.TemplateHeader>(response.Content);
                 }
                 else
                     return null;
@@ -4057,8 +3933,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string newLineId = JsonConvert.DeserializeObject<string>(response.Content);
-                    return newLineId;
+                    return JsonConvert.DeserializeObject<string>(response.Content);
                 }
                 else
                     return null;
@@ -4102,9 +3977,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content.Replace("System.Private.CoreLib", "mscorlib");
-                    DataSet result = DeserializeXML(content);
-                    return result;
+                    return DeserializeXML(response.Content.Replace("System.Private.CoreLib", "mscorlib"));
                 }
                 else
                     return new DataSet("EMPTY");
@@ -4126,8 +3999,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    List<DTO.CustomList.TemplateHeader> rq = JsonConvert.DeserializeObject<List<DTO.CustomList.TemplateHeader>>(response.Content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<DTO.CustomList.TemplateHeader>>(response.Content);
                 }
                 else
                     return null;
@@ -4263,9 +4135,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<string> rq = JsonConvert.DeserializeObject<List<string>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<string>>(response.Content);
                 }
                 else
                     return new List<string>();
@@ -4286,9 +4156,7 @@ namespace Syveza.BFOnline.Library
 
                 if (response.StatusCode == HttpStatusCode.OK)
                 {
-                    string content = response.Content;
-                    List<ExportStatusInfo> rq = JsonConvert.DeserializeObject<List<ExportStatusInfo>>(content);
-                    return rq;
+                    return JsonConvert.DeserializeObject<List<ExportStatusInfo>>(response.Content);
                 }
                 else
                     return new List<ExportStatusInfo>();
