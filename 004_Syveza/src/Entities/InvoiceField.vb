@@ -61,7 +61,7 @@ Public Class InvoiceField
             Me._SortOrder = Row("sortorder")
             Me._ShowInList = Row("showinlist")
             Me._ShowInfieldList = Row("showinfieldlist")
-            Me._ColumnTranslator = CStr(Row("columntranslator").ToString())
+            Me._ColumnTranslator = Row("columntranslator").ToString()
             Me._IsMandatory = Row("ismandatory")
 
             Select Case Row("TextAlign").ToString().ToUpper()
