@@ -66,8 +66,7 @@ Public Class Configuration
                 If dsapiurl.Tables.Count = 0 Then Return ""
                 If dsapiurl.Tables(0).Rows.Count = 0 Then Return ""
                 Dim dr As DataRow = dsapiurl.Tables(0).Rows(0)
-                Dim url = dr("KeyValue").ToString
-                Return url
+                Return dr("KeyValue").ToString
             End If
         Catch ex As Exception
             _session.Exceptions.Report("GetApiUrl):" & ex.Message, ex)
@@ -582,8 +581,7 @@ Public Class Configuration
         ' Lookup upper-cases the name but does not trim it, so "FTPTimeout " misses.
         If _KeyValues.Contains(keyName.ToUpper) Then
             _session.Invoices.DebugMessage("Config.GetKeyValue(Cache)", keyName)
-            Dim k As String = _KeyValues(keyName.ToUpper).ToString
-            Return k
+            Return _KeyValues(keyName.ToUpper).ToString
         Else
             Return ""
         End If
@@ -615,12 +613,10 @@ Public Class Configuration
         End Try
     End Sub
     Public Function GetConfigurationUserEditable() As DataSet
-        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_GetconfigurationUserEditable", CType(Nothing, SqlClient.SqlParameter()))
-        Return ds
+        Return _session.Invoices.ExecuteSp("p_GetconfigurationUserEditable", CType(Nothing, SqlClient.SqlParameter()))
     End Function
     Public Function GetConfiguration() As DataSet
-        Dim ds As DataSet = _session.Invoices.ExecuteSp("p_Getconfiguration", CType(Nothing, SqlClient.SqlParameter()))
-        Return ds
+        Return _session.Invoices.ExecuteSp("p_Getconfiguration", CType(Nothing, SqlClient.SqlParameter()))
     End Function
 
     Public Property SystemName As String

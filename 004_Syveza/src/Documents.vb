@@ -227,8 +227,7 @@ Public Class Documents
     ''' </summary>
     Public Property FTPConnectionMode() As FTPConnectionMethod
         Get
-            Dim x As String = _session.UserSettings.GetSetting("FTPCONNECTION_" & My.Computer.Name.Trim(), "ACTIVE").Value
-            Select Case x
+            Select Case _session.UserSettings.GetSetting("FTPCONNECTION_" & My.Computer.Name.Trim(), "ACTIVE").Value
                 Case "ACTIVE"
                     Return FTPConnectionMethod.Active
                 Case "PASSIVE"

@@ -30,9 +30,7 @@ Public Class Features
 		End Set
 	End Property
 	Private Function Comparer(ByVal x As Syveza.Entities.Feature, ByVal y As Syveza.Entities.Feature) As Integer
-		Dim Result As Integer
-		Result = y.Name.CompareTo(x.Name)
-		Return Result
+		Return y.Name.CompareTo(x.Name)
 	End Function
 	Public Function GetFeature(ByVal Key As String) As Syveza.Entities.Feature
 		If _Features.Count = 0 Then LoadFeatures()

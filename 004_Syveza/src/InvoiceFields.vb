@@ -62,8 +62,7 @@ Public Class InvoiceFields
 
 
     Public Function Comparer(ByVal x As Entities.InvoiceField, ByVal y As Entities.InvoiceField) As Integer
-        Dim s As Integer = x.SortOrder.CompareTo(y.SortOrder)
-        Return s
+        Return x.SortOrder.CompareTo(y.SortOrder)
     End Function
 
 End Class

@@ -81,8 +81,7 @@ Public Class TreeMenuItems
     End Function
 
     Private Function Comparer(x As Entities.TreeMenuItem, y As Entities.TreeMenuItem) As Integer
-        Dim result As Integer = x.SortOrder.CompareTo(y.SortOrder)
-        Return result
+        Return x.SortOrder.CompareTo(y.SortOrder)
     End Function
 
 End Class

@@ -121,8 +121,7 @@ Public Class Users
         Try
             Dim Params As New List(Of Syveza.Entities.QueryParameter)
             Params.Add(New Syveza.Entities.QueryParameter("@UserId", DbType.Guid, UserId))
-            Dim dset As DataSet = _session.Invoices.ExecuteSp("p_Items_Get_ByOwner", Params)
-            Return dset
+            Return _session.Invoices.ExecuteSp("p_Items_Get_ByOwner", Params)
         Catch ex As Exception
             Return Nothing
         End Try
@@ -289,15 +288,11 @@ Public Class Users
     End Sub
 
     Public Function GetByLogin(ByVal Login As String) As DTO.User
-        Dim User As DTO.User = _session.ApiClient.GetUserByLogin(Login)
-
-        Return User
+        Return _session.ApiClient.GetUserByLogin(Login)
     End Function
 
     Public Function GetCompanyUserById(ByVal id As Guid) As DTO.CompanyUser
-        Dim User As DTO.CompanyUser = _session.ApiClient.GetCompanyUserByUserId(id)
-
-        Return User
+        Return _session.ApiClient.GetCompanyUserByUserId(id)
     End Function
 
     Public Function GetByLoginOld(ByVal Login As String) As User

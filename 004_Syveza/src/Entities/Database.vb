@@ -298,8 +298,7 @@ Public Class Database
             End If
 
             If _session.UseApiCalls Or _session.Databases.ApiUrl.length > 0 Then
-                Dim R = _session.ApiClient.ExecuteServerSP(spName, parmList, _session.Databases.ApiUrl)
-                Return R
+                Return _session.ApiClient.ExecuteServerSP(spName, parmList, _session.Databases.ApiUrl)
             Else
                 Dim TempDS As DataSet = ExecuteServerSql(spName, parmList)
                 If TempDS Is Nothing Then

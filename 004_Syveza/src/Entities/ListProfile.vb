@@ -222,16 +222,12 @@ Public Class ListColumnMapping
     End Sub
     ReadOnly Property SourceColumn As ListColumn
         Get
-            Dim returnValue As ListColumn
-            returnValue = _ListProfile.GetColumn(_SourceColumnId)
-            Return returnValue
+            Return _ListProfile.GetColumn(_SourceColumnId)
         End Get
     End Property
     ReadOnly Property DestinationColumn As ListColumn
         Get
-            Dim returnValue As ListColumn
-            returnValue = _ListProfile.GetColumn(_DestinationColumnId)
-            Return returnValue
+            Return _ListProfile.GetColumn(_DestinationColumnId)
         End Get
     End Property
     Property ListProfile() As ListProfile
@@ -444,8 +440,7 @@ Public Class ListProfile
         Dim dt As DataTable = d.Tables.Add
         For Each col As ListColumn In Me.ListColumns
             Dim dataTypeOfColumn As Type
-            Dim cddbt As ListColumnDataType = col.ColumnDataType
-            Select Case cddbt
+            Select Case col.ColumnDataType
                 Case ListColumnDataType.Boolean
                     dataTypeOfColumn = GetType(Boolean)
                 Case ListColumnDataType.DATE

@@ -74,8 +74,7 @@ Namespace Entities
                 If node.Name = "com:PaymentDueDate" Then
                     Dim arr As String() = node.InnerText.Split("-")
                     Try
-                        Dim d = New Date(arr(0), arr(1), arr(2))
-                        _DueDate = d
+                        _DueDate = New Date(arr(0), arr(1), arr(2))
                     Catch ex As Exception
                     End Try
                 End If
@@ -98,8 +97,7 @@ Namespace Entities
                 If node.Name = "com:IssueDate" Then
                     Dim arr As String() = node.InnerXml.Split("-")
                     Try
-                        Dim d = New Date(arr(0), arr(1), arr(2))
-                        _SellerOrderDate = d
+                        _SellerOrderDate = New Date(arr(0), arr(1), arr(2))
                     Catch ex As Exception
                     End Try
                 End If
