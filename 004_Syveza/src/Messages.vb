@@ -44,7 +44,7 @@ Public Class Messages
         End Get
     End Property
 
-    Public Function RecipientList(ByVal MessageHeaderId As Guid) As List(Of Syveza.BFOnline.Library.DTO.CompanyUser)
+    Public Function RecipientList(ByVal MessageId As Guid) As List(Of Syveza.BFOnline.Library.DTO.CompanyUser)
         Dim RecpList As New List(Of Syveza.BFOnline.Library.DTO.CompanyUser)
         Try
             Dim sqlParam(0) As SqlClient.SqlParameter
@@ -52,8 +52,8 @@ Public Class Messages
             sqlParam(0) = New SqlClient.SqlParameter
             sqlParam(0).DbType = DbType.Guid
             sqlParam(0).ParameterName = "@MessageId"
-            sqlParam(0).Value = MessageHeaderId
-            Dim sTest = MessageHeaderId.ToString()
+            sqlParam(0).Value = MessageId
+            Dim sTest = MessageId.ToString()
 
             Dim ds As DataSet = _session.Invoices.ExecuteSp("p_MessageRecipients", sqlParam)
 
