@@ -242,7 +242,7 @@ Public Class Database
         End Try
     End Function
 
-    Private Function ExecuteSql(tmpstr As String, storedProcedureName As String, parameter As ArrayList, Username As String, Password As String) As DataSet Implements IBFOnlineProxyObject.ExecuteSql
+    Private Function ExecuteSql(Serialnumber As String, storedProcedureName As String, parameter As ArrayList, Username As String, Password As String) As DataSet Implements IBFOnlineProxyObject.ExecuteSql
         Dim d = New StringBuilder
 
         Try
