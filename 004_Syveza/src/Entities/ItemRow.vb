@@ -13,7 +13,7 @@ Public Class ItemRow
     Private _Created As Date
     Private _Owner As String = String.Empty
     Private _Amount As Double = 0
-    Private _EPRExport As Boolean = False
+    Private _ERPExport As Boolean = False
     Private _IsCreditNote As Boolean = False
     Private _CurrencyCode As String = String.Empty
 
@@ -107,10 +107,10 @@ Public Class ItemRow
     End Property
     Public Property ERPExport() As Boolean
         Get
-            Return _EPRExport
+            Return _ERPExport
         End Get
         Set(ByVal value As Boolean)
-            _EPRExport = value
+            _ERPExport = value
         End Set
     End Property
     Public Property IsCreditNote() As Boolean
