@@ -42,19 +42,19 @@ Public Class Crypto
     Public Function EncryptString(ByRef passwordString As String) As String
         Dim passPhrase As String = "<PASSPHRASE>"
         Dim saltValue As String = "<SALT_VALUE>"
-        Dim hashAlgorithm As String = "@D64135CFBA46CDA"
-        Dim initVector As Integer = 2
+        Dim initVector As String = "@D64135CFBA46CDA"
+        Dim passwordIterations As Integer = 2
         Dim keySize As Integer = 256
 
         Dim initVectorBytes As Byte()
-        initVectorBytes = System.Text.Encoding.ASCII.GetBytes(hashAlgorithm)
+        initVectorBytes = System.Text.Encoding.ASCII.GetBytes(initVector)
         Dim saltValueBytes As Byte()
         saltValueBytes = System.Text.Encoding.ASCII.GetBytes(saltValue)
         Dim plainTextBytes As Byte()
         plainTextBytes = System.Text.Encoding.UTF8.GetBytes(passwordString)
         Dim password As System.Security.Cryptography.Rfc2898DeriveBytes
 
-        password = New System.Security.Cryptography.Rfc2898DeriveBytes(passPhrase, saltValueBytes, initVector)
+        password = New System.Security.Cryptography.Rfc2898DeriveBytes(passPhrase, saltValueBytes, passwordIterations)
         Dim keyBytes As Byte() = password.GetBytes(Convert.ToInt32(keySize / 8))
         Dim symmetricKey As New System.Security.Cryptography.RijndaelManaged()
         symmetricKey.Mode = System.Security.Cryptography.CipherMode.CBC
@@ -79,17 +79,17 @@ Public Class Crypto
     Public Function DecryptString(ByRef encryptedString As String) As String
         Dim passPhrase As String = "<PASSPHRASE>"
         Dim saltValue As String = "<SALT_VALUE>"
-        Dim hashAlgorithm As String = "@D64135CFBA46CDA"
-        Dim initVector As Integer = 2
+        Dim initVector As String = "@D64135CFBA46CDA"
+        Dim passwordIterations As Integer = 2
         Dim keySize As Integer = 256
 
         Dim initVectorBytes As Byte()
-        initVectorBytes = System.Text.Encoding.ASCII.GetBytes(hashAlgorithm)
+        initVectorBytes = System.Text.Encoding.ASCII.GetBytes(initVector)
         Dim saltValueBytes As Byte()
         saltValueBytes = System.Text.Encoding.ASCII.GetBytes(saltValue)
         Dim cipherTextBytes As Byte()
         cipherTextBytes = System.Convert.FromBase64String(encryptedString)
-        Dim password As Rfc2898DeriveBytes = New Rfc2898DeriveBytes(passPhrase, saltValueBytes, initVector)
+        Dim password As Rfc2898DeriveBytes = New Rfc2898DeriveBytes(passPhrase, saltValueBytes, passwordIterations)
         Dim keyBytes As Byte() = password.GetBytes(Convert.ToInt32(keySize / 8))
         Dim symmetricKey As RijndaelManaged = New RijndaelManaged()
         symmetricKey.Mode = CipherMode.CBC
