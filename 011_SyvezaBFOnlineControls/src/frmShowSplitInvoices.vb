@@ -35,17 +35,17 @@ Public Class frmShowSplitInvoices
             ' characters of column 21 and column 5, so column 21 text needs at least 10
             ' characters.
             Dim listGroup As ListViewGroup = SplitInvoicesList.Groups.Add(boundInvoicePair.Key.ItemArray(0).ToString, boundInvoicePair.Key.ItemArray(4) & " - " & boundInvoicePair.Key.ItemArray(8) & " - " & boundInvoicePair.Key.ItemArray(21).ToString.Substring(0, 10) & " - " & boundInvoicePair.Key.ItemArray(5))
-            For Each invwemoiceRow As DataRow In boundInvoicePair.Value
+            For Each invoiceRow As DataRow In boundInvoicePair.Value
                 Dim owner As String
                 ' One owner query runs per split row. The first owner's column 1 is shown, or
                 ' blank when none is returned.
-                Dim owners As DataSet = SharedSession.Session.Flow.GetItemOwners(invwemoiceRow.ItemArray(5))
+                Dim owners As DataSet = SharedSession.Session.Flow.GetItemOwners(invoiceRow.ItemArray(5))
                 owner = ""
                 If owners.Tables(0).Rows.Count > 0 Then
                     owner = owners.Tables(0).Rows(0).ItemArray(1)
                 End If
                 ' Every row shows the same translated flow status text.
-                Dim listItem As New ListViewItem(New String() {invwemoiceRow.ItemArray(0), invwemoiceRow.ItemArray(1), owner, invwemoiceRow.ItemArray(2), _
+                Dim listItem As New ListViewItem(New String() {invoiceRow.ItemArray(0), invoiceRow.ItemArray(1), owner, invoiceRow.ItemArray(2), _
                                                                SharedSession.Session.Translate.GetText("FLOWSTATUS_CHART")})
                 listItem.Group = listGroup
                 SplitInvoicesList.Items.Add(listItem)
