@@ -233,7 +233,7 @@ Public Class ctrlStepFlowProfileAdd
 
                 ' The profile list is reloaded before the edited event fires, so listeners read
                 ' the updated profiles.
-                SharedSession.Session.Flow.GetStepFlowProfiles(CType(1, Enumerations.CollectionLoadOption))
+                SharedSession.Session.Flow.GetStepFlowProfiles(Enumerations.CollectionLoadOption.ForceReload)
                 SharedSession.Session.Flow.FireonFlowProfilesEdited()
             Catch EX As Exception
                 ' On failure the error is reported and onOk is not raised, so the panel stays
