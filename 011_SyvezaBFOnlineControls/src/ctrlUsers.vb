@@ -161,8 +161,7 @@ Public Class ctrlUsers
     End Sub
 
     Private Sub lw_KeyDown(sender As Object, e As KeyEventArgs) Handles lw.KeyDown
-        ' Key code 13 is Enter.
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             Edit()
         End If
     End Sub
@@ -198,7 +197,7 @@ Public Class ctrlUsers
     End Sub
 
     Private Sub txtUserName_KeyDown(sender As Object, e As KeyEventArgs)
-        If e.KeyCode = 13 Then Add()
+        If e.KeyCode = Keys.Enter Then Add()
     End Sub
 
     Private Sub btnNew_Click(sender As Object, e As EventArgs) Handles btnNew.Click
