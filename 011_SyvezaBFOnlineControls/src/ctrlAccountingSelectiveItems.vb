@@ -149,7 +149,7 @@ Public Class ctrlAccountingSelectiveItems
     End Sub
 
     Private Sub lw_CellChange(sender As System.Object, e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles lw.CellChange
-        Dim C As UltraGridCell = CType(e.Cell, UltraGridCell)
+        Dim C As UltraGridCell = e.Cell
 
         If C.Column.Index = 0 Then
             ' Changes are only written through SetCheck once _ItemsLoaded is True, which happens
