@@ -1754,7 +1754,7 @@ namespace SyveZa.BatchFlow4.Interface
             if (e.AlertForm.Buttons.CloseButton.State == AlertButtonState.Pressed)
             {
                 MessageDTO message = e.AlertForm.AlertInfo.Tag as MessageDTO;
-                Syveza.SharedSession.Session.ApiClient.message_UserStatus_Update(message.Id, 3);
+                Syveza.SharedSession.Session.ApiClient.message_UserStatus_Update(message.Id, (int)Syveza.BFOnline.Library.Requests.Batchflow4MessageStatus.Closed);
             }
         }
 
@@ -1800,7 +1800,7 @@ namespace SyveZa.BatchFlow4.Interface
                 if (message.ReadMoreUrl.Trim().Length > 0 &&
                     (message.ReadMoreUrl.Trim().ToLower().StartsWith("http://") || message.ReadMoreUrl.Trim().ToLower().StartsWith("https://")))
                 {
-                    Syveza.SharedSession.Session.ApiClient.message_UserStatus_Update(message.Id, 2);
+                    Syveza.SharedSession.Session.ApiClient.message_UserStatus_Update(message.Id, (int)Syveza.BFOnline.Library.Requests.Batchflow4MessageStatus.ClickedReadMore);
                     Process.Start(message.ReadMoreUrl);
                 }
             }

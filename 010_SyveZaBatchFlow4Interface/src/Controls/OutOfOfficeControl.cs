@@ -100,8 +100,8 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 			// The type list is rebuilt so the texts follow the current language. Ids 0 and 1 are
 			// the values stored in the DeputyType cells.
 			_deputyTypes.Clear();
-			_deputyTypes.Add( new ListInfoClass( 0, Session.Translate.GetText( "DEPUTY_TYPE_USER" ) ) );
-			_deputyTypes.Add( new ListInfoClass( 1, Session.Translate.GetText( "DEPUTY_TYPE_FLOW" ) ) );
+			_deputyTypes.Add( new ListInfoClass( (int) CompanyDeputyInfo.DeputyTypes.CompanyUser, Session.Translate.GetText( "DEPUTY_TYPE_USER" ) ) );
+			_deputyTypes.Add( new ListInfoClass( (int) CompanyDeputyInfo.DeputyTypes.FlowProfile, Session.Translate.GetText( "DEPUTY_TYPE_FLOW" ) ) );
 			repositoryItemLookUpDeputyType.DataSource = _deputyTypes;
 
 			gridView1.RefreshData();
@@ -124,8 +124,8 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 			var t1 = DateTime.Now;
 
 			_deputyTypes.Clear();
-			_deputyTypes.Add( new ListInfoClass( 0, Session.Translate.GetText( "DEPUTY_TYPE_USER" ) ) );
-			_deputyTypes.Add( new ListInfoClass( 1, Session.Translate.GetText( "DEPUTY_TYPE_FLOW" ) ) );
+			_deputyTypes.Add( new ListInfoClass( (int) CompanyDeputyInfo.DeputyTypes.CompanyUser, Session.Translate.GetText( "DEPUTY_TYPE_USER" ) ) );
+			_deputyTypes.Add( new ListInfoClass( (int) CompanyDeputyInfo.DeputyTypes.FlowProfile, Session.Translate.GetText( "DEPUTY_TYPE_FLOW" ) ) );
 			repositoryItemLookUpDeputyType.ValueMember = "Id";
 			repositoryItemLookUpDeputyType.DisplayMember = "Description";
 			repositoryItemLookUpDeputyType.DataSource = _deputyTypes;
