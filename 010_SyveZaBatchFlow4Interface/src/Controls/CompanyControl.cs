@@ -123,6 +123,6 @@ namespace SyveZa.BatchFlow4.Interface.Controls
         }
     }
     public class CompanyItemLink : NavBarItemLink {
-        public CompanyItemLink(CompanyItem item) : base(item as CompanyItem) {} 
+        public CompanyItemLink(CompanyItem item) : base(item) {} 
     }
 }

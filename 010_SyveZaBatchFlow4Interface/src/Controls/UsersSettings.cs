@@ -173,7 +173,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
                 list.ForEach(x => companyNames.Append("\n- " + x.CompanyName));
                 if (senderControl != null)
                 {
-                    CompanySelectionForm CS = (CompanySelectionForm)senderControl;
+                    CompanySelectionForm CS = senderControl;
                     DialogControl d = CS.OpenDialog(Session.Translate.GetText("CANNOT_REMOVE_COMPANIES_FROM_USER"), companyNames.ToString(), Session.Translate.GetText("OK"));                   
                 }                
             }
@@ -181,7 +181,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
             {
                 // Removal of all memberships happens only after the admin agrees. The agree
                 // handler uses _selectedUser, which was set above.
-                DialogControl d = ((CompanySelectionForm)senderControl).OpenDialog(Color.FromArgb(255, 162, 25, 91), Session.Translate.GetText("REMOVE_ALL_COMPANIES_FROM_USER"), Session.Translate.GetText("REMOVE_ALL_COMPANIES_FROM_USER_ARE_YOU_SURE"), Session.Translate.GetText("REMOVE_ALL"), Session.Translate.GetText("NO"));
+                DialogControl d = senderControl.OpenDialog(Color.FromArgb(255, 162, 25, 91), Session.Translate.GetText("REMOVE_ALL_COMPANIES_FROM_USER"), Session.Translate.GetText("REMOVE_ALL_COMPANIES_FROM_USER_ARE_YOU_SURE"), Session.Translate.GetText("REMOVE_ALL"), Session.Translate.GetText("NO"));
                 d.AgreeDialog += Dialog_AgreeDialog1;
             }
             
