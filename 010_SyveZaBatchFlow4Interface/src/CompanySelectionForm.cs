@@ -591,8 +591,7 @@ namespace SyveZa.BatchFlow4.Interface
             OpenWaitingForm();
 
             clearTablePanelControls();
-            List<User> userList = Syveza.SharedSession.Session.ApiClient.GetUserList();
-            users = userList;
+            users = Syveza.SharedSession.Session.ApiClient.GetUserList();
 
             _profileSettings = new ProfileSettings();
             _profileSettings.AutoSizeMode = AutoSizeMode.GrowAndShrink;

@@ -119,10 +119,9 @@ namespace SyveZa.BatchFlow4.Interface.Controls
             var requestCompany = companies.Find(x => x.Id == e.Item.Id);
             if (requestCompany != null)
             {
-                CompanyUserSetting currentCompanyMatch = requestCompany;
                 RemoveCompanyClicked?.Invoke(this, new CompanyActionEventArgs()
                 {
-                    CompanyUserSetting = currentCompanyMatch,
+                    CompanyUserSetting = requestCompany,
                     SelectedUser = user
                 });
             }
@@ -136,10 +135,9 @@ namespace SyveZa.BatchFlow4.Interface.Controls
             var requestCompany = companies.Find(x => x.Id == e.Item.Id);
             if (requestCompany != null)
             {
-                CompanyUserSetting currentCompanyMatch = requestCompany;
                 AddCompanyClicked?.Invoke(this, new CompanyActionEventArgs()
                 {
-                    CompanyUserSetting = currentCompanyMatch,
+                    CompanyUserSetting = requestCompany,
                     SelectedUser=user
                 });
             }

@@ -70,7 +70,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
             // on the next line then throws rather than this method returning null.
             CustomerInfo company = customerInfos.Where(x => x.Id == companyId).FirstOrDefault();
             List<User_Create_Template_DTO> templates = Session.ApiClient.ListAllUserTemplateForCompany(company.Id);
-            UserAttachment attachment = new UserAttachment()
+            return new UserAttachment()
             {
                 companyId = company.Id,
                 companyName = company.DisplayName,
@@ -78,7 +78,6 @@ namespace SyveZa.BatchFlow4.Interface.Controls
                 selectedRole = Guid.Empty,
                 roles = templates
             };
-            return attachment;
         }
 
         public void fetchAttatchments(string companyId = null, User_Create_Template_DTO selectedTemplate = null)

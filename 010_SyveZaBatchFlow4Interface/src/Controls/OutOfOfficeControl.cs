@@ -320,8 +320,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 				return rep;
 			}
 
-			var val = _repItems[companyId] as RepositoryItemCustomGridLookUpEdit;
-			return val;
+			return _repItems[companyId] as RepositoryItemCustomGridLookUpEdit;
 		}
 
 		private void RepositoryItemGridLookUpEdit_Popup( object sender, EventArgs e )

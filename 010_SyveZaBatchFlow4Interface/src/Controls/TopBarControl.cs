@@ -118,8 +118,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 			// parent's header window, CloseMessageHistory is raised; otherwise the open request is
 			// raised. The delegate is copied to a local before it is invoked.
 			var eventHandler = CloseMessageHistory;
-            var title = this.Parent;
-			var headerWindow = DialogControl.GetHeaderWindowControl(title, typeof(CompanySelectionForm));
+			var headerWindow = DialogControl.GetHeaderWindowControl(this.Parent, typeof(CompanySelectionForm));
 			var messageHistory = headerWindow?.Controls.OfType<MessageHistoryControl>().FirstOrDefault();
             if (headerWindow != null && messageHistory != null)
             {

@@ -173,8 +173,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
                 list.ForEach(x => companyNames.Append("\n- " + x.CompanyName));
                 if (senderControl != null)
                 {
-                    CompanySelectionForm CS = senderControl;
-                    DialogControl d = CS.OpenDialog(Session.Translate.GetText("CANNOT_REMOVE_COMPANIES_FROM_USER"), companyNames.ToString(), Session.Translate.GetText("OK"));                   
+                    DialogControl d = senderControl.OpenDialog(Session.Translate.GetText("CANNOT_REMOVE_COMPANIES_FROM_USER"), companyNames.ToString(), Session.Translate.GetText("OK"));                   
                 }                
             }
             else if (senderControl != null)
