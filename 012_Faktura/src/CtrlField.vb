@@ -1172,7 +1172,7 @@ Public Class ctrlField
             ' Map creditor fields to current row
             For Each Column As ColumnMapping In SharedSession.Session.Invoices.GetColumnMappings("CRED")
                 If Creditor.GetProperty(Column.SourceColumn).ToString.Length > 0 Then
-                    Dim value As Object = CType(Creditor.GetProperty(Column.SourceColumn), Object)
+                    Dim value As Object = Creditor.GetProperty(Column.SourceColumn)
                     If value IsNot Nothing AndAlso value.ToString() <> Guid.Empty.ToString() Then
 
                         ' Validation of creditor field
@@ -1295,7 +1295,7 @@ Public Class ctrlField
 
     Private Sub cboTemplate_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTemplate.Leave
         Try
-            If cboTemplate.SelectedId = Nothing OrElse CType(cboTemplate.SelectedId, Guid) = Guid.Empty Then
+            If cboTemplate.SelectedId = Nothing OrElse cboTemplate.SelectedId = Guid.Empty Then
                 _field.FieldValue = Nothing
             Else
                 _field.FieldValue = cboTemplate.SelectedId
@@ -1377,7 +1377,7 @@ Public Class ctrlField
 
                     ' validat if there is given a validation SQL query
                     If _field.SearchValidateSQL <> "" Then
-                        Dim row As DataRow = CType(SharedSession.Session.Invoices.ExecuteSQL(_field.SearchValidateSQL.Replace("@value", oTxt.Text.Trim.Replace("'", "''"))).Tables(0).Rows(0), DataRow)
+                        Dim row As DataRow = SharedSession.Session.Invoices.ExecuteSQL(_field.SearchValidateSQL.Replace("@value", oTxt.Text.Trim.Replace("'", "''"))).Tables(0).Rows(0)
                         If Not row.Item("Result").ToString = "1" Then System.Windows.Forms.MessageBox.Show(SharedSession.Session.Translate.GetText(_field.SearchErrorMessageKey), SharedSession.Session.Translate.GetText("DATA_VALIDATION"), System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation) : Exit Sub
                     End If
 
@@ -1403,7 +1403,7 @@ Public Class ctrlField
 
 
                         '  Try to save GUID to cbo after validation
-                        Dim ColumnValue As Object = CType(SharedSession.Session.Invoices.CurrentRow(rc.ColumnName), Object)
+                        Dim ColumnValue As Object = SharedSession.Session.Invoices.CurrentRow(rc.ColumnName)
                         Select Case rc.ColumnName
                             Case "CurrencyCode"
                                 If Not rw(rc.ColumnName) Is Nothing Then

@@ -25,7 +25,7 @@ Public Class ctrlFilesInvoices
             Else
                 btnUploadFile.Visible = True
             End If
-            If CBool(SharedSession.Session.AccessControl.Permissions.GetPermission("READONLY").Execute) Then
+            If SharedSession.Session.AccessControl.Permissions.GetPermission("READONLY").Execute Then
                 btnAddFile.Enabled = False
             Else
                 btnAddFile.Enabled = True
@@ -148,7 +148,7 @@ Public Class ctrlFilesInvoices
 
         ' And does not short-circuit, so flowstatus is read on every selection change. Delete
         ' needs write access, a selection and a flowstatus below 2.
-        If CBool(SharedSession.Session.AccessControl.Permissions.GetPermission("READONLY").Execute) = False And myList.SelectedItems.Count > 0 _
+        If SharedSession.Session.AccessControl.Permissions.GetPermission("READONLY").Execute = False And myList.SelectedItems.Count > 0 _
             And CInt(SharedSession.Session.Invoices.CurrentRow("flowstatus")) < 2 Then
             btnDelete.Enabled = True
         Else
@@ -156,7 +156,7 @@ Public Class ctrlFilesInvoices
         End If
 
         ' Rename needs exactly one selected item and does not depend on flowstatus.
-        If CBool(SharedSession.Session.AccessControl.Permissions.GetPermission("READONLY").Execute) = False And myList.SelectedItems.Count = 1 Then
+        If SharedSession.Session.AccessControl.Permissions.GetPermission("READONLY").Execute = False And myList.SelectedItems.Count = 1 Then
             btnRename.Enabled = True
         Else
             btnRename.Enabled = False

@@ -156,7 +156,7 @@ Public Class ctrlInvoiceDubletter
         End If
 
         ' Tag holds the row's id column, not the docid shown in the first column.
-        Dim l As Guid = CType(CType(lw.SelectedItems.Item(0), System.Windows.Forms.ListViewItem).Tag, Guid)
+        Dim l As Guid = CType(lw.SelectedItems.Item(0).Tag, Guid)
         ctDoc.ShowDocument(l)
     End Sub
 
@@ -165,7 +165,7 @@ Public Class ctrlInvoiceDubletter
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         If lw.SelectedItems.Count = 0 Then Exit Sub
         Try
-            Dim DocId As Guid = CType(CType(lw.SelectedItems.Item(0), System.Windows.Forms.ListViewItem).Tag, Guid)
+            Dim DocId As Guid = CType(lw.SelectedItems.Item(0).Tag, Guid)
             ' Index 4 is the first column after the four fixed ones, so the first row from
             ' p_GetDubParamsAsHeaders must hold the document type as an integer.
             Dim docType As Integer = CInt(lw.SelectedItems(0).SubItems(4).Text)

@@ -752,7 +752,7 @@ Public Class ctrlSearchField
     End Sub
     Private Sub cboTemplate_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTemplate.Leave
         Try
-            If CType(cboTemplate.SelectedId, Guid) = Guid.Empty Then
+            If cboTemplate.SelectedId = Guid.Empty Then
                 _value = Nothing
             Else
                 _value = cboTemplate.SelectedId
