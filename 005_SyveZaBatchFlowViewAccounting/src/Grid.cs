@@ -1075,7 +1075,7 @@ namespace SyveZa.BatchFlow.View.Accounting
 						SyveZa.BatchFlow4.Controls.AttachFileDialog attachDlg = 
 							new SyveZa.BatchFlow4.Controls.AttachFileDialog();
 						attachDlg.Init(itemId, id);
-						((System.Windows.Forms.Form)attachDlg).ShowDialog();
+						attachDlg.ShowDialog();
 						// Asked again after the dialog, because closing it does not show whether a
 						// file was attached.
 						garbId = GetLineFile(itemId, id);

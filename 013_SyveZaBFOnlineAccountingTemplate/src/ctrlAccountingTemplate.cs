@@ -416,7 +416,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             // Write permission on TEMPLATES enables or disables the edit groups. The three lines
             // after it then re-enable the flow combo, its buttons and OK whatever that permission
             // is.
-            CanAlterData(((AccessProfile)Session.AccessControl.Permissions.GetPermission("TEMPLATES")).Write);
+            CanAlterData(Session.AccessControl.Permissions.GetPermission("TEMPLATES").Write);
             
 
             cboFlow.Enabled = true;
@@ -547,7 +547,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             try
             {
                 global::BFOnline.Creditor.CreditorsForm frm = new global::BFOnline.Creditor.CreditorsForm();
-                frm.Initialize((bool)true, searchString);
+                frm.Initialize(true, searchString);
 
                 if (frm.ShowDialog() == DialogResult.OK)
                 {

@@ -56,7 +56,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
         {
             if (_accClass == null)
                 _accClass = new AccountingTemplatesClass(SharedSession.Session, false);
-            btnAdd.Visible = ((AccessProfile)SharedSession.Session.AccessControl.Permissions.GetPermission("TEMPLATES")).Write;
+            btnAdd.Visible = SharedSession.Session.AccessControl.Permissions.GetPermission("TEMPLATES").Write;
             btnAdd.Text = SharedSession.Session.Translate.GetText("ADD");
             btnEdit.Text = SharedSession.Session.Translate.GetText("EDIT");
             gridView1.ApplyFindFilter(searchString);

@@ -101,7 +101,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
                 }
                 // The add button is shown only to users with write access on TEMPLATES. This also
                 // overrides any AllowAddNew value the host set earlier.
-                AllowAddNew = ((AccessProfile)SharedSession.Session.AccessControl.Permissions.GetPermission("TEMPLATES")).Write;
+                AllowAddNew = SharedSession.Session.AccessControl.Permissions.GetPermission("TEMPLATES").Write;
                 LoadTemplates();
             }
             catch (Exception ex)

@@ -84,7 +84,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
         /// </summary>
         private void addTemplate()
         {
-            if (!((AccessProfile)SharedSession.Session.AccessControl.Permissions.GetPermission("TEMPLATES")).Write)
+            if (!SharedSession.Session.AccessControl.Permissions.GetPermission("TEMPLATES").Write)
                 return;
 
             AccountingTemplateEntity template = new AccountingTemplateEntity(ref SharedSession.Session);

@@ -59,7 +59,7 @@ namespace BFOnline.Creditor
             // key, clears it. This flag and _UseSplit together decide below whether the split tab
             // and the split list are shown.
             _UsesPleo = (Syveza.SharedSession.Session.Configuration.GetKeyValue("PLEO_UPLOAD_USE") == "0") ? _UsesPleo = true : _UsesPleo = false;
-            bool canViewSplit = ((Syveza.Entities.AccessProfile)Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("SPLITINVOISEVIEW")).Execute;
+            bool canViewSplit = Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("SPLITINVOISEVIEW").Execute;
 
             if (customerUsesSplit && canViewSplit)
             {
@@ -337,7 +337,7 @@ namespace BFOnline.Creditor
             // Applied after the edit-button checks above. The lines that follow then re-enable the
             // flow combo, the invoice email and the default account, so those three stay editable
             // even without CREDITORS write permission. Moving these calls would change that.
-            CanAlterData(((Syveza.Entities.AccessProfile)Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS")).Write);
+            CanAlterData(Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS").Write);
 
             CboFlow.Enabled = true;
             CboFlow.ShowButtons = true;
@@ -737,7 +737,7 @@ namespace BFOnline.Creditor
             }
 
             // Users without SHOWVENDORINVOICES lose the invoices tab regardless of database type.
-            if (!((Syveza.Entities.AccessProfile)user.AccessControl.Permissions.GetPermission("SHOWVENDORINVOICES")).Execute)
+            if (!user.AccessControl.Permissions.GetPermission("SHOWVENDORINVOICES").Execute)
                 MyTab.TabPages.RemoveByKey("TabInvoices");
 
             // When CREDITOR_SHOWCUSTOM is "1", the custom fields tab is removed for every login

@@ -29,8 +29,8 @@ namespace BFOnline.Creditor
         {
             // Both rights come from the CREDITORS permission profile. Without Read, the whole
             // toolbar, including refresh and delete, is hidden.
-            BtnAdd.Visible = ((Syveza.Entities.AccessProfile)Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS")).Create;
-            ToolStrip1.Visible = ((Syveza.Entities.AccessProfile)Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS")).Read;
+            BtnAdd.Visible = Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS").Create;
+            ToolStrip1.Visible = Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS").Read;
             // The find filter is applied before data is loaded. The grid keeps it, so the first
             // load already shows only the matching rows.
             gridView1.ApplyFindFilter(InitialSearch);            

@@ -62,7 +62,7 @@ namespace BFOnline.Creditor
         /// </summary>
         private void AddCreditor()
         {
-            if (!((Syveza.Entities.AccessProfile)Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS")).Write)
+            if (!Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS").Write)
                 return;
 
             CreditorForm f = new CreditorForm();

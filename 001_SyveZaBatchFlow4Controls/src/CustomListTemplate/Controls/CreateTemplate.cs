@@ -31,7 +31,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
             privateIndex = rgTemplateType.Properties.Items.GetItemIndexByValue((short)1);
             // Without the public-template permission the public option is disabled, so such users
             // can only pick private.
-            if (((Syveza.Entities.AccessProfile)Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CUSTOMLIST_TEMPLATE_PUBLIC")).Execute)
+            if (Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CUSTOMLIST_TEMPLATE_PUBLIC").Execute)
             {
                 rgTemplateType.Properties.Items[privateIndex].Enabled = true;
             }

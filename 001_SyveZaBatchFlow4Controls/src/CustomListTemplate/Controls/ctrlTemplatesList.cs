@@ -433,7 +433,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
                 return;
             // Deleting a public template needs Execute rights on CUSTOMLIST_TEMPLATE_PUBLIC;
             // personal templates skip this check.
-            if (template.IsPublic && !((Syveza.Entities.AccessProfile)(Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CUSTOMLIST_TEMPLATE_PUBLIC"))).Execute)
+            if (template.IsPublic && !Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CUSTOMLIST_TEMPLATE_PUBLIC").Execute)
             {
                 MessageBox.Show(Syveza.SharedSession.Session.Translate.GetText("CUSTOMLIST_TEMPLATE_DELETE_NOACCESS"),
                     Syveza.SharedSession.Session.Translate.GetText("CUSTOMLIST_TEMPLATE_DELETE_ERROR"),
