@@ -89,9 +89,9 @@ namespace BFOnline.AccountingTemplate.Library
 
                 // Each row is written twice, once per pass. The first pass calls p_Accounting_Add
                 // and the second calls p_Accounting_Add_UserDefined.
-                foreach (var iswUseUserDefinedSP in new[] { true, false }) 
+                foreach (var useStandardSP in new[] { true, false }) 
                 {
-                    List<ProcParameter> parameters = _session.Invoices.GetProcParameters(iswUseUserDefinedSP ? "p_Accounting_Add" : "p_Accounting_Add_UserDefined");
+                    List<ProcParameter> parameters = _session.Invoices.GetProcParameters(useStandardSP ? "p_Accounting_Add" : "p_Accounting_Add_UserDefined");
                     SqlParameter[] sqlParamters = new SqlParameter[parameters.Count];
                     // This is reset for each pass, so the first row gets the same amount treatment
                     // in both procedures.
@@ -199,7 +199,7 @@ namespace BFOnline.AccountingTemplate.Library
 
                             i++;
                         }
-                        _session.Invoices.ExecuteSp(iswUseUserDefinedSP ? "p_Accounting_Add" : "p_Accounting_Add_UserDefined", sqlParamters);
+                        _session.Invoices.ExecuteSp(useStandardSP ? "p_Accounting_Add" : "p_Accounting_Add_UserDefined", sqlParamters);
                         first = false;
                     }
 
@@ -229,7 +229,7 @@ namespace BFOnline.AccountingTemplate.Library
         /// stores the new profile id. Failures while building the history entry are ignored, so the
         /// update itself always runs.
         /// </summary>
-        public void UpdateFlowProfileIdIdDB(Guid itemId, Guid flowProfileId)
+        public void UpdateFlowProfileIdInDB(Guid itemId, Guid flowProfileId)
         {
             try
             {
@@ -297,7 +297,7 @@ namespace BFOnline.AccountingTemplate.Library
             {
                 _session.Invoices.CurrentRow["FlowProfileId"] = flowProfileId;
             }
-            UpdateFlowProfileIdIdDB(itemId, flowProfileId);
+            UpdateFlowProfileIdInDB(itemId, flowProfileId);
             _session.Invoices.FireonFlowProfileChange(flowProfileId);
         }
 
