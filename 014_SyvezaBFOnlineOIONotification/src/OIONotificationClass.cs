@@ -203,10 +203,10 @@ namespace Syveza.BFOnline.OIONotification
             if ((ds != null) && (ds.Tables.Count > 0) && (ds.Tables[0].Rows.Count > 0))
             {
                 DataRow dr = ds.Tables[0].Rows[0];
-                int docCount = Convert.ToInt32(dr["VendorCount"]);
+                int vendorCount = Convert.ToInt32(dr["VendorCount"]);
                 // Any positive VendorCount counts as capable. A missing result set or zero rows is
                 // treated the same as a count of 0.
-                if (docCount > 0)
+                if (vendorCount > 0)
                     return true;
                 else
                     return false;
