@@ -242,9 +242,9 @@ namespace ContractArchive
                         dg.DisplayLayout.Bands[0].Columns[field.ColumnName].Header.Caption = field.Label;
                         dg.DisplayLayout.Bands[0].Columns[field.ColumnName].Tag = field;
                         dg.DisplayLayout.Bands[0].Columns[field.ColumnName].Header.VisiblePosition = field.SortOrder;
-                        // getColVisible already returns a Hidden value, so it is assigned here
+                        // getColHidden already returns a Hidden value, so it is assigned here
                         // without negation.
-                        dg.DisplayLayout.Bands[0].Columns[field.ColumnName].Hidden = getColVisible(col);
+                        dg.DisplayLayout.Bands[0].Columns[field.ColumnName].Hidden = getColHidden(col);
                         dg.DisplayLayout.Bands[0].Columns[field.ColumnName].Width = getColSize(col);
 
                         dg.DisplayLayout.Bands[0].Columns[field.ColumnName].ExcludeFromColumnChooser = ExcludeFromColumnChooser.No;
@@ -348,15 +348,15 @@ namespace ContractArchive
         /// the result is negated. With no saved setting the default "True" gives Hidden = false.
         /// Text that is not a boolean leaves the column's current state unchanged.
         /// </summary>
-        private bool getColVisible(UltraGridColumn col)
+        private bool getColHidden(UltraGridColumn col)
         {
-            string colsize = _session.UserSettings.GetSetting(
+            string colVisible = _session.UserSettings.GetSetting(
                 string.Format("CONTRACTLIST_COLVISIBLE_{0}", col.Key.ToUpper())
                 , "True").Value;
 
             try
             {
-                return !Convert.ToBoolean(colsize);
+                return !Convert.ToBoolean(colVisible);
             }
             catch
             {
@@ -385,7 +385,7 @@ namespace ContractArchive
             }
         }
         /// <summary>
-        /// These keys must match the ones read in getColVisible and getColSize. The key is the
+        /// These keys must match the ones read in getColHidden and getColSize. The key is the
         /// upper-cased column key, so "VendorNo" is stored as CONTRACTLIST_COLWIDTH_VENDORNO. Only
         /// the first header of the change is stored. The saved visibility value is the inverse of
         /// Hidden.
