@@ -721,9 +721,9 @@ namespace BFOnline.Creditor
 
         public void Initialize_display()
         {
-            var user = Syveza.SharedSession.Session;
+            var session = Syveza.SharedSession.Session;
 
-            switch (user.Configuration.GetKeyValue("DBTYPE"))
+            switch (session.Configuration.GetKeyValue("DBTYPE"))
             {
                 case "CONTRACTARCHIVE":
                     // Contract-archive databases have no invoices, flow or custom fields tabs, and
@@ -737,7 +737,7 @@ namespace BFOnline.Creditor
             }
 
             // Users without SHOWVENDORINVOICES lose the invoices tab regardless of database type.
-            if (!user.AccessControl.Permissions.GetPermission("SHOWVENDORINVOICES").Execute)
+            if (!session.AccessControl.Permissions.GetPermission("SHOWVENDORINVOICES").Execute)
                 MyTab.TabPages.RemoveByKey("TabInvoices");
 
             // When CREDITOR_SHOWCUSTOM is "1", the custom fields tab is removed for every login

@@ -148,8 +148,8 @@ namespace BFOnline.Creditor
             {
                 foreach (int c in gridView1.GetSelectedRows())
                 {
-                    Guid valid = new Guid(gridView1.GetRowCellValue(c, "id").ToString());
-                    _SelectedId = valid;
+                    Guid creditorId = new Guid(gridView1.GetRowCellValue(c, "id").ToString());
+                    _SelectedId = creditorId;
                     onSelectedCreditor(this, EventArgs.Empty);
                 }               
             }
@@ -193,16 +193,16 @@ namespace BFOnline.Creditor
         }
         private void BtnAdd_Click(object sender, EventArgs e)
         {
-            Syveza.BFOnline.Library.DTO.CreditorInfo FL = new Syveza.BFOnline.Library.DTO.CreditorInfo();
+            Syveza.BFOnline.Library.DTO.CreditorInfo creditor = new Syveza.BFOnline.Library.DTO.CreditorInfo();
             CreditorForm f = new CreditorForm();
-            f.Initialize(FL);
+            f.Initialize(creditor);
             // The list is reloaded whichever way the dialog closes. When the result is OK, the new
-            // creditor's name, as filled in by the dialog on FL, becomes the search, so the new
+            // creditor's name, as the dialog filled it in, becomes the search, so the new
             // row is shown.
             DialogResult dlgRes = f.ShowDialog(this);
             LoadData();
             if (dlgRes == DialogResult.OK)
-                gridView1.ApplyFindFilter(FL.Name);
+                gridView1.ApplyFindFilter(creditor.Name);
             
         }
         /// <summary>
@@ -215,9 +215,9 @@ namespace BFOnline.Creditor
             {
                 foreach (int c in gridView1.GetSelectedRows())
                 {
-                    Guid valid = new Guid(gridView1.GetRowCellValue(c, "id").ToString());
+                    Guid creditorId = new Guid(gridView1.GetRowCellValue(c, "id").ToString());
                     CreditorForm f = new CreditorForm();
-                    f.Initialize(valid);
+                    f.Initialize(creditorId);
                     f.ShowDialog(this);
                     gridView1.RefreshRow(c);
                    
@@ -239,10 +239,10 @@ namespace BFOnline.Creditor
             {
                 foreach (int c in gridView1.GetSelectedRows())
                 {
-                    Guid valid = new Guid(gridView1.GetRowCellValue(c, "id").ToString());                    
+                    Guid creditorId = new Guid(gridView1.GetRowCellValue(c, "id").ToString());                    
                     DialogResult delRes = MessageBox.Show(Syveza.SharedSession.Session.Translate.GetText("SURE_ASK"), Syveza.SharedSession.Session.Translate.GetText("WARNING"), MessageBoxButtons.YesNo);
                     if (delRes == DialogResult.Yes)
-                        if (Syveza.SharedSession.Session.ApiClient.DeleteCreditor(valid))
+                        if (Syveza.SharedSession.Session.ApiClient.DeleteCreditor(creditorId))
                         {
                             gridView1.DeleteRow(c);
                         }
