@@ -105,10 +105,10 @@ namespace SyveZa.BFOnline.AccountingTemplate
             {
                 if (Session.Invoices.CurrentRow != null)
                 {
-                    string ex = Session.Invoices.CurrentRow["KreditorNo"].ToString();
-                    if (ex.Length > 0)
+                    string creditorNo = Session.Invoices.CurrentRow["KreditorNo"].ToString();
+                    if (creditorNo.Length > 0)
                     {
-                        Syveza.BFOnline.Library.DTO.CreditorInfo cre = _credLib.GetByNumber(ex);
+                        Syveza.BFOnline.Library.DTO.CreditorInfo cre = _credLib.GetByNumber(creditorNo);
                         if (cre != null)
                         {
                             templ.CreditorNumber = cre.CreditorNumber;
