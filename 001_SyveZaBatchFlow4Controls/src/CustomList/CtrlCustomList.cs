@@ -1847,9 +1847,9 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
                 if (_filterTabs != null && !_filterTabs.Contains(profile.Name)) continue;
                 if (profile.Visible)
                 {
-                    var page1 = customListTabs.TabPages.Add(profile.Name);
-                    page1.Text = _session.Translate.GetColumnText("CUSTOMLIST", profile.Name, profile.Name);
-                    page1.Tag = profile.Name;
+                    var page = customListTabs.TabPages.Add(profile.Name);
+                    page.Text = _session.Translate.GetColumnText("CUSTOMLIST", profile.Name, profile.Name);
+                    page.Tag = profile.Name;
                 }
             }
 

@@ -24,28 +24,27 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
         }
         public void Initialize()
         {
-            int privateIndex = 0;
+            int index = 0;
 
-            // Value 1 is the public item, so this index gates public visibility, not private,
-            // whatever the variable name.
-            privateIndex = rgTemplateType.Properties.Items.GetItemIndexByValue((short)1);
+            // Value 1 is the public item, so this is the index of the public option.
+            index = rgTemplateType.Properties.Items.GetItemIndexByValue((short)1);
             // Without the public-template permission the public option is disabled, so such users
             // can only pick private.
             if (Syveza.SharedSession.Session.AccessControl.Permissions.GetPermission("CUSTOMLIST_TEMPLATE_PUBLIC").Execute)
             {
-                rgTemplateType.Properties.Items[privateIndex].Enabled = true;
+                rgTemplateType.Properties.Items[index].Enabled = true;
             }
             else
             {
-                rgTemplateType.Properties.Items[privateIndex].Enabled = false;
+                rgTemplateType.Properties.Items[index].Enabled = false;
             }
 
             setCaptions();
 
-            privateIndex = rgTemplateType.Properties.Items.GetItemIndexByValue((short)0);
+            index = rgTemplateType.Properties.Items.GetItemIndexByValue((short)0);
             // Select private by default after captions are set.
             rgTemplateType.EditValue = 0;
-            rgTemplateType.SelectedIndex = privateIndex;
+            rgTemplateType.SelectedIndex = index;
 
             // Re-read so the restore colour matches the look after the captions have been applied.
             _defaultBorderColor = txtTemplateName.Properties.Appearance.BorderColor;

@@ -132,11 +132,11 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
             gridControl1.LookAndFeel.SetSkinStyle("The Asphalt World");
 
             // Grouping columns
-            GridColumn touseamntcol = gridView1.Columns.AddVisible("useamount", "useamount");
-            touseamntcol.Visible = false;
-            touseamntcol.SortIndex = 0;
-            touseamntcol.SortOrder = DevExpress.Data.ColumnSortOrder.Ascending;
-            touseamntcol.GroupIndex = 0;
+            GridColumn useamountcol = gridView1.Columns.AddVisible("useamount", "useamount");
+            useamountcol.Visible = false;
+            useamountcol.SortIndex = 0;
+            useamountcol.SortOrder = DevExpress.Data.ColumnSortOrder.Ascending;
+            useamountcol.GroupIndex = 0;
 
             GridColumn templatecol = gridView1.Columns.AddVisible("templatename", "templatename");
             templatecol.Visible = false;

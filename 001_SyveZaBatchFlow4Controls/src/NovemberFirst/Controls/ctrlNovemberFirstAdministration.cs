@@ -73,9 +73,9 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
         /// NovemberFirst_AdminGroup. Guid.Parse throws if that key does not hold a Guid.
         /// </summary>
         private void LoadData() {
-            Guid addmins = Guid.Parse (Session.Configuration.GetKeyValue ("NovemberFirst_AdminGroup"));
+            Guid adminGroup = Guid.Parse (Session.Configuration.GetKeyValue ("NovemberFirst_AdminGroup"));
 
-            if (Session.ApiClient.UserIsMemberOfGroup (addmins))
+            if (Session.ApiClient.UserIsMemberOfGroup (adminGroup))
             {
                 IsAdmin = true;
             }

@@ -111,11 +111,11 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
         #region BtnChangePaymentDate_Click(object sender, EventArgs e)
         private void BtnChangePaymentDate_Click(object sender, EventArgs e)
         {
-            frmChangePaymentDate frmMakeInstantPayment = new frmChangePaymentDate();
+            frmChangePaymentDate changePaymentDateForm = new frmChangePaymentDate();
             // The dialog gets the selected ids and today's date as its starting value; the list
             // reloads only when it returns OK.
-            frmMakeInstantPayment.Initialize(SelectedItems, DateTime.Now);
-            if (frmMakeInstantPayment.ShowDialog() == DialogResult.OK)
+            changePaymentDateForm.Initialize(SelectedItems, DateTime.Now);
+            if (changePaymentDateForm.ShowDialog() == DialogResult.OK)
                 RefreshData();
         }
         #endregion
