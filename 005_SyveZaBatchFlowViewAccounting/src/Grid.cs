@@ -1066,11 +1066,11 @@ namespace SyveZa.BatchFlow.View.Accounting
 					var id = new Guid(cellId.Value);
 					var cellItemId = dataRow.Cells["itemid"];
 					var itemId = new Guid(cellItemId.Value);
-					Guid garbId = GetLineFile(itemId, id);
+					Guid fileId = GetLineFile(itemId, id);
 
 					// Guid.Empty means no file is attached yet, so the attach dialog opens.
 					// Otherwise the existing file is opened.
-					if (garbId == Guid.Empty)
+					if (fileId == Guid.Empty)
 					{
 						SyveZa.BatchFlow4.Controls.AttachFileDialog attachDlg = 
 							new SyveZa.BatchFlow4.Controls.AttachFileDialog();
@@ -1078,8 +1078,8 @@ namespace SyveZa.BatchFlow.View.Accounting
 						attachDlg.ShowDialog();
 						// Asked again after the dialog, because closing it does not show whether a
 						// file was attached.
-						garbId = GetLineFile(itemId, id);
-						if (garbId != Guid.Empty)
+						fileId = GetLineFile(itemId, id);
+						if (fileId != Guid.Empty)
 						{
 							rowHeadImage.Source = Images.Attachment;
 							Session.Invoices.FireAttachmentAdded();
@@ -1095,7 +1095,7 @@ namespace SyveZa.BatchFlow.View.Accounting
 					}
 					else
 					{ 
-						openFile(garbId);
+						openFile(fileId);
 					}
 				}
 
