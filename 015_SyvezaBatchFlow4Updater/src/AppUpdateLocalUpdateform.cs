@@ -105,8 +105,8 @@ namespace Syveza.BatchFlow4.Updater
 				    string newDir = Path.Combine(newPath, dirName);
 				    Directory.CreateDirectory(newDir);
 
-				    string testing = Path.Combine(newDir, file.Name);
-				    File.Copy(file.FullName, testing, true);
+				    string newFilePath = Path.Combine(newDir, file.Name);
+				    File.Copy(file.FullName, newFilePath, true);
 				    copieCount++;
 				    var procentage = (double)copieCount / fileCount * 100;
 				    int intProcentage = Convert.ToInt32(Math.Round(procentage, 0));
