@@ -290,14 +290,14 @@ namespace SyveZa.Batchflow4.Controls.DocumentViewer
                     {
                         g.DrawImage(img1, 0, 0, img1.Width, img1.Height);
                     }
-                    PdfPage page2 = output.Pages.InsertPageAt(output.Pages.Count, img1.Width, img1.Height);
-                    PdfImageObject imageObj = PdfImageObject.Create(page2.Document, bmp, 0, 0);
+                    PdfPage page = output.Pages.InsertPageAt(output.Pages.Count, img1.Width, img1.Height);
+                    PdfImageObject imageObj = PdfImageObject.Create(page.Document, bmp, 0, 0);
                     // A PDF image object fills the unit square, so the matrix stretches it over
                     // the full page, one point per pixel.
                     imageObj.Matrix = new FS_MATRIX(img1.Width, 0, 0, img1.Height, 0, 0);
 
-                    page2.PageObjects.Add(imageObj);
-                    page2.GenerateContent();
+                    page.PageObjects.Add(imageObj);
+                    page.GenerateContent();
                 }
 
                 return output;
