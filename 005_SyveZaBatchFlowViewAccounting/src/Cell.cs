@@ -343,9 +343,7 @@ namespace SyveZa.BatchFlow.View.Accounting
       var Row  = Cell.DataContext as Row;
         if (Row != null)
         {
-            var value = Row.Cells[Grid.GetColumn(Cell.Column).Name].Command;
-
-            return value;
+            return Row.Cells[Grid.GetColumn(Cell.Column).Name].Command;
         }
       return System.Windows.DependencyProperty.UnsetValue;
       
@@ -375,9 +373,7 @@ namespace SyveZa.BatchFlow.View.Accounting
       var Row  = Cell.DataContext as Row;
         if (Row != null)
         {
-            var value = Row.Cells[Grid.GetColumn(Cell.Column).Name].Writable;
-
-            return value;
+            return Row.Cells[Grid.GetColumn(Cell.Column).Name].Writable;
         }
       return System.Windows.DependencyProperty.UnsetValue;
     }

@@ -325,9 +325,7 @@ namespace SyveZa.Batchflow4.Controls.DocumentViewer
             var newWidth = Convert.ToInt32(inputImage.Width * ratio);
 
             // Create a new bitmap which will hold the previous resized bitmap
-            Image newImage = new Bitmap(inputImage, new Size(newWidth, newHeight));
-
-            return newImage;
+            return new Bitmap(inputImage, new Size(newWidth, newHeight));
         }
 
         /// <summary>

@@ -338,8 +338,7 @@ namespace BFOnline.AccountingTemplate.Library
                                 // Validation only runs when a flow is to be started. When fields
                                 // are invalid, they are logged as one bulleted Error event and no
                                 // flow is created.
-                                var data = _session.ApiClient.DocumentValidation(ItemId, (int)Syveza.BFOnline.Library.Enums.ValidationContext.Flow);
-                                var invalidFields = data.ToArray();
+                                var invalidFields = _session.ApiClient.DocumentValidation(ItemId, (int)Syveza.BFOnline.Library.Enums.ValidationContext.Flow).ToArray();
                                 if (invalidFields.Length > 0)
                                 {
                                     string invalidFields_string = string.Join("\r\n", invalidFields.Select(f => string.Format("   • {0}", f)));

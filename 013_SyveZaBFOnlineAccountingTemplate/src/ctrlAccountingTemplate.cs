@@ -89,8 +89,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             {
                 if (Session.Invoices.CurrentRow != null)
                 {
-                    double amount = Convert.ToDouble(Session.Invoices.CurrentRow["Belob"]);
-                    templ.Amount = amount;
+                    templ.Amount = Convert.ToDouble(Session.Invoices.CurrentRow["Belob"]);
                 }
             }
         }

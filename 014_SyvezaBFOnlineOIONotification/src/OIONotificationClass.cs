@@ -564,8 +564,7 @@ namespace Syveza.BFOnline.OIONotification
             try
             {
                 // A value that cannot be parsed yields Guid.Empty instead of an exception.
-                Guid outGuid = new Guid(id);
-                return outGuid;
+                return new Guid(id);
             }
             catch
             {

@@ -324,8 +324,7 @@ namespace BFOnline.Creditor
                 if (o != null)
                 {
                     RisikaAssessment ass = (RisikaAssessment)o;
-                    string status = ass.GetScore();
-                    switch (status)
+                    switch (ass.GetScore())
                     {
                         case "LOW":
                             e.Cache.DrawImage(Properties.Resources.Risika_green, pnt);

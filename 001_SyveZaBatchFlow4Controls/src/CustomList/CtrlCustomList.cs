@@ -732,8 +732,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
         {
             try
             {
-                Column listColumn = _columnList.FirstOrDefault(col => col.ColumnName.ToLower() == fieldName.ToLower());
-                return listColumn;
+                return _columnList.FirstOrDefault(col => col.ColumnName.ToLower() == fieldName.ToLower());
             }
             catch (Exception)
             {

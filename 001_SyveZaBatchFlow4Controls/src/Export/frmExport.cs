@@ -555,8 +555,7 @@ public partial class frmExport: System.Windows.Forms.Form
     var response = Session.ApiClient.GetPdfFromHtml(html);
     if (response != null)
     {
-      var pdfResult = new MemoryStream(response.FileData);
-      return pdfResult;
+      return new MemoryStream(response.FileData);
     }
 
     // A null API response gives an empty stream, which then fails to load and ends in the

@@ -64,8 +64,7 @@ namespace SyveZa.BatchFlow4.Controls.FieldControls
                 {
                     // The unboxing cast needs an int edit value, matching the int Id value member;
                     // any other boxed type throws here.
-                    int value = (int)lookUpList.EditValue;
-                    return value;
+                    return (int)lookUpList.EditValue;
                 }
                 else return 0;
             }
@@ -127,8 +126,7 @@ namespace SyveZa.BatchFlow4.Controls.FieldControls
         {
             if (lookUpList.EditValue != null)
             {
-                object i = lookUpList.EditValue;
-                OnValueChanged((int)i);
+                OnValueChanged((int)lookUpList.EditValue);
             }
             else OnValueChanged(0);
         }

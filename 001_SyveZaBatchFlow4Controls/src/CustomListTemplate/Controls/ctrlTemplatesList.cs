@@ -372,14 +372,12 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
             int height = Convert.ToInt32(e.Graphics.MeasureString(text, e.Appearance.Font).Height);
             // Text starts right after the icon and is centred vertically; e.g. bounds Y=40, height
             // 20, text height 14 gives Y=43.
-            System.Drawing.Point results = new System.Drawing.Point(imgPos.X + img.Width, e.Bounds.Location.Y + (e.Bounds.Height - height) / 2);
-            return results;
+            return new System.Drawing.Point(imgPos.X + img.Width, e.Bounds.Location.Y + (e.Bounds.Height - height) / 2);
         }
 
         System.Drawing.Point GetImgPos(DevExpress.XtraGrid.Views.Grid.ViewInfo.GridGroupRowInfo info)
         {
-            System.Drawing.Point results = new System.Drawing.Point(info.ButtonBounds.Right + 5, info.DataBounds.Y);
-            return results;
+            return new System.Drawing.Point(info.ButtonBounds.Right + 5, info.DataBounds.Y);
         }
 
         public void CustomDrawSubjectColumnGroupRow(

@@ -98,7 +98,7 @@ namespace SyveZa.BatchFlow4.Controls.ManuelFlow.Controls
 
         public FlowProfile GetFlowData()
         {
-            var profile = new FlowProfile
+            return new FlowProfile
             {
                 Id = Guid.NewGuid(),
                 GroupName = "Manuel",
@@ -107,8 +107,6 @@ namespace SyveZa.BatchFlow4.Controls.ManuelFlow.Controls
                 Name = "Manuel flow",
                 Users = GetUsers()
             };
-
-            return profile;
         }
 
         /// <summary>
