@@ -27,7 +27,6 @@ Public NotInheritable Class ctrlChangePAssword
             Return
         End If
 
-        '***BF-2773
         Dim ValidationResult As Syveza.BFOnline.Library.DTO.ValidationResult = SharedSession.Session.ApiClient.ValidatePasswordComplexity(p1.Text.Trim())
         If ValidationResult.IsValid AndAlso password1 = password2 Then
             Dim MD5l As Object = SharedSession.Session.Crypto.MD5(password1.Trim())
