@@ -22,7 +22,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
     public class ToolsJobTests : SignedInTests
     {
         static CustomerAddress Address(frmCustomerInformation form) =>
-            (CustomerAddress)((PropertyGrid)form.Controls.OfType<PropertyGrid>().Single()).SelectedObject;
+            (CustomerAddress)form.Controls.OfType<PropertyGrid>().Single().SelectedObject;
 
         [Fact]
         public void CustomerInformationShowsTheCompanysAddressAndKeepsTheEdit()

@@ -220,7 +220,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             // The next start logs in by itself while its login window is being shown, then hides that window.
             var login = new LoginForm();
             login.Show();
-            var page = (CompanySelectionForm)null;
+            CompanySelectionForm page = null;
             PumpUntil(() => (page = Get<CompanySelectionForm>(login, "_frm")) != null && !login.Visible && page.Controls.OfType<PopupMessageControl>().Any());
             _pages.Add(page);
             Assert.True(TakesKeys(page), "after the login");
