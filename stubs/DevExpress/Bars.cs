@@ -633,7 +633,6 @@ namespace DevExpress.XtraTab
     public class XtraTabControl : TabControl, ISupportInitialize
     {
         XtraTabPage last;
-        readonly List<XtraTabPage> hidden = new List<XtraTabPage>();
         public XtraTabControl() { SelectedIndexChanged += (s, e) => { var now = SelectedTabPage; SelectedPageChanged?.Invoke(this, new TabPageChangedEventArgs(last, now)); last = now; }; }
         public XtraTabPage SelectedTabPage { get { return SelectedTab as XtraTabPage; } set { SelectedTab = value; } }
         public int SelectedTabPageIndex { get { return SelectedIndex; } set { SelectedIndex = value; } }

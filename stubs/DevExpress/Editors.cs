@@ -81,11 +81,6 @@ namespace DevExpress.XtraEditors
         public FormBorderEffect FormBorderEffect { get; set; }
         public Image BackgroundImageStore { get { return BackgroundImage; } set { BackgroundImage = value; } }
         public ImageLayout BackgroundImageLayoutStore { get { return BackgroundImageLayout; } set { BackgroundImageLayout = value; } }
-        protected override void OnLoad(EventArgs e)
-        {
-            if (IconOptions.Image != null && Icon == null) { }
-            base.OnLoad(e);
-        }
         /// <summary>Windows moves the focus off a control taken from its form; under Mono the focus stays on it and the
         /// form's keys (KeyPreview) go nowhere. Once the caller is done (it may show or enable the page again first),
         /// the form gives the focus to its active control, or to the first one it can select.</summary>
@@ -406,7 +401,6 @@ namespace DevExpress.XtraEditors
         protected virtual void OnShowPopup() { }
         protected virtual void OnClosePopup() { }
         public virtual void SendKey(object message, KeyPressEventArgs e) { }
-        protected override void OnEnabledChanged(EventArgs e) { base.OnEnabledChanged(e); }
         public event ButtonPressedEventHandler ButtonClick { add { properties.ButtonClick += value; } remove { properties.ButtonClick -= value; } }
         public event ButtonPressedEventHandler ButtonPressed { add { properties.ButtonPressed += value; } remove { properties.ButtonPressed -= value; } }
     }

@@ -638,7 +638,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             get
             {
                 var g = GridControl;
-                if (g == null || g.CurrentCell == null) return list != null && list.Count > 0 && g?.CurrentCell == null && g?.Rows.Count > 0 ? GridControl.InvalidRowHandle : GridControl.InvalidRowHandle;
+                if (g == null || g.CurrentCell == null) return GridControl.InvalidRowHandle;
                 return HandleOf(g.CurrentCell.RowIndex);
             }
             set
@@ -984,7 +984,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         // ----- display -----
         string DisplayText(int rowIndex, GridColumn column, object value)
         {
-            var ce = new CustomRowCellEditEventArgs(HandleOf(rowIndex), column, column.ColumnEdit);
             string text;
             var ri = column.ColumnEdit;
             if (ri is RepositoryItemLookUpEditBase) text = ri.GetDisplayText(value);

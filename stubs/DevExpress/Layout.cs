@@ -344,7 +344,7 @@ namespace DevExpress.XtraLayout
                 int dx = offset.X + x1 - i.design.Left, dy = offset.Y + y1 - i.design.Top;
                 int dw = w - i.design.Width, dh = h - i.design.Height;
                 i.now = new Rectangle(i.design.X + dx, i.design.Y + dy, w, h);
-                if (i is LayoutControlGroup g) { g.design.Size = g.design.Size; Arrange(g, new Point(dx, dy), dw, dh); }
+                if (i is LayoutControlGroup g) Arrange(g, new Point(dx, dy), dw, dh);
                 else if (i is LayoutControlItem ci && ci.Control != null && ci.Control.Parent == this)
                 {
                     var d = ci.controlDesign;

@@ -467,7 +467,3 @@ namespace DevExpress.XtraEditors.Repository
         public RepositoryItemCollection Items { get; } = new RepositoryItemCollection();
     }
 }
-
-namespace DevExpress.XtraEditors.Controls
-{
-}
