@@ -106,7 +106,6 @@ namespace DevExpress.XtraBars.Navigation
         public bool Enabled { get; set; } = true;
         public object Tag { get; set; }
         public int Height { get; set; }
-        public string Hint { get; set; }
         public AccordionControlElementCollection Elements { get; }
         public AccordionControlElement ParentElement { get; internal set; }
         public ContextItemCollection ContextButtons { get; } = new ContextItemCollection();
@@ -450,7 +449,6 @@ namespace DevExpress.XtraNavBar
         public NavElement(string caption) { this.caption = caption ?? ""; }
         public string Caption { get { return caption; } set { caption = value ?? ""; } }
         public string Name { get; set; } = "";
-        public string Hint { get; set; }
         public bool Visible { get; set; } = true;
         public object Tag { get; set; }
         public string ItemName => Name;

@@ -331,7 +331,6 @@ namespace DevExpress.XtraEditors
         protected virtual RepositoryItem CreateRepositoryItem() => new RepositoryItem();
         protected virtual Control CreateInner() => null;
         public RepositoryItem Properties => properties;
-        public virtual string EditorTypeName => GetType().Name;
         public object StyleController { get; set; }
         public UserLookAndFeel LookAndFeel => properties.LookAndFeel;
         public string ErrorText { get { return errorText; } set { errorText = value; ErrorProviderFor(this).SetError(this, value ?? ""); } }
@@ -668,7 +667,6 @@ namespace DevExpress.XtraEditors
         }
         public override string Text { get { return Combo.SelectedIndex >= 0 || Combo.DropDownStyle == ComboBoxStyle.DropDown ? Combo.Text : (EditValue == null || EditValue == DBNull.Value ? Properties.NullText ?? "" : ""); } set { } }
         public object GetSelectedDataRow() { int i = Combo.SelectedIndex; return i >= 0 && i < rows.Count ? rows[i] : null; }
-        public object GetDataSourceRowByKeyValue(object key) => rows.FirstOrDefault(r => DX.SameValue(ValueOf(r), key));
         public object GetColumnValue(string fieldName) => DX.GetValue(GetSelectedDataRow(), fieldName);
         protected override void OnShowPopup() { Combo.DroppedDown = true; }
         protected override void OnClosePopup() { Combo.DroppedDown = false; }

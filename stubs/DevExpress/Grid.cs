@@ -58,10 +58,8 @@ namespace DevExpress.XtraGrid
         public ControlNavigator EmbeddedNavigator { get; } = new ControlNavigator();
         public event KeyEventHandler ProcessGridKey;
         public ToolTipController ToolTipController { get; set; }
-        public object MenuManager { get; set; }
         public void BeginUpdate() { }
         public void EndUpdate() { }
-        public void ForceInitialize() { }
         public void BeginInit() { }
         public void EndInit() { (mainView as ColumnView)?.Bind(); }
         // A changed row is posted before the focus leaves it, and keeps the focus when the view refuses it.
@@ -161,9 +159,7 @@ namespace DevExpress.XtraGrid.Columns
         public DefaultBoolean AllowGroup { get; set; }
         public bool AllowShowHide { get; set; } = true;
         public bool ShowCaption { get; set; } = true;
-        public bool AllowIncrementalSearch { get; set; } = true;
         public DefaultBoolean AllowFilter { get; set; }
-        public bool ImmediateUpdateRowPosition { get; set; }
         public DefaultBoolean Printable { get; set; }
     }
     public class OptionsColumnFilter { public bool AllowFilter { get; set; } = true; }

@@ -209,8 +209,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool KeepGroupExpandedOnSorting { get; set; }
         public bool SmartVertScrollBar { get; set; }
         public bool AutoPopulateColumns { get; set; } = true;
-        public bool AllowIncrementalSearch { get; set; }
-        public bool ImmediateUpdateRowPosition { get; set; }
         public Utils.EditorShowMode EditorShowMode { get; set; }
         public bool AutoSelectAllInEditor { get; set; } = true;
     }
@@ -273,7 +271,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public AppearanceObject GroupRow { get; } = new AppearanceObject();
         public AppearanceObject FixedLine { get; } = new AppearanceObject();
         public AppearanceObject Empty { get; } = new AppearanceObject();
-        public AppearanceObject ViewCaption { get; } = new AppearanceObject();
     }
 
     public class RowCellStyleEventArgs : EventArgs
@@ -365,7 +362,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public DrawFocusRectStyle FocusRectStyle { get; set; }
         public BorderStyles BorderStyle { get; set; }
         public int RowHeight { get; set; } = -1;
-        public string ViewCaption { get; set; }
         public bool ActiveFilterEnabled { get; set; } = true;
         public string FindFilterText { get; private set; } = "";
         /// <summary>The open column chooser (null while it is closed).</summary>

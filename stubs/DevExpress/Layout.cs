@@ -216,7 +216,6 @@ namespace DevExpress.XtraLayout
         public List<BaseLayoutItem> HiddenItems { get; } = new List<BaseLayoutItem>();
         public AppearanceObject Appearance { get; }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
-        public object MenuManager { get; set; }
         public void BeginInit() { initialized = false; }
         public void EndInit()
         {

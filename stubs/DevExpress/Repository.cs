@@ -253,7 +253,6 @@ namespace DevExpress.XtraEditors.Repository
         internal void RaiseValidating(object sender, CancelEventArgs e) { Validating?.Invoke(sender, e); }
         internal void RaiseButtonClick(object sender, ButtonPressedEventArgs e) { ButtonClick?.Invoke(sender, e); }
         internal void RaiseButtonPressed(object sender, ButtonPressedEventArgs e) { ButtonPressed?.Invoke(sender, e); }
-        public virtual string EditorTypeName => "TextEdit";
         /// <summary>Makes an editor that uses this item as its Properties (a grid cell editor).</summary>
         public virtual BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new TextEdit());
         public virtual string GetDisplayText(object editValue) => DisplayFormat.GetDisplayText(editValue);
@@ -352,12 +351,6 @@ namespace DevExpress.XtraEditors.Repository
                     if (DX.SameValue(DX.GetValue(r, ValueMember), editValue)) return Convert.ToString(DX.GetValue(r, DisplayMember));
             return editValue == null || editValue == DBNull.Value ? NullText : Convert.ToString(editValue);
         }
-        public object GetDataSourceRowByKeyValue(object key)
-        {
-            var list = DX.ToList(DataSource);
-            if (list != null) foreach (var r in list) if (DX.SameValue(DX.GetValue(r, ValueMember), key)) return r;
-            return null;
-        }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new LookUpEdit());
     }
     public class RepositoryItemLookUpEdit : RepositoryItemLookUpEditBase
@@ -373,7 +366,6 @@ namespace DevExpress.XtraEditors.Repository
             Columns.Clear();
             foreach (PropertyDescriptor p in System.Windows.Forms.ListBindingHelper.GetListItemProperties(DataSource)) Columns.Add(new LookUpColumnInfo(p.Name, p.DisplayName));
         }
-        public void ForceInitialize() { NotifyChanged(); }
         public override BaseEdit CreateEditor() => BaseEdit.CreateFor(this, () => new LookUpEdit());
     }
     public class RepositoryItemGridLookUpEditBase : RepositoryItemLookUpEditBase

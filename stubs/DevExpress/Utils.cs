@@ -118,8 +118,6 @@ namespace DevExpress.Utils
         public ImageCollectionStreamer ImageStream { get; set; }
         public ImageList Images { get; } = new ImageList();
         public class ImageList : List<Image> { public void SetKeyName(int index, string name) { } }
-        public void AddImage(Image image) { Images.Add(image); }
-        public void AddImage(Image image, string name) { Images.Add(image); }
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -402,7 +400,6 @@ namespace DevExpress.Utils.Layout
         }
         public TablePanelEntityCollection<TablePanelRow> Rows { get; }
         public TablePanelEntityCollection<TablePanelColumn> Columns { get; }
-        public bool UseSkinIndents { get; set; }
         public bool ShowGrid { get; set; }
         public bool AlwaysScrollActiveControlIntoView { get; set; }
         /// <summary>Scrolling by the scroll bar, with DevExpress's event arguments.</summary>
@@ -462,7 +459,6 @@ namespace DevExpress.Utils.Layout
                 FlowDirection = value == StackPanelLayoutDirection.RightToLeft ? FlowDirection.RightToLeft : value == StackPanelLayoutDirection.TopDown ? FlowDirection.TopDown : value == StackPanelLayoutDirection.BottomUp ? FlowDirection.BottomUp : FlowDirection.LeftToRight;
             }
         }
-        public bool UseSkinIndents { get; set; }
         public void BeginInit() { }
         public void EndInit() { }
     }

@@ -21,16 +21,9 @@ namespace Microsoft.Web.WebView2.Core
         public Task<string> ExecuteScriptAsync(string javaScript) { return Task.FromResult("null"); }
     }
 
-    public class CoreWebView2InitializationCompletedEventArgs : EventArgs
-    {
-        public bool IsSuccess { get { return true; } }
-    }
+    public class CoreWebView2InitializationCompletedEventArgs : EventArgs { }
 
-    public class CoreWebView2NavigationCompletedEventArgs : EventArgs
-    {
-        /// <summary>Nothing is rendered, so a navigation never succeeds.</summary>
-        public bool IsSuccess { get { return false; } }
-    }
+    public class CoreWebView2NavigationCompletedEventArgs : EventArgs { }
 }
 
 namespace Microsoft.Web.WebView2.WinForms
