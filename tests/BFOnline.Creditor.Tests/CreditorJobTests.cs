@@ -46,7 +46,7 @@ namespace BFOnline.Creditor.Tests
                     var address = (TextBox)editor.Controls.Find("txtAdr1", true).Single();
                     Assert.Equal("Industrivej 4", address.Text);
                     address.Text = "Industrivej 6";
-                    typeof(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(editor, new object[] { new KeyEventArgs(Keys.Control | Keys.S) });
+                    Ui.Raise(editor, "OnKeyDown", new KeyEventArgs(Keys.Control | Keys.S));
                     edited = !editor.Visible;
                 }, () => typeof(CreditorsControl).GetMethod("gridView1_KeyDown", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(creds, new object[] { view, new KeyEventArgs(Keys.Return) }));
 

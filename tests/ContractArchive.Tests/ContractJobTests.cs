@@ -69,8 +69,7 @@ namespace ContractArchive.Tests
             Assert.Equal(new[] { "C-100 - Rengoering Nord ApS", "C-100 - Rengoering Nord ApS" }, Alarms);
 
             var grid = One<UltraGrid>();
-            typeof(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic | BindingFlags.Instance)
-                .Invoke(grid, new object[] { new DataGridViewCellEventArgs(grid.Columns["ContractNo"].Index, 0) });
+            Ui.Raise(grid, "OnCellDoubleClick", new DataGridViewCellEventArgs(grid.Columns["ContractNo"].Index, 0));
             Assert.True(Details.Visible);
             Assert.Equal("C-100", Editors[0].Text);
             var expires = Assert.IsType<UltraDateTimeEditor>(Editors[4]);

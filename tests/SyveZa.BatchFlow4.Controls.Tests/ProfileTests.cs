@@ -30,7 +30,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
 
             using (var overview = new frmOutOfOfficeUserOverview())
             {
-                var rows = ((DataGridView)typeof(frmOutOfOfficeUserOverview).GetField("_users", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(overview)).Rows.Cast<DataGridViewRow>().ToList();
+                var rows = Ui.Get<DataGridView>(overview, "_users").Rows.Cast<DataGridViewRow>().ToList();
                 var row = Assert.Single(rows);
                 Assert.Equal(new object[] { "Bo Holm", "Anna Berg" }, new[] { row.Cells[0].Value, row.Cells[1].Value });
                 Assert.True((long)row.Cells[2].Value > 0);

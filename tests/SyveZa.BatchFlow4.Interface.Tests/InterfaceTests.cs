@@ -50,11 +50,6 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             lock (api.Bodies) api.Bodies.Clear();
         }
 
-        private static T Get<T>(object owner, string field)
-        {
-            return (T)owner.GetType().GetField(field, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(owner);
-        }
-
         private static void Call(object owner, string method, params object[] args)
         {
             owner.GetType().GetMethod(method, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(owner, args);
@@ -93,7 +88,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 Call(form, "ShowChangeApiUrl");
                 var blur = form.Controls.OfType<PictureBox>().Single();
                 var dialog = form.Controls.OfType<ChangeApiUrlControl>().Single();
-                Get<TextEdit>(dialog, "txtApiUrl").Text = "http://127.0.0.1:5999/";
+                Ui.Get<TextEdit>(dialog, "txtApiUrl").Text = "http://127.0.0.1:5999/";
                 dialog.Controls.OfType<SimpleButton>().Single(b => b.Text == "OK").PerformClick();
                 Application.DoEvents();
 
@@ -102,7 +97,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 Assert.Empty(form.Controls.OfType<ChangeApiUrlControl>());
                 // The blur layer is gone for good: under Mono a removed picture box still paints.
                 Assert.True(blur.IsDisposed);
-                Assert.True(Get<Control>(form, "layoutControl1").Enabled);
+                Assert.True(Ui.Get<Control>(form, "layoutControl1").Enabled);
             }
         }
 
@@ -116,11 +111,11 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             using (var form = new LoginForm())
             {
                 form.Show();
-                Get<TextEdit>(form, "txtEmail").Text = "anna@example.com";
-                Get<TextEdit>(form, "txtPassword").Text = "secret";
+                Ui.Get<TextEdit>(form, "txtEmail").Text = "anna@example.com";
+                Ui.Get<TextEdit>(form, "txtPassword").Text = "secret";
                 Call(form, "loginButton_Click", form, EventArgs.Empty);
 
-                var lblErrorText = Get<LabelControl>(form, "lblErrorText");
+                var lblErrorText = Ui.Get<LabelControl>(form, "lblErrorText");
                 Assert.True(lblErrorText.Visible);
                 Assert.Equal(Session.Translate.GetText("INVALID_LOGIN"), lblErrorText.Text);
             }
@@ -158,7 +153,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
 
         private static List<string> ShownOrganisations(CompanySelectionForm form)
         {
-            return Get<TablePanel>(form, "tablePanel1").Controls.OfType<CompaniesContainer>().Select(x => x.companyName).ToList();
+            return Ui.Get<TablePanel>(form, "tablePanel1").Controls.OfType<CompaniesContainer>().Select(x => x.companyName).ToList();
         }
 
         [Fact]
@@ -172,10 +167,10 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 List<string> shown = ShownOrganisations(form);
                 Assert.Equal(25, shown.Count);
                 Assert.Equal("Org 30", shown[0]);
-                Assert.Equal(2, Get<TablePanel>(form, "tablePanel1").Controls.OfType<CompaniesContainer>().Single(x => x.companyName == "Org 01").companyLists.Count);
+                Assert.Equal(2, Ui.Get<TablePanel>(form, "tablePanel1").Controls.OfType<CompaniesContainer>().Single(x => x.companyName == "Org 01").companyLists.Count);
 
                 // Scrolling to the very bottom shows the next (here the last) 5 organisations.
-                var tablePanel = Get<TablePanel>(form, "tablePanel1");
+                var tablePanel = Ui.Get<TablePanel>(form, "tablePanel1");
                 var scroll = tablePanel.VerticalScroll;
                 Call(form, "tablePanel1_Scroll", tablePanel, new XtraScrollEventArgs(ScrollEventType.EndScroll, scroll.Maximum - scroll.LargeChange + 1));
                 Assert.Equal(30, ShownOrganisations(form).Count);
@@ -197,7 +192,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 CustomerInfo opened = null;
                 container.handleCompanyClicked += (s, e) => opened = e.customerInfo;
 
-                var list = Get<ImageListBoxControl>(container, "imageListBoxControl1");
+                var list = Ui.Get<ImageListBoxControl>(container, "imageListBoxControl1");
                 var click = new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0);
                 Call(list, "OnMouseEnter", EventArgs.Empty);
                 Call(list, "OnMouseDown", click);
@@ -218,8 +213,8 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 settings.initialize(null);
                 host.Controls.Add(settings);
                 host.Show();
-                var accordion = Get<DevExpress.XtraBars.Navigation.AccordionControl>(settings, "usersAccordion");
-                var search = Get<TextEdit>(Get<UsersFilter>(settings, "usersFilter1"), "txtSearch");
+                var accordion = Ui.Get<DevExpress.XtraBars.Navigation.AccordionControl>(settings, "usersAccordion");
+                var search = Ui.Get<TextEdit>(Ui.Get<UsersFilter>(settings, "usersFilter1"), "txtSearch");
 
                 search.Text = "a";
                 search.Text = "ann";
@@ -239,7 +234,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 control.initialize();
                 string code = null;
                 control.VerificationAttempt += (s, e) => code = e.verificationCode;
-                var txtCode = Get<TextEdit>(control, "txtCode");
+                var txtCode = Ui.Get<TextEdit>(control, "txtCode");
                 txtCode.Text = "123456";
 
                 PumpUntil(() => control.verificationExpireTimer == 0);
@@ -272,7 +267,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
                 Assert.Equal(flow, deputies[0].DeputyFlow);
                 Assert.Equal(Guid.Empty, deputies[0].DeputyUser);
                 Assert.Equal(Guid.Empty, deputies[1].DeputyFlow);
-                var grid = Get<DevExpress.XtraGrid.Views.Grid.GridView>(control, "gridView1");
+                var grid = Ui.Get<DevExpress.XtraGrid.Views.Grid.GridView>(control, "gridView1");
                 Assert.Equal("Approvers", grid.GetRowCellDisplayText(0, "DeputyId"));
                 // Company B has no users to offer; its deputy cell still shows.
                 Assert.NotNull(grid.GetRowCellDisplayText(1, "DeputyId"));

@@ -44,7 +44,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
         /// <summary>The code the stand-in's SMS service last texted to the number.</summary>
         string TextedCode(string phone)
         {
-            var sms = Directory.GetFiles(Path.Combine(Ui.Get<string>(_server, "_data"), "sms"), "*" + phone + ".txt").OrderBy(f => f).Last();
+            var sms = Directory.GetFiles(Path.Combine(_server.Data, "sms"), "*" + phone + ".txt").OrderBy(f => f).Last();
             return Regex.Match(File.ReadAllText(sms), @"code is (\d{6})").Groups[1].Value;
         }
 
@@ -92,7 +92,7 @@ namespace SyveZa.BatchFlow4.Interface.Tests
             Assert.Equal("A link to a new password was sent to your e-mail.", Error);
             Leave(LogIn("bo@nordlys.example", "Bo-2024!"));
 
-            var mail = File.ReadAllText(Directory.GetFiles(Path.Combine(Ui.Get<string>(_server, "_data"), "mail")).Single());
+            var mail = File.ReadAllText(Directory.GetFiles(Path.Combine(_server.Data, "mail")).Single());
             string answer;
             using (var web = new WebClient()) answer = web.DownloadString(Regex.Match(mail, @"http\S+/resetpassword/\w+").Value);
             LogIn("bo@nordlys.example", Regex.Match(answer, @"password: (\S+)").Groups[1].Value);
