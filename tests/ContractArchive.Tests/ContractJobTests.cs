@@ -113,13 +113,13 @@ namespace ContractArchive.Tests
             var focused = Control.FromHandle((IntPtr)xplat.GetMethod("GetFocus", BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null));
             var keys = (byte[])typeof(Control).Assembly.GetType("System.Windows.Forms.X11Keyboard").GetField("key_state_table", BindingFlags.NonPublic | BindingFlags.Instance)
                 .GetValue(typeof(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null));
-            keys[0x11] = (byte)((key & Keys.Control) != 0 ? 0x80 : 0);
+            keys[(int)Keys.ControlKey] = (byte)((key & Keys.Control) != 0 ? 0x80 : 0);
             try
             {
                 var m = Message.Create(focused.Handle, 0x100, (IntPtr)(int)(key & Keys.KeyCode), IntPtr.Zero);
                 if (!focused.PreProcessMessage(ref m)) typeof(Control).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(focused, new object[] { m });
             }
-            finally { keys[0x11] = 0; }
+            finally { keys[(int)Keys.ControlKey] = 0; }
             Application.DoEvents();
         }
 

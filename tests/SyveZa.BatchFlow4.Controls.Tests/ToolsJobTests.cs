@@ -105,7 +105,7 @@ namespace SyveZa.BatchFlow4.Controls.Tests
                 AnsweringOk(() => Ui.Get<ToolStripButton>(payments, "btnCancelSelected").PerformClick());
                 Assert.Empty(grid.Rows);
             }
-            Assert.Equal(4, FlowStatus(1005));
+            Assert.Equal((int)Syveza.FlowStatus.FlowAccepted, FlowStatus(1005));
             Assert.False(_session.ApiClient.DeletePayment(Invoice(1005)));
         }
 

@@ -130,8 +130,8 @@ namespace Syveza.BFOnline.Controls.DocumentList.Tests
         public void ANewAccountingStatusIsWrittenIntoTheDocumentsRow()
         {
             S.Invoices.FireOnAccountingStatusChanged(ItemAccountingStatus.Equals, B);
-            Assert.Equal(2, Row(B).Cells["AccountingStatus"].Value);
-            Assert.Equal(0, Row(A).Cells["AccountingStatus"].Value);
+            Assert.Equal((int)ItemAccountingStatus.Equals, Row(B).Cells["AccountingStatus"].Value);
+            Assert.Equal((int)ItemAccountingStatus.None, Row(A).Cells["AccountingStatus"].Value);
         }
 
         [Fact]

@@ -90,11 +90,11 @@ Partial Public Class ListJobTests
         Dim keys = CType(GetType(Control).Assembly.GetType("System.Windows.Forms.X11Keyboard").GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(
             GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)), Byte())
         Dim cell = grid.GetCellDisplayRectangle(1, Row(docId).Index, False)
-        keys(&H11) = &H80
+        keys(Windows.Forms.Keys.ControlKey) = &H80
         Try
             GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 2, cell.Y + 2, 0)})
         Finally
-            keys(&H11) = 0
+            keys(Windows.Forms.Keys.ControlKey) = 0
         End Try
         Application.DoEvents()
     End Sub
