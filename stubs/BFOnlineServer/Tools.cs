@@ -14,7 +14,7 @@ namespace BFOnlineServer;
 
 static class Tools
 {
-    /// <summary>Answers a Pleo upload or the support-program download; false for any other path.</summary>
+    /// <summary>Answers an INFORMATION_SCHEMA query, a Pleo upload or the support-program download; false for any other request.</summary>
     public static async Task<bool> TryAnswer(HttpContext ctx, string path, Dictionary<string, object> values, Store store, string serial)
     {
         if (serial != null && path.Equals("api/Document/ExecuteDB", StringComparison.OrdinalIgnoreCase) && InformationSchema(values) is string sql)

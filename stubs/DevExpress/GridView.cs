@@ -713,7 +713,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public void BestFitColumns(bool all) { BestFitColumns(); }
         public void ExpandAllGroups() { }
         public void CollapseAllGroups() { }
-        /// <summary>Keeps the rows whose shown text contains the given text (DataTable sources).</summary>
         /// <summary>
         /// Keeps the rows in which one of the find columns (OptionsFind.FindFilterColumns, "*" for
         /// all shown columns) contains the text, ignoring case.
