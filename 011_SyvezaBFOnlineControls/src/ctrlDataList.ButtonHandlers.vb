@@ -226,7 +226,7 @@ Partial Public Class ctrlDataList
 		Cursor = Cursors.WaitCursor
 
 		Try
-			Dim _insertId As Guid = CType(CType(session.Invoices.currentRow, DataRow)("Id"), Guid)
+			Dim _insertId As Guid = CType(session.Invoices.currentRow("Id"), Guid)
 			Dim _flowReplies As DataSet = session.Flow.GetFlowReplies(session.Flow.GetFlowIdByItemId(_insertId))
 			For Each _flowReply As DataRow In _flowReplies.Tables(0).Rows
 				Dim _replyUser As Syveza.Entities.User = session.Users.GetByLoginOld(_flowReply("replyname").ToString)
@@ -251,7 +251,7 @@ Partial Public Class ctrlDataList
 	End Function
 
 	Private Sub AssignToUserClick(sender As Object, e As EventArgs)
-		Dim _insertId As Guid = CType(CType(session.Invoices.currentRow, DataRow)("Id"), Guid)
+		Dim _insertId As Guid = CType(session.Invoices.currentRow("Id"), Guid)
 		Dim _button As ToolStripItem = CType(sender, ToolStripItem)
 		Dim _user As Syveza.Entities.User = CType(_button.Tag, Syveza.Entities.User)
 		session.Flow.FlowTo(_user.login, _insertId, FlowToUserMethod.RemoveMe)
@@ -369,7 +369,7 @@ Partial Public Class ctrlDataList
 
 	Private Sub loadFlowToUserDialog()
 		If session.Invoices.currentRow Is Nothing Then Exit Sub
-		Dim insertId As Guid = CType(CType(session.Invoices.currentRow, DataRow)("Id"), Guid)
+		Dim insertId As Guid = CType(session.Invoices.currentRow("Id"), Guid)
 
 		Dim flowToUserForm As FrmFlowToUser = New FrmFlowToUser
 		flowToUserForm.Initialize()
@@ -408,7 +408,7 @@ Partial Public Class ctrlDataList
 
 	Private Async Sub btnMatch_Click(sender As Object, e As EventArgs) Handles btnMatch.Click
 		Dim view As New frmMatchView
-		If CStr(session.Invoices.CurrentRow("DocumentType").ToString()) = "6" Then
+		If session.Invoices.CurrentRow("DocumentType").ToString() = "6" Then
 			Await view.Initialize("salesorder")
 		Else
 			Await view.Initialize(Nothing)

@@ -41,7 +41,7 @@ Public Class ctrlDeclineNote
         End If
 
         ' The OK button starts disabled, so without this call it stays disabled until the first
-        ' keystroke, even outside resend mode.
+        ' keystroke, even where the note is optional.
         Recheck()
     End Sub
 
