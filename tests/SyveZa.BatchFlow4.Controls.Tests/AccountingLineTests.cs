@@ -131,6 +131,20 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void ALineIsEditedInColumnsThatHaveNoDefaultValueOrFormat()
+        {
+            foreach (var column in Ui.Get<System.Collections.Generic.List<Column>>(_lines, "_columnList"))
+            {
+                column.DefaultValue = null;
+                column.Formating = null;
+            }
+            View.FocusedRowHandle = 0;
+            Type("text", "Rent");
+            _lines.TrySave(false);
+            Assert.Equal("Rent", Assert.Single(SavedLines())["text"]);
+        }
+
+        [Fact]
         public void TextHiddenFromItsHeaderMenuIsStoredHiddenAndTheColumnChooserShowsItAgain()
         {
             // Hide is not offered on a mandatory column nor on the captionless delete column; a right-click sorts nothing.

@@ -365,14 +365,23 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
         private void ListLoadThread(object data)
         {
             ThreadingClass tClass = (ThreadingClass)data;
+            Thread ownThread = Thread.CurrentThread;
             DataSet customData = _session.ApiClient.GetCustomComboData(tClass.ItemId, tClass.ListName, tClass.Column.ColumnName);
-            if (customData != null && customData.Tables.Count > 0)
-            {
-                // The DataSource is assigned from the worker thread.
-                tClass.ListItem.DataSource = customData.Tables[0];
-            }
 
-            _currentThreads.Remove(tClass.Column.ColumnName);
+            // The DataSource and the thread list are updated on the UI thread.
+            System.Windows.Forms.MethodInvoker finish = () =>
+            {
+                if (customData != null && customData.Tables.Count > 0)
+                {
+                    tClass.ListItem.DataSource = customData.Tables[0];
+                }
+
+                Thread registered;
+                if (_currentThreads.TryGetValue(tClass.Column.ColumnName, out registered) && registered == ownThread)
+                    _currentThreads.Remove(tClass.Column.ColumnName);
+            };
+
+            if (this.InvokeRequired) this.BeginInvoke(finish); else finish();
         }
 
         private void RemoveCurrentThreads()
@@ -1132,6 +1141,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
             catch (Exception ex)
             {
                 string test = ex.Message;
+                MessageBox.Show(ex.Message, _session.Translate.GetText("ERROR"), MessageBoxButtons.OK, MessageBoxIcon.Error);
             }
         }
 
@@ -1153,7 +1163,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
             // defaulting to "N2", so 1234.5 opens as "1,234.50" in an English culture.
             if (col.ColumnType == 1 && view.ActiveEditor.EditValue != null && view.ActiveEditor.EditValue != DBNull.Value)
             {
-                if (col.Formating.Length == 0)
+                if (string.IsNullOrEmpty(col.Formating))
                     view.ActiveEditor.EditValue = ((decimal)view.ActiveEditor.EditValue).ToString("N2");
                 else
                     view.ActiveEditor.EditValue = ((decimal)view.ActiveEditor.EditValue).ToString(col.Formating);
@@ -1166,7 +1176,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
 
             // Defaults are only filled in on the new item row, and only when the editor is still
             // empty. Existing rows are never overwritten.
-            if (col.DefaultValue.Length > 0)
+            if (!string.IsNullOrEmpty(col.DefaultValue))
             {
                 if (view.FocusedRowHandle == DevExpress.XtraGrid.GridControl.NewItemRowHandle)
                 {
@@ -2118,8 +2128,6 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
             }
             set
             {
-                _hasMatchedLines = false;
-
                 if (value != Guid.Empty && _session != null)
                 {
                     _documentIsLocked = _session.Invoices.IsDocumentLocked();
@@ -2127,6 +2135,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
 
                 if (_currentItem != value)
                 {
+                    _hasMatchedLines = false;
                     _hasAttachmentCache.Clear();
                     _currentItem = value;
                     if (_session != null)
