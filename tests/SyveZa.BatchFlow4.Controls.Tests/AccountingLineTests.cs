@@ -131,6 +131,25 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void ATemplateSavedUnderTheNameOfAnotherIsMergedIntoItOnYes()
+        {
+            var kontering = _session.ApiClient.GetListProfileByName("Kontering");
+            var kept = _session.ApiClient.CustomList_Template_Add(new TemplateHeader { Name = "Kontorland", IsPublic = true, Profile = kontering.Id, VendorNo = "5001" }, Invoice);
+            var edited = _session.ApiClient.CustomList_Template_Add(new TemplateHeader { Name = "kontorland", IsPublic = true, Profile = kontering.Id, VendorNo = "5001" }, Invoice);
+            using (var editor = new frmEditCustomlistTemplate(edited))
+            {
+                editor.Show();
+                Application.DoEvents();
+                Answer(DialogResult.Yes);
+                Ui.Get<SimpleButton>(Ui.Get<ctrlEditTemplate>(editor, "_editTemplate"), "btnClose").PerformClick();
+            }
+
+            // The edited template's line joins the other's, and the edited one is gone.
+            Assert.Equal(kept.Id, Assert.Single(_session.ApiClient.CustomList_Template_GetByVendor("5001", kontering.Id)).Id);
+            Assert.Equal(2, _session.ApiClient.GetCustomListLines(kept.Id, "Kontering").Tables[0].Rows.Count);
+        }
+
+        [Fact]
         public void ALineIsEditedInColumnsThatHaveNoDefaultValueOrFormat()
         {
             foreach (var column in Ui.Get<System.Collections.Generic.List<Column>>(_lines, "_columnList"))

@@ -64,11 +64,11 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
             {
                 DialogResult dialogResult = MessageBox.Show(Syveza.SharedSession.Session.Translate.GetText("CUSTOMLIST_TEMPLATE_CREATE_DUBLICATE_MESSAGE"), Syveza.SharedSession.Session.Translate.GetText("CUSTOMLIST_TEMPLATE_CREATE_DUBLICATE_CAPTION"), MessageBoxButtons.YesNo);
                 // Yes adds the lines of the edited template to the existing one, then deletes the
-                // existing one by its id. No deletes the edited template and result stays false.
+                // edited one by its id. No deletes the edited template and result stays false.
                 if (dialogResult == DialogResult.Yes)
                 {
                     result = Syveza.SharedSession.Session.ApiClient.CustomList_Template_Add(duplicatTemplate, createTemplate1.Template.Id) != null;
-                    Syveza.SharedSession.Session.ApiClient.CustomList_Template_Delete(duplicatTemplate.Id);
+                    Syveza.SharedSession.Session.ApiClient.CustomList_Template_Delete(createTemplate1.Template.Id);
                 }
                 else
                 {
