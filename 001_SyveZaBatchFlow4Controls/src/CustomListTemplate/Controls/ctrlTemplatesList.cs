@@ -274,8 +274,10 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
             if (lastGroupRow != int.MinValue)
             {
                 // Every child of a template group belongs to the same template, so the first
-                // child's itemid identifies the group.
+                // child's itemid identifies the group; nested group rows are descended to their first data row.
                 int firstItem = gridView1.GetChildRowHandle(lastGroupRow, 0);
+                while (gridView1.IsGroupRow(firstItem))
+                    firstItem = gridView1.GetChildRowHandle(firstItem, 0);
                 object val = gridView1.GetRowCellValue(firstItem, "itemid");
                 return new Guid(val.ToString());
 
@@ -316,6 +318,8 @@ namespace SyveZa.BatchFlow4.Controls.CustomListTemplate.Controls
             if (lastGroupRow != int.MinValue)
             {
                 int firstItem = gridView1.GetChildRowHandle(lastGroupRow, 0);
+                while (gridView1.IsGroupRow(firstItem))
+                    firstItem = gridView1.GetChildRowHandle(firstItem, 0);
                 object val = gridView1.GetRowCellValue(firstItem, "itemid");
                 return new Guid(val.ToString());
             }
