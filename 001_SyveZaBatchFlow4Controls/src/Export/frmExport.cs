@@ -523,9 +523,9 @@ public partial class frmExport: System.Windows.Forms.Form
           }
           break;
         default:
-          // Invoke is used because this runs on the worker thread and the message box must belong
-          // to the UI thread. The worker waits until the user dismisses it.
-          Invoke(new Action(() =>
+          // BeginInvoke is used because this runs on the worker thread and the message box must belong
+          // to the UI thread. The worker does not wait, as the UI thread may be blocked in Join.
+          BeginInvoke(new Action(() =>
           {
             MessageBox.Show(string.Format(CultureInfo.CurrentCulture, Session.Translate.GetText("UNKNOWN_FILEFORMAT"),
               Document.OrgFilename), Session.Configuration.SystemName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
@@ -537,7 +537,7 @@ public partial class frmExport: System.Windows.Forms.Form
     }
     catch (Exception)
     {
-      Invoke(new Action(() =>
+      BeginInvoke(new Action(() =>
       {
         MessageBox.Show(string.Format(Session.Translate.GetText("FAILED_TO_CONVERT_FILE"),
           Document.OrgFilename), Session.Configuration.SystemName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
@@ -589,7 +589,7 @@ public partial class frmExport: System.Windows.Forms.Form
 
             // Images wider than tall get a landscape A4 page.
             if (i.PhysicalDimension.Width > i.PhysicalDimension.Height)
-              p = pd2.Pages.Add(PdfPageSize.A4, new PdfMargins(0), PdfPageRotateAngle.RotateAngle180, PdfPageOrientation.Landscape);
+              p = pd2.Pages.Add(PdfPageSize.A4, new PdfMargins(0), PdfPageRotateAngle.RotateAngle0, PdfPageOrientation.Landscape);
             else
               p = pd2.Pages.Add(PdfPageSize.A4, new PdfMargins(0));
 
