@@ -92,7 +92,7 @@ namespace SyveZa.BatchFlow4.Controls.Flow
             if (e.QuerySuggestions.Result.Count == 1)
             {
                 PopupLookUpEditForm f = s.GetPopupEditForm();
-                f.SelectedIndex = 1;
+                f.SelectedIndex = 0;
             }
         }
 
