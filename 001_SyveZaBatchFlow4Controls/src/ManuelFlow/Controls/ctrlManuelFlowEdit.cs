@@ -56,7 +56,7 @@ namespace SyveZa.BatchFlow4.Controls.ManuelFlow.Controls
             if (e.QuerySuggestions.Result.Count == 1)
             {
                 var popupEditForm = editor.GetPopupEditForm();
-                popupEditForm.SelectedIndex = 1;
+                popupEditForm.SelectedIndex = 0;
             }
         }
 
