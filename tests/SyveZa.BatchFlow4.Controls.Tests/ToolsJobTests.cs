@@ -136,6 +136,18 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void NovemberFirstAdministrationOpensForACompanyWithNoLedgerAccountsYet()
+        {
+            _session.Invoices.ExecuteSQL("DELETE FROM Accounts");
+            using (var form = new frmNovemberFirstAdministration())
+            {
+                form.Show();
+                var admin = form.Controls.OfType<ctrlNovemberFirstAdministration>().Single();
+                Assert.Empty(Ui.Get<UltraCombo>(admin, "cboAccount").Items);
+            }
+        }
+
+        [Fact]
         public void NovemberFirstAdministrationStoresThePaymentFlowAndReadsItBack()
         {
             string[] approvers;

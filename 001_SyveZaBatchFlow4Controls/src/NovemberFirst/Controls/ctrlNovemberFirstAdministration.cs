@@ -86,9 +86,9 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
             {
                 DataTable t = ds.Tables[0];
 
-                // _accounts keeps its empty table unless the procedure returns at least one column
-                // and one row, so the combos always get a non-null source.
-                if (t != null && t.Columns.Count > 0 && t.Rows.Count > 0)
+                // _accounts keeps its empty table unless the procedure returns at least one column,
+                // so the combos always get a non-null source.
+                if (t != null && t.Columns.Count > 0)
                 {
                     _accounts = t;
                 }
@@ -338,7 +338,7 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
             }
             catch
             {
-
+                throw;
             }
         }
 
