@@ -310,7 +310,8 @@ namespace ContractArchive
         private void dg_DoubleClickRow(object sender, DoubleClickRowEventArgs e)
         {
 
-            System.Data.DataRowView drv = (System.Data.DataRowView)e.Row.ListObject;
+            System.Data.DataRowView drv = e.Row.ListObject as System.Data.DataRowView;
+            if (drv == null) return;
             OnShowContractItem(drv["id"].AsGuid());
             
         }
