@@ -133,6 +133,13 @@ namespace SyveZa.BatchFlow.View.Accounting
 
   public class DefValueGetter
   {
+      private static string MatchingPattern(string Value)
+      {
+          foreach (string Pattern in new[] { @"(?i)\$NewId\$", @"(?i)\$Now\$", @"(?i)\$User\$" })
+              if (Regex.IsMatch(Value, Pattern)) return Pattern;
+          return null;
+      }
+
       public string getDefValue(string Value, Syveza.Session session, Guid DataID)
       {
           string replaced;
@@ -140,7 +147,7 @@ namespace SyveZa.BatchFlow.View.Accounting
           {
               if (Value.Contains("$"))
               {
-                  switch(Value)
+                  switch(MatchingPattern(Value))
                   {
                       case @"(?i)\$NewId\$":
                           replaced = Regex.Replace(Value, @"(?i)\$NewId\$", Match => Guid.NewGuid().ToString());
@@ -161,7 +168,7 @@ namespace SyveZa.BatchFlow.View.Accounting
                                   {
                                       if (d.Tables[0].Rows.Count > 0)
                                       {
-                                          return d.Tables[0].Rows[0].Field<string>(Match.Groups["Name"].Value).ToString();
+                                          return d.Tables[0].Rows[0].Field<string>(Match.Groups["Name"].Value)?.ToString() ?? "";
                                       }
                                   }
                               } return "";
