@@ -22,6 +22,7 @@ namespace BFOnline.AccountingTemplate.Library
         private DataSet _ds;
         private bool _itemsHasChanged = true;
         private DataSet _dsItems;
+        private bool _dsItemsSearchMode;
         private Session _session = null;
 
 
@@ -498,11 +499,11 @@ namespace BFOnline.AccountingTemplate.Library
 
         /// <summary>
         /// Returns the cached dataset until a load, save or delete marks the list as changed. The
-        /// cached copy is returned whatever searchMode is requested.
+        /// cached copy is returned only when it was built for the same searchMode.
         /// </summary>
         public DataSet ItemsAsDataset(bool searchMode)
         {
-            if (!_itemsHasChanged)
+            if (!_itemsHasChanged && _dsItemsSearchMode == searchMode)
                 return _dsItems;
 
             if (_items == null)
@@ -541,6 +542,7 @@ namespace BFOnline.AccountingTemplate.Library
             }
 
             _dsItems = dsReturn;
+            _dsItemsSearchMode = searchMode;
             _itemsHasChanged = false;
             return dsReturn;
         }
