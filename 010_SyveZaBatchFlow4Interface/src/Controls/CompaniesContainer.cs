@@ -638,6 +638,8 @@ namespace SyveZa.BatchFlow4.Interface.Controls
             ContextItem contextItem = imageListBoxControl.ContextButtons.Where(x => x.Name.ToLower() == "quickAccessContextButton".ToLower()).FirstOrDefault();
 
             CustomerInfo customerInfo = _selectedCustomer;
+            if (customerInfo == null)
+                return;
 
             // The quick access button is held in an update while its customer changes, and redrawn
             // on EndUpdate.
