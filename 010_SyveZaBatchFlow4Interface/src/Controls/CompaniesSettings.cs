@@ -102,18 +102,22 @@ namespace SyveZa.BatchFlow4.Interface.Controls {
 
         private void accordionControl1_ElementClick(object sender, DevExpress.XtraBars.Navigation.ElementClickEventArgs e) {
             var element = e.Element;
+            int othersHeight = 0;
+            foreach (AccordionControlElement other in companiesAccordion.Elements) {
+                if (other != element && other.Expanded) othersHeight += other.ContentContainer.Height;
+            }
 
             // Expanded still holds the state from before this click, so a collapsed element is
             // being opened and the panel grows by its content height.
             if (!element.Expanded) {
                 var container = element.ContentContainer;
-                // A width of -1 is passed straight to Size, so only the height is meant to change
+                // The current width is kept, so only the height is meant to change
                 // here.
-                this.Size = new Size(-1, this.MinimumSize.Height + container.Height);
+                this.Size = new Size(this.Width, this.MinimumSize.Height + othersHeight + container.Height);
             } else {
-                // Collapsing returns to the height with every row closed, since only one opened
-                // entry is ever allowed for.
-                this.Size = new Size(-1, this.MinimumSize.Height);
+                // Collapsing returns to the height with this row closed, keeping any other opened
+                // entries.
+                this.Size = new Size(this.Width, this.MinimumSize.Height + othersHeight);
             }
         }
     }
