@@ -113,7 +113,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls.Messages
             var height = (int)Math.Ceiling(strSize.Height) + lineHeights;
 
             if (height > messageBodyLabel.MinSize.Height) {
-                messageBodyLabel.MinSize = new Size(messageBodyLabel.MinSize.Width, messageBodyLabel.MinSize.Height + height);
+                messageBodyLabel.MinSize = new Size(messageBodyLabel.MinSize.Width, height);
             }
         }
 
