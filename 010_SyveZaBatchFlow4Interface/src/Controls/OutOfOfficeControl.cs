@@ -250,7 +250,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 				}
 
 				// _repItems is keyed by company only, so a cached item is used whatever type the
-				// row now has. CellValueChanging removes the entry when the type changes so that
+				// row now has. The entry is removed when a type change is committed so that
 				// it is rebuilt.
 				if (_repItems.ContainsKey( companyId ))
 				{
@@ -592,7 +592,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 			this.gridView1.ShownEditor += new EventHandler( this.gridView1_ShownEditor );
 			this.gridView1.ColumnChanged += new EventHandler( this.gridView1_ColumnChanged );
 			this.gridView1.CellValueChanged += new CellValueChangedEventHandler( this.gridView1_CellValueChanged );
-			this.gridView1.CellValueChanging += new CellValueChangedEventHandler( this.gridView1_CellValueChanging );
+			this.gridView1.CellValueChanged += new CellValueChangedEventHandler( this.gridView1_CellValueChanging );
 			this.gridView1.CustomColumnDisplayText += new CustomColumnDisplayTextEventHandler( this.gridView1_CustomColumnDisplayText );
 			this.gridView1.ValidatingEditor += new BaseContainerValidateEditorEventHandler( this.gridView1_ValidatingEditor );
 			// 
