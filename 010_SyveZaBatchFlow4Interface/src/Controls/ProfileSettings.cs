@@ -351,7 +351,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
                 // reaches the change call.
                 if (newpass != confirmpass)
                 {                
-                    frmDialog.OpenDialog(Session.Translate.GetText("ERROR"), Session.Translate.GetText("PWD_IDENTICAL"), null, null);
+                    frmDialog?.OpenDialog(Session.Translate.GetText("ERROR"), Session.Translate.GetText("PWD_IDENTICAL"), null, null);
                 }  
                 else
                 {
@@ -366,18 +366,18 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 
                         if (result)
                         {
-                            frmDialog.OpenDialog(Session.Translate.GetText("SUCCESS"), Session.Translate.GetText("BATCHWEB_LBL_CHANGEPWD_CHANGED"), null, null);
+                            frmDialog?.OpenDialog(Session.Translate.GetText("SUCCESS"), Session.Translate.GetText("BATCHWEB_LBL_CHANGEPWD_CHANGED"), null, null);
                         }
                         else
                         {
-                            frmDialog.OpenDialog(Session.Translate.GetText("ERROR"), Session.Translate.GetText("BATCHWEB_LBL_CHANGEPWD_NOT_CHANGED"), null, null);
+                            frmDialog?.OpenDialog(Session.Translate.GetText("ERROR"), Session.Translate.GetText("BATCHWEB_LBL_CHANGEPWD_NOT_CHANGED"), null, null);
                         }
                     }
                     else
                     {
                         // The server's validation messages become the dialog title, and the
                         // weak-password text becomes the body.
-                        frmDialog.OpenDialog(Session.Translate.GetPasswordValidationText(passwordValidation.ValidationMessages as System.Collections.Generic.List<string>), Session.Translate.GetText("PWD_WEAK"), null, null);
+                        frmDialog?.OpenDialog(Session.Translate.GetPasswordValidationText(passwordValidation.ValidationMessages as System.Collections.Generic.List<string>), Session.Translate.GetText("PWD_WEAK"), null, null);
                     }
                 }
 
@@ -385,7 +385,7 @@ namespace SyveZa.BatchFlow4.Interface.Controls
             }
             else
             {
-                frmDialog.OpenDialog(Session.Translate.GetText("WARNING"), Session.Translate.GetText("BATCHWEB_LBL_NEW_PASSWORD_NOT_EMPTY"), null, null);
+                frmDialog?.OpenDialog(Session.Translate.GetText("WARNING"), Session.Translate.GetText("BATCHWEB_LBL_NEW_PASSWORD_NOT_EMPTY"), null, null);
             }
 
         }
