@@ -60,11 +60,12 @@ namespace SyveZa.BFOnline.AccountingTemplate
 
         /// <summary>
         /// Loads the template by id and locks the linked booking template box so it can only be set
-        /// through the search button. The handler is added on each call, and every added handler
+        /// through the search button. The handler is registered once per control, and it
         /// refreshes the captions when the language changes.
         /// </summary>
         public void Initialize(System.Guid Id)
         {
+            Session.Translate.onLanguageChanged -= Translate_onLanguageChanged;
             Session.Translate.onLanguageChanged += Translate_onLanguageChanged;
             Initialize(_accClass.Item(Id));
             txtAccTemplate.ReadOnly = true;
@@ -73,6 +74,16 @@ namespace SyveZa.BFOnline.AccountingTemplate
         void Translate_onLanguageChanged()
         {
             this.setCaptions();
+        }
+        private static List<Control> allControls(Control parent)
+        {
+            List<Control> list = new List<Control>();
+            foreach (Control c in parent.Controls)
+            {
+                list.Add(c);
+                list.AddRange(allControls(c));
+            }
+            return list;
         }
         private void fireOnClose(bool Save)
         {
@@ -274,7 +285,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
                     return true;
                 else if (templ.FlowProfileId != cboFlow.SelectedId)
                     return true;
-                else if (templ.StartDate != udtStartDate.DateTime)
+                else if ((templ.StartDate == DateTime.MinValue ? udtStartDate.MinDate : templ.StartDate) != udtStartDate.DateTime)
                     return true;
                 else if (EndDateChanged() == true)
                     return true;
@@ -341,10 +352,12 @@ namespace SyveZa.BFOnline.AccountingTemplate
             templ.IsPrivate = cbIsPrivate.Checked;
             templ.IsOnlyLineCopy = cbOnlyLineCopy.Checked;
             templ.Active = cbActive.Checked;
-            // With no Tag, the stored AccountingTemplateId is left as it was. Clearing the box
-            // alone therefore does not unlink the booking template.
+            // With no Tag, the stored AccountingTemplateId is cleared, which unlinks the booking
+            // template.
             if (txtAccTemplate.Tag != null)
                 templ.AccountingTemplateId = ((TemplateHeader)txtAccTemplate.Tag).Id;
+            else
+                templ.AccountingTemplateId = Guid.Empty;
             _accClass.Save(templ);
             _accClass.GetAccountingTemplates(CollectionLoadOption.ForceReload);
             _accClass.OnTemplateChanged(templ.id);
@@ -382,18 +395,18 @@ namespace SyveZa.BFOnline.AccountingTemplate
 
 
             // When this flag is off, the OK button is hidden, and text boxes inside group boxes
-            // directly under the control are made read-only and coloured.
+            // anywhere in the control are made read-only and coloured.
             bool show = Session.Configuration.VisibleButtons.btnEditCreditor;
 
 
             this.btnOK.Visible = show;
 
             this.TabInvoices.Text = Session.Translate.GetText("INVOICES");
-            foreach (Control c in this.Controls)
+            foreach (Control c in allControls(this))
             {
                 if (c.GetType().ToString().ToLower().EndsWith("groupbox"))
                 {
-                    foreach (Control c1 in c.Controls)
+                    foreach (Control c1 in allControls(c))
                     {
                         if (c1.GetType().ToString().ToLower().EndsWith("textbox"))
                         {
@@ -586,6 +599,9 @@ namespace SyveZa.BFOnline.AccountingTemplate
         /// </summary>
         private void txtCredNo_Leave(object sender, EventArgs e)
         {
+            if (!txtCredNo.Modified)
+                return;
+            txtCredNo.Modified = false;
             CreditorInfo cre = _credLib.GetByNumber(txtCredNo.Text);
             SetCreditor(cre);
         }
@@ -731,6 +747,8 @@ namespace SyveZa.BFOnline.AccountingTemplate
             {
                 components.Dispose();
             }
+            if (disposing)
+                Session.Translate.onLanguageChanged -= Translate_onLanguageChanged;
             base.Dispose(disposing);
         }
 

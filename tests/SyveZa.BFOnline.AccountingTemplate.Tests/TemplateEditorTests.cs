@@ -47,6 +47,28 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
         }
 
         [Fact]
+        public void TheBookingTemplateStaysWhileTheCreditorStaysAndIsUnlinkedWhenAnotherIsChosen()
+        {
+            var kontering = _session.ApiClient.GetListProfileByName("Kontering");
+            var lines = _session.ApiClient.CustomList_Template_Add(new Syveza.BFOnline.Library.DTO.CustomList.TemplateHeader { Name = "Kontorland lines", IsPublic = true, Profile = kontering.Id, VendorNo = "5001" },
+                new Guid("88888888-0000-0000-0000-000000001001"));
+            new AccountingTemplatesClass(_session, false).Save(new AccountingTemplateEntity(ref _session) { Name = "Office", CreditorNumber = "5001", CreditorName = "Kontorland A/S", Active = true, AccountingTemplateId = lines.Id });
+            var form = new frmAccountingTemplate();
+            form.Initialize(Assert.Single(new AccountingTemplatesClass(_session, false).Items()));
+            form.Show();
+            var control = Get<ctrlAccountingTemplate>(form, "ctlAccTemplate");
+
+            // Passing through the creditor number unchanged keeps the booking template.
+            Raise(Get<TextBox>(control, "txtCredNo"), "OnLeave", EventArgs.Empty);
+            Assert.Equal("Kontorland lines", Get<DevExpress.XtraEditors.TextEdit>(control, "txtAccTemplate").Text);
+            Assert.False(control.ChangesMade());
+
+            control.SetCreditor(new global::BFOnline.Creditor.Creditors(_session).GetByNumber("5002"));
+            Raise(form, "OnKeyDown", new KeyEventArgs(Keys.Control | Keys.S));
+            Assert.Equal(Guid.Empty, Assert.Single(new AccountingTemplatesClass(_session, false).Items()).AccountingTemplateId);
+        }
+
+        [Fact]
         public void TheInvoicesTabOfATemplateListsTheInvoicesThatUseIt()
         {
             Store("Paper", "5003", true, -1, 1);
