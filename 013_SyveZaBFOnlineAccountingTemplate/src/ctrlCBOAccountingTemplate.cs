@@ -284,7 +284,10 @@ namespace SyveZa.BFOnline.AccountingTemplate
                 selectedTemplate = form.SelectedTemplate;
             if (selectedTemplate != null)
             {
+                AccountingTemplateEntity previous = _SelectedItem;
                 SetTemplateSelectedById(selectedTemplate.id);
+                if (!object.Equals(previous, _SelectedItem))
+                    OnSelectedChanged(_SelectedItem);
             }
         }
 

@@ -118,5 +118,29 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
             Assert.Equal(new[] { "", "Rent" }, combo.CboTemplate.Items.Cast<Infragistics.Win.ValueListItem>().Select(i => ((AccountingTemplateEntity)i.DataValue).Name));
             Assert.Equal(Guid.Empty, combo.SelectedId);
         }
+
+        [Fact]
+        public void ATemplateChosenInTheSearchListIsHandedOnByTheCombo()
+        {
+            Store("Rent", "5001", true, -1, 1);
+            _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(new Guid("88888888-0000-0000-0000-000000001004"));
+            using (var form = new Form())
+            {
+                var combo = new ctrlCBOAccountingTemplate();
+                form.Controls.Add(combo);
+                combo.Initialize();
+                combo.LoadTemplates(Syveza.Enumerations.CollectionLoadOption.ForceReload);
+                combo.ShowButtons = true;   // as the invoice's template field shows them
+                form.Show();
+                string chosen = null;
+                combo.SelectedChanged += item => chosen = item.Name;
+
+                Answer<frmAccountingTemplates>(search => typeof(ctrlAccountingTemplates).GetMethod("gridView1_KeyDown", BindingFlags.NonPublic | BindingFlags.Instance)
+                    .Invoke(search.templates, new object[] { Get<DevExpress.XtraGrid.Views.Grid.GridView>(search.templates, "gridView1"), new KeyEventArgs(Keys.Return) }),
+                    () => combo.btnTemplate.PerformClick());
+                Assert.Equal("Rent", chosen);
+                Assert.Equal("Rent", combo.SelectedItem.Name);
+            }
+        }
     }
 }
