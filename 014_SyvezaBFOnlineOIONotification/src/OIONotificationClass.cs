@@ -652,8 +652,7 @@ namespace Syveza.BFOnline.OIONotification
                     {
                         parameters = new List<QueryParameter>();
                         parameters.Add(new QueryParameter("@id", DbType.Guid, th.Id));
-                        // The lines are always read from the server, even when the header came
-                        // from the local database.
+                        // The lines are read from the server, where the header was found.
                         ds = _session.Invoices.ExecuteServerSp("p_Templates_GetConfigLines", parameters);
                         if ((ds == null) || (ds.Tables.Count == 0) || (ds.Tables[0].Rows.Count == 0))
                         {
@@ -673,10 +672,12 @@ namespace Syveza.BFOnline.OIONotification
                 {
                     parameters = new List<QueryParameter>();
                     parameters.Add(new QueryParameter("@id", DbType.Guid, th.Id));
-                    ds = _session.Invoices.ExecuteServerSp("p_Templates_GetConfigLines", parameters);
-                    // A header found locally whose lines cannot be found on the server yields
-                    // null. This differs from the server branch above, which returns the header
-                    // with an empty line list.
+                    ds = _session.Invoices.ExecuteSp("p_Templates_GetConfigLines", parameters);
+                    if ((ds == null) || (ds.Tables.Count == 0) || (ds.Tables[0].Rows.Count == 0))
+                        ds = _session.Invoices.ExecuteServerSp("p_Templates_GetConfigLines", parameters);
+                    // A header found locally whose lines cannot be found locally or on the server
+                    // yields null. This differs from the server branch above, which returns the
+                    // header with an empty line list.
                     if ((ds == null) || (ds.Tables.Count == 0) || (ds.Tables[0].Rows.Count == 0))
                     {
                         return null;
