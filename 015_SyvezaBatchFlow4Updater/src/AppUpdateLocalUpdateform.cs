@@ -124,7 +124,7 @@ namespace Syveza.BatchFlow4.Updater
 
 		void _bgWorker_RunWorkerCompleted(object sender, RunWorkerCompletedEventArgs e)
 		{
-			DialogResult = (DialogResult)e.Result;
+			DialogResult = (e.Error != null || e.Cancelled || e.Result == null) ? DialogResult.Abort : (DialogResult)e.Result;
 			Close();
 		}
 
