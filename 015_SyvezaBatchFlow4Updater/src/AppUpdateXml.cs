@@ -71,8 +71,9 @@ namespace Syveza.BatchFlow4.Updater
 			{
 				HttpWebRequest request = WebRequest.Create(location.AbsoluteUri) as HttpWebRequest;
 				HttpWebResponse response = request.GetResponse() as HttpWebResponse;
+				bool ok = response.StatusCode == HttpStatusCode.OK;
 				response.Close();
-				return response.StatusCode == HttpStatusCode.OK;
+				return ok;
 			}
 			catch (Exception)
 			{
