@@ -69,7 +69,7 @@ namespace Syveza.BatchFlow4.Updater
 					//create ShortCut: 
 					createShortCuts(startPath, shortCuts);
 				}
-				startPath = startPath.Replace("\\\\", "\\");
+				startPath = startPath.StartsWith("\\\\") ? "\\" + startPath.Substring(1).Replace("\\\\", "\\") : startPath.Replace("\\\\", "\\");
 				Process.Start(startPath);
 				return true;
 			}
@@ -189,6 +189,7 @@ namespace Syveza.BatchFlow4.Updater
 						File.Move(newFilePath, backupPath);
 
 					errorStep = "7";
+					Directory.CreateDirectory(Path.GetDirectoryName(newFilePath));
 					File.Copy(file.FullName, newFilePath);
 					errorStep = "8";
 				}
