@@ -9,7 +9,7 @@ namespace Syveza.BatchFlow4.Updater
       {
             internal static string HashFile(string filePath, HashType algo)
             {
-                  System.IO.Stream fs = new System.IO.FileStream(filePath, System.IO.FileMode.Open);
+                  System.IO.Stream fs = new System.IO.FileStream(filePath, System.IO.FileMode.Open, System.IO.FileAccess.Read);
                   string hashString = "";
                   switch (algo)
                   {
