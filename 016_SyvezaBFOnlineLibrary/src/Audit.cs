@@ -52,7 +52,7 @@ namespace Syveza.BFOnline.Library
                 if (item.ValA != null && (item.ValA.ToString() == Guid.Empty.ToString() || item.ValA.ToString() == "")) item.ValA = null;
                 item.ValB = prop.GetValue(changedObject);
                 if (item.ValB != null && (item.ValB.ToString() == Guid.Empty.ToString() || item.ValB.ToString() == "")) item.ValB = null;
-                if (!Object.Equals(item.ValA, item.ValB)) result.Add(item);
+                if (!valuesEqual(item.ValA, item.ValB)) result.Add(item);
 
             }
 
@@ -67,6 +67,15 @@ namespace Syveza.BFOnline.Library
                 return property.Substring(1);
             else
                 return property;
+        }
+
+        private static bool valuesEqual(object a, object b)
+        {
+            var listA = a as System.Collections.IEnumerable;
+            var listB = b as System.Collections.IEnumerable;
+            if (listA != null && listB != null && !(a is string))
+                return listA.Cast<object>().SequenceEqual(listB.Cast<object>());
+            return Object.Equals(a, b);
         }
 
 

@@ -25,5 +25,12 @@ namespace Syveza.BFOnline.Library.Tests
             // An empty string and an empty Guid count as no value.
             Assert.Empty(new UserGroup { Id = Guid.Empty, Name = "" }.GetDifferences(new UserGroup { Id = Guid.Empty, Name = null }));
         }
+
+        [Fact]
+        public void AuditFindsNoChangeBetweenTwoEqualCompanyUsers()
+        {
+            var id = Guid.NewGuid();
+            Assert.Empty(new CompanyUser { Id = id, UserLogin = "anna" }.GetDifferences(new CompanyUser { Id = id, UserLogin = "anna" }));
+        }
     }
 }
