@@ -30,7 +30,7 @@ namespace Syveza.BFOnline.Library
         {
             get
             {
-                return Newtonsoft.Json.JsonConvert.DeserializeObject<List<List<int>>>(customerIntegrations);
+                return customerIntegrations == null ? null : Newtonsoft.Json.JsonConvert.DeserializeObject<List<List<int>>>(customerIntegrations);
             }
         }
 
