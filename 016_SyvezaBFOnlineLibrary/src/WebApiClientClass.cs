@@ -235,7 +235,10 @@ namespace Syveza.BFOnline.Library
                 return tok;
             }
             else
+            {
+                _restClient = new RestClient(this._apiUrl);
                 return null;
+            }
         }
 
         public bool ResendAuthenticationCode(string login)
@@ -386,6 +389,7 @@ namespace Syveza.BFOnline.Library
                 else
                 {
                     Token = null;
+                    _restClient = new RestClient(this._apiUrl);
                     Response = new LoginErrorResponse()
                     {
                         header = response.ErrorMessage,
