@@ -159,6 +159,8 @@ namespace SyveZa.Controls.PDF
                             }
                         }
 
+                        gd.ReleaseGdPictureImage(imgOut);
+
                         if(pageFound==true)
                         {
                             if(pageMultiOut != 0)
@@ -267,8 +269,9 @@ namespace SyveZa.Controls.PDF
 
                         output.Add(outFile);
                     }
-                    catch (Exception)
+                    catch (Exception ex)
                     {
+                        throw new Exception("PdfSplitOnBarcode():" + ex.Message, ex);
                     }
                 }
                 else
