@@ -27,10 +27,11 @@ namespace SyveZa.BatchFlow.View
    var NumberFormat = CultureInfo.CurrentCulture.NumberFormat;
    // Numbers follow the current culture's sign, group and decimal separators, so the same text can
    // parse differently on another culture.
-   var NumberPattern = FormattableString.Invariant(FormattableStringFactory.Create("(?:{0})?(?:[0-9]+{1})*[0-9]+(?:{2}[0-9]+)?", Regex.Escape(NumberFormat.NegativeSign), Regex.Escape(NumberFormat.NumberGroupSeparator), Regex.Escape(NumberFormat.NumberDecimalSeparator)));
-   var Match = Regex.Match(Expression, FormattableString.Invariant(FormattableStringFactory.Create("(?<First>{0}){1}(?<Second>{2})", NumberPattern, Regex.Escape(Operator), NumberPattern)));
+   var NumberPattern = FormattableString.Invariant(FormattableStringFactory.Create("(?:(?<![0-9]){0})?(?:[0-9]+{1})*[0-9]+(?:{2}[0-9]+)?", Regex.Escape(NumberFormat.NegativeSign), Regex.Escape(NumberFormat.NumberGroupSeparator), Regex.Escape(NumberFormat.NumberDecimalSeparator)));
+   var Operators = "*/\\%".Contains(Operator) ? new[] { "*", "/", "\\", "%" } : "+-".Contains(Operator) ? new[] { "+", "-" } : new[] { Operator };
+   var Match = Regex.Match(Expression, FormattableString.Invariant(FormattableStringFactory.Create("(?<First>{0})(?<Operator>{1})(?<Second>{2})", NumberPattern, string.Join("|", Array.ConvertAll(Operators, Regex.Escape)), NumberPattern)));
 
-   if (Match.Success)
+   if (Match.Success && Match.Groups["Operator"].Value == Operator)
    {
     var Capture = Match.Captures[0];
     // The result is spliced back as text via the decimal's current-culture string, so the next

@@ -25,6 +25,13 @@ namespace SyveZa.BatchFlow.View.Tests
         }
 
         [Fact]
+        public void CalculationWorksOperatorsOfEqualPrecedenceLeftToRight()
+        {
+            Assert.Equal("2", Calculation.Evaluate("1-2+3"));
+            Assert.Equal("8", Calculation.Evaluate("8/2*2"));
+        }
+
+        [Fact]
         public void TryEvaluateFailsOnDivisionByZeroAndRejectsNull()
         {
             string result;
