@@ -1045,7 +1045,7 @@ namespace BFOnline.Creditor
             this.TableLayoutPanel2.ColumnStyles.Add(new System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 42.64618F));
             this.TableLayoutPanel2.ColumnStyles.Add(new System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 14.93714F));
             this.TableLayoutPanel2.Controls.Add(this.DeleteSplitBtn, 3, 2);
-            this.TableLayoutPanel2.Controls.Add(this.SplitList_Kreditor, 2, 0);
+            this.TableLayoutPanel2.Controls.Add(this.SplitList_Kreditor, 0, 1);
             this.TableLayoutPanel2.Controls.Add(this.lblInterCompanyAccountDesc, 2, 0);
             this.TableLayoutPanel2.Controls.Add(this.cboInterCompanyAccount, 1, 0);
             this.TableLayoutPanel2.Controls.Add(this.AddSplitBtn, 2, 2);
