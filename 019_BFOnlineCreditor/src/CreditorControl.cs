@@ -192,10 +192,10 @@ namespace BFOnline.Creditor
                     Cred.IntercompanyAccount = cboInterCompanyAccount.Value.ToString();
 
                 // The creditor is stored before the custom fields, which are saved against the
-                // vendor number assigned in Initialize.
+                // creditor number just stored.
                 _credLib.Save(Cred);
 
-                customFields.SaveData();
+                customFields.SaveData(Cred.CreditorNumber);
 
                 return true;
             }

@@ -104,5 +104,18 @@ namespace BFOnline.Creditor.Tests
             }
             Assert.Equal("K-90001", _session.ApiClient.GetCustomVendorData("5001").Single().Value);
         }
+
+        [Fact]
+        public void TheCustomFieldIsSavedUnderTheCreditorsNewNumber()
+        {
+            using (var form = new CreditorForm())
+            {
+                form.Initialize(Kontorland);
+                var cred = Editor(form);
+                Ui.Get<TextBox>(cred, "txtNo").Text = "5099";
+                Assert.True(cred.Save());
+            }
+            Assert.Equal("K-88412", _session.ApiClient.GetCustomVendorData("5099").Single().Value);
+        }
     }
 }

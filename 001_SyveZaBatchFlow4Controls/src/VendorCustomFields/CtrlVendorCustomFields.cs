@@ -63,9 +63,15 @@ namespace SyveZa.BatchFlow4.Controls.VendorCustomFields
             }
         }
 
-        /// <summary>Saves the values of the fields that can be edited.</summary>
-        public void SaveData()
+        /// <summary>
+        /// Saves the values of the fields that can be edited, under vendorNo when one is given (the
+        /// creditor's number as just saved, which may differ from the one shown), else under VendorNo.
+        /// The values typed are kept: nothing is read again.
+        /// </summary>
+        public void SaveData(string vendorNo = null)
         {
+            if (vendorNo != null)
+                _vendorNo = vendorNo;
             if (_vendorNo.Length == 0 || _boxes.Count == 0)
                 return;
             var data = _boxes.Where(b => !b.ReadOnly).Select(b => new FieldData((string)b.Tag, b.Text)).ToList();
