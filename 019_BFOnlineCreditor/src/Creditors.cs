@@ -47,6 +47,7 @@ namespace BFOnline.Creditor
         /// </summary>
         private void Creditors_RefreshUpdatedCreditorsEvent()
         {
+            if (_session.Creditors.CachedItems == null) return;
             var updatedCreditors = _session.ApiClient.GetCreditors(_session.Creditors.LastFetchTime);
             if (updatedCreditors.Any())
             {
@@ -321,9 +322,9 @@ namespace BFOnline.Creditor
             catch (Exception ex)
             {
                 _session.Exceptions.Report("Creditors.LoadCreditors():" + ex.Message,ex);
-                // On failure the caller gets null, and callers assign it straight into
-                // CachedItems.
-                return null;
+                // On failure the caller gets the current cache, or an empty list when there is
+                // none, and callers assign it straight into CachedItems.
+                return _session.Creditors.CachedItems ?? new List<CreditorInfo>();
             }
         }
 

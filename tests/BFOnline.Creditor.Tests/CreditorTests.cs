@@ -182,5 +182,17 @@ namespace BFOnline.Creditor.Tests
             service.ClearCache();
             Assert.Single(service.getCreditors());
         }
+
+        [Fact]
+        public void AnUpdatePushAfterTheCacheIsClearedLeavesTheCreditorsToTheNextLoad()
+        {
+            Creditors(new CreditorInfo { id = Guid.NewGuid(), Name = "Alpha", CreditorNumber = "A1" });
+            var service = new Creditors(S);
+            Assert.Single(service.getCreditors());
+            service.ClearCache();
+
+            S.Creditors.RefreshUpdatedCreditors();
+            Assert.Single(service.getCreditors());
+        }
     }
 }
