@@ -107,7 +107,7 @@ Public Class AccountingTemplates
             _session.Invoices.ExecuteSp("p_Templates_delete", params)
             ' Removal happens only after the stored procedure returns. If it throws, the cache
             ' keeps the item.
-            If _Items.Contains(Item) Then _Items.Remove(Item)
+            If _Items IsNot Nothing AndAlso _Items.Contains(Item) Then _Items.Remove(Item)
 
             _ItemsHasChanged = True
         Catch ex As Exception
@@ -224,7 +224,7 @@ Public Class AccountingTemplates
 
             ' The item joins the cache before the stored procedure runs, so it stays cached even
             ' if the save throws.
-            If Not _Items.Contains(Item) Then _Items.Add(Item)
+            If _Items IsNot Nothing AndAlso Not _Items.Contains(Item) Then _Items.Add(Item)
 
             Dim params As New List(Of Entities.QueryParameter)
 

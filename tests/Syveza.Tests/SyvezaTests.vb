@@ -62,4 +62,16 @@ Public Class SyvezaTests
         Assert.False(info.Active)
         Assert.Equal("plain", info.Password)
     End Sub
+
+    <Fact>
+    Public Sub ANewAccountingTemplateSavedAfterTheCacheIsClearedIsStored()
+        Using srv As New Server
+            Dim s = srv.SignIn(Server.Anna, Server.AnnaPassword)
+            s.AccountingTemplates.ClearCache()
+            s.AccountingTemplates.Save(New Entities.AccountingTemplate(s) With {.Name = "Office rent", .CreditorNumber = "5001", .Amount = 1200})
+            s.AccountingTemplates.ClearCache()
+            Assert.Equal(1200.0, s.AccountingTemplates.GetByName("Office rent").Amount)
+            Assert.Empty(srv.Errors)
+        End Using
+    End Sub
 End Class
