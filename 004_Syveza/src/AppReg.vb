@@ -13,7 +13,7 @@ Public Class AppReg
     Try
       Dim rk As RegistryKey
       rk = Registry.CurrentUser.OpenSubKey("Software\Syveza BFOnline", True)
-      Dim value As String = rk.GetValue(name).ToString
+      Dim value As String = Convert.ToString(rk.GetValue(name))
       rk.Close()
       Return value
 
@@ -27,7 +27,8 @@ Public Class AppReg
 
       ' Creates the key if absent so the following open for writing finds it. Failures are
       ' swallowed, so a lost write is silent.
-      Registry.CurrentUser.CreateSubKey("Software\Syveza BFOnline", RegistryKeyPermissionCheck.ReadWriteSubTree)
+      Using ck As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Syveza BFOnline", RegistryKeyPermissionCheck.ReadWriteSubTree)
+      End Using
       Dim rk As RegistryKey
       rk = Registry.CurrentUser.OpenSubKey("Software\Syveza BFOnline", True)
       rk.SetValue(name, value)
