@@ -392,15 +392,19 @@ Public Class Configuration
                                                 ftpUpload.Timeout = 5
                                                 ftpUpload.RemoteHost = _session.Configuration.GetKeyValue("FTPAddress")
                                                 ftpUpload.Timeout = Me.FtpTimeOut
-                                                ftpUpload.Connect()
-                                                ftpUpload.Login("uploadtest", "<FTP_TEST_PASSWORD>")
-                                                ftpUpload.TransferType = FTPTransferType.BINARY
-                                                ' Active and passive only govern data connections,
-                                                ' so setting the mode after login still applies to
-                                                ' the Get.
-                                                ftpUpload.ConnectMode = mode
-                                                ftpUpload.Get(uploadFileName, "micro.data")
-                                                ftpUpload.Quit()
+                                                Try
+                                                    ftpUpload.Connect()
+                                                    ftpUpload.Login("uploadtest", "<FTP_TEST_PASSWORD>")
+                                                    ftpUpload.TransferType = FTPTransferType.BINARY
+                                                    ' Active and passive only govern data connections,
+                                                    ' so setting the mode after login still applies to
+                                                    ' the Get.
+                                                    ftpUpload.ConnectMode = mode
+                                                    ftpUpload.Get(uploadFileName, "micro.data")
+                                                    ftpUpload.Quit()
+                                                Finally
+                                                    If ftpUpload.IsConnected Then ftpUpload.QuitImmediately()
+                                                End Try
                                             End Sub, "DoTestFtpMethod (3b3e29e8a895db48a0f8c567d98179b9)")
             IO.File.Delete(uploadFileName)
 
@@ -567,6 +571,7 @@ Public Class Configuration
         param.Add(New Entities.QueryParameter("@KeyName", DbType.String, KeyName))
         param.Add(New Entities.QueryParameter("@KeyValue", DbType.String, Value))
         _session.Invoices.ExecuteSp("p_SetKeyValue", param)
+        If _KeyValues.Count = 0 Then LoadKeys()
         KeyName = KeyName.ToUpper
         If _KeyValues.ContainsKey(KeyName) Then
             _KeyValues(KeyName) = Value
@@ -575,8 +580,8 @@ Public Class Configuration
         End If
     End Sub
     Public Function GetKeyValue(ByVal keyName As String) As String
-        ' The cache loads only while it is empty. After ClearCache, a SetKeyValue before the first
-        ' read leaves one entry, so the full set is never loaded until the next ClearCache.
+        ' The cache loads only while it is empty. SetKeyValue loads it first when empty, so a write
+        ' before the first read does not leave a partial cache.
         If _KeyValues.Count = 0 Then LoadKeys()
         ' Lookup upper-cases the name but does not trim it, so "FTPTimeout " misses.
         If _KeyValues.Contains(keyName.ToUpper) Then

@@ -86,6 +86,12 @@ namespace EnterpriseDT.Net.Ftp
 
         public void Quit() => _ftp?.Disconnect();
 
+        /// <summary>True while the control connection is open.</summary>
+        public bool IsConnected => _ftp != null && _ftp.IsConnected;
+
+        /// <summary>Closes the connection without the QUIT exchange.</summary>
+        public void QuitImmediately() { _ftp?.Dispose(); _ftp = null; }
+
         private void Run(Action action, string remoteFile)
         {
             _ftp.Config.DataConnectionType = ConnectMode == FTPConnectMode.ACTIVE ? FtpDataConnectionType.AutoActive : FtpDataConnectionType.AutoPassive;

@@ -74,4 +74,15 @@ Public Class SyvezaTests
             Assert.Empty(srv.Errors)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ASettingWrittenFirstAfterTheCacheIsClearedLeavesTheOthersReadable()
+        Using srv As New Server
+            Dim s = srv.SignIn(Server.Anna, Server.AnnaPassword)
+            s.Configuration.ClearCache()
+            s.Configuration.HideTrafficLights = True
+            Assert.Equal("INVOICE", s.Configuration.GetKeyValue("DBTYPE"))
+            Assert.Empty(srv.Errors)
+        End Using
+    End Sub
 End Class
