@@ -22,6 +22,7 @@ Public Class Creditors
     ''' table. It is a separate field from the public ItemsHasChanged.
     ''' </summary>
     Private _ItemsHasChanged As Boolean = True
+    Private _ItemsLoadFailed As Boolean = False
     Private _session As Session
 
     Public ItemsHasLoaded As Boolean = False
@@ -241,7 +242,7 @@ Public Class Creditors
             _session.Invoices.ExecuteSp("p_Creditors_delete", params)
 
             ' The item leaves the cache only when Contains finds it in this list.
-            If _Items.Contains(Item) = True Then
+            If _Items IsNot Nothing AndAlso _Items.Contains(Item) = True Then
                 _Items.Remove(Item)
             End If
 
@@ -316,10 +317,11 @@ Public Class Creditors
         End If
             Try
 
-                ' Fetching happens only while _Items is Nothing. The list is created before
-                ' GetCreditors runs, so a failure during the fetch leaves it empty or partly
-                ' filled. It is then not fetched again until _Items is set back to Nothing.
-                If _Items Is Nothing = True Then
+                ' Fetching happens while _Items is Nothing or the last fetch failed. The list is
+                ' created before GetCreditors runs, so a failure during the fetch leaves it empty
+                ' or partly filled. It is then fetched again on the next call.
+                If _Items Is Nothing = True OrElse _ItemsLoadFailed Then
+                    _ItemsLoadFailed = False
                     _Items = New List(Of Syveza.Entities.Creditor)
 
                     Dim Creditors As List(Of BFOnline.Library.DTO.CreditorInfo)
@@ -543,6 +545,8 @@ Public Class Creditors
                 ' The error is reported and not rethrown. Any creditor field read with a bare
                 ' ToString that is Nothing stops the loop here, and the creditors already added
                 ' stay in _Items.
+                _ItemsLoadFailed = True
+                _ItemsHasChanged = True
                 _session.Exceptions.Report("Creditors.LoadItems():" & ex.Message, ex)
             End Try
     End Sub
