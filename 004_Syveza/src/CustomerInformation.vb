@@ -26,6 +26,7 @@ Public Class CustomerInformation
         .Value = CustomerId
       End With
 
+      _CustomerAddress = Nothing
       Dim Db As New Database(_session)
       Dim ds As DataSet = Db.ExecuteSpServer("p_CustomerAddress_Get", Params)
       ' A fresh empty address replaces the previous one before rows are read, so a customer
