@@ -33,6 +33,7 @@ Public Class Databases
     End Sub
 
     Public Function TestConnectionString(s As String) As Boolean
+        Dim previous As String = _session.Databases.ConnectionString
         Try
             _session.Databases.ConnectionString = s
             Dim db As New Entities.Database(_session)
@@ -41,13 +42,16 @@ Public Class Databases
                 Return True
             End If
         Catch ex As Exception
+            _session.Exceptions.Report("Databases.TestConnectionString():" + ex.Message, ex)
         End Try
+        _session.Databases.ConnectionString = previous
         Return False
     End Function
 End Class
 
 Public Class DocumentLinks
     Private _Items As List(Of Entities.DocumentLink)
+    Private _loadFailed As Boolean = False
     Private _session As Session
 
     Sub New(ByRef ses As Session)
@@ -55,15 +59,14 @@ Public Class DocumentLinks
     End Sub
 
     Sub Add(Item As Entities.DocumentLink)
-        If (_Items Is Nothing) Then LoadItems()
+        If (_Items Is Nothing OrElse _loadFailed) Then LoadItems()
         If (Not _Items.Contains(Item)) Then
-            Save(Item)
-            _Items.Add(Item)
+            If TrySave(Item) Then _Items.Add(Item)
         End If
     End Sub
 
     Function Items(ObjectId As Guid) As List(Of Entities.DocumentLink)
-        If (_Items Is Nothing) Then LoadItems()
+        If (_Items Is Nothing OrElse _loadFailed) Then LoadItems()
 
         Dim result As New List(Of Entities.DocumentLink)
         For Each Item As Entities.DocumentLink In Me._Items
@@ -85,6 +88,7 @@ Public Class DocumentLinks
             End With
 
             _session.Invoices.ExecuteSp("p_DocumentLinks_RemoveByObjectId", sqlParams)
+            If (Not _Items Is Nothing) Then _Items.RemoveAll(Function(i) i.ObjectId.Equals(ObjectId))
         Catch ex As Exception
             _session.Exceptions.Report("DocuentLinks.RemoveByObjectId():" + ex.Message, ex)
         End Try
@@ -92,7 +96,7 @@ Public Class DocumentLinks
 
     Sub Remove(Item As Entities.DocumentLink)
         Try
-            If (_Items Is Nothing) Then LoadItems()
+            If (_Items Is Nothing OrElse _loadFailed) Then LoadItems()
             If (_Items.Contains(Item)) Then
                 Dim sqlParams(0) As SqlClient.SqlParameter
 
@@ -116,6 +120,7 @@ Public Class DocumentLinks
             ClearCache()
 
             _Items = New List(Of Entities.DocumentLink)
+            _loadFailed = False
 
             Dim result As DataSet = _session.Invoices.ExecuteSp("p_DocumentLinks_Get", CType(Nothing, SqlClient.SqlParameter()))
             If (result Is Nothing) Then Exit Sub
@@ -136,6 +141,7 @@ Public Class DocumentLinks
             Next
         Catch ex As Exception
             _session.Exceptions.Report("Documentlinks.LoadItems():" + ex.Message, ex)
+            _loadFailed = True
         End Try
     End Sub
 
@@ -147,6 +153,10 @@ Public Class DocumentLinks
     End Sub
 
     Sub Save(Item As Entities.DocumentLink)
+        TrySave(Item)
+    End Sub
+
+    Private Function TrySave(Item As Entities.DocumentLink) As Boolean
         Try
             Dim sqlParams(4) As SqlClient.SqlParameter
 
@@ -186,8 +196,10 @@ Public Class DocumentLinks
             End With
 
             _session.Invoices.ExecuteSp("p_DocumentLinks_Save2", sqlParams)
+            Return True
         Catch ex As Exception
             _session.Exceptions.Report("documentLinks.Save():" + ex.Message, ex)
         End Try
-    End Sub
+        Return False
+    End Function
 End Class
