@@ -216,7 +216,7 @@ Public Class Documents
         End Get
         Set(ByVal value As Boolean)
             _FtpEngineIsExternal = value
-            _session.UserSettings.GetSetting("FTPCONNECTION_ENGINE", value.ToString.ToUpper)
+            _session.UserSettings.SetValue("FTPCONNECTION_ENGINE", value.ToString.ToUpper)
         End Set
     End Property
 
@@ -608,7 +608,7 @@ Public Class Documents
                 End Try
             End If
         Catch win32 As System.ComponentModel.Win32Exception
-            If win32.ErrorCode = -2147467259 Then
+            If win32.NativeErrorCode = 1155 Then
                 RaiseEvent ShowMessage(_session.Translate.GetText("NO_FILE_ASSOCIATION"))
             Else
                 _session.Exceptions.Report("Syveza.Documents.Opendocument(win32Exception:" & win32.GetType.ToString & "):" & win32.Message, win32)
@@ -644,18 +644,26 @@ Public Class Documents
                                             End If
                                             Ftp.RemoteHost = _session.Configuration.GetKeyValue("FTPAddress")
                                             Ftp.Connect()
-                                            Ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
-                                            Ftp.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.BINARY
-                                            ' A BASESUBFOLDER made only of whitespace counts as
-                                            ' empty and falls back to "archive".
-                                            If _session.Configuration.GetKeyValue("BASESUBFOLDER").Trim <> "" Then
-                                                Ftp.ChDir(_session.Configuration.GetKeyValue("BASESUBFOLDER"))
-                                            Else
-                                                Ftp.ChDir("archive")
-                                            End If
-                                            myFileBytes = Ftp.Get(d.Filename)
+                                            Try
+                                                Ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
+                                                Ftp.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.BINARY
+                                                ' A BASESUBFOLDER made only of whitespace counts as
+                                                ' empty and falls back to "archive".
+                                                If _session.Configuration.GetKeyValue("BASESUBFOLDER").Trim <> "" Then
+                                                    Ftp.ChDir(_session.Configuration.GetKeyValue("BASESUBFOLDER"))
+                                                Else
+                                                    Ftp.ChDir("archive")
+                                                End If
+                                                myFileBytes = Ftp.Get(d.Filename)
 
-                                            Ftp.Quit()
+                                                Ftp.Quit()
+                                            Catch
+                                                Try
+                                                    Ftp.QuitImmediately()
+                                                Catch
+                                                End Try
+                                                Throw
+                                            End Try
                                         End Sub, "GetFileAsStream (4cc3b3906705eb4390984665b66f3b0a)")
         Dim TargetFolderName As String = String.Empty
         If d.ParentFolderId <> Guid.Empty Then
@@ -722,22 +730,30 @@ Public Class Documents
                             Throw New Exception("Not able to connect to FTP server i 3 retries")
                         End If
 
-                        _session.Logging.Trace("Connected to FTPserver ", "Documents", "EnsureDownload", Now)
-                        Ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
-                        _session.Logging.Trace("Logged In" & Me.FTPConnectionMode.ToString, "Documents", "EnsureDownload", Now)
-                        Ftp.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.BINARY
-                        If _session.Configuration.GetKeyValue("BASESUBFOLDER").Trim <> "" Then
-                            Ftp.ChDir(_session.Configuration.GetKeyValue("BASESUBFOLDER"))
-                        Else
-                            Ftp.ChDir("archive")
-                        End If
-                        _session.Logging.Trace("Start getting file", "Documents", "EnsureDownload", Now)
+                        Try
+                            _session.Logging.Trace("Connected to FTPserver ", "Documents", "EnsureDownload", Now)
+                            Ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
+                            _session.Logging.Trace("Logged In" & Me.FTPConnectionMode.ToString, "Documents", "EnsureDownload", Now)
+                            Ftp.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.BINARY
+                            If _session.Configuration.GetKeyValue("BASESUBFOLDER").Trim <> "" Then
+                                Ftp.ChDir(_session.Configuration.GetKeyValue("BASESUBFOLDER"))
+                            Else
+                                Ftp.ChDir("archive")
+                            End If
+                            _session.Logging.Trace("Start getting file", "Documents", "EnsureDownload", Now)
 
-                        ' Leading backslashes are stripped from the stored name. Example:
-                        ' "\2023\a.pdf" is requested as "2023\a.pdf".
-                        Ftp.Get(d.LocalReadonlyFilePath, d.Filename.TrimStart("\\".ToCharArray))
-                        _session.Logging.Trace("Finished getting file", "Documents", "EnsureDownload", Now)
-                        Ftp.Quit()
+                            ' Leading backslashes are stripped from the stored name. Example:
+                            ' "\2023\a.pdf" is requested as "2023\a.pdf".
+                            Ftp.Get(d.LocalReadonlyFilePath, d.Filename.TrimStart("\\".ToCharArray))
+                            _session.Logging.Trace("Finished getting file", "Documents", "EnsureDownload", Now)
+                            Ftp.Quit()
+                        Catch
+                            Try
+                                Ftp.QuitImmediately()
+                            Catch
+                            End Try
+                            Throw
+                        End Try
                         Dim FI As New FileInfo(d.LocalReadonlyFilePath)
                         ' Cached copies are marked read-only. CleanCache and CheckOut clear this
                         ' flag before deleting or editing a copy.
@@ -863,13 +879,21 @@ Public Class Documents
                                                 Ftp.ConnectMode = ConnectMode
                                                 Ftp.RemoteHost = _session.Configuration.GetKeyValue("FTPAddress")
                                                 Ftp.Connect()
-                                                Ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
-                                                Ftp.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.BINARY
-                                                Ftp.ConnectMode = ConnectMode
-                                                Ftp.ChDir("archive")
-                                                Ftp.Put(TestFileNameUpload, TestFilName)
-                                                Ftp.Get(TestFileNameDownload, TestFilName)
-                                                Ftp.Quit()
+                                                Try
+                                                    Ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
+                                                    Ftp.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.BINARY
+                                                    Ftp.ConnectMode = ConnectMode
+                                                    Ftp.ChDir("archive")
+                                                    Ftp.Put(TestFileNameUpload, TestFilName)
+                                                    Ftp.Get(TestFileNameDownload, TestFilName)
+                                                    Ftp.Quit()
+                                                Catch
+                                                    Try
+                                                        Ftp.QuitImmediately()
+                                                    Catch
+                                                    End Try
+                                                    Throw
+                                                End Try
                                             End Sub, "TestFTPConnection (a9a3dd9f25653f4ba4f4c67b963e3be1)")
             ' Trim lets the check pass when the round trip only adds or drops surrounding
             ' whitespace.
