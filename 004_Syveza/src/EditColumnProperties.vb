@@ -35,9 +35,10 @@ Public Class EditColumnProperties
 
 	Public Function GetProperties(ByVal ObjectId As Guid) As IEnumerable(Of EditColumnProperty)
 		SyncLock Lock
-			' Only one object's settings are held. Switching to another ObjectId drops the
-			' held entries without saving them here.
+			' Only one object's settings are held. Switching to another ObjectId saves the
+			' held entries before dropping them.
 			If ObjectId <> CurrentObjectId Then
+				SaveToDisk()
 				Items.Clear()
 				CurrentObjectId = ObjectId
 			End If
@@ -178,7 +179,13 @@ Public Class EditColumnProperties
 		SyncLock Lock
 			Dim l As List(Of EditColumnProperty) = Items.Select(Function(x) CType(x.Clone(), EditColumnProperty)).ToList()
 			If Items.Count > 0 AndAlso Session.Invoices.CurrentDatabase IsNot Nothing Then
-				Dim t As New Thread(Sub() SaveToDiskProcess(l))
+				Dim t As New Thread(Sub()
+										Try
+											SaveToDiskProcess(l)
+										Catch ex As Exception
+											Me.Session.Exceptions.Report($"EditColumnProperties.SaveToDisk: {ex.Message}", ex)
+										End Try
+									End Sub)
 				t.Start()
 			End If
 		End SyncLock
@@ -193,6 +200,11 @@ Public Class EditColumnProperties
 			Throw New ArgumentNullException("ColumnName", "54d89f2f4aee5e4fb69ff3606a3b5974")
 		End If
 		SyncLock Lock
+			If ObjectId <> CurrentObjectId Then
+				SaveToDisk()
+				Items.Clear()
+				CurrentObjectId = ObjectId
+			End If
 			Load(ObjectId)
 			For Each itm In Items
 				If itm.ObjectID = ObjectId AndAlso String.Equals(itm.ColumnName, ColumnName, StringComparison.OrdinalIgnoreCase) Then
