@@ -95,6 +95,8 @@ Public Class EditColumnsProfiles
 			Next
 		Catch ex As Exception
 			_session.Exceptions.Report("EditColumnsProfiles.LoadItems():" & ex.Message, ex)
+			_Items = Nothing
+			Throw
 		End Try
 
 	End Sub
@@ -111,6 +113,8 @@ Public Class EditColumnsProfiles
 		Return _Items
 	End Function
 	Public Function Item(ByVal Id As Guid) As Syveza.Entities.EditColumnProfile
+		If _Items Is Nothing Then LoadItems()
+		If _Items Is Nothing Then Return Nothing
 		For Each ecp As Syveza.Entities.EditColumnProfile In _Items
 			If ecp.Id = Id Then
 				Return ecp
