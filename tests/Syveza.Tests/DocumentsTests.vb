@@ -102,4 +102,15 @@ Public Class DocumentsTests
         Assert.Equal(FlowStatus.Deleted, CType(S.Invoices.GetItemRow(Id(1003))("FlowStatus"), FlowStatus))
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>A document put under its new version keeps that parent when its check-out is read before the save.</summary>
+    <Fact>
+    Public Sub ADocumentKeepsItsNewParentWhenItsCheckOutIsReadBeforeTheSave()
+        Dim older As New Entities.Document(New Guid("aaaaaaaa-0000-0000-0000-000000001003"), S)
+        older.ParentFolderId = New Guid("aaaaaaaa-0000-0000-0000-000000001004")
+        Assert.False(older.IsCheckedOut)
+        older.Save()
+        Assert.Equal(New Guid("aaaaaaaa-0000-0000-0000-000000001004"), New Entities.Document(older.Id, S).ParentFolderId)
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class

@@ -215,13 +215,30 @@ Namespace Entities
 
     Public ReadOnly Property IsCheckedOut() As Boolean
       Get
-        ' Every read reloads the record from the database. That costs a query each time and
-        ' overwrites unsaved changes to the loaded fields.
-        RefreshData()
+        ' Every read reloads the checkout state from the database. That costs a query each time;
+        ' the other loaded fields are left as they are.
+        RefreshCheckOut()
         If Not _CheckOutUser = "" Then Return True
         Return False
       End Get
     End Property
+
+    Private Sub RefreshCheckOut()
+      Dim Params(0) As SqlClient.SqlParameter
+      Params(0) = New SqlClient.SqlParameter
+      With Params(0)
+        .DbType = DbType.Guid
+        .ParameterName = "@Id"
+        .Value = _Id
+      End With
+      Dim dSet As DataSet = _session.Invoices.ExecuteSp("p_GetDocument", Params)
+      If dSet Is Nothing OrElse dSet.Tables.Count = 0 OrElse dSet.Tables(0).Rows.Count = 0 Then Return
+      With dSet.Tables(0).Rows(0)
+        _CheckOutUser = If(.Item("CheckOutUser").Equals(DBNull.Value), String.Empty, .Item("CheckOutUser").ToString)
+        _CheckOutPath = If(.Item("CheckOutPath").Equals(DBNull.Value), String.Empty, .Item("CheckOutPath").ToString)
+        _CheckOutDate = If(.Item("CheckOutDate").Equals(DBNull.Value), Nothing, CDate(.Item("CheckOutDate")))
+      End With
+    End Sub
 
     Public Property CheckOutDate() As Date
       Get
@@ -353,8 +370,8 @@ Namespace Entities
 
     Public ReadOnly Property Displayname() As String
       Get
-        ' If() falls back only when _Displayname is Nothing. An empty string is returned as it is.
-        Return If(_Displayname, OrgFilename)
+        ' Falls back to OrgFilename when _Displayname is Nothing or empty.
+        Return If(String.IsNullOrEmpty(_Displayname), OrgFilename, _Displayname)
       End Get
     End Property
 
