@@ -100,8 +100,9 @@ Public Class ExchangeRate
 
             Return er
         Catch ex As Exception
-            ' Falls back to the cached EUR entry, or Nothing if it is not loaded.
-            Return GetExchangeRateFromCache("EUR")
+            ' Reports the error and returns Nothing, so no other currency's rate stands in.
+            _session.Exceptions.Report("ExchangeRate.GetByExchangeRateByCode():" + ex.Message, ex)
+            Return Nothing
         End Try
     End Function
     Public Function GetExchangeCodes() As List(Of String)
