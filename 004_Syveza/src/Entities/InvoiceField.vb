@@ -293,7 +293,7 @@ Public Class InvoiceField
             Return _IsReadonly
         End Get
         Set(ByVal Value As Boolean)
-            _IsReadonly = False
+            _IsReadonly = Value
         End Set
     End Property
 
