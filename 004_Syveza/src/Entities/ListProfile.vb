@@ -446,7 +446,7 @@ Public Class ListProfile
                 Case ListColumnDataType.DATE
                     dataTypeOfColumn = GetType(Date)
                 Case ListColumnDataType.Decimal
-                    dataTypeOfColumn = GetType(Double)
+                    dataTypeOfColumn = GetType(Decimal)
                 Case ListColumnDataType.GUID
                     dataTypeOfColumn = GetType(Guid)
                 Case ListColumnDataType.Integer
