@@ -78,6 +78,7 @@ Public Class Old_User
 
         Catch ex As Exception
             MsgBox("Syveza.Invoices.User.Save(): " & ex.Message, MsgBoxStyle.OkOnly)
+            Throw
         End Try
     End Sub
 
