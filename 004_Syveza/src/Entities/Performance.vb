@@ -93,6 +93,7 @@ Public Class Performance
                     ' open.
                     Me.Stream = New FileStream(Value, FileMode.Append, FileAccess.Write, FileShare.Read)
                     Me.Writer = New StreamWriter(Me.Stream, Encoding.UTF8)
+                    Me.Writer.AutoFlush = True
                 End If
 
                 Me._Log = Value
