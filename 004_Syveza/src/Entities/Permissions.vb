@@ -45,22 +45,22 @@ Namespace Entities
         End Function
 
         ''' <summary>
-        ''' Permissions load once per instance, on first use. The key is compared regardless of case
+        ''' Permissions load on first use and again after a failed load. The key is compared regardless of case
         ''' and the ObjectId exactly; the first match wins.
         ''' </summary>
         Public Function GetPermission(ByVal ObjectId As Guid, ByVal FeatureKey As String) As Permission
             If _Permissions Is Nothing Then LoadPermissions()
 
-            For Each m In _Permissions
+            For Each m In If(_Permissions, New List(Of Permission))
                 Dim pm = m
                 If pm.ObjectId.Equals(ObjectId) And pm.KeyValue.ToUpper.Equals(FeatureKey.ToUpper) Then
                     ' For the admin login on an enabled feature, every right is granted on the
                     ' cached object itself, so later callers see the raised rights too. The
-                    ' "READONLY" check is case-sensitive, and And evaluates IsEnabled even for
+                    ' "READONLY" check ignores case, and And evaluates IsEnabled even for
                     ' other users.
                     If _session.Users.CurrentUser.UserInfo.Login.ToLower = "admin" And _
                         _session.Features.IsEnabled(FeatureKey.ToUpper) And _
-                        FeatureKey <> "READONLY" Then
+                        FeatureKey.ToUpper <> "READONLY" Then
                         pm.Read = True
                         pm.Create = True
                         pm.Execute = True
@@ -79,7 +79,7 @@ Namespace Entities
 
             If _session.Users.CurrentUser.UserInfo.Login.ToLower = "admin" And _
                  _session.Features.IsEnabled(FeatureKey.ToUpper) And _
-                 FeatureKey <> "READONLY" Then
+                 FeatureKey.ToUpper <> "READONLY" Then
                 result.Read = True
                 result.Create = True
                 result.Execute = True
@@ -102,8 +102,8 @@ Namespace Entities
                     _Permissions.Clear()
                     _Permissions = Nothing
                 End If
-                ' The list exists before the query runs. After a failure it stays empty or partly
-                ' filled, and GetPermission does not reload it.
+                ' The list exists before the query runs. After a failure it is reset to Nothing,
+                ' so GetPermission reloads it on next use.
                 _Permissions = New List(Of Permission)
 
                 Dim parms(0) As SqlParameter
@@ -138,6 +138,7 @@ Namespace Entities
                 Dim test As String = ""
             Catch ex As Exception
                 _session.Exceptions.Report("Permissions.LoadPermissionsFromDatabase():" + ex.Message, ex)
+                _Permissions = Nothing
             End Try
         End Sub
     End Class
