@@ -174,6 +174,16 @@ Partial Public Class ListJobTests
         Assert.DoesNotContain(s.Jobs.Items(), Function(j) j.Id = job.Id)
     End Sub
 
+    ''' <summary>A report listed before the reports were read again is still deleted (the Reports list's Delete).</summary>
+
+    ''' <summary>A report whose command lacks its closing quote and bracket renders and keeps the command as typed.</summary>
+    <Fact>
+    Public Sub AReportWithAnUnclosedCommandStillRenders()
+        Dim render = Threading.Tasks.Task.Run(Function() s.Reports.Render(New Report With {.ReportData = "<p>@@translate(""SAVE</p>"}, ""))
+        Assert.True(render.Wait(TimeSpan.FromSeconds(20)))
+        Assert.Equal("<p>@@translate(""SAVE</p>", render.Result)
+    End Sub
+
     ''' <summary>A bad time typed over a job's run date gives way on leaving to the date and time that stood, and Ok stores them unchanged.</summary>
     <Fact>
     Public Sub ARunDateWithABadTimeGivesWayToTheStoredOneAndOkKeepsIt()

@@ -63,6 +63,7 @@ Namespace Entities
                             Exit For
                         End If
                     Next
+                    If EndPos = 0 Then Exit Do
                 Loop
             Catch ex As Exception
                 Throw
@@ -109,6 +110,7 @@ Namespace Entities
                             Exit For
                         End If
                     Next
+                    If EndPos = 0 Then Exit Do
                 Loop
             Catch ex As Exception
                 MsgBox("RenderSubReports():" & ex.Message, MsgBoxStyle.Exclamation)
@@ -250,6 +252,7 @@ Namespace Entities
                             Exit For
                         End If
                     Next
+                    If EndPos = 0 Then Exit Do
                 Loop
             Catch ex As Exception
                 Throw
@@ -292,6 +295,7 @@ Namespace Entities
                             Exit For
                         End If
                     Next
+                    If EndPos = 0 Then Exit Do
                 Loop
             Catch ex As Exception
                 Throw
