@@ -271,7 +271,7 @@ Namespace Entities
                     DB.ExecuteSpServer("p_SetDbIcon", CP)
                     DB = Nothing
                 Catch ex As Exception
-
+                    _session.Exceptions.Report("ServerDatabase.Icon(" & _DatabaseSerialnumber & "):" & ex.Message, ex)
                 End Try
             End Set
         End Property
