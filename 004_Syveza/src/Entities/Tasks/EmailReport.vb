@@ -57,6 +57,7 @@ Namespace Entities.Tasks
                     _session.Reports.SendEmail(r(_EmailColumn).ToString, subject, body)
                 Next
             Catch ex As Exception
+                Throw
 
             End Try
         End Sub
