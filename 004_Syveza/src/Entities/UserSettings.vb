@@ -49,6 +49,7 @@ Namespace Entities
 	''' </summary>
 	Public Class UserSettings
 		Dim _LastUserName As String = String.Empty
+		Dim _LastUserId As Guid = Guid.Empty
 		Dim _Settings As New List(Of UserSetting)
 		Dim _session As Session
 
@@ -70,6 +71,7 @@ Namespace Entities
 			End If
 
 			_LastUserName = User.UserLogin
+			_LastUserId = User.Id
 
 			_Settings.Clear()
 
@@ -142,9 +144,8 @@ Namespace Entities
 						params(0) = New SqlClient.SqlParameter
 						params(0).DbType = DbType.Guid
 						params(0).ParameterName = "@UserId"
-						' Rows are written under the current user, whichever user LoadSettings was
-						' last called for.
-						params(0).Value = _session.Users.CurrentUser.Id
+						' Rows are written under the user LoadSettings was last called for.
+						params(0).Value = _LastUserId
 
 						params(1) = New SqlClient.SqlParameter
 						params(1).DbType = DbType.Guid
