@@ -238,8 +238,8 @@ Namespace Entities
             End Get
             Set(ByVal Value As Guid)
                 _Id = Value
-                ' Clearing the flag lets the next access load members for the new Id while the
-                ' list is still empty.
+                ' Clearing the list and the flag lets the next access load members for the new Id.
+                _Members.Clear()
                 _MembersLoaded = False
             End Set
         End Property
