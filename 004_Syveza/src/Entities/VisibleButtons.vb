@@ -27,14 +27,15 @@ Namespace Entities
 			End Set
 
 			Get
-				' If the stored value cannot be converted, the key is reset to "1" but this read
-				' still returns False; the next read returns True. The other getters except
-				' btnScan behave the same way.
+				' If the stored value cannot be converted, the key is reset to "1" and this read
+				' returns True. The other getters except btnScan reset the key the same way
+				' but return False on that read.
 				Dim Ret As Boolean
 				Try
 					Ret = CBool(_session.Configuration.GetKeyValue("btn_savedoc"))
 				Catch ex As Exception
 					_session.Configuration.SetKeyValue("btn_savedoc", "1")
+					Ret = True
 				End Try
 
 				Return Ret
