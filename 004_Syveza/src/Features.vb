@@ -45,7 +45,7 @@ Public Class Features
 	End Function
 	Public Function FeatureExists(ByVal Key As String) As Boolean
 		If _Features.Count = 0 Then LoadFeatures()
-		Return _Features.ContainsKey(Key)
+		Return _Features.ContainsKey(Key.ToUpper)
 	End Function
 
 	Public Function IsEnabled(ByVal Key As String) As Boolean
