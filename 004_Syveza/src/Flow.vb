@@ -71,8 +71,9 @@ Public Class Flow
             queryParams.Add(New QueryParameter("@DocumentId", DbType.Guid, DocumentId))
             queryParams.Add(New QueryParameter("@UserName", DbType.String, Login))
 
-            Dim dr As New DataResult("p_StepFlowHasUserAcceptedBefore", queryParams, QueryDestination.Local, _session)
-            If dr.FirstRow("Result").ToString = "1" Then Return True
+            Using dr As New DataResult("p_StepFlowHasUserAcceptedBefore", queryParams, QueryDestination.Local, _session)
+                If dr.FirstRow("Result").ToString = "1" Then Return True
+            End Using
 
             Return False
         Catch ex As Exception
@@ -82,10 +83,8 @@ Public Class Flow
     End Function
 
     Public Sub ClearStepFlowProfileCache()
-        ' Requires a loaded cache: if _StepFlowProfiles is Nothing, Clear throws
-        ' NullReferenceException. Clearing in place also empties any list a caller got from
-        ' GetStepFlowProfiles.
-        _StepFlowProfiles.Clear()
+        ' Only drops this class's reference, so any list a caller got from GetStepFlowProfiles
+        ' keeps its contents.
         _StepFlowProfiles = Nothing
     End Sub
 
@@ -144,12 +143,13 @@ Public Class Flow
 
     Public Function FlowGroups() As String()
         Dim l As New List(Of String)
-        Dim dataResult As New DataResult("p_getflowgroups", _session)
-        If dataResult.RowCount > 0 Then
-            For Each dr As DataRow In dataResult.Rows
-                l.Add(dr("groupname").ToString)
-            Next
-        End If
+        Using dataResult As New DataResult("p_getflowgroups", _session)
+            If dataResult.RowCount > 0 Then
+                For Each dr As DataRow In dataResult.Rows
+                    l.Add(dr("groupname").ToString)
+                Next
+            End If
+        End Using
 
         Return l.ToArray
     End Function
@@ -190,8 +190,8 @@ Public Class Flow
             LoadStepFlowProfiles()
         End If
 
-        ' This is the cached list itself, not a copy. ClearStepFlowProfileCache empties it for
-        ' every holder, while ClearCache only drops this class's reference.
+        ' This is the cached list itself, not a copy. ClearStepFlowProfileCache and ClearCache
+        ' only drop this class's reference.
         Return _StepFlowProfiles
     End Function
 
@@ -679,8 +679,8 @@ Public Class Flow
     ''' <param name="FlowId">The flow Id to set status of</param>
     ''' <param name="Status">Flow status as FlowStatus</param>
     Public Sub SetFlowStatus(ByVal document As Guid, ByVal FlowId As Guid, Status As FlowStatus, ByVal noAutoExport As Boolean)
-        ' noAutoExport is not read here. Auto export after FlowAccepted depends only on the
-        ' AutoExportOnFlowAccepted key being exactly "1". NotSet and any status not listed do
+        ' Auto export after FlowAccepted runs only when noAutoExport is False and the
+        ' AutoExportOnFlowAccepted key is exactly "1". NotSet and any status not listed do
         ' nothing.
         Select Case Status
             Case FlowStatus.NotSet
@@ -692,7 +692,7 @@ Public Class Flow
                 ' The flow is closed before the export check, so a failed export validation
                 ' still leaves the flow closed as accepted.
                 CloseFlow(FlowId, Status)
-                If SharedSession.Session.Configuration.GetKeyValue("AutoExportOnFlowAccepted") = "1" Then
+                If Not noAutoExport AndAlso SharedSession.Session.Configuration.GetKeyValue("AutoExportOnFlowAccepted") = "1" Then
                     MarkReadyForExport(document)
                 End If
 
@@ -1203,10 +1203,9 @@ Public Class Flow
 
     '''<summary>Approves current flow (finishes flow)</summary>
     Public Sub FinalApprove(ByVal DocumentId As Guid)
-        ' The document must have a cached flow profile. Otherwise profile is Nothing and the
-        ' next line throws.
+        ' The document's flow profile is looked up; the flow closed is the document's own flow.
         Dim profile As StepflowProfile = _session.Flow.GetStepFlowProfileByItemId(DocumentId)
-        CloseFlow(profile.Id, FlowStatus.FlowAccepted)
+        CloseFlow(GetFlowIdByItemId(DocumentId), FlowStatus.FlowAccepted)
         ' The flow is closed before the export check, as in SetFlowStatus.
         If SharedSession.Session.Configuration.GetKeyValue("AutoExportOnFlowAccepted") = "1" Then MarkReadyForExport(DocumentId)
     End Sub
