@@ -13,14 +13,15 @@ Public Class FastLogin
 
             _session.Invoices.UnLockAllItems()
             _session.Invoices.ClearAllCache()
+        Catch e As Exception
+            _session.Exceptions.Report("FastLogin.Logoff():" & e.Message, e)
+        Finally
             _session.Invoices.CurrentDatabase = Nothing
             _session.Invoices.CurrentServer = Nothing
             _session.Users.Password = ""
             _session.Users.CurrentUser = Nothing
 
             _session.Exceptions.SuppressErrors = False
-        Catch e As Exception
-
         End Try
     End Sub
 End Class
@@ -333,6 +334,7 @@ Public Class GlobalUsers
             Return User
 
         Catch ex As Exception
+            _session.Exceptions.Report("GlobalUsers.Login(" & Username & "):" & ex.Message, ex)
             Return Nothing
         End Try
     End Function
