@@ -223,7 +223,6 @@ Partial Public Class Invoices
 		_session.Flow.ClearCache()
 		_session.Creditors.ClearCache()
 		_session.Configuration.ClearCache()
-		LoadItemMarks()
 
 		_session.ListProfiles.ClearCache()
 		_session.Translate.ClearCache()
@@ -249,6 +248,7 @@ Partial Public Class Invoices
 		_OIOColumnMappings = Nothing
 		_SaveEnabled = True
 		_ItemMarks.Clear()
+		LoadItemMarks()
 
 		_session.TreeItems.ClearCache()
 		_session.Documents.ClearCache()
@@ -405,9 +405,8 @@ Partial Public Class Invoices
 	Public Property CurrentFile() As Document
 		Get
 			Try
-				' When no file is set, reading FilePath throws and the error is reported. Nothing
-				' is returned in both cases.
-				DebugMessage("Invoices.CurrentFile.Get", _CurrentFile.FilePath)
+				' When no file is set, no path is logged and Nothing is returned.
+				If _CurrentFile IsNot Nothing Then DebugMessage("Invoices.CurrentFile.Get", _CurrentFile.FilePath)
 				Return _CurrentFile
 			Catch ex As Exception
 				_session.Exceptions.Report("Invoices.Currentfile.Get():" & ex.Message, ex)

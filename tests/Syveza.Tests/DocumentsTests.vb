@@ -59,6 +59,14 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
+    ''' <summary>With no document shown, as after the caches are cleared, the current file reads as Nothing and no error is reported.</summary>
+    <Fact>
+    Public Sub TheCurrentFileReadsAsNothingWhenNoDocumentIsShown()
+        S.Invoices.ClearAllCache()
+        Assert.Null(S.Invoices.CurrentFile)
+        Assert.Empty(Srv.Errors)
+    End Sub
+
     ''' <summary>
     ''' The seeded data rules refuse an invoice without a number in a flow, with the verdict
     ''' first and one formatted, translated line per failed rule; without Force they run only in the contexts
