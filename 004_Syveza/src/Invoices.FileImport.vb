@@ -209,6 +209,7 @@ Partial Public Class Invoices
                                                                 Libraries.FTPService.TransferMode.Move)
                                                     End Select
 
+                                                    newIds.Add(DocId)
                                                 Next
                                             End Sub, "TransferGotoFiles (295d7e26e5e60a4db7f96a2a2720c609)")
 
@@ -290,6 +291,7 @@ Partial Public Class Invoices
 
     Public Function ImportNewByteFiles(ByVal Files As List(Of FileInformationClass), CreateItem As Boolean,
         ParentFolder As Guid) As List(Of Guid)
+        Dim objFTP As New EnterpriseDT.Net.Ftp.FTPClient()
         Try
 
             Dim workOrder As Entities.OIOInvoice = Nothing
@@ -300,7 +302,6 @@ Partial Public Class Invoices
             ' The client is created for every engine but is only connected and closed when the
             ' engine is EnterpriseDT. For that reason onBytesSent only reports progress for that
             ' engine.
-            Dim objFTP As New EnterpriseDT.Net.Ftp.FTPClient()
 
             AddHandler objFTP.BytesTransferred, AddressOf onBytesSent
 
@@ -448,6 +449,12 @@ Partial Public Class Invoices
 
         Catch ex As Exception
             _session.Exceptions.Report("Invoices.ImportNewFile(Files):" & ex.Message, ex)
+            If objFTP.IsConnected Then
+                Try
+                    objFTP.Quit()
+                Catch
+                End Try
+            End If
             Return Nothing
         End Try
 
