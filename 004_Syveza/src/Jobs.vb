@@ -47,7 +47,8 @@ Public Class Jobs
                     Job.Execute()
                 End If
             Catch ex As Exception
-                ' Do nothing here
+                ' Report the error and carry on with the next job
+                _session.Exceptions.Report("Jobs.ExecuteScheduler(Job=" & Job.Name & "):" & ex.Message, ex)
             End Try
         Next
     End Sub
