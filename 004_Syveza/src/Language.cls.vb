@@ -235,7 +235,10 @@ Public Class Translate
       Dim out As List(Of TranslationInfo) = _session.ApiClient.GetTranslationsByLanguage(Lg)
 
       ' Server is not connected so can't load a language. Exit routine.
-      If out Is Nothing Then Exit Sub
+      If out Is Nothing Then
+        _LastLoadLanguage = ""
+        Exit Sub
+      End If
 
       ' The first text for a key wins. Collection.Add throws on a key it already holds, so later
       ' duplicates are skipped.
@@ -252,7 +255,7 @@ Public Class Translate
       End If
 
       ' Load column translations.
-      If Not SharedSession.Session.ApiClient.Token Is Nothing Then doLoadColumnTranslations()
+      If Not SharedSession.Session.ApiClient.Token Is Nothing Then doLoadColumnTranslations() Else _ColumnTranslations.Clear()
       RaiseEvent OnLanguageChangedByThread()
 
     Catch ex As Exception
@@ -390,8 +393,10 @@ Public Class Translate
       _session.Invoices.ExecuteSp("p_SaveAppTranslationByKey_V2", Parameter)
       ' Remove comes before Add because Collection.Add throws on an existing key. This keeps the
       ' in-memory text in step with the saved one without a reload.
-      If TranslationList.Contains(Key.ToUpper) Then TranslationList.Remove(Key.ToUpper())
-      TranslationList.Add(Text, Key.ToUpper())
+      If String.Equals(Lankey, _LanguageKey, StringComparison.OrdinalIgnoreCase) Then
+        If TranslationList.Contains(Key.ToUpper) Then TranslationList.Remove(Key.ToUpper())
+        TranslationList.Add(Text, Key.ToUpper())
+      End If
     Catch ex As Exception
       _session.Exceptions.Report("Translate.SaveAppTranslation2(Text=" + Text + "):" + ex.Message, ex)
     End Try
@@ -464,6 +469,7 @@ Public Class Translate
       Parameter(1).ParameterName = "@Name"
       Parameter(1).Value = Name
       Dim res As DataSet = _session.Invoices.ExecuteSp("p_AddLanguage", Parameter)
+      _Languages.Clear()
       If res Is Nothing Then Return False
       Dim dr As DataRow = res.Tables(0).Rows(0)
       ' Only a first row whose "result" reads "1" counts as success. If the call throws, the
@@ -486,6 +492,7 @@ Public Class Translate
       Param(0).ParameterName = "@LanguageKey"
       Param(0).Value = LanguageKey
       _session.Invoices.ExecuteSp("p_DeleteLanguage", Param)
+      _Languages.Clear()
     Catch ex As Exception
       _session.Exceptions.Report("Translate.DeleteLanguage(Key=" + LanguageKey + "):" + ex.Message, ex)
     End Try
