@@ -27,6 +27,7 @@ Public Class Logger
         Dim files(0) As String
         ' The file is renamed before upload, so the upload and delete work on a file apart from
         ' the live log path.
+        If Not IO.File.Exists(_logFile) Then Return
         Dim logFile As String = MoveLogFile(_logFile)
 
         If IO.File.Exists(logFile) Then

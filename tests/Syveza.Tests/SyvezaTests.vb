@@ -44,6 +44,14 @@ Public Class SyvezaTests
         Assert.Equal(0, s.Invoices.ExecuteSp("p_Test_Get", CType(Nothing, SqlParameter())).Tables.Count)
     End Sub
 
+    ''' <summary>Send logfile (main menu) with logging off, as it is by default, sends nothing and throws nothing.</summary>
+    <Fact>
+    Public Sub SendingTheLogFileWithLoggingOffDoesNothing()
+        Dim s = FakeApi.SignIn()
+        s.Logging.SendLogFile()
+        Assert.Equal("", s.Logging.LogFile)
+    End Sub
+
     <Fact>
     Public Sub RememberMeValuesAreStoredProtectedAndReadBack()
         Dim s = SharedSession.Session
