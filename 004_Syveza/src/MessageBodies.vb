@@ -8,8 +8,8 @@ Public Class MessageBodies
     End Sub
     Public Sub Add(ByVal Item As Entities.MessageBody)
         Try
-            ' An empty Id is rejected before any database call. The exception is caught below, so
-            ' it is reported, not thrown to the caller.
+            ' An empty Id is rejected before any database call. The exception is caught below, where
+            ' it is reported and thrown again to the caller.
             If Item.Id = Guid.Empty Then
                 Throw New ArgumentException("guid.empty is not a valid value for Id")
             End If
@@ -37,9 +37,11 @@ Public Class MessageBodies
             params(4).Value = Item.ToAll
             _session.Invoices.ExecuteSp("p_MessageBody_Save", params)
         Catch ex As Exception
-            ' Every failure ends here, so a normal return does not show whether the body was
-            ' saved.
+            ' A failure that reaches here is reported and thrown again, so Send saves no headers
+            ' for this body. Invoices.ExecuteSp reports a failed procedure call itself and does
+            ' not throw.
             _session.Exceptions.Report("MessageBodies.Add():" & ex.Message, ex)
+            Throw
         End Try
     End Sub
 End Class
