@@ -32,8 +32,9 @@ Public Class MessageHeaders
             params(4).Value = Item.IsRead
             _session.Invoices.ExecuteSp("p_MessageHeaders_Save", params)
         Catch ex As Exception
-            ' Failures are reported, not rethrown, so the caller always sees a normal return.
+            ' Failures are reported and then rethrown, so the caller learns of them.
             _session.Exceptions.Report("Syveza.MessageHeaders.Save():" & ex.Message, ex)
+            Throw
         End Try
     End Sub
 End Class
