@@ -83,13 +83,19 @@ Public Class PlugIns
                 Dim localfile As String = localPluginPath & f.Name
 
                 ' The old copy is deleted first because File.Copy without overwrite fails on
-                ' an existing target. If that copy is still loaded, the delete throws and the
-                ' remaining files are skipped.
+                ' an existing target. If that copy is still loaded, it cannot be deleted and
+                ' the already loaded copy is used again.
                 If File.Exists(localfile) Then
-                    File.Delete(localfile)
+                    Try
+                        File.Delete(localfile)
+                    Catch delIoEx As IOException
+                    Catch delAccessEx As UnauthorizedAccessException
+                    End Try
                 End If
 
-                File.Copy(pfile, localfile)
+                If File.Exists(localfile) = False Then
+                    File.Copy(pfile, localfile)
+                End If
 
                 ' Indlæs plugin-filen, som vi burde have lokalt af
                 LoadPlugin(localfile)
