@@ -25,8 +25,8 @@ Public Class ProtocolItems
         ' An item already in the cache is neither added again nor saved, so changes to a cached
         ' item need a direct call to Save.
         If Not _Items.Contains(Item) Then
-            _Items.Add(Item)
             Save(Item)
+            _Items.Add(Item)
         End If
     End Sub
 
@@ -37,8 +37,8 @@ Public Class ProtocolItems
     End Function
 
     ''' <summary>
-    ''' Errors are reported and swallowed, so when called from Add a failed save still leaves the
-    ''' item in the cache.
+    ''' Errors are reported and rethrown, so when called from Add a failed save leaves the
+    ''' item out of the cache.
     ''' </summary>
     Public Sub Save(Item As ProtocolItem)
         Try
@@ -72,6 +72,7 @@ Public Class ProtocolItems
             _session.Invoices.ExecuteSp("p_ProtocolItems_Save", P)
         Catch ex As Exception
             _session.Exceptions.Report("ProtocolItems.Save():" & ex.Message, ex)
+            Throw
         End Try
     End Sub
 
