@@ -18,8 +18,12 @@ Public Class Reports
     ''' </summary>
     ''' <param name="Report">Report to remove</param>
     Public Sub Delete(ByVal Report As Entities.Report)
-        ' Only a report held in the cache is deleted. Any other report is ignored.
-        If _Reports.Contains(Report) Then
+        ' Only a report held in the cache is deleted, found by its Id, so a report read before
+        ' the cache was reloaded still counts. Any other report is ignored.
+        If (_Reports Is Nothing) Then LoadReports()
+        Dim cached As Entities.Report = _Reports.Find(Function(r) r.Id.Equals(Report.Id))
+
+        If cached IsNot Nothing Then
             Dim P(0) As System.Data.SqlClient.SqlParameter
 
             P(0) = New SqlParameter
@@ -28,7 +32,7 @@ Public Class Reports
             P(0).Value = Report.Id
 
             _session.Invoices.ExecuteSp("p_reports_delete", P)
-            _Reports.Remove(Report)
+            _Reports.Remove(cached)
         End If
     End Sub
 

@@ -175,6 +175,14 @@ Partial Public Class ListJobTests
     End Sub
 
     ''' <summary>A report listed before the reports were read again is still deleted (the Reports list's Delete).</summary>
+    <Fact>
+    Public Sub AReportListedBeforeTheCacheWasClearedIsDeleted()
+        Dim listed = s.Reports.Item("INBOX_REMINDER")
+        s.Reports.ClearCache()
+        s.Reports.Delete(listed)
+        s.Reports.ClearCache()
+        Assert.Null(s.Reports.Item("INBOX_REMINDER"))
+    End Sub
 
     ''' <summary>A report whose command lacks its closing quote and bracket renders and keeps the command as typed.</summary>
     <Fact>
