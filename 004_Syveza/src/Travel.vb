@@ -18,19 +18,20 @@ Public Class Travel
         If Item.Id = Guid.Empty Then
             Item.Id = Guid.NewGuid
             Item.Number = PeekNextNumber(Item.User)
-            _Items.Add(Item)
+            If Not _Items Is Nothing Then _Items.Add(Item)
         End If
 
         Dim params As New List(Of Entities.QueryParameter)
         params.Add(New Entities.QueryParameter("@Id", DbType.Guid, Item.Id))
         params.Add(New Entities.QueryParameter("@Number", DbType.Int32, Item.Number))
-        params.Add(New Entities.QueryParameter("@UserId", DbType.Guid, Item.User))
+        params.Add(New Entities.QueryParameter("@UserId", DbType.Guid, Item.User.Id))
         params.Add(New Entities.QueryParameter("@Description", DbType.String, Item.Description))
         params.Add(New Entities.QueryParameter("@Owner", DbType.Guid, Item.Owner))
         params.Add(New Entities.QueryParameter("@Status", DbType.Int32, Item.Status))
         params.Add(New Entities.QueryParameter("@CloseDate", DbType.DateTime, Item.CloseDate))
         ' Constructing the DataResult is what runs p_Travel_Save. The result is never read.
         Dim dr As New Entities.DataResult("p_Travel_Save", params, Entities.QueryDestination.Local, _session)
+        dr.Dispose()
     End Sub
 
     ''' <summary>
@@ -57,6 +58,7 @@ Public Class Travel
                 _Items.Add(RowtoItem(Row))
             Next
         End If
+        dr.Dispose()
     End Sub
 
     Private Function RowtoItem(row As DataRow) As Entities.TravelExpence
