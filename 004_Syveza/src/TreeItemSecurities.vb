@@ -32,12 +32,13 @@ Public Class TreeItemSecurities
         If hList.Count = 0 Then
             Dim params As New List(Of Entities.QueryParameter)
             params.Add(New Entities.QueryParameter("@UserId", DbType.Guid, _session.Users.CurrentUser.Id))
-            Dim dr As New Entities.DataResult("p_Access_BoardFolders_Get", params, Entities.QueryDestination.Local, _session)
-            If dr.HasData Then
-                For Each drd As DataRow In dr.Ds.Tables(0).Rows
-                    hList.Add(CType(drd("folderid"), Guid), CBool(drd("denyaccess")))
-                Next
-            End If
+            Using dr As New Entities.DataResult("p_Access_BoardFolders_Get", params, Entities.QueryDestination.Local, _session)
+                If dr.HasData Then
+                    For Each drd As DataRow In dr.Ds.Tables(0).Rows
+                        hList.Add(CType(drd("folderid"), Guid), CBool(drd("denyaccess")))
+                    Next
+                End If
+            End Using
         End If
     End Sub
 
