@@ -69,6 +69,7 @@ Public Class TreeItems
                 _session.TreeItemSecurities.Add(nTis)
             Next
         Catch ex As Exception
+            _session.Exceptions.Report("TreeItems.InheritSecurity(Parent=" & ParentId.ToString & ",Child=" & ChildId.ToString & "):" & ex.Message, ex)
         End Try
     End Sub
 
