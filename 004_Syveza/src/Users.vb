@@ -76,6 +76,7 @@ Public Class Users
         End Try
     End Function
     Public Function ChangePassword(ByRef User As User, ByVal NewPassword As String, ByVal OldPassword As String) As Boolean
+        If Not CheckRemoteLogin(_session.Invoices.CurrentDatabase.Serialnumber, User.login, OldPassword) Then Return False
         Dim NewCryptedPassword As String = _session.Crypto.MD5(NewPassword)
         Dim strSql As String = "UPDATE Usernames set password='" & NewCryptedPassword & "' where id='" & User.Id.ToString & "'"
 
@@ -102,6 +103,7 @@ Public Class Users
 
                 _session.Invoices.ExecuteSp("p_Users_add", sqlparams)
                 _Items.Add(item)
+                _loginList(item.login.Trim().ToLower) = item
             End If
             save(item)
         Catch ex As Exception
