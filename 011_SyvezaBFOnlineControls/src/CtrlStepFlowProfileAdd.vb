@@ -327,7 +327,7 @@ Public Class ctrlStepFlowProfileAdd
     ''' </summary>
     Private Sub AddCreditor()
         If lstCreditors.SelectedItems.Count = 0 Then Exit Sub
-        Dim C As Syveza.Entities.Creditor = lstCreditors.SelectedItems(0).Tag
+        Dim C As Syveza.BFOnline.Library.DTO.CreditorInfo = lstCreditors.SelectedItems(0).Tag
         If Me.lstSelectedCreditors.Items.Contains(C) Then Exit Sub
         lstSelectedCreditors.Items.Add(C)
         C.FlowProfileId = _Profile.Id
@@ -338,7 +338,7 @@ Public Class ctrlStepFlowProfileAdd
 
     Private Sub RemoveCreditor()
         If lstSelectedCreditors.SelectedItem Is Nothing Then Exit Sub
-        Dim C As Syveza.Entities.Creditor = lstSelectedCreditors.SelectedItem
+        Dim C As Syveza.BFOnline.Library.DTO.CreditorInfo = lstSelectedCreditors.SelectedItem
         ' Guid.Empty marks the creditor as unassigned, both in memory and in the store.
         C.FlowProfileId = Guid.Empty
 

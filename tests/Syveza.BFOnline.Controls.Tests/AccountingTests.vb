@@ -84,6 +84,22 @@ Public Class AccountingTests
     End Sub
 
     <Fact>
+    Public Sub ACreditorAddedToAProfileOnItsCreditorsTabIsStoredWithIt()
+        Dim service As New Global.BFOnline.Creditor.Creditors(SharedSession.Session)
+        SharedSession.Session.Creditors.Items()
+        Dim director = SharedSession.Session.Flow.GetStepFlowProfiles().Single(Function(p) p.Name = "Director")
+        Dim c As New ctrlStepFlowProfileAdd With {.Dock = DockStyle.Fill}
+        Screen.Controls.Add(c)
+        c.BringToFront()
+        c.Initialize(director)
+        c.MyTab.SelectedIndex = 2
+        Application.DoEvents()
+        Pick(c.lstCreditors, "Elvaerket ApS")
+        c.Button1.PerformClick()
+        Assert.Equal(director.Id, SharedSession.Session.ApiClient.GetCreditorByNumber("5002").FlowProfileId)
+    End Sub
+
+    <Fact>
     Public Sub AProfileChosenFromTheTreeGoesIntoTheComboAndTheInvoice()
         Dim session = SharedSession.Session
         session.Invoices.CurrentRow = session.Invoices.GetItemRow(New Guid("88888888-0000-0000-0000-000000001002"))
