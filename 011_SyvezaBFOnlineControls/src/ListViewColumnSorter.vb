@@ -54,7 +54,9 @@ Public Class ListViewColumnSorter
             listviewY = CType(y, ListViewItem)
 
             ' Compare the two items
-            compareResult = ObjectCompare.Compare(listviewX.SubItems(ColumnToSort).Text, listviewY.SubItems(ColumnToSort).Text)
+            Dim textX As String = If(ColumnToSort < listviewX.SubItems.Count, listviewX.SubItems(ColumnToSort).Text, String.Empty)
+            Dim textY As String = If(ColumnToSort < listviewY.SubItems.Count, listviewY.SubItems(ColumnToSort).Text, String.Empty)
+            compareResult = ObjectCompare.Compare(textX, textY)
 
             ' Calculate correct return value based on object comparison
             If (OrderOfSort = SortOrder.Ascending) Then
