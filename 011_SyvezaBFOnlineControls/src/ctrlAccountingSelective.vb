@@ -10,7 +10,7 @@ Public Class ctrlAccountingSelective
         panelTab.Controls.Add(tabControl)
         tabControl.Dock = DockStyle.Fill
 
-        For Each d As Syveza.Entities.AccountingSelDimension In Dimensions
+        For Each d As Syveza.Entities.AccountingSelDimension In If(Dimensions, New List(Of Syveza.Entities.AccountingSelDimension)())
             Dim tp As New TabPage
             tp.Tag = d
             tp.Text = SharedSession.Session.Translate.GetColumnText("KONTERING", d.ColumnName, d.Caption)
