@@ -65,6 +65,7 @@ Public Class ctrlAccountingSelectiveItems
         lw.DisplayLayout.Bands(0).Columns(0).Width = 42
         lw.DisplayLayout.Bands(0).Columns(0).CellActivation = Activation.AllowEdit
         lw.DisplayLayout.Bands(0).Columns(0).CellClickAction = CellClickAction.Edit
+        _ItemsLoaded = True
 
         Dim allSel = False
         ' A missing or unparsable setting leaves allSel False, so every value is not allowed by
@@ -80,8 +81,8 @@ Public Class ctrlAccountingSelectiveItems
     End Sub
 
     Private Sub SetCaption()
-        btnAllSelected.Text = SharedSession.Session.Translate.GetText("SELECT_ALL", "Select all")
-        btnAlll.Text = SharedSession.Session.Translate.GetText("SELECT_ALL_IN_LIST", "Select all")
+        btnAllSelected.Text = If(btnAllSelected.Checked, SharedSession.Session.Translate.GetText("DESELECT_ALL", "Deselect all"), SharedSession.Session.Translate.GetText("SELECT_ALL", "Select all"))
+        btnAlll.Text = If(btnAlll.Checked, SharedSession.Session.Translate.GetText("DESELECT_ALL_IN_LIST", "Remove all"), SharedSession.Session.Translate.GetText("SELECT_ALL_IN_LIST", "Select all"))
         btnRemove.Text = SharedSession.Session.Translate.GetText("DESELECT_ALL_IN_LIST", "Remove all")
         SearchButton.Text = SharedSession.Session.Translate.GetText("SEARCH")
         ClearButton.Text = SharedSession.Session.Translate.GetText("CLEAR")
@@ -152,9 +153,9 @@ Public Class ctrlAccountingSelectiveItems
         Dim C As UltraGridCell = e.Cell
 
         If C.Column.Index = 0 Then
-            ' Changes are only written through SetCheck once _ItemsLoaded is True, which happens
-            ' after a click on the grid or on the list button. Before that, the tick only changes
-            ' the grid.
+            ' Changes are only written through SetCheck while _ItemsLoaded is True, which it is
+            ' once Initialize has bound the grid, except while the list button clears the rows.
+            ' Otherwise, the tick only changes the grid.
             If _ItemsLoaded Then
                 _AccDim.SetCheck(_GroupId, CStr(e.Cell.Row.Cells(1).Value), CBool(e.Cell.EditorResolved.Value))
             End If
@@ -217,7 +218,7 @@ Public Class ctrlAccountingSelectiveItems
         If value Then
             btnAllSelected.Checked = True
             lw.Enabled = False
-            btnAllSelected.Text = SharedSession.Session.Translate.GetText("DESELECT_ALL", "Select all")
+            btnAllSelected.Text = SharedSession.Session.Translate.GetText("DESELECT_ALL", "Deselect all")
         Else
             btnAllSelected.Checked = False
             lw.Enabled = True
@@ -235,7 +236,7 @@ Public Class ctrlAccountingSelectiveItems
             btnAllSelected.Checked = True
             lw.Enabled = False
             SharedSession.Session.ApiClient.SetAccountingSelectiveSettingByKey(_AccDim.Id, _GroupId, "SELECTIVE_ALL", "true")
-            btnAllSelected.Text = SharedSession.Session.Translate.GetText("DESELECT_ALL", "Select all")
+            btnAllSelected.Text = SharedSession.Session.Translate.GetText("DESELECT_ALL", "Deselect all")
         End If
     End Sub
 
