@@ -46,6 +46,7 @@ Public Class ctrlCBOSelectUser
   Public Sub LoadUsers(AddBlank As Boolean)
     Try
       _Users.Clear()
+      cboUser.Items.Clear()
       ' The blank entry is a plain string and never enters _Users.
       If AddBlank = True Then cboUser.Items.Add("")
       For Each U As User In Session.Users.Items()
