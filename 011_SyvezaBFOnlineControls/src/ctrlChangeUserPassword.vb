@@ -36,7 +36,7 @@ Public Class ctrlChangeUserPassword
         If pwd1.Text.Trim() <> pwd2.Text.Trim() Then
             MessageBox.Show(SharedSession.Session.Translate.GetText("PWD_IDENTICAL"), SharedSession.Session.Translate.GetText("PWD_WEAK"), MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            Dim res = SharedSession.Session.ApiClient.ValidatePasswordComplexity(pwd1.Text)
+            Dim res = SharedSession.Session.ApiClient.ValidatePasswordComplexity(pwd1.Text.Trim())
             If Not res.IsValid Then
                 MessageBox.Show(SharedSession.Session.Translate.GetPasswordValidationText(res.ValidationMessages),
                     SharedSession.Session.Translate.GetText("PWD_WEAK"), MessageBoxButtons.OK, MessageBoxIcon.Information)
