@@ -40,7 +40,7 @@ Public Class ctrlCustomListColumnValues
   Private Sub dg_SortCompare(Sender As Object, Argument As DataGridViewSortCompareEventArgs) Handles dg.SortCompare
     If (CheckBox_SortMode.Checked) Then
       ' This compares digit runs by numeric value, so "9" sorts before "10".
-      Argument.SortResult = StrCmpLogicalW(Argument.CellValue1, Argument.CellValue2)
+      Argument.SortResult = StrCmpLogicalW(Convert.ToString(Argument.CellValue1), Convert.ToString(Argument.CellValue2))
       Argument.Handled = True
     End If
   End Sub
@@ -116,7 +116,7 @@ Public Class ctrlCustomListColumnValues
       Dim _AS As DataSet = SharedSession.Session.AccountingSelective.UserItems(ListColumn.ColumnName)
 
       For Each _ItemsRow As DataRow In _AS.Tables(0).Rows
-        ItemsTable.Add(_ItemsRow("item").ToString.ToUpperInvariant, Nothing)
+        ItemsTable(_ItemsRow("item").ToString.ToUpperInvariant) = Nothing
       Next
 
       Dim newRows As New List(Of DataGridViewRow)
@@ -128,7 +128,7 @@ Public Class ctrlCustomListColumnValues
         Next
 
         ' Only rows whose first column, trimmed and upper-cased, appears in the user's items are
-        ' kept. A duplicate item that differs only in case makes the Add above throw.
+        ' kept. A duplicate item that differs only in case is stored once.
         If ItemsTable.ContainsKey(Row(0).ToString.ToUpperInvariant.Trim) Then
           newRows.Add(newDataGridViewRow)
         End If
