@@ -203,9 +203,9 @@ Partial Public Class ctrlDataList
 
                     Using MailSender = New frmMailSender
                         If MailSender.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                            Dim client As New SmtpClient
+                            Dim mail As New MailMessage
                             Try
-                                Dim client As New SmtpClient
-                                Dim mail As New MailMessage
 
                                 Dim sendertxt As String = SharedSession.Session.Configuration.GetKeyValue("mail_sender_username")
                                 client.UseDefaultCredentials = Convert.ToBoolean(Convert.ToInt16(SharedSession.Session.Configuration.GetKeyValue("mail_sender_useDefaultCredentials")))
@@ -236,9 +236,11 @@ Partial Public Class ctrlDataList
                                 If export.ExportToZIP Then
                                     For Each zip As KeyValuePair(Of String, Byte()) In export.ZipResults.ToList()
                                         ' The stream is released together with the attachment after sending
-                                        Dim memStream As New IO.MemoryStream(zip.Value)
-                                        Dim fileAttachment As New Net.Mail.Attachment(memStream, "application/octet-stream")
-                                        mail.Attachments.Add(fileAttachment)
+                                        If zip.Value.Length <= maxFileSize Then
+                                            Dim memStream As New IO.MemoryStream(zip.Value)
+                                            Dim fileAttachment As New Net.Mail.Attachment(memStream, zip.Key & ".zip", "application/octet-stream")
+                                            mail.Attachments.Add(fileAttachment)
+                                        End If
                                     Next
                                 Else
                                     For Each t As String In allFiles
@@ -257,6 +259,9 @@ Partial Public Class ctrlDataList
                             Catch ex As Exception
                                 MessageBox.Show(SharedSession.Session.Translate.GetText("ERR_CustomeMail_MSG") & vbCrLf & vbCrLf & ex.Message, SharedSession.Session.Translate.GetText("SEND_MAIL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+                            Finally
+                                mail.Dispose()
+                                client.Dispose()
                             End Try
                         End If
                     End Using
