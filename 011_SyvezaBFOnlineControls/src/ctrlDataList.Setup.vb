@@ -292,8 +292,10 @@ Partial Public Class ctrlDataList
             btnApproveInNovemberFirst.Text = Session.Translate.GetText("APPROVE")
             btnApproveInNovemberFirst.ToolTipText = Session.Translate.GetText("APPROVE_IN_NOVEMBERFIRST")
 
-            btnMatch.Text = Session.Translate.GetText("MATCH")
-            btnMatch.ToolTipText = Session.Translate.GetText("MATCH")
+            Dim MatchCaption As String = "MATCH"
+            If Session.Invoices.CurrentRow IsNot Nothing AndAlso Session.Invoices.CurrentRow("DocumentType") = DocumentTypes.SalesOrder Then MatchCaption = "SALESORDER"
+            btnMatch.Text = Session.Translate.GetText(MatchCaption)
+            btnMatch.ToolTipText = Session.Translate.GetText(MatchCaption)
             btnRequisitionView.Text = Session.Translate.GetText("REQUISITION")
             btnRequisitionView.ToolTipText = Session.Translate.GetText("REQUISITION")
         Catch ex As Exception
@@ -406,7 +408,8 @@ Partial Public Class ctrlDataList
             Else
                 Search("EXISTS (SELECT 1 FROM ItemMarks WHERE ItemId = SubItem.Id AND UserId = '" & Session.Users.CurrentUser.Id.ToString & "' AND Mark = '" & CInt(Color) & "')", False)
             End If
-        Catch
+        Catch ex As Exception
+            Session.Exceptions.Report("ctrlList.FilterOnMarks():" & ex.Message, ex)
         End Try
     End Sub
 
