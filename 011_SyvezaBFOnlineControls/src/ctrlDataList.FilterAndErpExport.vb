@@ -39,8 +39,8 @@ Partial Public Class ctrlDataList
                     result = String.Format("{0} LIKE '%{1}'", Column,
                                                 Value.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]").Replace("*", ""))
                 Else
-                    ' Without * the same escaping is applied and an equality test is built.
-                    result = String.Format("{0} = '{1}'", Column, Value.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]"))
+                    ' Without * only quotes are doubled and an equality test is built.
+                    result = String.Format("{0} = '{1}'", Column, Value.Replace("'", "''"))
                 End If
                 Return result
             Case "GUID"
@@ -136,7 +136,7 @@ Partial Public Class ctrlDataList
     ''' </summary>
     Private Function doSaveFirst() As Boolean
         Dim frm = Form.ActiveForm
-        Dim ccontrolAt = CType(frm.ActiveControl, ContainerControl)
+        Dim ccontrolAt As ContainerControl = If(frm Is Nothing, Nothing, TryCast(frm.ActiveControl, ContainerControl))
         Dim inFaktura As Boolean = False
 
         While ccontrolAt IsNot Nothing And inFaktura = False
@@ -350,11 +350,12 @@ Partial Public Class ctrlDataList
             ' Rows are hidden and the grid refreshed only when the selector is closed with OK;
             ' otherwise the list is left as it is.
             If documentsAlreadyExportedList.Any Then
-                Dim dlgExportInfoSelector As New frmExportInfoSelector(documentsAlreadyExportedList, False)
-                If dlgExportInfoSelector.ShowDialog = DialogResult.OK Then
-                    docList.HideSelectedDocuments()
-                    docList.RefreshGrid()
-                End If
+                Using dlgExportInfoSelector As New frmExportInfoSelector(documentsAlreadyExportedList, False)
+                    If dlgExportInfoSelector.ShowDialog = DialogResult.OK Then
+                        docList.HideSelectedDocuments()
+                        docList.RefreshGrid()
+                    End If
+                End Using
             Else
                 'Skjul...
                 If docList.SelectedRows.Count > 0 Then
@@ -531,7 +532,7 @@ Partial Public Class ctrlDataList
         For Each docId As Guid In Documents
             If SharedSession.Session.Flow.DocumentIsInFlow(docId) Then
                 If SharedSession.Session.Configuration.GetKeyValue("ChangeFlow_AddNote") = "1" Then
-                    Dim frm = New frmDeleteNote()
+                    Using frm = New frmDeleteNote()
                     frm.Initialize()
                     frm.Text = SharedSession.Session.Translate.GetText("CHANGE_FLOW_ADD_NOTE")
                     frm.lblDeleteNote.Text = SharedSession.Session.Translate.GetText("CHANGE_FLOW_ADD_NOTE_MSG")
@@ -544,6 +545,7 @@ Partial Public Class ctrlDataList
                     Else
                         Return
                     End If
+                    End Using
                 End If
                 ' CancelFlow takes the document's id and ends its open flow, so that CreateFlow
                 ' can start one of the document's profile.
