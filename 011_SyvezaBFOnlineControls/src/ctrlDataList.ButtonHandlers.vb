@@ -200,13 +200,14 @@ Partial Public Class ctrlDataList
 
 		If MessageBox.Show(session.Translate.GetText("ASK_OPEN_LISTVIEW", items.Count.ToString), session.Translate.GetText("OPEN_THUMBNAILS"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
 			Application.DoEvents()
-			Dim ThumbnailForm As New frmImageList
-			ThumbnailForm.Initialize(items)
-			ThumbnailForm.ShowDialog(Me)
-			If ThumbnailForm.HasDeleted = True Then
-				Cursor = Cursors.WaitCursor
-				RefreshDatagridView()
-			End If
+			Using ThumbnailForm As New frmImageList
+				ThumbnailForm.Initialize(items)
+				ThumbnailForm.ShowDialog(Me)
+				If ThumbnailForm.HasDeleted = True Then
+					Cursor = Cursors.WaitCursor
+					RefreshDatagridView()
+				End If
+			End Using
 			Cursor = Cursors.Default
 		End If
 	End Sub
@@ -230,7 +231,7 @@ Partial Public Class ctrlDataList
 			Dim _flowReplies As DataSet = session.Flow.GetFlowReplies(session.Flow.GetFlowIdByItemId(_insertId))
 			For Each _flowReply As DataRow In _flowReplies.Tables(0).Rows
 				Dim _replyUser As Syveza.Entities.User = session.Users.GetByLoginOld(_flowReply("replyname").ToString)
-				If Not ItemExists(_replyUser.DisplayName) And Not _replyUser.Id = session.Users.CurrentUser.Id Then
+				If _replyUser IsNot Nothing AndAlso Not ItemExists(_replyUser.DisplayName) And Not _replyUser.Id = session.Users.CurrentUser.Id Then
 					Dim _reassignButton = btnReassign.DropDownItems.Add(_replyUser.DisplayName)
 					AddHandler _reassignButton.Click, AddressOf AssignToUserClick
 					_reassignButton.Tag = _replyUser
@@ -238,7 +239,7 @@ Partial Public Class ctrlDataList
 				End If
 			Next
 		Catch ex As Exception
-
+			session.Exceptions.Report("ctrlList.btnReassign_DropDownOpening():" & ex.Message, ex)
 		End Try
 		Cursor = Cursors.Default
 	End Sub
