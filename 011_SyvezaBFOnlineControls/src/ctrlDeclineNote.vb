@@ -11,9 +11,9 @@ Public Class ctrlDeclineNote
     End Sub
 
     Private Sub btnOk_Click(Sender As Object, Argument As EventArgs) Handles btnOk.Click
-        ' Only a trimmed note longer than one character is recorded, but onOK is raised either
+        ' Only a trimmed note of at least one character is recorded, but onOK is raised either
         ' way.
-        If txtMessage.Text.Trim.Length > 1 Then
+        If txtMessage.Text.Trim.Length > 0 Then
             SharedSession.Session.Flow.AddHistoryEvent(Document, HistoryEvent.DECLINED, txtMessage.Text)
             SharedSession.Session.Notes.Addnote(Document, txtMessage.Text)
         End If

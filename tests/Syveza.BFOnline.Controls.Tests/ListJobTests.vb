@@ -110,6 +110,19 @@ Partial Public Class ListJobTests
     End Sub
 
     <Fact>
+    Public Sub AOneLetterNoteMeetsTheMandatoryMinimumAndIsKept()
+        Using f As New Form With {.ShowInTaskbar = False}
+            Dim c As New ctrlDeclineNote
+            f.Controls.Add(c)
+            f.Show()
+            c.Initialize(Id(1001), DeclineNoteDisplayMode.DisplayMandatory)
+            c.txtMessage.Text = "x"
+            c.btnOk.PerformClick()
+        End Using
+        Assert.Contains("x", Notes(1001))
+    End Sub
+
+    <Fact>
     Public Sub AssignToMeMakesTheUserTheOnlyOwner()
         Open("ALL")
         Pick(1004)
