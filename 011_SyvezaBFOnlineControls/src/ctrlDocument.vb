@@ -575,9 +575,9 @@ Public Class ctrldocument
                 AddAttachmentsToAttachmentsBar(_Documents)
 
                 ' All three conditions are required: a PaperflowId on the current row,
-                ' UseOcrOptimizeFeature = "1", and the OCROPTIMIZEORDER execute permission. And
-                ' does not short-circuit, so every operand is evaluated.
-                If Not String.IsNullOrEmpty(SharedSession.Session.Invoices.CurrentRow("PaperflowId")) And SharedSession.Session.Configuration.GetKeyValue("UseOcrOptimizeFeature") = "1" And DirectCast(SharedSession.Session.AccessControl.SecurityContextPermissions("OCROPTIMIZEORDER"), Syveza.Entities.AccessProfile).Execute Then
+                ' UseOcrOptimizeFeature = "1", and the OCROPTIMIZEORDER execute permission. The
+                ' last two are joined with And, which does not short-circuit, so both are evaluated.
+                If (dr IsNot Nothing AndAlso Not String.IsNullOrEmpty(dr("PaperflowId").ToString())) And SharedSession.Session.Configuration.GetKeyValue("UseOcrOptimizeFeature") = "1" And DirectCast(SharedSession.Session.AccessControl.SecurityContextPermissions("OCROPTIMIZEORDER"), Syveza.Entities.AccessProfile).Execute Then
                     btnOptimizeOCR.Visible = True
                 Else
                     btnOptimizeOCR.Visible = False
