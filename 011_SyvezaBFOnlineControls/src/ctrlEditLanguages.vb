@@ -37,6 +37,7 @@ Public Class ctrlEditLanguages
     Private Sub btnAddLanguage_Click(sender As Object, e As EventArgs) Handles btnAddLanguage.Click
         Dim frmAddLanguage As New frmAddLanguage
         frmAddLanguage.ShowDialog(Me)
+        frmAddLanguage.Dispose()
         ' Reloads whatever the dialog returns, replacing ds, so unsaved grid edits are lost.
         LoadLanguages()
     End Sub
@@ -68,7 +69,7 @@ Public Class ctrlEditLanguages
                 LoadLanguages()
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, SharedSession.Session.Translate.GetText("DELETE_LANGUAGE"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -77,7 +78,8 @@ Public Class ctrlEditLanguages
     End Sub
 
     Private Sub dg_RowEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dg.RowEnter
-        ' The delete handler uses this grid row index as the table row index.
-        _RowIndex = e.RowIndex
+        ' Store the table row index behind this grid row, so sorting the grid does not change it.
+        Dim drv As DataRowView = TryCast(dg.Rows(e.RowIndex).DataBoundItem, DataRowView)
+        If drv IsNot Nothing Then _RowIndex = ds.Tables(0).Rows.IndexOf(drv.Row) Else _RowIndex = e.RowIndex
     End Sub
 End Class
