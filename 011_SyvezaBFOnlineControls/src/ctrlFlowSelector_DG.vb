@@ -56,7 +56,7 @@ Public Class ctrlFlowSelector_DG
     Private Sub txtSearch_TextChanged(sender As Object, e As EventArgs) Handles txtSearch.TextChanged
         ' Single quotes are doubled so that a name containing an apostrophe stays inside the
         ' quoted literal of the filter expression.
-        Dim searchText As String = txtSearch.Text.Trim.Replace("'", "''")
+        Dim searchText As String = txtSearch.Text.Trim.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
         bs.Filter = "Name like '%" & searchText & "%'"
     End Sub
 

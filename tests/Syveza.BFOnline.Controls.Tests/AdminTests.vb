@@ -151,6 +151,23 @@ Partial Public Class ListJobTests
         Assert.Contains(s.Translate.GetAllLanguages().Tables(0).Rows.Cast(Of DataRow), Function(r) r("languagekey").ToString = "SE")
     End Sub
 
+    ''' <summary>A star typed in the flow selector's search box is looked for as it stands.</summary>
+    <Fact>
+    Public Sub TheFlowSelectorsSearchTakesAStarAsItStands()
+        Using f As New Form With {.ShowInTaskbar = False}
+            Dim c As New ctrlFlowSelector_DG With {.Dock = DockStyle.Fill}
+            f.Controls.Add(c)
+            f.Show()
+            c.Initialize()
+            c.LoadList(s.Flow.GetStepFlowProfiles())
+            Dim names = Function() c.dg.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToList()
+            c.txtSearch.Text = "St*d"
+            Assert.Empty(names())
+            c.btnClearSearch.PerformClick()
+            Assert.Contains("Standard", names())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ReportsAndJobsAreKept()
         s.Reports.Save(New Report With {.Id = Guid.NewGuid, .KeyName = "MONTHLY_TOTALS", .Description = "Invoices per creditor"})
