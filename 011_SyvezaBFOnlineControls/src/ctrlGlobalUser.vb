@@ -14,6 +14,13 @@ Public Class ctrlGlobalUser
 
     Public Sub LoadMenu()
         ' The menu is cleared before every rebuild. With no current user it stays empty.
+        For Each oldItem As ToolStripItem In ctxGlobal.Items
+            Dim oldImage As System.Drawing.Image = oldItem.Image
+            If oldImage IsNot Nothing Then
+                oldItem.Image = Nothing
+                oldImage.Dispose()
+            End If
+        Next
         ctxGlobal.Items.Clear()
 
         If SharedSession.Session.GlobalUsers.Current Is Nothing Then
@@ -55,9 +62,10 @@ Public Class ctrlGlobalUser
     End Sub
 
     Private Sub ShowOptions(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim frm As New frmGlobalUserOptions
-        frm.Initialize()
-        frm.ShowDialog(Me)
+        Using frm As New frmGlobalUserOptions
+            frm.Initialize()
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub MenuClickMapping(ByVal sender As Object, ByVal e As System.EventArgs)
