@@ -49,12 +49,17 @@ Public Class ctrlGlobalsUserOptions
     Private Sub LoadImageDbList()
         Try
             imglstDbIcons.Images.Clear()
+            ' Creating the handle first makes Add copy each image into the list, so the loaded
+            ' image can be released at once.
+            Dim listHandle As IntPtr = imglstDbIcons.Handle
             Dim files() As String = Directory.GetFiles(Application.StartupPath & "\icons", "*.png")
             For Each fileName In files
                 Dim fi As New System.IO.FileInfo(fileName)
                 ' Image keys are file names with extension, so mapping.Icon must match one exactly
                 ' (for example "x.png") or the row shows no icon.
-                imglstDbIcons.Images.Add(fi.Name, Image.FromFile(fileName))
+                Using img As Image = Image.FromFile(fileName)
+                    imglstDbIcons.Images.Add(fi.Name, img)
+                End Using
             Next
         Catch ex As Exception
             Session.Exceptions.Report("ctrlGlobalUserOptions.LoadImageList():" & ex.Message, ex)
@@ -78,6 +83,7 @@ Public Class ctrlGlobalsUserOptions
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        RaiseEvent onFullnameChanged(Session.GlobalUsers.Current.Displayname)
         RaiseEvent onClose()
     End Sub
 
@@ -151,7 +157,7 @@ Public Class ctrlGlobalsUserOptions
                 MessageBox.Show("Password file deleted", "Delete password file", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 DelCachedPassword.Enabled = False
             Catch ex As Exception
-
+                Session.Exceptions.Report("ctrlGlobalUserOptions.DelCachedPassword_Click():" & ex.Message, ex)
             End Try
         End If
     End Sub
