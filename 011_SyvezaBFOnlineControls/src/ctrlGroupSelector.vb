@@ -9,7 +9,7 @@ Public Class ctrlGroupSelector
     Private _nfPaymentGroup As String
 
     ''' <summary>
-    ''' Stays True until the first box becomes checked; while True, lw_ItemCheck skips the
+    ''' True while CheckGroups ticks the groups already held; while True, lw_ItemCheck skips the
     ''' payment-group access checks.
     ''' </summary>
     Private _Init As Boolean = True
@@ -37,9 +37,11 @@ Public Class ctrlGroupSelector
         For Each group As Usergroup In _User.Groups
             Dim lvitem As ListViewItem = GetItem(group.Name)
             If Not lvitem Is Nothing Then
+                _Init = True
                 lvitem.Checked = True
             End If
         Next
+        _Init = False
     End Sub
 
     ''' <summary>
