@@ -24,8 +24,9 @@ Public Class ctrlImageList
     Private Sub onDeleteHandler(Sender As ctrlImageListItem, Id As Guid)
         ' Raised before removal, so handlers still find the item in Flow.
         RaiseEvent onDelete(Id)
-        ' Remove does not dispose Sender, so its Disposed handler does not run here.
+        ' Remove does not dispose Sender, so it is disposed explicitly once removed.
         Flow.Controls.Remove(Sender)
+        Sender.Dispose()
     End Sub
 
     Private Sub Flow_MouseEnter(sender As Object, e As EventArgs) Handles Flow.MouseEnter
