@@ -59,16 +59,21 @@ Public Class ctrlJobs
     Private Sub EditSelected()
         If _SelectedJob Is Nothing Then Exit Sub
 
-        Dim frmEdit As frmJobEdit = New frmJobEdit()
-        frmEdit.Initialize(_SelectedJob)
-        If frmEdit.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            ShowJobs()
-        End If
+        Using frmEdit As frmJobEdit = New frmJobEdit()
+            frmEdit.Initialize(_SelectedJob)
+            If frmEdit.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+                ShowJobs()
+            End If
+        End Using
     End Sub
 
     Private Sub SetSelected()
-        If lw.Items.Count = 0 Then Exit Sub
-        If lw.SelectedItems.Count = 0 Then Exit Sub
+        If lw.Items.Count = 0 OrElse lw.SelectedItems.Count = 0 Then
+            _SelectedJob = Nothing
+            btnEdit.Enabled = False
+            btnDelete.Enabled = False
+            Exit Sub
+        End If
 
         Try
             ' A tag that is not a Job makes the cast fail, and the catch leaves nothing selected.
