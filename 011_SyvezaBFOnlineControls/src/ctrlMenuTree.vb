@@ -441,7 +441,7 @@ Public Class ctrlMenuTree
                     End If
                     ' A label left as the literal "SEARCH" is replaced by its translation.
                     If node.Text = "SEARCH" Then
-                        node.Text = SharedSession.Session.Translate.GetText("SEARCH")
+                        SetNodeText(node, SharedSession.Session.Translate.GetText("SEARCH"))
                     End If
                     If node.Nodes.Count > 0 Then
                         SetCaptions(node)
@@ -510,7 +510,7 @@ Public Class ctrlMenuTree
             frm.Text = _LastItem.Label
             frm.ShowDialog(Me)
         Catch ex As Exception
-
+            SharedSession.Session.Exceptions.Report("ctrlMenuTree.PermissionsToolStripMenuItem_Click():" & ex.Message, ex)
         End Try
     End Sub
 
