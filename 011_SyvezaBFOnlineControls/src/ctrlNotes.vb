@@ -13,6 +13,8 @@ Public Class ctrlNotes
 
     Private _Regarding As Guid              ' Genstand
     Private ds As DataSet = Nothing
+    Private _loadVersion As Integer = 0
+    Private ReadOnly _loadLock As New Object()
     Private _AllownewNotes As Boolean = True
     Private minSize As Long = 10
     Public _isSaved As Boolean = False
@@ -200,21 +202,28 @@ Public Class ctrlNotes
                 ' sets the delete button.
                 If lw.Items.Count > 0 Then lw.Items(0).Selected = True
             Catch ex As Exception
-                txtN.Text = ""
                 lw.Items.Clear()
+                txtN.Text = ex.Message
+                RaiseEvent NoteCount(0)
             End Try
         End If
     End Sub
     Private Sub LoadNotes()
         ' Notes load on a background thread so the UI stays responsive. The worker fills ds and
         ' then marshals to the UI thread.
+        Interlocked.Increment(_loadVersion)
         Dim thr As Thread = New Thread(AddressOf LoadNotesthread)
         thr.IsBackground = True
         thr.Start()
     End Sub
     Private Sub LoadNotesthread()
-        ds = SharedSession.Session.Notes.Items(_Regarding)
-        loadnotesFromThread()
+        Dim ver As Integer = Thread.VolatileRead(_loadVersion)
+        Dim result As DataSet = SharedSession.Session.Notes.Items(_Regarding)
+        SyncLock _loadLock
+            If ver <> Thread.VolatileRead(_loadVersion) Then Exit Sub
+            ds = result
+            loadnotesFromThread()
+        End SyncLock
     End Sub
 
     Private Sub txtNote_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNote.Enter
