@@ -30,6 +30,7 @@ Public Class ctrlReports
         Dim frm = New frmReportEdit
         frm.Initialize(_Item)
         frm.ShowDialog(Me)
+        frm.Dispose()
         ShowReports()
     End Sub
 
