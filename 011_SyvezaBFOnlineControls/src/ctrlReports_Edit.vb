@@ -57,7 +57,7 @@ Public Class ctrlReports_Edit
 
             ' Записываем получившийся после рендеринга HTML в файл
             IO.File.WriteAllText(targetFileName, SharedSession.Session.Reports.Render(_Report, txtArguments.Text),
-                System.Text.Encoding.GetEncoding("ISO-8859-1"))
+                System.Text.Encoding.UTF8)
             Ie.Navigate(targetFileName)
         Catch ex As Exception
             ' Failures from saving, rendering, writing or navigating are shown as a message
@@ -97,6 +97,7 @@ Public Class ctrlReports_Edit
             If IO.File.Exists(sdlg.FileName) Then
                 IO.File.Delete(sdlg.FileName)
             End If
+            Save()
             IO.File.WriteAllText(sdlg.FileName, SharedSession.Session.Reports.Render(_Report))
         End If
     End Sub
