@@ -52,7 +52,7 @@ Public Class ctrlSelectIcon
     ''' </summary>
     Private Function PreFilename(ByVal f As String) As String
         Dim s As String
-        f = f.Replace(".png", "")
+        If f.ToLower.EndsWith(".png") Then f = f.Substring(0, f.Length - 4)
         f = f.Replace("_", " ")
         s = f.Substring(0, 1)
         f = f.Substring(1, f.Length - 1)
