@@ -28,7 +28,7 @@ Public NotInheritable Class ctrlSetEmail
         Dim filter As Regex
         Dim match As Boolean
 
-        filter = New Regex("^([\w\.\-]+)@([\w\-]+)((\.(\w){2,3})+)$")
+        filter = New Regex("^([\w\.\-]+)@([\w\-]+)((\.(\w){2,})+)$")
         email = emailInput.Text
 
         If email = "" OrElse email = Nothing Then
