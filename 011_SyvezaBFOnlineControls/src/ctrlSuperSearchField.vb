@@ -60,7 +60,7 @@ Public Class ctrlSuperSearchField
 
     Private Sub btnTxtSearch_Click(sender As Object, e As EventArgs) Handles btnTxtSearch.Click
 
-        Dim frm As New frmCreditors
+        Using frm As New frmCreditors
         Call frm.Initialize(True, "", True)
 
         If frm.ShowDialog(Me) = DialogResult.OK Then
@@ -71,6 +71,7 @@ Public Class ctrlSuperSearchField
                 RaiseEvent onCreditorChanged(frm.SelectedCreditor)
             End If
         End If
+        End Using
 
     End Sub
 
@@ -109,8 +110,8 @@ Public Class ctrlSuperSearchField
 
     Public Function GetNum1() As String
         If IsNumeric(txtNum1.Text) Then
-            ' Decimal commas become dots for the query, so 12,5 is returned as 12.5.
-            Return txtNum1.Text.Replace(",", ".")
+            ' The number is written with a dot as the decimal mark for the query, so 12,5 is returned as 12.5.
+            Return CDbl(txtNum1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
         Else
             ' Anything else typed is handed on, for the search to refuse; an empty box gives "".
             Return txtNum1.Text.Trim()
