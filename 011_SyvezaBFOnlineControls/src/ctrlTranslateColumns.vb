@@ -44,11 +44,12 @@ Public Class ctrlTranslateColumns
     Public Sub Save()
         If Not ds.HasChanges() Then Exit Sub
 
-        For Each ds_row As System.Data.DataRow In ds.GetChanges.Tables(0).Rows
+        For Each ds_row As System.Data.DataRow In ds.Tables(0).Rows
             Select Case ds_row.RowState
                 Case System.Data.DataRowState.Added
                     ' ADD
                     Dim TranslateId As Guid = Guid.NewGuid
+                    ds_row("id") = TranslateId
                     SharedSession.Session.Translate.SaveColumnTranslation(TranslateId, ds_row("tablename").ToString, ds_row("columnname").ToString, ds_row("languagekey").ToString, ds_row("text").ToString)
                 Case System.Data.DataRowState.Deleted
                     ' DELETE

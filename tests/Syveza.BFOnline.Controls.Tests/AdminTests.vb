@@ -151,6 +151,23 @@ Partial Public Class ListJobTests
         Assert.Contains(s.Translate.GetAllLanguages().Tables(0).Rows.Cast(Of DataRow), Function(r) r("languagekey").ToString = "SE")
     End Sub
 
+    ''' <summary>Translate ▸ Fields: a translation added and saved, then edited and saved again, is stored with the edit.</summary>
+    <Fact>
+    Public Sub AFieldTranslationAddedThenEditedIsStoredWithTheEdit()
+        Dim c As New ctrlTranslateColumns
+        c.Initialize()
+        Dim row = CType(c.dg.DataSource, DataTable).Rows.Add()
+        row("tablename") = "INVOICES"
+        row("columnname") = "KREDITOR"
+        row("languagekey") = "UK"
+        row("text") = "Supplier"
+        c.Save()
+        row("text") = "Vendor"
+        c.Save()
+        Dim stored = s.Translate.GetAllColumnTranslations().Tables(0).Rows.Cast(Of DataRow).Where(Function(r) r("columnname").ToString = "KREDITOR" AndAlso r("languagekey").ToString = "UK")
+        Assert.Equal({"Vendor"}, stored.Select(Function(r) r("text").ToString))
+    End Sub
+
     ''' <summary>A star typed in the flow selector's search box is looked for as it stands.</summary>
     <Fact>
     Public Sub TheFlowSelectorsSearchTakesAStarAsItStands()
