@@ -5,6 +5,7 @@ Public Class ctrlUserList
         _ObjectId = ObjectId
         SetCaptions()
         LoadUsers()
+        LoadCheckMarks()
     End Sub
 
     Private Sub LoadUsers()
