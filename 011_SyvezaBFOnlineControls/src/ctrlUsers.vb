@@ -66,6 +66,7 @@ Public Class ctrlUsers
             SharedSession.Session.Users.ClearCache()
             Loadusers(_LoadAllUsers)
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub Loadusers(LoadAll As Boolean, Optional Filter As String = Nothing)
@@ -213,8 +214,10 @@ Public Class ctrlUsers
                 Dim uf As New frmUser()
                 uf.Initialize(frm.User)
                 uf.ShowDialog()
+                uf.Dispose()
             End If
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
