@@ -118,8 +118,9 @@ Public Class frmAddSplitRelationCreditor
                 End If
                 num += 1
             Next
-            Dim messageForm As New frmSplitRelationWarnings(WarningList)
-            messageForm.ShowDialog()
+            Using messageForm As New frmSplitRelationWarnings(WarningList)
+                messageForm.ShowDialog()
+            End Using
         End If
 
     End Sub
