@@ -37,9 +37,10 @@ Public Class frmAdduser
 
     Public ReadOnly Property User() As Syveza.Entities.User
         Get
-            Dim opt As Boolean = True
+            Dim opt As Boolean = SharedSession.Session.Configuration.GetKeyValue("SEND_CREATE_USER_NOTIFICATION") = "1"
 
-            Return ctUserWithEmail.NewUser
+            If opt Then Return ctUserWithEmail.NewUser
+            Return ctUser.NewUser
 
         End Get
     End Property
