@@ -24,9 +24,10 @@ Public Class frmCreditors
         If Not CType(SharedSession.Session.AccessControl.Permissions.GetPermission("CREDITORS"), Syveza.Entities.AccessProfile).Write Then Exit Sub
 
         Dim c As New Syveza.Entities.Creditor(SharedSession.Session)
-        Dim f As New frmCreditor
-        f.Initialize(c)
-        f.ShowDialog()
+        Using f As New frmCreditor
+            f.Initialize(c)
+            f.ShowDialog()
+        End Using
         ' The list is reloaded whatever the dialog returned, so a newly saved creditor shows up.
         Creds.Initialize("")
     End Sub
