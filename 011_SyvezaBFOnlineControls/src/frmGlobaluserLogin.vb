@@ -17,6 +17,11 @@ Public Class frmGlobaluserLogin
         End If
 
     End Sub
+    Private Sub frmGlobaluserLogin_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+
+        RemoveHandler SharedSession.Session.GlobalUsers.onGlobalUserChanged, AddressOf Me.Close
+
+    End Sub
     Private Sub CtrlGlobalUserLogin1_onClose() Handles CtrlGlobalUserLogin1.onClose
 
         Me.Close()
