@@ -67,12 +67,13 @@ Public Class frmMatchView
     End Sub
 
     Private Sub frmMatchView_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' When maximized, Location and Size hold the maximized bounds, so those are what get
-        ' stored.
-        My.Settings.MatchViewLastLocationX = Me.Location.X
-        My.Settings.MatchViewLastLocationY = Me.Location.Y
-        My.Settings.MatchViewLastSizeWidth = Me.Size.Width
-        My.Settings.MatchViewLastSizeHeight = Me.Size.Height
+        ' When maximized, Location and Size hold the maximized bounds, so RestoreBounds is
+        ' stored instead.
+        Dim normalBounds As Rectangle = If(Me.WindowState = FormWindowState.Normal, Me.Bounds, Me.RestoreBounds)
+        My.Settings.MatchViewLastLocationX = normalBounds.X
+        My.Settings.MatchViewLastLocationY = normalBounds.Y
+        My.Settings.MatchViewLastSizeWidth = normalBounds.Width
+        My.Settings.MatchViewLastSizeHeight = normalBounds.Height
         My.Settings.MatchViewIsMaximized = Me.WindowState = FormWindowState.Maximized
 
         My.Settings.Save()
