@@ -27,6 +27,10 @@ Public Class frmSelectLanguage
         Lang.Initialize()
     End Sub
 
+    Private Sub frmSelectLanguage_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler SharedSession.Session.Translate.onLanguageChanged, AddressOf SetCaptions
+    End Sub
+
     Private Sub SetCaptions()
         Me.Text = SharedSession.Session.Translate.GetText("SELECT_LANGUAGE")
 
