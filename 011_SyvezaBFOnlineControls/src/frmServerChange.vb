@@ -133,8 +133,10 @@ Public Class frmServerChange
             Application.DoEvents()
             Application.DoEvents()
 
-            ' The test writes into the live session settings and leaves them set even if Save is
-            ' never pressed.
+            ' The test writes into the live session settings and puts the previous values back
+            ' afterwards.
+            Dim previousApiUrl As String = SharedSession.Session.Databases.ApiUrl
+            Dim previousConnectionString As String = SharedSession.Session.Databases.ConnectionString
             If cboServer.Text.ToLower.Contains("http") Then
 
                 SharedSession.Session.Databases.ApiUrl = cboServer.Text
@@ -153,6 +155,9 @@ Public Class frmServerChange
             Catch Ex As Exception
                 Cursor = Cursors.Default
                 MessageBox.Show("Could not contact server: " + Ex.Message, "Change server", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                SharedSession.Session.Databases.ApiUrl = previousApiUrl
+                SharedSession.Session.Databases.ConnectionString = previousConnectionString
             End Try
             Cursor = Cursors.Default
 
@@ -164,14 +169,15 @@ Public Class frmServerChange
     ''' True when the text looks like a URL, or when a host and a numeric port are both filled in.
     ''' </summary>
     Private Function Testfields() As Boolean
-        If cboServer.Text.Contains("http") Then
+        If cboServer.Text.ToLower.Contains("http") Then
 
             Return True
         Else
             If cboServer.Text = "" Or txtPort.Text = "" Then
                 Return False
             Else
-                If Not IsNumeric(txtPort.Text) Then
+                Dim port As Integer
+                If Not Integer.TryParse(txtPort.Text, port) Then
                     Return False
                 End If
                 Return True
