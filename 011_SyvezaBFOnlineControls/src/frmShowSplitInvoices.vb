@@ -89,10 +89,14 @@ Public Class frmShowSplitInvoices
                                         End If
                                         invoices = New List(Of DataRow)
                                         parentInvoiceId = invoice.ItemArray(4)
+                                        parentInvoice = Nothing
                                         If parentInvoiceId <> Guid.Empty Then
                                             parentInvoice = SharedSession.Session.Invoices.GetItemRowById(parentInvoiceId)
                                         End If
                                         invoices.Add(invoice)
+                                        If i = _ds.Tables(0).Rows.Count AndAlso Not (parentInvoice Is Nothing) Then
+                                            Me.invoices.Add(parentInvoice, invoices)
+                                        End If
                                     End If
                                     i = i + 1
                                 Next
