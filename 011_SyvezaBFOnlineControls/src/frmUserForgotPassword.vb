@@ -44,7 +44,7 @@ Public Class frmUserForgotPassword
         ' A blank or whitespace-only login does nothing and leaves the dialog open.
         If username <> "" Then
             Dim ret As Boolean = SharedSession.Session.ApiClient.ResetPassword(username, "DK",
-                                                                      SharedSession.Session.Invoices.CurrentDatabase.Serialnumber, _apiUrl)
+                                                                      _Serial, _apiUrl)
             Dim s As New Text.StringBuilder
             ' A False result carries no reason, so the user is sent to an administrator. Either
             ' outcome closes the dialog.
