@@ -120,6 +120,7 @@ Public Class ctrlField
 
     Public Sub SetField(ByVal f As InvoiceField)
         Try
+            RemoveHandler SharedSession.Session.Translate.onLanguageChanged, AddressOf SetCaption
             AddHandler SharedSession.Session.Translate.onLanguageChanged, AddressOf SetCaption
             SharedSession.Session.Invoices.DebugMessage("ctrlField.SetField", f.ColumnName)
             _field = f
@@ -452,7 +453,7 @@ Public Class ctrlField
                     _Control = cboDocType
                     cboDocType.Initialize()
                     cboDocType.ForeColor = Color.Black
-                    cboDocType.Value = CInt(f.FieldValue)
+                    If Not IsDBNull(f.FieldValue) Then cboDocType.Value = CInt(f.FieldValue)
 
                     If _field.IsReadonly = True Or SharedSession.Session.Invoices.CurrentTreeItem.RowsReadOnly Or _
                         _documentIsLocked Then
@@ -795,7 +796,7 @@ Public Class ctrlField
             e.Handled = True
 
             ' If press control is disabled, do not handle it
-            Dim _color As Color = ColorTranslator.FromHtml(SharedSession.Session.Configuration.GetKeyValue("CREDITOR_VALIDATION_FORECOLOR"))
+            Dim _color As Color = ColorTranslator.FromHtml(SharedSession.Session.Configuration.GetKeyValue("CREDITOR_VALIDATION_BACKCOLOR"))
             If Not (oTxt.BackColor = Color.White Or oTxt.BackColor = _color Or oTxt.BackColor = _ReadonlyColor) Then
                 e.SuppressKeyPress = True
                 Exit Sub
@@ -828,7 +829,7 @@ Public Class ctrlField
                                 End If
 
                                 e.SuppressKeyPress = False
-                                ShowCreditorSearchwindow(oTxt.Text & e.KeyCode.ToString.ToUpper.Replace("NUMPAD", "").ToLower)
+                                ShowCreditorSearchwindow(oTxt.Text & If(e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9, ChrW(CInt(e.KeyCode)).ToString, e.KeyCode.ToString.ToUpper.Replace("NUMPAD", "").ToLower))
                             End If
                         End If
                     End If
@@ -1017,10 +1018,11 @@ Public Class ctrlField
 
     Private Sub OpenSearchWindow(ByVal searchText As String)
         Try
-            Dim f As New frmSearchView
-            AddHandler f.onSelected, AddressOf SearchViewPostBack
-            f.Initialize(_field, searchText)
-            f.ShowDialog(Me)
+            Using f As New frmSearchView
+                AddHandler f.onSelected, AddressOf SearchViewPostBack
+                f.Initialize(_field, searchText)
+                f.ShowDialog(Me)
+            End Using
         Catch ex As Exception
             SharedSession.Session.Exceptions.Report("ctrlField.OpenSearchWindow:" & ex.Message, ex)
         End Try
@@ -1095,17 +1097,18 @@ Public Class ctrlField
     Private Sub ShowCreditorSearchwindow(ByVal SearchString As String)
 
         Try
-            Dim x As New BFOnline.Creditor.CreditorsForm
+            Using x As New BFOnline.Creditor.CreditorsForm
 
-            x.Initialize(True, SearchString)
+                x.Initialize(True, SearchString)
 
-            ' Get info from user, then set it with SetCreditor
-            If x.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Dim cRecord As CreditorInfo = x.SelectedCreditor
+                ' Get info from user, then set it with SetCreditor
+                If x.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    Dim cRecord As CreditorInfo = x.SelectedCreditor
 
-                If cRecord Is Nothing Then Exit Sub
-                SetCreditor(cRecord)
-            End If
+                    If cRecord Is Nothing Then Exit Sub
+                    SetCreditor(cRecord)
+                End If
+            End Using
 
         Catch ex As Exception
             SharedSession.Session.Exceptions.Report("ctrlField.ShowCreditorSearchwindow:" & ex.Message, ex)
@@ -1459,6 +1462,14 @@ Public Class ctrlField
         End If
     End Sub
 
+    Private Sub ctrlField_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        Try
+            RemoveHandler SharedSession.Session.Translate.onLanguageChanged, AddressOf SetCaption
+        Catch ex As Exception
+            SharedSession.Session.Exceptions.Report("ctrlField.Disposed:" & ex.Message, ex)
+        End Try
+    End Sub
+
     Private Sub ctrlField_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     End Sub
@@ -1471,8 +1482,9 @@ Public Class ctrlField
         Dim chk As CheckBox = CType(sender, CheckBox)
         If chk.AutoCheck = False Then
             Dim r As New Rectangle(0, e.ClipRectangle.Top + 3, e.ClipRectangle.Width - 2, e.ClipRectangle.Height - 7)
-            Dim br As Brush = New SolidBrush(Color.FromArgb(128, _ReadonlyColor))
-            e.Graphics.FillRectangle(br, r)
+            Using br As Brush = New SolidBrush(Color.FromArgb(128, _ReadonlyColor))
+                e.Graphics.FillRectangle(br, r)
+            End Using
         End If
     End Sub
 #End Region

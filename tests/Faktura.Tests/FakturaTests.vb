@@ -126,6 +126,33 @@ Public Class FakturaTests
         Assert.Empty(Srv.Errors.Where(Function(m) m.Contains("SetField") OrElse m.Contains(".New(")))
     End Sub
 
+    ''' <summary>A read-only document type field with no type yet is shown read-only.</summary>
+    <Fact>
+    Public Sub AReadOnlyDocumentTypeWithoutAValueIsReadOnly()
+        Dim edit As New ctrlField
+        Dim f = Field("DOCTYPE")
+        f.IsReadonly = True
+        edit.SetField(f)
+        Assert.True(edit.cboDocType.ReadOnly)
+        Assert.Empty(Srv.Errors)
+    End Sub
+
+    ''' <summary>A creditor number marked unknown in the configured colours takes the keys typed to correct it.</summary>
+    <Fact>
+    Public Sub AnUnknownCreditorNumberTakesTheKeysTypedToCorrectIt()
+        S.Configuration.SetKeyValue("CREDITOR_VALIDATION_BACKCOLOR", "#FFC0C0")
+        S.Configuration.SetKeyValue("CREDITOR_VALIDATION_FORECOLOR", "#C00000")
+        Dim edit As New ctrlField
+        Dim f = Field("TEXT", "KreditorNo")
+        f.CreditorValid = False
+        Using Host(edit)
+            edit.SetField(f)
+            Dim key As New KeyEventArgs(Keys.Back)
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(edit.oTxt, {key})
+            Assert.False(key.SuppressKeyPress)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SearchFieldsTurnTheirValueIntoAWhereClause()
         Dim text As New ctrlSearchField
