@@ -12,6 +12,8 @@ Public Class ctrlFilesInvoices
     ''' again with the same id leaves them as they are.
     ''' </summary>
     Public Sub Initialize(DocumentId As Guid)
+        RemoveHandler SharedSession.Session.Translate.onLanguageChanged, AddressOf SetCaptions
+        RemoveHandler SharedSession.Session.Invoices.AttachmentAdded, AddressOf LoadFiles
         AddHandler SharedSession.Session.Translate.onLanguageChanged, AddressOf SetCaptions
         AddHandler SharedSession.Session.Invoices.AttachmentAdded, AddressOf LoadFiles
 
@@ -34,6 +36,11 @@ Public Class ctrlFilesInvoices
             btnDelete.Enabled = False
             btnRename.Enabled = False
         End If
+    End Sub
+
+    Private Sub ctrlFilesInvoices_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        RemoveHandler SharedSession.Session.Translate.onLanguageChanged, AddressOf SetCaptions
+        RemoveHandler SharedSession.Session.Invoices.AttachmentAdded, AddressOf LoadFiles
     End Sub
 
     ''' <summary>
@@ -121,6 +128,7 @@ Public Class ctrlFilesInvoices
     End Sub
 
     Private Sub lw_DragDrop(sender As Object, e As DragEventArgs) Handles lw.DragDrop
+        If CBool(SharedSession.Session.AccessControl.Permissions.GetPermission("READONLY").Execute) Then Exit Sub
         Dim files As New List(Of Syveza.BFOnline.Library.FileInformationClass)
         files = Syveza.BFOnline.Library.DragDropHandlerClass.GetFilesFromDragDrop(e)
         SharedSession.Session.Invoices.ImportNewByteFiles(files, False, _DocumentId)
@@ -136,10 +144,11 @@ Public Class ctrlFilesInvoices
     End Sub
 
     Private Sub btnUploadFile_Click(sender As Object, e As EventArgs) Handles btnUploadFile.Click
-        Dim myForm As New Syveza.BatchFlow4.Controls.Travel.frmCloudStorage
-        If myForm.Init() Then
-            myForm.ShowDialog()
-        End If
+        Using myForm As New Syveza.BatchFlow4.Controls.Travel.frmCloudStorage
+            If myForm.Init() Then
+                myForm.ShowDialog()
+            End If
+        End Using
     End Sub
 
     Private Sub lw_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lw.SelectedIndexChanged
@@ -211,6 +220,9 @@ Public Class ctrlFilesInvoices
 
     Private Sub lw_AfterLabelEdit(sender As Object, e As LabelEditEventArgs) Handles lw.AfterLabelEdit
         ' Label is Nothing when the edit is cancelled, and blank names are ignored.
+        ' The typed text is never kept as is; the item shows the stored name.
+        e.CancelEdit = True
+        If CBool(SharedSession.Session.AccessControl.Permissions.GetPermission("READONLY").Execute) Then Exit Sub
         If Not String.IsNullOrWhiteSpace(e.Label) Then
             Dim doc As Syveza.Entities.Document
             doc = CType(lw.SelectedItems(0).Tag, Syveza.Entities.Document)
@@ -223,6 +235,7 @@ Public Class ctrlFilesInvoices
             Next
 
             If SharedSession.Session.Documents.ChangeFilename(doc, cleanedFilename) Then
+                lw.Items(e.Item).Text = cleanedFilename
                 SharedSession.Session.Flow.AddHistoryEvent(_DocumentId, HistoryEvent.CHANGE_FILENAME,
                                                            String.Format("{0} → {1}", System.IO.Path.GetFileName(doc.OrgFilename), cleanedFilename))
             End If
