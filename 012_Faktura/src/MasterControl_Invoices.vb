@@ -186,6 +186,7 @@ Public Class MasterControl_Invoices
         ' and enable garbage collector work.
         RemoveHandler SharedSession.Session.Documents.onBeforeUploadBatch, AddressOf ShowUploadProgress
         RemoveHandler SharedSession.Session.Invoices.OnTreeMenuChanged, AddressOf MenuChanged
+        RemoveHandler SharedSession.Session.Invoices.onChangeCustomListProfile, AddressOf ChangeCustomListProfile
         RemoveHandler SharedSession.Session.AppHelp.HelpRequested, AddressOf ShowHelp
         RemoveHandler SharedSession.Session.Configuration.onLostConnection, AddressOf SelectServer
 
