@@ -36,13 +36,13 @@ Public Class ctUserListSelection
         Next
     End Sub
 
-    Private Sub lw_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lw.Click
+    Private Sub lw_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lw.Click, lw.MouseDown
         _Loadingcomplete = True
     End Sub
 
     Private Sub lw_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lw.ItemChecked
         ' Checking items inside Initialize raises ItemChecked too, so changes are ignored until
-        ' the first click or Select All; otherwise loading would write every user back to
+        ' the first click, key press or Select All; otherwise loading would write every user back to
         ' Session.UserList.
         If Not _Loadingcomplete Then Exit Sub
         Dim User As User = CType(e.Item.Tag, User)
@@ -54,6 +54,7 @@ Public Class ctUserListSelection
     End Sub
 
     Private Sub lw_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lw.KeyDown
+        _Loadingcomplete = True
         If e.Control And e.KeyCode = Keys.A Then
             SelectAll()
         End If
