@@ -72,6 +72,7 @@ Public Class ctrlCBOSelectFlow
             If F.ShowDialog(Me) = DialogResult.OK Then
                 SetSelectedById(F.Selected.Id)
             End If
+            F.Dispose()
             CboFlow.DropDownStyle = DropDownStyle.Default
         End If
     End Sub
@@ -88,7 +89,9 @@ Public Class ctrlCBOSelectFlow
             Dim Item As ValueListItem = Vales.Current
             S = Item.ToString.ToLower.Trim
             If S = CboFlow.Text.ToLower.Trim Then
+                _DisableEvents = True
                 CboFlow.SelectedItem = Item
+                _DisableEvents = False
                 _SelectedItem = DirectCast(CboFlow.SelectedItem.DataValue, Syveza.Entities.StepflowProfile)
                 RaiseEvent SelectedChanged(_SelectedItem)
                 Exit Sub
@@ -140,10 +143,10 @@ Public Class ctrlCBOSelectFlow
                 End If
 
                 ' Restores the previous choice after a reload by setting the value to the
-                ' profile's name.
+                ' profile itself.
                 If _SelectedItem IsNot Nothing Then
                     If Aps.Id.Equals(_SelectedItem.Id) Then
-                        CboFlow.Value = Aps.Name
+                        CboFlow.Value = Aps
                     End If
                 End If
             End If
@@ -315,6 +318,7 @@ Public Class ctrlCBOSelectFlow
         ' LoadProfiles uses ReturnAll and the current group filter, and sets _DisableEvents back
         ' to False when it finishes.
         LoadProfiles()
+        _DisableEvents = True
         For Each Item As ValueListItem In CboFlow.Items
             Dim Aps As Syveza.Entities.StepflowProfile = DirectCast(Item.DataValue, Syveza.Entities.StepflowProfile)
 
@@ -386,6 +390,7 @@ Public Class ctrlCBOSelectFlow
         If f.ShowDialog(Me) = DialogResult.OK Then
             SelectedProfile = f.SelectedProfile
         End If
+        f.Dispose()
 
         ' A cancelled dialog leaves the current selection as it is.
         If SelectedProfile IsNot Nothing Then
@@ -397,6 +402,7 @@ Public Class ctrlCBOSelectFlow
         Dim F = New frmEditStepFlowProfiles
         F.Initialize()
         F.ShowDialog(Me)
+        F.Dispose()
     End Sub
 
     Public Property AllowAddNew As Boolean
