@@ -32,6 +32,7 @@ Public Class ctrlCSVExport
         Columns = SharedSession.Session.Invoices.ExecuteSp("p_GetCSVColumns", SQLParameters).Tables(0)
 
         ExportData = New DataTable
+        IdList.Clear()
 
         For Each cr As DataRow In Columns.Rows
             ' Every export column is a string, so all formatting happens here.
