@@ -1,8 +1,8 @@
 Imports Syveza.Entities
 
 ''' <summary>
-''' Check-box list of the session's user groups; raises onSelect or onDeSelect when the user clicks
-''' a row.
+''' Check-box list of the session's user groups; raises onSelect or onDeSelect when the user checks
+''' or unchecks a row.
 ''' </summary>
 Public Class ctrlCheckUsergroups
 
@@ -10,22 +10,25 @@ Public Class ctrlCheckUsergroups
     Public Event onDeSelect(ByVal Group As Syveza.Entities.Usergroup)
 
     ''' <summary>
-    ''' Set while CheckGroup checks a row, so the click handler raises no event for that change.
+    ''' Set while Initialize fills the list or CheckGroup checks a row, so the check handler raises no
+    ''' event for that change.
     ''' </summary>
     Dim _DisableEvents As Boolean = False
 
     ''' <summary>
-    ''' Each item's Tag holds its Usergroup, which CheckGroup, the click handler and CheckGroups
+    ''' Each item's Tag holds its Usergroup, which CheckGroup, the check handler and CheckGroups
     ''' read back.
     ''' </summary>
     Public Sub Initialize()
         lw.Items.Clear()
+        _DisableEvents = True
         For Each grp As Syveza.Entities.Usergroup In Syveza.SharedSession.Session.AccessControl.Usergroups.Groups
             Dim lwi As ListViewItem
 
             lwi = lw.Items.Add(grp.Name)
             lwi.Tag = grp
         Next
+        _DisableEvents = False
     End Sub
 
     ''' <summary>
@@ -48,11 +51,10 @@ Public Class ctrlCheckUsergroups
         CheckGroup(Syveza.SharedSession.Session.AccessControl.Usergroups.GetGroup(GroupId))
     End Sub
 
-    Private Sub lw_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lw.Click
-        If lw.SelectedItems.Count = 0 Then Exit Sub
+    Private Sub lw_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lw.ItemChecked
         If _DisableEvents Then Exit Sub
 
-        Dim lwi As ListViewItem = lw.SelectedItems.Item(0)
+        Dim lwi As ListViewItem = e.Item
         If lwi.Checked Then
             RaiseEvent onSelect(lwi.Tag)
         Else
