@@ -8,8 +8,8 @@ Public Class ctrlDbExplorer
     ''' </summary>
     Public Sub Initialize()
         Dim ds As DataSet, ds1 As DataSet, ds2 As DataSet, dsc As DataSet
-        ds = Session.Invoices.ExecuteSQL("select Table_name from information_schema.tables where table_type='BASE TABLE' order by table_name")
-        ds1 = Session.Invoices.ExecuteSQL("select Table_name from information_schema.tables where table_type='VIEW' order by table_name")
+        ds = Session.Invoices.ExecuteSQL("select table_schema,Table_name from information_schema.tables where table_type='BASE TABLE' order by table_name")
+        ds1 = Session.Invoices.ExecuteSQL("select table_schema,Table_name from information_schema.tables where table_type='VIEW' order by table_name")
         ds2 = Session.Invoices.ExecuteSQL("select specific_name as spname,routine_definition as code from information_schema.ROUTINES" & vbTab & "order by specific_name ")
         ' Columns for every table are fetched in one query, ordered by ordinal position, so
         ' SetColumns adds each table's columns in their declared order.
@@ -30,7 +30,7 @@ Public Class ctrlDbExplorer
             nt.SelectedImageKey = "table"
             SetColumns(dr("Table_name").ToString, nt, dsc)
             ' Only the child nodes get a Tag. Tree_DoubleClick uses it as the name to select from.
-            nt.Tag = dr("Table_name").ToString
+            nt.Tag = QuoteName(dr("table_schema").ToString) & "." & QuoteName(dr("Table_name").ToString)
         Next
 
         Dim n22 As TreeNode = n.Nodes.Add("Views")
@@ -41,7 +41,7 @@ Public Class ctrlDbExplorer
             nt.ImageKey = "view"
             nt.SelectedImageKey = "view"
             SetColumns(dr("Table_name").ToString, nt, dsc)
-            nt.Tag = dr("Table_name").ToString
+            nt.Tag = QuoteName(dr("table_schema").ToString) & "." & QuoteName(dr("Table_name").ToString)
         Next
 
         Dim n2 As TreeNode = n.Nodes.Add("Procedures")
@@ -71,6 +71,10 @@ Public Class ctrlDbExplorer
         Next
     End Sub
 
+    Private Function QuoteName(ByVal Name As String) As String
+        Return "[" & Name.Replace("]", "]]") & "]"
+    End Function
+
     Private Sub Tree_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles Tree.AfterSelect
 
     End Sub
@@ -81,6 +85,7 @@ Public Class ctrlDbExplorer
     ''' </summary>
     Private Sub Tree_DoubleClick(sender As Object, e As EventArgs) Handles Tree.DoubleClick
         Try
+            If Tree.SelectedNode.Tag Is Nothing Then Return
             Select Case Tree.SelectedNode.ImageKey
                 Case "sp"
                 Case "view"

@@ -19,7 +19,7 @@ static class TSql
             m => $"(SELECT group_concat({m.Groups[2].Value}, {m.Groups[1].Value}) FROM (SELECT {m.Groups[2].Value} FROM {m.Groups[3].Value}))", I);
         sql = Regex.Replace(sql, @"\bOFFSET\s+(\d+)\s+ROWS?\s+FETCH\s+(?:NEXT|FIRST)\s+(\d+)\s+ROWS?\s+ONLY", "LIMIT $2 OFFSET $1", I);
         sql = Regex.Replace(sql, @"\bWITH\s*\(\s*NOLOCK\s*\)", "", I);
-        sql = Regex.Replace(sql, @"\b(?:dbo)\.", "", I);
+        sql = Regex.Replace(sql, @"(?:\bdbo|\[dbo\])\.", "", I);
         sql = Regex.Replace(sql, @"(?<![\w'])N'", "'", I);
         sql = Regex.Replace(sql, @"\bTRUNCATE\s+TABLE\b", "DELETE FROM", I);
         // bit compared with 'True'/'False'

@@ -23,7 +23,7 @@ static class Tools
             using (var c = store.OpenCompany(serial))
             {
                 store.Run(c, @"CREATE TEMP VIEW information_schema_tables AS
-                    SELECT name AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM main.sqlite_master
+                    SELECT 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM main.sqlite_master
                      WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite%';
                   CREATE TEMP VIEW information_schema_columns AS
                     SELECT m.name AS TABLE_NAME, p.name AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION,
