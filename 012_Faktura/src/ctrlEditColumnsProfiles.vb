@@ -59,14 +59,15 @@ Public Class ctrlEditColumnsProfiles
             Dim itemId = GetCurrentId()
             Dim columnProfile = Session.EditColumnsProfiles.Item(itemId)
 
-            Dim fm = New frmPropertyEditor()
-            fm.Initialize(columnProfile)
-            fm.ShowDialog(Me)
-            ' Save runs however the dialog was closed.
-            columnProfile = CType(fm.SelectedObject, EditColumnProfile)
+            Using fm = New frmPropertyEditor()
+                fm.Initialize(columnProfile)
+                fm.ShowDialog(Me)
+                ' Save runs however the dialog was closed.
+                columnProfile = CType(fm.SelectedObject, EditColumnProfile)
+            End Using
             columnProfile.Save()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Properties", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
