@@ -53,7 +53,7 @@ Public Class ctrlEditRow
         ' *********************************************************************
         Dim f As Font = New Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
         dg.Columns.Item(1).DefaultCellStyle.Font = f
-        dg.Columns.Item(2).Selected = True
+        If dg.SelectionMode = DataGridViewSelectionMode.FullColumnSelect OrElse dg.SelectionMode = DataGridViewSelectionMode.ColumnHeaderSelect Then dg.Columns.Item(2).Selected = True
     End Sub
 
     Private Function ValidateData() As Boolean
