@@ -20,6 +20,7 @@ Public Class ctrlFields
         Next
 
         _Controls.Clear()
+        _LastSelectedControl = Nothing
 
         Me.ctPanel.Visible = False
         Me.ctPanel.Controls.Clear()
@@ -95,6 +96,7 @@ Public Class ctrlFields
             RemoveHandler Session.Invoices.onApplyTypedRowChanges, AddressOf SaveValues
             RemoveHandler Session.Invoices.onDisplayNoDocument, AddressOf onDisplayNoDocument
             RemoveHandler Session.Invoices.onSetColumnValue, AddressOf SetColumnValue
+            RemoveHandler Session.Invoices.onSetCreditorIsValid, AddressOf SetCreditorValid
             RemoveHandler Session.Translate.onLanguageChanged, AddressOf SetCaptions
             RemoveHandler Session.Invoices.onClearAllCache, AddressOf ClearCache
             RemoveHandler Session.Invoices.onOCRString, AddressOf onOCRText
@@ -115,16 +117,16 @@ Public Class ctrlFields
                 If ctrl.Field.ColumnName.ToLower = ColumnName.ToLower Then
                     ctrl.SetValue(Value, False)
                 End If
-
-                If Session.Invoices.CurrentRow IsNot Nothing Then
-                    If Value Is Nothing Then
-                        Session.Invoices.CurrentRow.Item(ColumnName) = System.DBNull.Value
-                    Else
-                        Session.Invoices.CurrentRow.Item(ColumnName) = Value
-                    End If
-
-                End If
             Next
+
+            If Session.Invoices.CurrentRow IsNot Nothing Then
+                If Value Is Nothing Then
+                    Session.Invoices.CurrentRow.Item(ColumnName) = System.DBNull.Value
+                Else
+                    Session.Invoices.CurrentRow.Item(ColumnName) = Value
+                End If
+
+            End If
         Catch ex As Exception
             Session.Exceptions.Report("ctrlFields.SetColumnValue():" & ex.Message, ex)
         End Try
@@ -337,7 +339,9 @@ Public Class ctrlFields
             Session.Invoices.RowChanged = False
         Catch ex As Exception
             _currentItemId = Guid.Empty
+            Session.Exceptions.Report("ctrlFields.ShowFields():" & ex.Message, ex)
             MessageBox.Show("ctrlields.ShowFields(ViewName=" & Session.Invoices.CurrentTreeItem.ViewName & ", Profile=" & _LastProfile & ")", "Vis felter", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            _LastProfile = "$NOT SET$"
         End Try
     End Sub
 
@@ -389,7 +393,7 @@ Public Class ctrlFields
         If field IsNot Nothing Then
             field.FieldValue = Session.Invoices.CurrentRow(field.ColumnName)
 
-            If field.FieldValue IsNot Nothing And field.FieldValue.ToString <> "0" Then
+            If field.FieldValue IsNot Nothing AndAlso Not IsDBNull(field.FieldValue) AndAlso field.FieldValue.ToString <> "0" Then
                 Dim dsRes As DataSet = Session.Invoices.ExecuteSQL(field.SearchReturnSQL.Replace("@value", field.FieldValue.ToString.Replace("'", "''")))
                 Return dsRes.Tables(0).Rows.Count <> 0
             End If
