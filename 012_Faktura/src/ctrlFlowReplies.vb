@@ -15,9 +15,8 @@ Public Class ctrlFlowReplies
 
         Try
 
-            ' The field starts as Guid.Empty, so a first call with an empty FlowId returns here
-            ' without looking up ItemId.
-            If Me._FlowId = FlowId Then
+            ' An empty FlowId never returns here, so ItemId is always looked up for it.
+            If Me._FlowId = FlowId AndAlso Not FlowId.Equals(Guid.Empty) Then
                 Exit Sub
             End If
 
@@ -44,8 +43,9 @@ Public Class ctrlFlowReplies
             End If
 
         Catch ex As Exception
-            ' _FlowId is already updated, so repeating the call with the same id does not retry
-            ' the load.
+            ' _FlowId is cleared, so repeating the call with the same id retries the load.
+            Syveza.SharedSession.Session.Exceptions.Report("ctrlFlowReplies.Initialize():" & ex.Message, ex)
+            Me._FlowId = Guid.Empty
             Me.dg.DataSource = Nothing
         End Try
 

@@ -81,4 +81,13 @@ Public Class AccountingTests
         Assert.Equal({"bo@nordlys.example", "2", S.Translate.GetText("ACCEPTED")}, {reply.Cells("Replyname").Value, reply.Cells("Age").Value.ToString, reply.Cells("reply").Value})
         Assert.Equal(2, (CDate(reply.Cells("replydate").Value) - CDate(reply.Cells("recievedate").Value)).Days)
     End Sub
+
+    <Fact>
+    Public Sub TheRepliesOfAnInvoiceWithNoFlowIdComeFromItsLastFlow()
+        Dim replies As New ctrlFlowReplies
+        Using Host(replies)
+            replies.Initialize(Guid.Empty, New Guid("88888888-0000-0000-0000-000000001005"))
+            Assert.Equal("bo@nordlys.example", replies.dg.Rows.Cast(Of DataGridViewRow).Single().Cells("Replyname").Value)
+        End Using
+    End Sub
 End Class
