@@ -24,9 +24,7 @@ Public Class ctrlFlowSelector_DG
             If flow.Active = True AndAlso flow.Visible = True Then
                 ' Initialize must run first, since it builds ds; rows are appended and never
                 ' cleared.
-                Dim dr As DataRow = ds.Tables(0).Rows.Add()
-                dr("Id") = flow.Id
-                dr("Name") = flow.Name
+                ds.Tables(0).Rows.Add(flow.Id, flow.Name)
             End If
         Next
         dg.Columns(0).Visible = False
