@@ -192,7 +192,7 @@ Public Class ctrlFrontpageFields
 
 
         Catch ex As Exception
-
+            OIONotificationPanel.Visible = False
         End Try
 
     End Sub
@@ -247,6 +247,9 @@ Public Class ctrlFrontpageFields
                 lblLock.Text = ""
                 LockPanel.Visible = False
             End If
+        Else
+            lblLock.Text = ""
+            LockPanel.Visible = False
         End If
 
         'Check if OIONotification can be sent.
@@ -403,6 +406,7 @@ Public Class ctrlFrontpageFields
         If dublettedInvoices.ShowDialog = DialogResult.OK Then
             Session.Invoices.FireonReloadCurrentList()
         End If
+        dublettedInvoices.Dispose()
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
