@@ -172,6 +172,7 @@ Public Class ctrlInvoiceDubletter
 
             DeleteDoc(DocId, docType)
         Catch ex As Exception
+            SharedSession.Session.Exceptions.Report("ctrlInvoiceDubletter.btnDelete_Click():" & ex.Message, ex)
         End Try
     End Sub
 
