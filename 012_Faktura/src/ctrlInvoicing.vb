@@ -161,6 +161,7 @@ Public Class ctrlInvoicing
       If Not Accounting_Main.TrySave(Argument.Silent) Then Argument.Deny()
     Catch Ex As Exception
       SharedSession.Session.Exceptions.Report("3a09691a8e05914082b87040dfeb873e: " & Ex.Message, Ex)
+      Argument.Deny()
     End Try
   End Sub
 
@@ -216,6 +217,8 @@ Public Class ctrlInvoicing
 
     RemoveHandler SharedSession.Session.Invoices.EnsureEverythingIsSaved, AddressOf Invoices_EnsureEverythingIsSaved
     RemoveHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache
+    RemoveHandler SharedSession.Session.Invoices.onHideDocument, AddressOf HideExternalDocument
+    RemoveHandler SharedSession.Session.Invoices.onCustomListProfileChanged, AddressOf Accounting_ListProfileChanged
     RemoveHandler SharedSession.Session.Invoices.onAccountingChanged, AddressOf Invoices_onAccountingChanged
 
         Accounting_Main.HideCustomizationForm()
