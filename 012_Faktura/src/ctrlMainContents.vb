@@ -51,6 +51,7 @@ Public Class ctrlMainContents
             Case "URL"
                 ShowUrl(Item.Action)
             Case "ASSEMBLY"
+                HideAllAssemblies()
                 LoadCustomAssembly(Item.ActionOriginalCase)
             Case "VIEW_READONLY"            ' Read only view
                 ReadonlyView.Initialize(Item.Action, False)
