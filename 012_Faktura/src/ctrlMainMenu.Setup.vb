@@ -258,6 +258,7 @@ Partial Public Class ctrlMainMenu
         RemoveHandler Session.Invoices.onDisableSaveButton, AddressOf ToggleSaveButton
         RemoveHandler Session.GlobalUsers.onGlobalUserChanged, AddressOf onGlobalUserChanged
         RemoveHandler Session.Invoices.onClearAllCache, AddressOf ClearCache
+        RemoveHandler Session.Invoices.onCustomListProfileChanged, AddressOf CustomListProfileChanged
     End Sub
 
     Private Sub reportSelected(ByVal sender As Object, ByVal e As EventArgs)
@@ -268,8 +269,9 @@ Partial Public Class ctrlMainMenu
 
     Private Sub createExcelReport(ByVal selected As ToolStripMenuItem)
         ' Init the wizard that creates the reports
-        Dim reportWizard As New frmCreateExcelReport(Session.ExcelReports.getExcelReportByName(selected.Text))
-        reportWizard.ShowDialog()
+        Using reportWizard As New frmCreateExcelReport(Session.ExcelReports.getExcelReportByName(selected.Text))
+            reportWizard.ShowDialog()
+        End Using
     End Sub
 
 #Region "Settings changed events"
