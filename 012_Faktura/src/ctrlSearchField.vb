@@ -65,6 +65,7 @@ Public Class ctrlSearchField
         End Try
     End Sub
     Public Sub DeInitialize()
+        RemoveHandler Session.Translate.onLanguageChanged, AddressOf SetCaption
         cboTemplate.DeInitialize()
     End Sub
     Public Sub SetBackgroundColor(ByVal c As Color)
@@ -92,6 +93,7 @@ Public Class ctrlSearchField
     End Property
     Public Sub SetField(ByVal f As InvoiceField, Optional ByVal interval As Boolean = True)
         Try
+            RemoveHandler Session.Translate.onLanguageChanged, AddressOf SetCaption
             AddHandler Session.Translate.onLanguageChanged, AddressOf SetCaption
 
             Session.Invoices.DebugMessage("ctrlField.SetField", f.ColumnName)
@@ -316,9 +318,9 @@ Public Class ctrlSearchField
                     _Money = CDbl(Value.ToString)
                     txtMoney.Text = _Money.ToString("N")
                 End If
-                _value = _Money
-
                 oTxt.Text = txtMoney.Text
+
+                _value = _Money
             End If
             If _field.ColumnType = enumColumnType.ccNumeric Then
                 If Not IsNumeric(Value.ToString) Then
@@ -397,7 +399,7 @@ Public Class ctrlSearchField
             If e.KeyCode = Keys.F12 Then ShowTabOrder()
             If e.KeyCode = Keys.F6 And btnSearch.Visible = True Then
                 OpenSearchWindow(String.Empty)
-            Else
+            ElseIf btnSearch.Visible AndAlso e.KeyCode >= Keys.A AndAlso e.KeyCode <= Keys.Z Then
                 OpenSearchWindow(e.KeyCode.ToString)
             End If
         Catch ex As Exception
@@ -443,7 +445,7 @@ Public Class ctrlSearchField
                 If e.KeyCode <> Keys.Left And e.KeyCode <> Keys.Right And e.KeyCode <> Keys.Back And e.KeyCode <> Keys.Delete And e.KeyCode <> Keys.Tab Then
                     If f.Contains(e.KeyCode.ToString.ToUpper.Replace("NUMPAD", "")) Then
                         e.SuppressKeyPress = False
-                        If Session.Configuration.GetKeyValue("UseAutoVendorSearchPopup") = "1" Then ShowCreditorSearchwindow(oTxt.Text & e.KeyCode.ToString.ToUpper.Replace("NUMPAD", "").ToLower)
+                        If Session.Configuration.GetKeyValue("UseAutoVendorSearchPopup") = "1" Then ShowCreditorSearchwindow(oTxt.Text & If(e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9, (CInt(e.KeyCode) - CInt(Keys.D0)).ToString, e.KeyCode.ToString.ToUpper.Replace("NUMPAD", "").ToLower))
                     Else
                         Return
                     End If
@@ -493,8 +495,8 @@ Public Class ctrlSearchField
     End Sub
     Private Sub oCbo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles oCbo.SelectedIndexChanged
         Try
-            RaiseEvent onValueChanged()
             _value = oCbo.Text
+            RaiseEvent onValueChanged()
         Catch ex As Exception
             Session.Exceptions.Report("ctrlField.oCbo_SelectedIndexChanged:" & ex.Message, ex)
         End Try
@@ -545,7 +547,6 @@ Public Class ctrlSearchField
                     _Money = CDbl(txtMoney.Text)
                     _value = _Money
                 End If
-                _value = _Money
             Else
                 _value = Nothing
             End If
@@ -595,10 +596,11 @@ Public Class ctrlSearchField
     End Sub
     Private Sub OpenSearchWindow(ByVal searchText As String)
         Try
-            Dim sw As New frmSearchView
-            AddHandler sw.onSelected, AddressOf SearchViewPostBack
-            sw.Initialize(_field, searchText)
-            sw.ShowDialog(Me)
+            Using sw As New frmSearchView
+                AddHandler sw.onSelected, AddressOf SearchViewPostBack
+                sw.Initialize(_field, searchText)
+                sw.ShowDialog(Me)
+            End Using
         Catch ex As Exception
             Session.Exceptions.Report("ctrlField.OpenSearchWindow:" & ex.Message, ex)
         End Try
@@ -667,7 +669,7 @@ Public Class ctrlSearchField
             If Creditor.id = Guid.Empty Then Return
 
             For Each m In Session.Invoices.GetColumnMappings("CRED")
-                If Creditor.GetProperty(m.SourceColumn).ToString.Length > 0 Then
+                If Convert.ToString(Creditor.GetProperty(m.SourceColumn)).Length > 0 Then
                     Dim d As Object = Creditor.GetProperty(m.SourceColumn)
                     If d IsNot Nothing AndAlso d.ToString <> Guid.Empty.ToString Then
                         Session.Invoices.SetSearchColumnValue(m.DestinationColumn, d)
@@ -844,6 +846,7 @@ Public Class ctrlSearchField
 #Region "Interval search functions"
     Private _toField As InvoiceField
     Private _fromField As InvoiceField
+    Private ReadOnly _intervalToolTip As New System.Windows.Forms.ToolTip
 
     Private Sub OpenIntervalWindow()
         Dim fi As New frmIntervalSearch
@@ -856,7 +859,7 @@ Public Class ctrlSearchField
             If _fromValue Is Nothing Then _fromValue = ""
             If _toValue Is Nothing Then _toValue = ""
 
-            Dim tt As New System.Windows.Forms.ToolTip
+            Dim tt As System.Windows.Forms.ToolTip = _intervalToolTip
             tt.RemoveAll()
             tt.SetToolTip(lblInterval, _fromValue.ToString & " - " & _toValue.ToString)
             lblInterval.Top = 0
@@ -911,7 +914,7 @@ Public Class ctrlSearchField
                 Else
                     If cNum.Value IsNot Nothing Then
                         If cNum.Value.ToString.Trim.Length > 0 Then
-                            _ret = _field.ColumnName & " = " & cNum.Value.ToString
+                            _ret = _field.ColumnName & " = " & Convert.ToDouble(cNum.Value).ToString(c)
                         Else
                             _ret = ""
                         End If
@@ -938,9 +941,11 @@ Public Class ctrlSearchField
 
                     _ret = String.Format("{0} >= '{1}/{2}/{3} 00:00:00' AND {0} <= '{4}/{5}/{6} 23:59:59'", _field.ColumnName, at.Month, at.Day, at.Year, et.Month, et.Day, et.Year)
                 Else
-                    Dim et As DateTime = Convert.ToDateTime(cDato.Value)
+                    Dim dv As Object = cDato.Value
+                    If Session.Configuration.DateFieldsAsText Then dv = If(oTxt.Text.Length > 0, oTxt.Tag, Nothing)
+                    Dim et As DateTime = Convert.ToDateTime(dv)
 
-                    If cDato.Value IsNot Nothing And Convert.ToDateTime(cDato.Value).ToString.Length > 0 Then
+                    If dv IsNot Nothing And Convert.ToDateTime(dv).ToString.Length > 0 Then
                         _ret = String.Format("{0} >= '{1}/{2}/{3} 00:00:00' AND {0} <= '{1}/{2}/{3} 23:59:59'", _field.ColumnName, et.Month, et.Day, et.Year)
                     Else
                         _ret = ""

@@ -180,6 +180,19 @@ Public Class FakturaTests
     End Sub
 
     <Fact>
+    Public Sub ANumberSearchedUnderACommaCultureBecomesAValidCondition()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("da-DK")
+        Try
+            Dim number As New ctrlSearchField
+            number.SetField(Field("NUMERIC", "Antal"), False)
+            number.cNum.Value = 2.5D
+            Assert.Equal("Antal = 2.5", number.GetSearchString())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CollapsingTheDocumentDetachesItAndExpandingDocksItAgain()
         Dim c As New ctrlInvoicing
         Using Host(c)
