@@ -28,9 +28,11 @@ Public Class ctrlSearchFields
             If TypeOf o Is ctrlField Then
                 Dim c As ctrlField = CType(o, ctrlField)
                 c.DeInitialize()
+                c.Dispose()
             ElseIf (TypeOf o Is ctrlSearchField) Then
                 Dim c As ctrlSearchField = CType(o, ctrlSearchField)
                 c.DeInitialize()
+                c.Dispose()
             End If
         Next
         _Controls.Clear()
@@ -198,11 +200,11 @@ Public Class ctrlSearchFields
 
             SharedSession.Session.Exceptions.SuppressErrors = False
 
-            ' Recording the profile here makes a later ShowFields for the same profile take its
-            ' reuse branch, which casts these ctrlField entries to ctrlSearchField.
-            _LastProfile = SharedSession.Session.Invoices.CurrentTreeItem.ViewProfileName
-            ' As in ShowFields, at least one field must have ShowInFieldList set. For example, Top
-            ' 10 and Height 20 give 70.
+            ' The marker makes a later ShowFields rebuild its own ctrlSearchField controls
+            ' instead of reusing these ctrlField entries.
+            _LastProfile = "$NOT SET$"
+            ' Unlike ShowFields, this needs at least one field with ShowInFieldList set. For
+            ' example, Top 10 and Height 20 give 70.
             _FieldsHeight = LastCtrl.Top + LastCtrl.Height + 40
             ctPanel.Visible = True
 
@@ -284,29 +286,33 @@ Public Class ctrlSearchFields
                 ' name and the next call tries the rebuild again.
                 _LastProfile = SharedSession.Session.Invoices.CurrentTreeItem.ViewProfileName
                 ctPanel.Visible = True
-                ' This requires at least one field with ShowInFieldList; otherwise LastCtrl is
-                ' Nothing here. For example, a last visible field at Top 100 with Height 25 gives
+                ' With no field that has ShowInFieldList, LastCtrl is Nothing and the height is 0.
+                ' For example, a last visible field at Top 100 with Height 25 gives
                 ' 100 + 25 + 40 = 165.
-                _FieldsHeight = LastCtrl.Top + LastCtrl.Height + 40
+                If LastCtrl Is Nothing Then _FieldsHeight = 0 Else _FieldsHeight = LastCtrl.Top + LastCtrl.Height + 40
 
                 ' Run plugins
                 SharedSession.Session.PlugIns.RunPlugIns(Me)
             Else    ' Show fields with an already created controls
                 ' Reuse branch. Each column is looked up in _Controls by the name it was keyed
                 ' under in the build branch. Collection.Item throws for a key that was never
-                ' added, and the Catch below then shows the message box.
+                ' added, so columns without a control are skipped.
                 For Each r As Entities.InvoiceField In SharedSession.Session.Invoices.GetInvoiceEditFields(SharedSession.Session.Invoices.CurrentTreeItem.ViewName)
                     ' This branch skips TemplateOrder only when AllowTemplates is not "1". The
                     ' build branch skips TemplateOrder and FileItem every time, so those columns
                     ' have no control to look up here.
-                    If r.ColumnType = Enumerations.enumColumnType.TemplateOrder AndAlso
-                        SharedSession.Session.Configuration.GetKeyValue("AllowTemplates") <> "1" Then
+                    If (r.ColumnType = Enumerations.enumColumnType.TemplateOrder AndAlso
+                        SharedSession.Session.Configuration.GetKeyValue("AllowTemplates") <> "1") OrElse
+                        Not _Controls.Contains(r.ColumnName) Then
                     Else
-                        ' Here r is used directly, not a clone as in the build branch, and its
-                        ' IsReadonly is left as returned.
+                        ' As in the build branch, a clone nr gets IsReadonly cleared and the
+                        ' docid type change.
                         r.Row = Nothing
-                        Dim c = CType(_Controls.Item(r.ColumnName), ctrlSearchField)
-                        c.SetField(r, True)
+                        Dim nr As Entities.InvoiceField = r.Clone()
+                        nr.IsReadonly = False
+                        If nr.ColumnName.ToLower = "docid" Then nr.ColumnType = Enumerations.enumColumnType.HiddenMemo
+                        Dim c = CType(_Controls.Item(nr.ColumnName), ctrlSearchField)
+                        c.SetField(nr, True)
                     End If
                 Next
                 ctPanel.Visible = True
@@ -350,11 +356,12 @@ Public Class ctrlSearchFields
 
     Private Sub OrderColumnsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BtnSortCols.Click
         Try
-            Dim F As New Syveza.BFOnline.Controls.frmEditFieldSort
-            ' Before the first ShowFields, or after ClearCache, this passes the "$NOT SET$"
-            ' marker.
-            F.Initialize(_LastProfile)
-            F.ShowDialog(Me)
+            Using F As New Syveza.BFOnline.Controls.frmEditFieldSort
+                ' Before the first ShowFields, or after ClearCache, this passes the "$NOT SET$"
+                ' marker.
+                F.Initialize(_LastProfile)
+                F.ShowDialog(Me)
+            End Using
         Catch ex As Exception
             SharedSession.Session.Exceptions.Report("ctrlSearchFields.OrderColumnsToolStripMenuItem_Click():" & ex.Message, ex)
         End Try
