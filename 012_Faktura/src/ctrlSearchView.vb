@@ -109,24 +109,42 @@ Public Class ctrlSearchView
 
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         Dim filterCriteria As String = String.Empty
+        ' A star or percent sign at either end stays a wildcard; one inside the text is matched
+        ' literally.
+        Dim lead As String = If(TextBox1.Text.TrimStart("*"c, "%"c).Length < TextBox1.Text.Length, "%", "")
+        Dim typed As String = TextBox1.Text.Trim("*"c, "%"c)
 
         For Each col As Infragistics.Win.UltraWinGrid.UltraGridColumn In dg.DisplayLayout.Bands(0).Columns
             If filterCriteria <> String.Empty Then
                 filterCriteria = filterCriteria & " or "
             End If
 
-            ' Every column becomes a prefix match joined with "or", with quotes doubled for the
-            ' row filter. Typing O'B gives "Col like 'O''B%'".
-            filterCriteria = filterCriteria & col.Key & " like '" & TextBox1.Text.Replace("'", "''") & "%'"
+            ' Every column is read as text and becomes a prefix match joined with "or", with
+            ' wildcard characters bracketed and quotes doubled for the row filter. Typing O'B gives
+            ' "Convert([Col], 'System.String') like 'O''B%'", typing *B "... like '%B%'".
+            filterCriteria = filterCriteria & "Convert([" & col.Key & "], 'System.String') like '" & lead & EscapeLikeValue(typed).Replace("'", "''") & "%'"
         Next
 
         bs.Filter = filterCriteria
     End Sub
 
+    Private Function EscapeLikeValue(ByVal value As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In value
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
+
     Private Sub dg_BeforeRowActivate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles dg.BeforeRowActivate
         Try
             ' Keeps bs.Current on the grid's active row, which is the row SelectedValue reads.
-            bs.Position = e.Row.Index
+            bs.Position = e.Row.ListIndex
         Catch ex As Exception
             MsgBox("Not Row:" & ex.Message)
         End Try

@@ -451,6 +451,8 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridBand Band { get; }
         public object ListObject { get; }
         public int Index { get; internal set; }
+        /// <summary>The row's place in the bound list; sorting and filtering here act on the list itself, so it is Index.</summary>
+        public int ListIndex => Index;
         public CellsCollection Cells => _cells ?? (_cells = new CellsCollection(this));
 
         public bool Selected

@@ -49,6 +49,29 @@ Partial Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
+    ''' <summary>In the CVR lookup list a star at the start of the typed text is a wildcard, and one inside it is a plain character.</summary>
+    <Fact>
+    Public Sub AStarTypedInTheCvrLookupListFiltersTheCreditorsAndNeverBreaksTheList()
+        Open(1003)
+        Screen.Activate()
+        Dim inner As String() = Nothing, leading As String() = Nothing, failure As Exception = Nothing
+        OnDialog(Of frmSearchView)(Sub(d)
+                                       Try
+                                           d.SearchView.TextBox1.Text = "*land"
+                                           leading = Listed(d)
+                                           d.SearchView.TextBox1.Text = "Papir*huset"
+                                           inner = Listed(d)
+                                       Catch ex As Exception
+                                           failure = ex
+                                       End Try
+                                       d.btnCancel.PerformClick()
+                                   End Sub)
+        Fields()("CVR").btnSearch.PerformClick()
+        Assert.Null(failure)
+        Assert.Equal({"Kontorland A/S"}, leading)
+        Assert.Empty(inner)
+    End Sub
+
     ''' <summary>The department's drop-down lists the departments' names, and a name picked stands after a reload.</summary>
     <Fact>
     Public Sub TheDepartmentDropDownListsTheDepartmentsAndAPickedOneStandsAfterAReload()
