@@ -302,7 +302,7 @@ Public Class ctrlStepFlowProfileAdd
         ' differences.
         Dim auditBefore As StepflowProfile = _Profile.CloneThis
         Dim auditProfile As Syveza.BFOnline.Library.DTO.AdminLogInfo.EventTypes = Syveza.BFOnline.Library.DTO.AdminLogInfo.EventTypes.UPDATE
-        If Not _Profile.Name Is "" Then auditProfile = Syveza.BFOnline.Library.DTO.AdminLogInfo.EventTypes.CREATE
+        If String.IsNullOrEmpty(_Profile.Name) Then auditProfile = Syveza.BFOnline.Library.DTO.AdminLogInfo.EventTypes.CREATE
         _Profile.Active = chkIsActive.Checked
         _Profile.Name = txtName.Text
         _Profile.Description = txtDescription.Text
@@ -408,7 +408,10 @@ Public Class ctrlStepFlowProfileAdd
     End Sub
 
     Private Sub lwSelUsers_KeyDown(sender As Object, e As KeyEventArgs) Handles lwSelUsers.KeyDown
-        If e.KeyCode = Keys.Delete Then DeleteSelectedUser()
+        If e.KeyCode = Keys.Delete Then
+            DeleteSelectedUser()
+            LoadApprovalRejectCount()
+        End If
     End Sub
 
     Private Sub lwSelUsers_Resize(sender As Object, e As EventArgs) Handles lwSelUsers.Resize
@@ -434,7 +437,10 @@ Public Class ctrlStepFlowProfileAdd
     End Sub
 
     Private Sub lwAllUsers_KeyDown(sender As Object, e As KeyEventArgs) Handles lwAllUsers.KeyDown
-        If e.KeyCode = Keys.Return Or e.KeyCode = Keys.Space Then AddSelectedUsers()
+        If e.KeyCode = Keys.Return Or e.KeyCode = Keys.Space Then
+            AddSelectedUsers()
+            LoadApprovalRejectCount()
+        End If
     End Sub
 
     Private Sub AddCreditor()
