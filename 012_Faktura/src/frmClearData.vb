@@ -72,6 +72,8 @@ Public Class frmClearData
                         MessageBox.Show("All flowrelated data have been deleted!", "Reset flows", _
                                         MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Catch ex As Exception
+                        MessageBox.Show("Resetting flows failed:" + vbCrLf + vbCrLf + ex.Message, "Reset flows", _
+                                        MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
 
                 End If
