@@ -20,12 +20,12 @@ Public Class frmFTPConnection
     Dim lwi As ListViewItem = Nothing
 
     ' Each row needs a second column before a result can be written to SubItems(1).
-    lw.Items(0).SubItems.Add("")
-    lw.Items(1).SubItems.Add("")
-    lw.Items(2).SubItems.Add("")
-    lw.Items(3).SubItems.Add("")
-    lw.Items(4).SubItems.Add("")
-    lw.Items(5).SubItems.Add("")
+    If lw.Items(0).SubItems.Count < 2 Then lw.Items(0).SubItems.Add("") Else lw.Items(0).SubItems(1).Text = ""
+    If lw.Items(1).SubItems.Count < 2 Then lw.Items(1).SubItems.Add("") Else lw.Items(1).SubItems(1).Text = ""
+    If lw.Items(2).SubItems.Count < 2 Then lw.Items(2).SubItems.Add("") Else lw.Items(2).SubItems(1).Text = ""
+    If lw.Items(3).SubItems.Count < 2 Then lw.Items(3).SubItems.Add("") Else lw.Items(3).SubItems(1).Text = ""
+    If lw.Items(4).SubItems.Count < 2 Then lw.Items(4).SubItems.Add("") Else lw.Items(4).SubItems(1).Text = ""
+    If lw.Items(5).SubItems.Count < 2 Then lw.Items(5).SubItems.Add("") Else lw.Items(5).SubItems(1).Text = ""
 
     lwi = lw.Items(0)
     Try
