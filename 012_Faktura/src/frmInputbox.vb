@@ -10,6 +10,7 @@ Public Class frmInputbox
         Me.Label1.Text = Message
         Me.btnOK.Text = SharedSession.Session.Translate.GetText("OK")
         Me.btnCancel.Text = SharedSession.Session.Translate.GetText("CANCEL")
+        btnOK.Enabled = (txtValue.Text.Trim <> "")
     End Sub
 
     ''' <summary>
