@@ -10,13 +10,13 @@ Public Class frmIntegrationLog
         Try
             Dim ds As DataSet
 
-            ' Loads the whole IntegrationLog table. On any error the grid stays empty and nothing
-            ' is shown.
+            ' Loads the whole IntegrationLog table. On any error the grid stays empty and the
+            ' error message is shown.
             ds = SharedSession.Session.Invoices.ExecuteSQL("select * from IntegrationLog")
             dg.DataSource = ds.Tables(0)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
