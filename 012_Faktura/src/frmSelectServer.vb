@@ -40,8 +40,9 @@ Public Class frmSelectServer
     End Sub
 
     Private Sub AddServer()
-        Dim f As New frmAddServerItem()
-        f.ShowDialog(Me)
+        Using f As New frmAddServerItem()
+            f.ShowDialog(Me)
+        End Using
         LoadServers()
 
         If _FirstLoad Then
@@ -77,10 +78,12 @@ Public Class frmSelectServer
         Try
             If Server Is Nothing Then Exit Sub
 
-            ' The alive check runs after this switch; if it fails, the new server stays current
-            ' and the dialog stays open.
+            ' The alive check runs after this switch; if it fails, the previous server is made current
+            ' again and the dialog stays open.
+            Dim PreviousServer As Server = Session.Invoices.CurrentServer
             Session.Invoices.CurrentServer = Server 'Change current server.
             If Not Session.Configuration.IsInvoiceServerAlive() Then
+                Session.Invoices.CurrentServer = PreviousServer
                 MessageBox.Show("Server cannot be contacted", "connect to server", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
