@@ -89,6 +89,12 @@ Public Class frmWipeFile
         Close()
     End Sub
 
+    Private Sub frmWipeFile_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        RemoveHandler SharedSession.Session.Invoices.onFileWiped, AddressOf Wiped
+        RemoveHandler SharedSession.Session.Invoices.onDirectoryWiped, AddressOf Wipecomplete
+        RemoveHandler SharedSession.Session.Invoices.onWipeProgress, AddressOf WipeProgress
+    End Sub
+
     Private Sub frmWipeFile_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         '**************************************************************
         '*  Displays Help when F1 is pressed
