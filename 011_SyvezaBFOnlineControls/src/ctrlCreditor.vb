@@ -286,7 +286,7 @@ Public Class ctrlCreditor
         End If
 
         Cred.Save()
-        customFields.SaveData()
+        customFields.SaveData(Cred.CreditorNumber)
         Return True
     End Function
 
