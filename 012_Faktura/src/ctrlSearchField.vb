@@ -560,8 +560,8 @@ Public Class ctrlSearchField
 #Region "Checkbox events"
     Private Sub oChk_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles oChk.CheckedChanged
         Try
-            RaiseEvent onValueChanged()
             _value = oChk.Checked
+            RaiseEvent onValueChanged()
         Catch ex As Exception
             Session.Exceptions.Report("ctrlField.oChk_CheckedChanged:" & ex.Message, ex)
         End Try
@@ -578,8 +578,8 @@ Public Class ctrlSearchField
     End Sub
     Private Sub cNote_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cNote.TextChanged
         Try
-            RaiseEvent onValueChanged()
             _value = cNote.Text
+            RaiseEvent onValueChanged()
         Catch ex As Exception
             Session.Exceptions.Report("ctrlField.cNote_TextChanged:" & ex.Message, ex)
         End Try
@@ -628,13 +628,13 @@ Public Class ctrlSearchField
     End Sub
     Private Sub cDato_ValueChanged(ByVal Sender As Object, ByVal Argument As EventArgs) Handles cDato.ValueChanged
         Try
-            RaiseEvent onValueChanged()
             If cDato.Value IsNot Nothing Then
                 _value = cDato.Value
                 cDato.Font = Control.DefaultFont
             Else
                 _value = Nothing
             End If
+            RaiseEvent onValueChanged()
         Catch ex As Exception
             Session.Exceptions.Report("ctrlField.cDato_ValueChanged: " & ex.Message, ex)
         End Try
