@@ -7,6 +7,7 @@ Public Class ctrlFlowReplies
     End Sub
 
     Public Sub ClearData()
+        Me._FlowId = Guid.Empty
         Me.dg.DataSource = Nothing
         Me.dg.Visible = False
     End Sub
