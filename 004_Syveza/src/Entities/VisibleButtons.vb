@@ -28,8 +28,7 @@ Namespace Entities
 
 			Get
 				' If the stored value cannot be converted, the key is reset to "1" and this read
-				' returns True. The other getters except btnScan reset the key the same way
-				' but return False on that read.
+				' returns True. The other getters except btnScan do the same.
 				Dim Ret As Boolean
 				Try
 					Ret = CBool(_session.Configuration.GetKeyValue("btn_savedoc"))
@@ -53,6 +52,7 @@ Namespace Entities
 					Ret = CBool(_session.Configuration.GetKeyValue("btn_maildoc"))
 				Catch ex As Exception
 					_session.Configuration.SetKeyValue("btn_maildoc", "1")
+					Ret = True
 				End Try
 
 				Return Ret
@@ -70,6 +70,7 @@ Namespace Entities
 					Ret = CBool(_session.Configuration.GetKeyValue("btn_print"))
 				Catch ex As Exception
 					_session.Configuration.SetKeyValue("btn_print", "1")
+					Ret = True
 				End Try
 
 				Return Ret
@@ -107,6 +108,7 @@ Namespace Entities
 					Ret = CBool(_session.Configuration.GetKeyValue("btn_open"))
 				Catch ex As Exception
 					_session.Configuration.SetKeyValue("btn_open", "1")
+					Ret = True
 				End Try
 
 				Return Ret
@@ -124,6 +126,7 @@ Namespace Entities
 					Ret = CBool(_session.Configuration.GetKeyValue("btn_excel"))
 				Catch ex As Exception
 					_session.Configuration.SetKeyValue("btn_excel", "1")
+					Ret = True
 				End Try
 
 				Return Ret
@@ -141,6 +144,7 @@ Namespace Entities
 					Ret = CBool(_session.Configuration.GetKeyValue("btn_editcred"))
 				Catch ex As Exception
 					_session.Configuration.SetKeyValue("btn_editcred", "1")
+					Ret = True
 				End Try
 
 				Return Ret
@@ -158,6 +162,7 @@ Namespace Entities
 					Ret = CBool(_session.Configuration.GetKeyValue("btn_debug"))
 				Catch ex As Exception
 					_session.Configuration.SetKeyValue("btn_debug", "1")
+					Ret = True
 				End Try
 
 				Return Ret
