@@ -458,10 +458,10 @@ Public Class ctrlFields
 
     Private Sub OrderColumnsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles BtnSortCols.Click
         Try
-            Dim frm As New frmEditFieldSort
-
-            frm.Initialize(_LastProfile)
-            frm.ShowDialog(Me)
+            Using frm As New frmEditFieldSort
+                frm.Initialize(_LastProfile)
+                frm.ShowDialog(Me)
+            End Using
         Catch ex As Exception
             Session.Exceptions.Report("ctrlFields.OrderColumnsToolStripMenuItem_Click():" & ex.Message, ex)
         End Try
