@@ -758,7 +758,7 @@ Public Class ctrlField
             If e.KeyCode = Keys.F6 And btnSearch.Visible Then
                 OpenSearchWindow(SearchText)
             Else
-                OpenSearchWindow(e.KeyCode.ToString)
+                OpenSearchWindow(If(e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9, ChrW(CInt(e.KeyCode)).ToString, e.KeyCode.ToString))
             End If
         Catch ex As Exception
             SharedSession.Session.Exceptions.Report("ctrlField_KeyDown():" & ex.Message, ex)
