@@ -822,20 +822,28 @@ Public Class Documents
                                                             _session.Logging.Trace("ConnectionMode set to " & Me.FTPConnectionMode.ToString, "Documents", "EnsureDownload", Now)
                                                             Ftp.RemoteHost = _session.Configuration.GetKeyValue("FTPAddress")
                                                             Ftp.Connect()
-                                                            _session.Logging.Trace("Connected to FTPserver ", "Documents", "EnsureDownload", Now)
-                                                            Ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
-                                                            _session.Logging.Trace("Logged In" & Me.FTPConnectionMode.ToString, "Documents", "EnsureDownload", Now)
-                                                            Ftp.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.BINARY
-                                                            If _session.Configuration.GetKeyValue("BASESUBFOLDER").Trim <> "" Then
-                                                                Ftp.ChDir(_session.Configuration.GetKeyValue("BASESUBFOLDER"))
-                                                            Else
-                                                                Ftp.ChDir("archive")
-                                                            End If
-                                                            _session.Logging.Trace("Start getting file", "Documents", "EnsureDownload", Now)
+                                                            Try
+                                                                _session.Logging.Trace("Connected to FTPserver ", "Documents", "EnsureDownload", Now)
+                                                                Ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
+                                                                _session.Logging.Trace("Logged In" & Me.FTPConnectionMode.ToString, "Documents", "EnsureDownload", Now)
+                                                                Ftp.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.BINARY
+                                                                If _session.Configuration.GetKeyValue("BASESUBFOLDER").Trim <> "" Then
+                                                                    Ftp.ChDir(_session.Configuration.GetKeyValue("BASESUBFOLDER"))
+                                                                Else
+                                                                    Ftp.ChDir("archive")
+                                                                End If
+                                                                _session.Logging.Trace("Start getting file", "Documents", "EnsureDownload", Now)
 
-                                                            Ftp.Get(d.LocalReadonlyFilePath, d.Filename.TrimStart("\\".ToCharArray))
-                                                            _session.Logging.Trace("Finished getting file", "Documents", "EnsureDownload", Now)
-                                                            Ftp.Quit()
+                                                                Ftp.Get(d.LocalReadonlyFilePath, d.Filename.TrimStart("\\".ToCharArray))
+                                                                _session.Logging.Trace("Finished getting file", "Documents", "EnsureDownload", Now)
+                                                                Ftp.Quit()
+                                                            Catch
+                                                                Try
+                                                                    Ftp.QuitImmediately()
+                                                                Catch
+                                                                End Try
+                                                                Throw
+                                                            End Try
                                                         End Sub, "EnsureDownload (49360310d8becd4fadbfd714712f61c9)")
                         Dim FI As New FileInfo(d.LocalReadonlyFilePath)
                         FI.Attributes = FileAttributes.ReadOnly
