@@ -28,10 +28,18 @@ Namespace Libraries
                     ftp.RemoteHost = _session.Configuration.GetKeyValue("FTPAddress")
                     ftp.Timeout = _session.Configuration.FtpTimeOut
                     ftp.Connect()
-                    ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
-                    ftp.TransferType = FTPTransferType.BINARY
-                    ftp.Put(source, target)
-                    ftp.Quit()
+                    Try
+                        ftp.Login(_session.Configuration.BaseFolderUsername, _session.Configuration.BaseFolderPassword)
+                        ftp.TransferType = FTPTransferType.BINARY
+                        ftp.Put(source, target)
+                        ftp.Quit()
+                    Catch
+                        Try
+                            ftp.QuitImmediately()
+                        Catch
+                        End Try
+                        Throw
+                    End Try
                 Case FTPEngineType.MyComputerNetwork
                     IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
                     IO.File.Copy(source, target, True)
