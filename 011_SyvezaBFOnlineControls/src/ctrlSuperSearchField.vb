@@ -120,7 +120,7 @@ Public Class ctrlSuperSearchField
 
     Public Function GetNum2() As String
         If IsNumeric(txtnum2.Text) Then
-            Return txtnum2.Text.Replace(",", ".")
+            Return CDbl(txtnum2.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
         Else
             Return txtnum2.Text.Trim()
         End If
