@@ -90,7 +90,7 @@ namespace SyveZa.BatchFlow4.Interface
             }
             else
             {
-                Regex emailRegex = new Regex("^([\\w\\.\\-]+)@([\\w\\-]+)((\\.(\\w){2,3})+)$");
+                Regex emailRegex = new Regex("^([\\w\\.\\-]+)@([\\w\\-]+)((\\.(\\w){2,})+)$");
                 string email = txtEmail.Text;
                 if (!emailRegex.IsMatch(email))
                     txtEmail.Properties.Appearance.BorderColor = System.Drawing.Color.Red;
