@@ -159,8 +159,10 @@ namespace SyveZa.BatchFlow4.Controls.Tests
             }
             View.FocusedRowHandle = 0;
             Type("text", "Rent");
+            Type("amount", "9000");
             _lines.TrySave(false);
-            Assert.Equal("Rent", Assert.Single(SavedLines())["text"]);
+            var line = Assert.Single(SavedLines());
+            Assert.Equal("Rent:9000", line["text"] + ":" + Convert.ToDecimal(line["amount"]).ToString("0", CultureInfo.InvariantCulture));
         }
 
         [Fact]

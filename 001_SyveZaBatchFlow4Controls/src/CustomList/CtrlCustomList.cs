@@ -1711,7 +1711,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
             string newV = "";
             newValue = 0;
 
-            if (format.Length == 0) format = "N2";
+            if (string.IsNullOrEmpty(format)) format = "N2";
 
             bool success = Calculation.TryEvaluate(value, out newV);
             if (success)
