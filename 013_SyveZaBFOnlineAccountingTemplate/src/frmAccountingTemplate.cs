@@ -84,6 +84,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
         /// </summary>
         public void Initialize(Guid id)
         {
+            SharedSession.Session.Translate.onLanguageChanged -= new Syveza.Translate.onLanguageChangedEventHandler(Translate_onLanguageChanged);
             SharedSession.Session.Translate.onLanguageChanged += new Syveza.Translate.onLanguageChangedEventHandler(Translate_onLanguageChanged);
             setCaptions();
             ctlAccTemplate.Initialize(id);
@@ -100,6 +101,8 @@ namespace SyveZa.BFOnline.AccountingTemplate
             {
                 components.Dispose();
             }
+            if (disposing)
+                SharedSession.Session.Translate.onLanguageChanged -= new Syveza.Translate.onLanguageChangedEventHandler(Translate_onLanguageChanged);
             base.Dispose(disposing);
         }
 

@@ -37,7 +37,8 @@ namespace SyveZa.BFOnline.AccountingTemplate
         public void Initialize(bool searchMode, string searchString)
         {
             setCaptions();
-            // Every call adds another subscription, and the handler is never removed.
+            // The handler is registered once per form and removed when the form is disposed.
+            SharedSession.Session.Translate.onLanguageChanged -= new Syveza.Translate.onLanguageChangedEventHandler(Translate_onLanguageChanged);
             SharedSession.Session.Translate.onLanguageChanged += new Syveza.Translate.onLanguageChangedEventHandler(Translate_onLanguageChanged);
             templates.SearchMode = searchMode;
             templates.Initialize(searchString);
@@ -118,6 +119,8 @@ namespace SyveZa.BFOnline.AccountingTemplate
             {
                 components.Dispose();
             }
+            if (disposing)
+                SharedSession.Session.Translate.onLanguageChanged -= new Syveza.Translate.onLanguageChangedEventHandler(Translate_onLanguageChanged);
             base.Dispose(disposing);
         }
 
