@@ -427,7 +427,6 @@ namespace SyveZa.BatchFlow4.Interface
             // A reload (the hub's push) brings the banners already open again.
             if (_messageBoxes.Any(x => x.Message.Id == message.Id)) return;
             MessageBox MessageBox = new MessageBox();
-            int diffFromTop = 90;
             int diffFromLeft = this.Width - 35 - MessageBox.Width;
 
             MessageBox.Anchor = AnchorStyles.Top | AnchorStyles.Right;

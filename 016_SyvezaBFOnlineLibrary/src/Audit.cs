@@ -15,7 +15,6 @@ namespace Syveza.BFOnline.Library
             var fields = currentObject.GetType().GetFields(BindingFlags.NonPublic | BindingFlags.Instance);
             var properties = currentObject.GetType().GetProperties(BindingFlags.Instance | BindingFlags.Public);
             PropertyInfo guidProp = properties.Where(x => x.Name.ToUpper().Contains("ID")).FirstOrDefault();
-            FieldInfo guidField = null;
             PropertyInfo nameProp = null;
             string objName = currentObject.GetType().FullName;
             if (objName == "Syveza.BFOnline.Library.DTO.CompanyUser")

@@ -132,7 +132,6 @@ namespace SyveZa.Controls.PDF
 
                     int imgOut = 0;
                     bool pageFound = false;
-                    int cnt = 0;
                     string outFile = "";
                     int pageMultiOut = 0;
                     for (int i = 1; i <= gd.TiffGetPageCount(img); i++)

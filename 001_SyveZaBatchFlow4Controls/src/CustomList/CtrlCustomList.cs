@@ -614,9 +614,8 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
                     view.FocusedRowHandle = sugRow;
                 }
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                string test = ex.Message;
             }
             finally
             {
@@ -885,9 +884,8 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
                     }
                 }
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                string test = ex.Message;
             }
         }
 
@@ -905,9 +903,8 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
                     }
                 }
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                string test = ex.Message;
             }
         }
 
@@ -941,9 +938,8 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
                     setColumnProperty(column.FieldName, column.VisibleIndex, column.Visible, column.Width);
                 }
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                string test = ex.Message;
             }
         }
 
@@ -977,9 +973,8 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
                     }
                 }
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                string test = ex.Message;
             }
         }
 
@@ -1064,7 +1059,6 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
 
         private void gridView1_LostFocus(object sender, EventArgs e)
         {
-            string test = "test";
         }
 
         /// <summary>
@@ -1140,7 +1134,6 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
             }
             catch (Exception ex)
             {
-                string test = ex.Message;
                 MessageBox.Show(ex.Message, _session.Translate.GetText("ERROR"), MessageBoxButtons.OK, MessageBoxIcon.Error);
             }
         }
@@ -2285,9 +2278,8 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
                     }
                 }
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                string test = ex.Message;
             }
         }
 
@@ -2307,7 +2299,6 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
         private void gridView1_CustomUnboundColumnData(object sender, DevExpress.XtraGrid.Views.Base.CustomColumnDataEventArgs e)
         {
             GridColumn curCol = e.Column;
-            string result = "";
         }
 
         /// <summary>
@@ -2534,7 +2525,6 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
 
         private void gridView1_RowDeleted(object sender, DevExpress.Data.RowDeletedEventArgs e)
         {
-            string test = "";
         }
 
         /// <summary>

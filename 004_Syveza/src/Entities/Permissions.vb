@@ -135,7 +135,6 @@ Namespace Entities
                         _Permissions.Add(Permission)
                     Next
                 End If
-                Dim test As String = ""
             Catch ex As Exception
                 _session.Exceptions.Report("Permissions.LoadPermissionsFromDatabase():" + ex.Message, ex)
                 _Permissions = Nothing

@@ -214,7 +214,6 @@ namespace SyveZa.BatchFlow4.Interface.Controls
 
 		private void gridView1_ShowingEditor( object sender, CancelEventArgs e )
 		{
-			var allSet = false;
 		}
 
 		// Show additional display text in out of office grid lookup editors to include user's company
