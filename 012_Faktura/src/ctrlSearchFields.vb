@@ -219,9 +219,10 @@ Public Class ctrlSearchFields
         Try
             Dim LastCtrl As Control = Nothing
 
-            ' The stored name starts as "$NOT SET$" after Initialize and ClearCache, so the next
-            ' call rebuilds unless a profile has exactly that name. Names are compared
-            ' case-insensitively, so a change in case alone reuses the existing controls.
+            ' The stored name starts as "$NOT SET$" after Initialize, ClearCache and
+            ' ShowFieldsAsSearch, so the next call rebuilds unless a profile has exactly that
+            ' name. Names are compared case-insensitively, so a change in case alone reuses the
+            ' existing controls.
             If (_LastProfile.ToLower <> SharedSession.Session.Invoices.CurrentTreeItem.ViewProfileName.ToLower) Or _LastProfile = "" Then
                 ' * Create controls only once according to the fields must be shown in field list
                 ' * On next visits make the controls contain different values
@@ -357,8 +358,8 @@ Public Class ctrlSearchFields
     Private Sub OrderColumnsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BtnSortCols.Click
         Try
             Using F As New Syveza.BFOnline.Controls.frmEditFieldSort
-                ' Before the first ShowFields, or after ClearCache, this passes the "$NOT SET$"
-                ' marker.
+                ' Before the first ShowFields, or after ClearCache or ShowFieldsAsSearch, this
+                ' passes the "$NOT SET$" marker.
                 F.Initialize(_LastProfile)
                 F.ShowDialog(Me)
             End Using
