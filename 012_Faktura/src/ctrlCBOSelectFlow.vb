@@ -316,7 +316,7 @@ Public Class ctrlCBOSelectFlow
         SearchFor = FlowProfileId.ToString()
 
         ' LoadProfiles uses ReturnAll and the current group filter, and sets _DisableEvents back
-        ' to False when it finishes.
+        ' to False when it finishes, so it is set again for the loop below.
         LoadProfiles()
         _DisableEvents = True
         For Each Item As ValueListItem In CboFlow.Items
