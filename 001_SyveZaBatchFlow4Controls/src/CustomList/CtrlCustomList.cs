@@ -1697,7 +1697,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
         /// <summary>
         /// The text is passed through Calculation.TryEvaluate, parsed as decimal, and then rounded
         /// by formatting with the column format and parsing back. For example, a result of 3.3333
-        /// with the default "N2" becomes 3.33. An empty format falls back to "N2".
+        /// with the default "N2" becomes 3.33. A missing or empty format falls back to "N2".
         /// </summary>
         private bool Validation_Decimal(string value, string format, out decimal newValue)
         {
