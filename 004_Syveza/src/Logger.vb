@@ -18,7 +18,7 @@ Public Class Logger
         Dim logFileName As String = IO.Path.GetFileNameWithoutExtension(fileName) & "_" & CStr(DateTime.Now.ToFileTimeUtc) & ".log"
         Dim logDirectory As String = IO.Path.GetDirectoryName(fileName)
         logFileName = IO.Path.Combine(logDirectory, logFileName)
-        ' If logging was never turned on, _logFile is empty and this move throws.
+        ' SendLogFile calls this only when the log file exists.
         IO.File.Move(fileName, logFileName)
         Return logFileName
 
