@@ -11,8 +11,8 @@ Public Class Travel
     End Sub
 
     ''' <summary>
-    ''' An empty Id marks a new record. It gets a fresh Id and the next number, and joins the cache
-    ''' before the save runs. Existing records are sent as they are.
+    ''' An empty Id marks a new record. It gets a fresh Id and the next number, and joins the cache,
+    ''' if loaded, before the save runs. Existing records are sent as they are.
     ''' </summary>
     Public Sub Save(Item As Entities.TravelExpence)
         If Item.Id = Guid.Empty Then
