@@ -132,7 +132,7 @@ Partial Public Class ctrlDataList
     ''' <summary>
     ''' Returns True when a control whose lower-cased ToString is faktura.ctrlfields lies in the
     ''' chain of active controls of the active form. The walk stops at a level that is not a
-    ''' ContainerControl, because the cast then throws.
+    ''' ContainerControl, because the cast then fails.
     ''' </summary>
     Private Function doSaveFirst() As Boolean
         Dim frm = Form.ActiveForm
