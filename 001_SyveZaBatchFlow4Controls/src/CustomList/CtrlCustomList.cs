@@ -406,7 +406,7 @@ namespace SyveZa.BatchFlow4.Controls.CustomList
 
         /// <summary>
         /// At most one loader thread runs per column name. A second request while one is running is
-        /// ignored. The entry is removed by the thread itself when it finishes.
+        /// ignored. The entry is removed on the UI thread when the thread finishes.
         /// </summary>
         private void StartListLoadThread(Guid item, string listType, Column column, RepositoryItemCustomGridLookUpEdit listItem)
         {
