@@ -304,8 +304,8 @@ namespace ContractArchive
         }
 
         /// <summary>
-        /// The grid is bound through a BindingSource over a DataTable, so each row's ListObject is
-        /// a DataRowView. The table must have an "id" column.
+        /// The grid is bound through a BindingSource over a DataTable, so each data row's ListObject
+        /// is a DataRowView; a group-by row has none and is ignored. The table must have an "id" column.
         /// </summary>
         private void dg_DoubleClickRow(object sender, DoubleClickRowEventArgs e)
         {
