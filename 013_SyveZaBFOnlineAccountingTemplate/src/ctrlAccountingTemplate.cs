@@ -594,7 +594,7 @@ namespace SyveZa.BFOnline.AccountingTemplate
             txtAccTemplate.Tag = null;
         }
         /// <summary>
-        /// Looks the typed number up when focus leaves the box. An unknown number leaves the fields
+        /// Looks the typed number up when focus leaves the box after an edit. An unknown number leaves the fields
         /// as they are, since SetCreditor ignores null.
         /// </summary>
         private void txtCredNo_Leave(object sender, EventArgs e)
