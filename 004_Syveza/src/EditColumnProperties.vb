@@ -4,7 +4,8 @@ Imports Syveza.Invoice.Helper
 
 ''' <summary>
 ''' Caches the current user's grid column settings (width, visibility, display order) for one
-''' object at a time. It writes them back in the background when the invoice cache is cleared.
+''' object at a time. It writes them back in the background when the invoice cache is cleared or
+''' another object is taken up.
 ''' </summary>
 Public Class EditColumnProperties
 	Private ReadOnly Items As List(Of EditColumnProperty) = New List(Of EditColumnProperty)
