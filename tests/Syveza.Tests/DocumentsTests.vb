@@ -121,4 +121,25 @@ Public Class DocumentsTests
         Assert.Equal(New Guid("aaaaaaaa-0000-0000-0000-000000001004"), New Entities.Document(older.Id, S).ParentFolderId)
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>An OIO invoice file read into its fields and rendered to HTML in the scan folder through the cache folder's override.xsl.</summary>
+    <Fact>
+    Public Sub AnOIOInvoiceFileIsReadAndRenderedToHtml()
+        Dim xsl = S.Invoices.CacheFolder & "\override.xsl"
+        File.WriteAllText(xsl, "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform""><xsl:output method=""html""/>" &
+                               "<xsl:template match=""/"">Invoice <xsl:value-of select=""/Invoice/*[local-name()='ID']""/></xsl:template></xsl:stylesheet>")
+        Dim xml = UserFile("invoice-4711.xml", "<Invoice xmlns:com=""urn:oio:com""><com:ID>4711</com:ID><com:IssueDate>2024-03-01</com:IssueDate>" &
+            "<com:TypeCode>PIE</com:TypeCode><com:ReferencedOrder><com:BuyersOrderID>PO-9</com:BuyersOrderID></com:ReferencedOrder>" &
+            "<com:SellerParty><com:ID>DK12345678</com:ID><com:PartyName><com:Name>Hanse Supply</com:Name></com:PartyName></com:SellerParty>" &
+            "<com:PaymentMeans><com:PaymentDueDate>2024-03-31</com:PaymentDueDate></com:PaymentMeans>" &
+            "<com:LegalTotals><com:LineExtensionTotalAmount>1000.00</com:LineExtensionTotalAmount><com:ToBePaidTotalAmount>1250.50</com:ToBePaidTotalAmount></com:LegalTotals></Invoice>")
+        S.Invoices.ScanFolder = Path.GetDirectoryName(xml)
+
+        Dim oio As New Entities.OIOInvoice(xml)
+        File.Delete(xsl)
+        Assert.Equal({"4711", "Hanse Supply", "PO-9"}, {oio.Invoicenumber, oio.SellerName, oio.PurchaseOrder})
+        Assert.Equal({New Date(2024, 3, 1), New Date(2024, 3, 31)}, {oio.InvoiceDate, oio.DueDate})
+        Assert.Equal("Invoice 4711", File.ReadAllText(oio.HTMLFileName).Trim())
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class

@@ -30,6 +30,7 @@ Namespace Entities
         End Sub
 
         Public Sub New(XMLFile As String)
+            Me.New(SharedSession.Session)
             _XMLFile = XMLFile
 
             Dim xDoc As New XmlDocument()
