@@ -122,7 +122,7 @@ Public Class DocumentsTests
         Assert.Empty(Srv.Errors)
     End Sub
 
-    ''' <summary>An OIO invoice file read into its fields and rendered to HTML in the scan folder through the cache folder's override.xsl.</summary>
+    ''' <summary>An OIO invoice file read into its fields (its totals in any culture) and rendered to HTML in the scan folder through the cache folder's override.xsl.</summary>
     <Fact>
     Public Sub AnOIOInvoiceFileIsReadAndRenderedToHtml()
         Dim xsl = S.Invoices.CacheFolder & "\override.xsl"
@@ -139,6 +139,7 @@ Public Class DocumentsTests
         File.Delete(xsl)
         Assert.Equal({"4711", "Hanse Supply", "PO-9"}, {oio.Invoicenumber, oio.SellerName, oio.PurchaseOrder})
         Assert.Equal({New Date(2024, 3, 1), New Date(2024, 3, 31)}, {oio.InvoiceDate, oio.DueDate})
+        Assert.Equal({1000.0, 1250.5}, {oio.TotalAmountNoTax, oio.TotalAmountWithTax})
         Assert.Equal("Invoice 4711", File.ReadAllText(oio.HTMLFileName).Trim())
         Assert.Empty(Srv.Errors)
     End Sub

@@ -127,11 +127,10 @@ Namespace Entities
             _InvoiceDate = New Date(dateArr(0), dateArr(1), dateArr(2))
             _InvoiceNumber = xInvoiceNumber.InnerXml
 
-            ' Both totals elements must exist. The conversion to Double uses the current culture,
-            ' which must use a comma decimal separator: "1234.50" becomes "1234,50" and reads as
-            ' 1234.5.
-            _TotalNoTax = xLegalTotalsLine.InnerXml.Replace(".", ",")
-            _TotalWithTax = xLegalTotalsTBP.InnerXml.Replace(".", ",")
+            ' Both totals elements must exist. They are XML decimals ("1234.50" reads as 1234.5 in
+            ' any culture).
+            _TotalNoTax = Double.Parse(xLegalTotalsLine.InnerXml, Globalization.CultureInfo.InvariantCulture)
+            _TotalWithTax = Double.Parse(xLegalTotalsTBP.InnerXml, Globalization.CultureInfo.InvariantCulture)
 
             ' TypeCode is required; IsCreditNote depends on it.
             _TypeCode = xTypeCode.InnerXml
