@@ -44,6 +44,24 @@ Public Class SyvezaTests
         Assert.Equal(0, s.Invoices.ExecuteSp("p_Test_Get", CType(Nothing, SqlParameter())).Tables.Count)
     End Sub
 
+    ''' <summary>A user is read by login, by id, and by login and password.</summary>
+    <Fact>
+    Public Sub AUserIsReadByLoginByIdAndByLoginAndPassword()
+        FakeApi.SignIn()
+        Dim id = Guid.NewGuid
+        Dim users = FakeApi.Table({"UserLogin", "Password", "email", "Displayname", "Enabled", "maxapprove", "nextapprove", "Accesslevel", "languagekey", "Phone", "Description", "CurrencyCode"},
+                                  {"anna", "pw", "anna@nordlys.example", "Anna Holm", "True", "5000", Nothing, "1", "DK", Nothing, Nothing, "DKK"})
+        users.Tables(0).Columns.Add("id", GetType(Guid))
+        users.Tables(0).Rows(0)("id") = id
+        For Each sp In {"p_GetUserByLogin", "p_GetUserById", "p_GetUserByLoginAndPwd"}
+            Api.Answers(sp) = users
+        Next
+
+        For Each user In {New Entities.Old_User("anna"), New Entities.Old_User(id), New Entities.Old_User("anna", "pw")}
+            Assert.Equal({id.ToString, "Anna Holm", "DK"}, {user.Id.ToString, user.DisplayName, user.LanguageKey})
+        Next
+    End Sub
+
     ''' <summary>Send logfile (main menu) with logging off, as it is by default, sends nothing and throws nothing.</summary>
     <Fact>
     Public Sub SendingTheLogFileWithLoggingOffDoesNothing()

@@ -182,6 +182,7 @@ Public Class Old_User
     End Property
 
     Public Sub New(ByVal Login As String)
+        Me.New(SharedSession.Session)
         Try
             Dim parameters(0) As SqlParameter : Dim dataSet As DataSet
             parameters(0) = New SqlParameter() With {.DbType = DbType.String, .ParameterName = "@Login", .Value = Login}
@@ -195,6 +196,7 @@ Public Class Old_User
     End Sub
 
     Public Sub New(ByVal UserId As Guid)
+        Me.New(SharedSession.Session)
         Try
             Dim parameters(0) As SqlParameter : Dim dataSet As DataSet
             parameters(0) = New SqlParameter() With {.DbType = DbType.Guid, .ParameterName = "@Id", .Value = UserId}
@@ -208,6 +210,7 @@ Public Class Old_User
     End Sub
 
     Public Sub New(ByVal UserLogin As String, ByVal Password As String)
+        Me.New(SharedSession.Session)
         Try
             Dim parameters(1) As SqlParameter : Dim dataSet As DataSet
             parameters(0) = New SqlParameter() With {.DbType = DbType.String, .ParameterName = "@UserLogin", .Value = UserLogin}
