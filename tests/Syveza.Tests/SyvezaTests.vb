@@ -111,4 +111,16 @@ Public Class SyvezaTests
             Assert.Empty(srv.Errors)
         End Using
     End Sub
+
+    ''' <summary>A task deleted from a job's task list stays deleted when the list is read again.</summary>
+    <Fact>
+    Public Sub ATaskDeletedFromAJobsTaskListStaysDeleted()
+        Using srv As New Server
+            Dim s = srv.SignIn(Server.Anna, Server.AnnaPassword)
+            Dim tasks As New Entities.TaskList(s) With {.JobId = New Guid("acacacac-0000-0000-0000-000000000011")}
+            tasks.Delete(tasks.Items().Single())
+            Assert.Empty(tasks.Items())
+            Assert.Empty(srv.Errors)
+        End Using
+    End Sub
 End Class

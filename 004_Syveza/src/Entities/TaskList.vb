@@ -31,6 +31,7 @@ Namespace Entities
 
         Public Sub Delete(ByVal Item As TaskListItem)
             If _TaskItems.Contains(Item) Then _TaskItems.Remove(Item)
+            Item.Delete()
         End Sub
 
         Public Sub Save(ByVal Item As TaskListItem)
