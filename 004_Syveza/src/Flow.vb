@@ -948,7 +948,7 @@ Public Class Flow
         spParams(2).ParameterName = "@Index"
         spParams(2).Value = index
 
-        _session.Invoices.ExecuteSp("p_ActiveFlowUser_Remove", spParams)
+        _session.Invoices.ExecuteSp("p_ActiveFlowUser_Add", spParams)
     End Sub
 
     Public Sub RemoveDocumentOwner(ByVal Userlogin As String, ByVal DocumentId As Guid)

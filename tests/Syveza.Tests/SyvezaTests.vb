@@ -62,6 +62,17 @@ Public Class SyvezaTests
         Next
     End Sub
 
+    ''' <summary>Adding a user to an active flow sends the add procedure with the flow, the user and the position.</summary>
+    <Fact>
+    Public Sub AddingAUserToAnActiveFlowSendsTheAddProcedure()
+        Dim s = FakeApi.SignIn()
+        Dim flow = Guid.NewGuid, user = Guid.NewGuid
+        s.Flow.AddUserToActiveFlow(flow, user, 2)
+
+        Dim req = Api.Calls("p_ActiveFlowUser_Add").Single(Function(r) r("Parameters")(0)("Value").ToString = flow.ToString)
+        Assert.Equal({user.ToString, "2"}, {req("Parameters")(1)("Value").ToString, req("Parameters")(2)("Value").ToString})
+    End Sub
+
     ''' <summary>Send logfile (main menu) with logging off, as it is by default, sends nothing and throws nothing.</summary>
     <Fact>
     Public Sub SendingTheLogFileWithLoggingOffDoesNothing()
