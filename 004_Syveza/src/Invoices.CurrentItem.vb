@@ -650,8 +650,8 @@ Partial Public Class Invoices
 
 	Public Sub TreeMenuClick(Item As TreeMenuItem)
 		Try
-			' Saving stays disabled after a menu switch. Only ClearCache shown here turns it back
-			' on.
+			' Saving stays disabled after a menu switch until ClearCache or SaveEnabled = True
+			' turns it back on.
 			_SaveEnabled = False
 
 			DebugMessage("EVENT - Invoices.TreeMenuClick", "")

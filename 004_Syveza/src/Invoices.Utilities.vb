@@ -170,7 +170,7 @@ Partial Public Class Invoices
             Return _SaveEnabled
         End Get
         Set(ByVal value As Boolean)
-            _SaveEnabled = False
+            _SaveEnabled = value
         End Set
     End Property
 
