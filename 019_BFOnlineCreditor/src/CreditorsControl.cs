@@ -230,14 +230,15 @@ namespace BFOnline.Creditor
         }
 
         /// <summary>
-        /// Asks for confirmation separately for each selected row. A row is removed from the grid
-        /// only if the server reports that the delete succeeded.
+        /// Asks for confirmation separately for each selected row, the last first, since a delete
+        /// shifts the handles of the rows below it. A row is removed from the grid only if the
+        /// server reports that the delete succeeded.
         /// </summary>
         public void DeleteSelected()
         {
             try
             {
-                foreach (int c in gridView1.GetSelectedRows())
+                foreach (int c in gridView1.GetSelectedRows().OrderByDescending(h => h))
                 {
                     Guid creditorId = new Guid(gridView1.GetRowCellValue(c, "id").ToString());                    
                     DialogResult delRes = MessageBox.Show(Syveza.SharedSession.Session.Translate.GetText("SURE_ASK"), Syveza.SharedSession.Session.Translate.GetText("WARNING"), MessageBoxButtons.YesNo);

@@ -72,6 +72,32 @@ namespace BFOnline.Creditor.Tests
         }
 
         [Fact]
+        public void TheCreditorsDeletedAreTheSelectedOnes()
+        {
+            using (var list = new CreditorsForm())
+            {
+                var creds = (CreditorsControl)list.Controls.Find("Creds", true).Single();
+                var view = Ui.Get<GridView>(creds, "gridView1");
+                // The designer leaves multi-select off; with it on, the second and third rows are selected.
+                view.OptionsSelection.MultiSelect = true;
+                OpenList(list);
+                var numbers = Enumerable.Range(0, view.RowCount).Select(h => (string)view.GetRowCellValue(h, "CreditorNumber")).ToList();
+                view.ClearSelection();
+                view.SelectRow(1);
+                view.SelectRow(2);
+
+                // Each confirmation is answered Yes.
+                var yes = new Timer { Interval = 50 };
+                yes.Tick += (s, e) => { foreach (var box in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList()) box.DialogResult = DialogResult.Yes; };
+                yes.Start();
+                try { Ui.Get<ToolStripButton>(creds, "btnDelete").PerformClick(); } finally { yes.Dispose(); }
+
+                Assert.Equal(new[] { numbers[0], numbers[3] }, Enumerable.Range(0, view.RowCount).Select(h => (string)view.GetRowCellValue(h, "CreditorNumber")));
+                Assert.Equal(new[] { true, false, false, true }, numbers.Select(n => _session.ApiClient.GetCreditorByNumber(n) != null));
+            }
+        }
+
+        [Fact]
         public void AfterTheLastCreditorIsDeletedTheListStillTakesClicksAndRefreshes()
         {
             using (var list = new CreditorsForm())
