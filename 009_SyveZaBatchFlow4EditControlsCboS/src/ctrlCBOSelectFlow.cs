@@ -148,19 +148,21 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
                     }
 
 
-                    // Reselects the stored profile when its Id comes back, since the reload
-                    // creates new item instances.
+                    // Reselects the stored profile when its Id comes back, and keeps the reloaded
+                    // instance, since a reload can create new item instances.
                     if (_SelectedItem != null)
                         if (Prof.Id.Equals(_SelectedItem.Id))
                         {
                             CboFlow.SelectedItem = Prof;
+                            _SelectedItem = Prof;
                         }
 
                 }
             }
 
-            // Falls back to the blank entry; the next line then restores _SelectedItem, and the
-            // selection stays unchanged if that exact instance is not in the list.
+            // Falls back to the blank entry (events are off, so _SelectedItem is kept); the next
+            // line then restores _SelectedItem, and leaves no profile shown if it is not in the
+            // list (for example filtered out by the group).
             CboFlow.SelectedIndex = 0;
             CboFlow.SelectedItem = _SelectedItem;
 

@@ -113,9 +113,12 @@ Public Class ctrlCBOSelectFlow
                 Else
                     CboFlow.Items.Add(Item)
                 End If
+                ' The reloaded instance of the selected profile replaces the stored one, so the
+                ' lines after the loop select it.
                 If Not _SelectedItem Is Nothing Then
                     If Item.Id.Equals(_SelectedItem.Id) Then
                         CboFlow.SelectedItem = Item
+                        _SelectedItem = Item
                     End If
                 End If
             End If

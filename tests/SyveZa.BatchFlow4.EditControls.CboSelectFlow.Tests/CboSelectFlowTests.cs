@@ -1,5 +1,7 @@
 using System;
 using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
 using Syveza.Entities;
 using Syveza.Tests.Shared;
 using Xunit;
@@ -28,6 +30,25 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow.Tests
                 ctrl.cboFlowGroup.Items.AddRange(new object[] { "", "sales " });
                 ctrl.cboFlowGroup.SelectedIndex = 1;
                 Assert.Equal(new[] { "", "Sales A" }, ctrl.CboFlow.Items.Cast<StepflowProfile>().Select(p => p.Name));
+            }
+        }
+
+        [Fact]
+        public void AChosenProfileStaysChosenWhenTheListIsReloaded()
+        {
+            using (var server = new ServerFixture())
+            {
+                server.SignIn();
+                var ctrl = new ctrlCBOSelectFlow();
+                ctrl.LoadProfiles(CollectionLoadOption.ForceReload);
+                // The user clicks the list and picks Standard.
+                typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(ctrl.CboFlow, new object[] { EventArgs.Empty });
+                ctrl.CboFlow.SelectedItem = ctrl.CboFlow.Items.Cast<StepflowProfile>().Single(p => p.Name == "Standard");
+
+                // A profile edit reloads the profiles as new instances.
+                ctrl.LoadProfiles(CollectionLoadOption.ForceReload);
+                Assert.Equal("Standard", (ctrl.CboFlow.SelectedItem as StepflowProfile)?.Name);
+                Assert.Same(ctrl.CboFlow.SelectedItem, ctrl.SelectedItem);
             }
         }
     }

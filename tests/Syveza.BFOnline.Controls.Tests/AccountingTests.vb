@@ -132,6 +132,21 @@ Public Class AccountingTests
     End Sub
 
     <Fact>
+    Public Sub AChosenProfileStaysChosenWhenTheListIsReloaded()
+        Dim combo As New ctrlCBOSelectFlow
+        Screen.Controls.Add(combo)
+        combo.LoadProfiles(Enumerations.CollectionLoadOption.ForceReload)
+        ' The user clicks the list and picks Standard.
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo.CboFlow, {EventArgs.Empty})
+        combo.CboFlow.SelectedItem = combo.CboFlow.Items.Cast(Of Syveza.Entities.StepflowProfile).Single(Function(p) p.Name = "Standard")
+
+        ' A profile edit reloads the profiles as new instances.
+        combo.LoadProfiles(Enumerations.CollectionLoadOption.ForceReload)
+        Assert.Equal("Standard", TryCast(combo.CboFlow.SelectedItem, Syveza.Entities.StepflowProfile)?.Name)
+        Assert.Same(combo.CboFlow.SelectedItem, combo.SelectedItem)
+    End Sub
+
+    <Fact>
     Public Sub AnInvoiceIsApprovedOnlyOnceItsLinesAddUpAndAGroupKeepsTheAccountsChosenForIt()
         Dim session = SharedSession.Session
         Dim invoice As New Guid("88888888-0000-0000-0000-000000001002")
