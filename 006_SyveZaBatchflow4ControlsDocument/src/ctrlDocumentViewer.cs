@@ -348,8 +348,10 @@ namespace SyveZa.Batchflow4.Controls.DocumentViewer
                     image.SelectActiveFrame(objDimension, index);
                     image.Save(objMemStream, format);
 
+                    // An image reads its stream from the start and needs it open for as long as
+                    // it lives, so it gets a stream of its own that the using below does not close.
                     if (typeof(T) == typeof(Image))
-                        imageList.Add((T)(object)Image.FromStream(objMemStream));
+                        imageList.Add((T)(object)Image.FromStream(new MemoryStream(objMemStream.ToArray())));
                     else
                         imageList.Add((T)(object)objMemStream.ToArray());
                 }
