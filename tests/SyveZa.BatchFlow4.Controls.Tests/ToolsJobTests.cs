@@ -110,6 +110,30 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void PayingTheSelectedPaymentsPaysThoseSelectedWhenTheRunStarted()
+        {
+            _session.Invoices.GetListByQuery("UPDATE Items SET FlowStatus = 14 WHERE DocId IN (1004, 1005)");
+            using (var form = new frmPayments())
+            {
+                form.Show();
+                var payments = form.Controls.OfType<ctrlPayments>().Single();
+                var grid = Ui.Get<UltraGrid>(payments, "Grid_Payments");
+                foreach (var row in grid.Rows) row.Selected = true;
+                AnsweringOk(() => Ui.Get<ToolStripButton>(payments, "btnExecuteSelected").PerformClick());
+
+                // The user picks one row while the run goes on.
+                grid.Selected.Rows.Clear();
+                grid.Rows[0].Selected = true;
+                var bar = Ui.Get<ProgressBar>(payments, "progressBar1");
+                for (var until = DateTime.Now.AddSeconds(30); bar.Visible && DateTime.Now < until; System.Threading.Thread.Sleep(20))
+                    Application.DoEvents();
+                Assert.False(bar.Visible);
+            }
+            foreach (int docId in new[] { 1004, 1005 })
+                Assert.Equal(DateTime.Today, ((DateTime)_session.Invoices.GetItemRowById(Invoice(docId))["PaymentDate"]).Date);
+        }
+
+        [Fact]
         public void NovemberFirstAdministrationOffersTheLedgerAccountsAndKeepsTheChosenOnes()
         {
             using (var form = new frmNovemberFirstAdministration())

@@ -102,7 +102,9 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
                 lblProgress.Visible = true;
                 timer1.Start();
 
-                Thread t = new Thread(ctrlPayments_BackgroundThread);
+                // The selection is taken here, on the UI thread; the worker pays exactly these items.
+                List<Guid> selectedItems = SelectedItems;
+                Thread t = new Thread(() => ctrlPayments_BackgroundThread(selectedItems));
                 t.Start();
             }
         }
@@ -207,7 +209,7 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
         #endregion
 
         #region BackgroundThread
-        private void ctrlPayments_BackgroundThread()
+        private void ctrlPayments_BackgroundThread(List<Guid> selectedItems)
         {
             StringBuilder paymentErrors = new StringBuilder();
             int progressCounter = 1;
@@ -215,9 +217,9 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
             Syveza.CustomerInformation customerInformation = new Syveza.CustomerInformation(ref Session);
             string countryCode = customerInformation.GetCustomerAddress(Session.Invoices.CurrentDatabase.CustomerId).CountryCode;
 
-            // Runs off the UI thread, yet SelectedItems reads the grid's selection on each access;
-            // selecting other rows while this runs changes the count shown in the label.
-            foreach (Guid itemId in SelectedItems)
+            // Runs off the UI thread, so it works on the ids selected when the run started and
+            // never reads the grid; selecting other rows meanwhile changes neither items nor count.
+            foreach (Guid itemId in selectedItems)
             {
                 DataRow itemRow = Session.Invoices.GetItemRowById(itemId);
                 try
@@ -227,7 +229,7 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
                     // already incremented it.
                     this.lblProgress.BeginInvoke(new Action(delegate ()
                     {
-                        this.lblProgress.Text = string.Format(string.Format(Session.Translate.GetText("PAYMENT_PROGRESS_UPDATE"), progressCounter, this.SelectedItems.Count()));
+                        this.lblProgress.Text = string.Format(string.Format(Session.Translate.GetText("PAYMENT_PROGRESS_UPDATE"), progressCounter, selectedItems.Count));
                     }));                  
 
                     // A null PaymentDate in the database arrives as DBNull, not null, so it is
