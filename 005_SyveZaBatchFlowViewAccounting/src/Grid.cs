@@ -632,8 +632,9 @@ namespace SyveZa.BatchFlow.View.Accounting
 			return false;
 		}
 
-		private void Load(Guid Item)
+		private Boolean Load(Guid Item)
 		{
+			Boolean Saved = true;
 			DataGrid_Main.EnableRowVirtualization =
 			DataGrid_Main.EnableColumnVirtualization = false;		//  Без этого не работают стили столбцов.
 
@@ -664,6 +665,7 @@ namespace SyveZa.BatchFlow.View.Accounting
 							if (Record.Length > 0) Record.Append(".");
 							Session.Flow.AddHistoryEvent(Table.Item, HistoryEvent.AccountingRemoved, Record.ToString());
 						}
+						else Saved = false;
 					}
 				}
 
@@ -693,7 +695,16 @@ namespace SyveZa.BatchFlow.View.Accounting
 							if (Record.Length > 0) Record.Append(".");
 							Session.Flow.AddHistoryEvent(Table.Item, Row.Added ? HistoryEvent.AccountingAdded : HistoryEvent.AccountingChanged, Record.ToString());
 						}
+						else Saved = false;
 					}
+				}
+
+				// A failed save of the invoice shown (TrySave) keeps its table with the unsaved rows
+				// for the user to correct; the failure has been shown and is returned.
+				if (!Saved && Item == this.Table.Item) {
+					this.Table.CellChanged += new EventHandler(this.Table_CellChanged);
+					this.Table.Shown.CollectionChanged += new NotifyCollectionChangedEventHandler(this.ObservableCollection_CollectionChanged);
+					return false;
 				}
 
 				// The status last computed by RefreshInformation is stored and announced for the
@@ -702,7 +713,8 @@ namespace SyveZa.BatchFlow.View.Accounting
 				this.OnAccountingStatusChanged(new AccountingStatusChangedEventArgs(this.Table.Item, this.Status));
 			}
 
-			// The old table is dropped even when a save failed. Its unsaved rows are not kept.
+			// Loading another invoice drops the old table even when its save failed (shown to the
+			// user); its unsaved rows are not kept.
 			this.Table = null;
 
 			this.Grid_Main.Visibility = Visibility.Hidden;
@@ -755,6 +767,8 @@ namespace SyveZa.BatchFlow.View.Accounting
 				// The grid stays hidden when security forbids viewing. The table is still loaded.
 				if (Table.Security.CanView()) this.Grid_Main.Visibility = Visibility.Visible;
 			}
+
+			return Saved;
 		}
 
 		///  <summary>
@@ -957,8 +971,8 @@ namespace SyveZa.BatchFlow.View.Accounting
 					return false;
 				}
 
-				// Reloading the same item is what writes the changes. See Load.
-				this.Load(this.Table.Item);
+				// Reloading the same item is what writes the changes; a failed write keeps them. See Load.
+				return this.Load(this.Table.Item);
 			}
 
 			return true;
