@@ -29,6 +29,7 @@ Public Class ctrlCustomList_Discontinued
     Private Source As BindingSource
     Private Table As DataTable
     Private TotalAmount As Double = 0
+    Private WireEvents As Boolean = False
     Private noUseSelectivAccounting As Boolean = False
 
     Private Sub btnDropList_Click(Sender As Object, Argument As EventArgs) Handles btnDropList.Click
@@ -371,6 +372,10 @@ Public Class ctrlCustomList_Discontinued
         RemoveHandler SharedSession.Session.Invoices.onClearAllCache, AddressOf ClearCache
         RemoveHandler SharedSession.Session.Accounting.onReloadAccounting, AddressOf ReloadAccounting
         RemoveHandler SharedSession.Session.Accounting.onSaveAccounting, AddressOf SaveAllRows
+        RemoveHandler SharedSession.Session.AccessControl.onSecurityContextChanged, AddressOf SecurityContextChanged
+        RemoveHandler SharedSession.Session.Accounting.onAmountChanged, AddressOf AmountChanged
+        RemoveHandler SharedSession.Session.Invoices.onBeforeRowSaved, AddressOf DocumentSaved
+        WireEvents = False
     End Sub
 
     Private Sub ClearData()
@@ -556,8 +561,6 @@ Public Class ctrlCustomList_Discontinued
     End Function
 
     Public Sub Initialize(Profile As ListProfile, Regarding As Guid, TotalAmount As Double, Optional AllowAll As Boolean = False)
-        Static WireEvents As Boolean = False
-
         If Not WireEvents Then
             WireEvents = True
 

@@ -129,4 +129,19 @@ Public Class ControlsTests
             Assert.True(list.btnCancelRelations.Available)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AccountingListInitializedAgainAfterTheCacheIsClearedFollowsTheSessionsEventsAgain()
+        Dim s = FakeApi.SignIn()
+        Dim c As New ctrlCustomList_Discontinued
+        Using Host(c)
+            c.Initialize(Nothing, Guid.Empty, 0)
+            s.Invoices.ClearAllCache()
+            c.Initialize(Nothing, Guid.Empty, 0)
+            c.lblAcctotal.Text = "Accounted: 100.00"
+            s.Invoices.DisplayNoDocument()
+            Assert.Equal("", c.lblAcctotal.Text)
+            s.Invoices.ClearAllCache()
+        End Using
+    End Sub
 End Class
