@@ -678,7 +678,7 @@ Partial Public Class ctrlMainMenu
             If url.Length > 0 Then
                 Return New Uri(url)
             Else
-                Return New Uri("http://updates.example/client/update.xml")
+                Return New Uri("https://updates.example/client/update.xml")
             End If
         End Get
     End Property
