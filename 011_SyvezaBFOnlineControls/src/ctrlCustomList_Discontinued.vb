@@ -310,17 +310,17 @@ Public Class ctrlCustomList_Discontinued
                 Continue While
             End If
 
-            O = Regex.Match(Expression, String.Format(CultureInfo.InvariantCulture, OpPattern, Regex.Escape("*")))
-            If O.Success Then
-                Dim M As Capture = O.Captures(0)
-                Expression = Expression.Substring(0, M.Index) & (CDec(O.Groups("First").Captures(0).Value) * CDec(O.Groups("Second").Captures(0).Value)) & Expression.Substring(M.Index + M.Length)
-                Continue While
-            End If
-
             O = Regex.Match(Expression, String.Format(CultureInfo.InvariantCulture, OpPattern, Regex.Escape("/")))
             If O.Success Then
                 Dim M As Capture = O.Captures(0)
                 Expression = Expression.Substring(0, M.Index) & (CDec(O.Groups("First").Captures(0).Value) / CDec(O.Groups("Second").Captures(0).Value)) & Expression.Substring(M.Index + M.Length)
+                Continue While
+            End If
+
+            O = Regex.Match(Expression, String.Format(CultureInfo.InvariantCulture, OpPattern, Regex.Escape("*")))
+            If O.Success Then
+                Dim M As Capture = O.Captures(0)
+                Expression = Expression.Substring(0, M.Index) & (CDec(O.Groups("First").Captures(0).Value) * CDec(O.Groups("Second").Captures(0).Value)) & Expression.Substring(M.Index + M.Length)
                 Continue While
             End If
 
@@ -338,17 +338,17 @@ Public Class ctrlCustomList_Discontinued
                 Continue While
             End If
 
-            O = Regex.Match(Expression, String.Format(CultureInfo.InvariantCulture, OpPattern, Regex.Escape("+")))
-            If O.Success Then
-                Dim M As Capture = O.Captures(0)
-                Expression = Expression.Substring(0, M.Index) & (CDec(O.Groups("First").Captures(0).Value) + CDec(O.Groups("Second").Captures(0).Value)) & Expression.Substring(M.Index + M.Length)
-                Continue While
-            End If
-
             O = Regex.Match(Expression, String.Format(CultureInfo.InvariantCulture, OpPattern, Regex.Escape("-")))
             If O.Success Then
                 Dim M As Capture = O.Captures(0)
                 Expression = Expression.Substring(0, M.Index) & (CDec(O.Groups("First").Captures(0).Value) - CDec(O.Groups("Second").Captures(0).Value)) & Expression.Substring(M.Index + M.Length)
+                Continue While
+            End If
+
+            O = Regex.Match(Expression, String.Format(CultureInfo.InvariantCulture, OpPattern, Regex.Escape("+")))
+            If O.Success Then
+                Dim M As Capture = O.Captures(0)
+                Expression = Expression.Substring(0, M.Index) & (CDec(O.Groups("First").Captures(0).Value) + CDec(O.Groups("Second").Captures(0).Value)) & Expression.Substring(M.Index + M.Length)
                 Continue While
             End If
 

@@ -144,4 +144,11 @@ Public Class ControlsTests
             s.Invoices.ClearAllCache()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AFormulaTypedInTheAccountingListWorksEqualOperatorsLeftToRight()
+        Dim calculate = GetType(ctrlCustomList_Discontinued).GetMethod("Calculate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Assert.Equal("11", calculate.Invoke(Nothing, {"10-2+3"}))
+        Assert.Equal("8", calculate.Invoke(Nothing, {"8/2*2"}))
+    End Sub
 End Class
