@@ -98,6 +98,9 @@ namespace SyveZa.BFOnline.AccountingTemplate
                 {
                     _accClass = new AccountingTemplatesClass(SharedSession.Session, true);
                     _accClass.AccountingTemplateChanged += new AccountingTemplateChangedEventHandler(AccountingTemplatesClass_AccountingTemplateChanged);
+                    // The shared class outlives a company, but its own ClearCache stops listening after the first
+                    // clear; each clear of all caches is handed on here, so the next company reads its own templates.
+                    SharedSession.Session.Invoices.onClearAllCache += () => _accClass.ClearCache();
                 }
                 // The add button is shown only to users with write access on TEMPLATES. This also
                 // overrides any AllowAddNew value the host set earlier.

@@ -120,6 +120,21 @@ namespace SyveZa.BFOnline.AccountingTemplate.Tests
         }
 
         [Fact]
+        public void TheTemplateComboReadsTheTemplatesAgainAfterEachClearOfAllCaches()
+        {
+            var combo = new ctrlCBOAccountingTemplate();
+            combo.Initialize();
+            _session.Invoices.ClearAllCache();   // a company closed
+            combo.Initialize();
+            _session.Invoices.ClearAllCache();   // and the next one
+            Store("Rent", "5001", true, -1, 1);
+            _session.Invoices.CurrentRow = _session.Invoices.GetItemRow(new Guid("88888888-0000-0000-0000-000000001004"));
+            combo.Initialize();
+
+            Assert.Contains("Rent", combo.CboTemplate.Items.Cast<Infragistics.Win.ValueListItem>().Select(i => ((AccountingTemplateEntity)i.DataValue).Name));
+        }
+
+        [Fact]
         public void ATemplateChosenInTheSearchListIsHandedOnByTheCombo()
         {
             Store("Rent", "5001", true, -1, 1);
