@@ -92,7 +92,9 @@ Public Class ctrlCSVExport
 
         For Each r As DataRow In ExportData.Rows
             For Each col As DataColumn In ExportData.Columns
-                sb.Append(r(col.ColumnName).ToString & CSV_Seperator)
+                Dim v As String = r(col.ColumnName).ToString
+                If v.IndexOfAny((CSV_Seperator & """" & vbCr & vbLf).ToCharArray) >= 0 Then v = """" & v.Replace("""", """""") & """"
+                sb.Append(v & CSV_Seperator)
             Next
 
             sb.Append(vbCrLf)

@@ -245,4 +245,27 @@ Public Class ToolsTests
         Assert.Equal(CDate(stood), CDate(S.Users.getSearchSetting(S.Users.CurrentUser.Id, "INVOICES_DATE_DELIMITER")))
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>The CSV export quotes a text holding the separator or a quote, so its line reads back as the invoice's fields.</summary>
+    <Fact>
+    Public Sub TheCsvExportQuotesATextHoldingTheSeparatorOrAQuoteSoItsLineReadsBackAsTheSameFields()
+        Dim t As New DataTable
+        For Each c In {"id", "DocId", "KreditorNo", "Kreditor", "InvoiceNo", "Belob", "CurrencyCode"}
+            t.Columns.Add(c, GetType(Object))
+        Next
+        t.Rows.Add(New Guid("88888888-0000-0000-0000-000000001001"), 1001, "5001", "Hansen; ""Best"" Sons", "F-17", 12.5D, "DKK")
+        Dim data As New DataSet
+        data.Tables.Add(t)
+        S.Translate.SaveAppTranslation(S.Translate.Language, "EXPORT_CSV_FILTER", "CSV (*.csv)|*.csv")
+        Dim csv = Path.GetTempFileName()
+        Using c As New ctrlCSVExport
+            c.Initialize("", data)
+            GetType(ctrlCSVExport).GetMethod("SaveCsv", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {csv})
+        End Using
+        Using p As New FileIO.TextFieldParser(csv) With {.Delimiters = {";"}, .HasFieldsEnclosedInQuotes = True}
+            Assert.Equal({"1001", "5001", "Hansen; ""Best"" Sons", "F-17", "12,5", "DKK", ""}, p.ReadFields())
+        End Using
+        File.Delete(csv)
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class
