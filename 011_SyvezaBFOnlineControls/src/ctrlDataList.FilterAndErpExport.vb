@@ -352,14 +352,18 @@ Partial Public Class ctrlDataList
             If documentsAlreadyExportedList.Any Then
                 Using dlgExportInfoSelector As New frmExportInfoSelector(documentsAlreadyExportedList, False)
                     If dlgExportInfoSelector.ShowDialog = DialogResult.OK Then
-                        docList.HideSelectedDocuments()
+                        For Each d In Documents
+                            docList.HideDocumentRow(d.Key)
+                        Next
                         docList.RefreshGrid()
                     End If
                 End Using
             Else
                 'Skjul...
                 If docList.SelectedRows.Count > 0 Then
-                    docList.HideSelectedDocuments()
+                    For Each d In Documents
+                        docList.HideDocumentRow(d.Key)
+                    Next
                 End If
             End If
 

@@ -183,6 +183,17 @@ Partial Public Class ListJobTests
     End Sub
 
     <Fact>
+    Public Sub ExportingOneOfTwoSelectedInvoicesHidesOnlyTheOneExported()
+        Open("INBOX")
+        Pick(1001)
+        Row(1002).Selected = True
+        List.beginExport(New List(Of KeyValuePair(Of Guid, String)) From {New KeyValuePair(Of Guid, String)(Id(1001), "1001")})
+        Assert.True(Row(1001).Hidden)
+        Assert.False(Row(1002).Hidden)
+        Assert.Empty(Server.Errors)
+    End Sub
+
+    <Fact>
     Public Sub RefreshShowsWhatChangedOnTheServer()
         Open("INBOX")
         SharedSession.Session.Flow.FlowTo(Server.Anna, Id(1004), FlowToUserMethod.Add)
