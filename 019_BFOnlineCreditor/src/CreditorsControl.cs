@@ -113,13 +113,13 @@ namespace BFOnline.Creditor
                 gridView1.Columns["SplitInvoice_Use"].Caption = Syveza.SharedSession.Session.Translate.GetText("SPLIT_INVOICE");
 
                 // VisibleIndex values are set from highest to lowest. Each assignment shifts the
-                // other columns, so setting Name = 0 last is what keeps it leftmost. PhoneNumber
-                // is hidden, so it takes no slot despite having an index.
+                // other columns, so setting Name = 0 last is what keeps it leftmost. A non-negative
+                // index shows a column, so PaymentDays and PhoneNumber get one only while shown.
                 gridView1.Columns["Risk"].VisibleIndex = 11;
                 gridView1.Columns["Country"].VisibleIndex = 9;
                 gridView1.Columns["CurrencyCode"].VisibleIndex = 8;
-                gridView1.Columns["PaymentDays"].VisibleIndex = 7;
-                gridView1.Columns["PhoneNumber"].VisibleIndex = 6;
+                if (gridView1.Columns["PaymentDays"].Visible) gridView1.Columns["PaymentDays"].VisibleIndex = 7;
+                if (gridView1.Columns["PhoneNumber"].Visible) gridView1.Columns["PhoneNumber"].VisibleIndex = 6;
                 gridView1.Columns["City"].VisibleIndex = 5;
                 gridView1.Columns["ZipCode"].VisibleIndex = 4;
                 gridView1.Columns["Address1"].VisibleIndex = 3;

@@ -120,5 +120,17 @@ namespace BFOnline.Creditor.Tests
                 Assert.Equal(3, grid.Rows.Count);
             }
         }
+
+        [Fact]
+        public void TheCreditorListShowsNoPhoneNumberAndTheContractArchivesListNoPaymentDays()
+        {
+            using (var list = new CreditorsForm())
+                Assert.Equal(new[] { "Name", "CreditorNumber", "CVR", "Address1", "ZipCode", "City", "PaymentDays", "CurrencyCode", "Country", "SplitInvoice_Use", "Risk" },
+                    Ui.Get<GridView>(OpenList(list), "gridView1").VisibleColumns.Select(c => c.FieldName));
+            _session = _server.SignIn("20001");
+            using (var list = new CreditorsForm())
+                Assert.Equal(new[] { "Name", "CreditorNumber", "CVR", "Address1", "ZipCode", "City", "CurrencyCode", "Country", "Risk" },
+                    Ui.Get<GridView>(OpenList(list), "gridView1").VisibleColumns.Select(c => c.FieldName));
+        }
     }
 }
