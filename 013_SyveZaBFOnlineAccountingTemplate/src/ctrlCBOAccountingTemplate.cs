@@ -19,9 +19,9 @@ namespace SyveZa.BFOnline.AccountingTemplate
     public class ctrlCBOAccountingTemplate : UserControl
     {
         /// <summary>
-        /// Static, so every instance of this control shares one AccountingTemplatesClass and one
-        /// change subscription. Only the first instance's handler is attached, so a template change
-        /// reloads only that instance's list.
+        /// Static, so every instance of this control shares one AccountingTemplatesClass. Each
+        /// instance subscribes to its changes in Initialize and unsubscribes in Dispose, so a template
+        /// change reloads the list of every live instance.
         /// </summary>
         private static AccountingTemplatesClass _accClass;
 
@@ -97,11 +97,12 @@ namespace SyveZa.BFOnline.AccountingTemplate
                 if (_accClass == null)
                 {
                     _accClass = new AccountingTemplatesClass(SharedSession.Session, true);
-                    _accClass.AccountingTemplateChanged += new AccountingTemplateChangedEventHandler(AccountingTemplatesClass_AccountingTemplateChanged);
                     // The shared class outlives a company, but its own ClearCache stops listening after the first
                     // clear; each clear of all caches is handed on here, so the next company reads its own templates.
                     SharedSession.Session.Invoices.onClearAllCache += () => _accClass.ClearCache();
                 }
+                _accClass.AccountingTemplateChanged -= new AccountingTemplateChangedEventHandler(AccountingTemplatesClass_AccountingTemplateChanged);
+                _accClass.AccountingTemplateChanged += new AccountingTemplateChangedEventHandler(AccountingTemplatesClass_AccountingTemplateChanged);
                 // The add button is shown only to users with write access on TEMPLATES. This also
                 // overrides any AllowAddNew value the host set earlier.
                 AllowAddNew = SharedSession.Session.AccessControl.Permissions.GetPermission("TEMPLATES").Write;
@@ -348,6 +349,8 @@ namespace SyveZa.BFOnline.AccountingTemplate
             {
                 components.Dispose();
             }
+            if (disposing && _accClass != null)
+                _accClass.AccountingTemplateChanged -= new AccountingTemplateChangedEventHandler(AccountingTemplatesClass_AccountingTemplateChanged);
             base.Dispose(disposing);
         }
 
