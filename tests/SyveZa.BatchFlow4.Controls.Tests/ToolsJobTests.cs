@@ -110,6 +110,21 @@ namespace SyveZa.BatchFlow4.Controls.Tests
         }
 
         [Fact]
+        public void CancellingAPaymentTheBankCannotDeleteKeepsTheInvoiceListedAsAPayment()
+        {
+            Assert.True(_session.ApiClient.ReCreatePayment(Invoice(1005)));
+            _session.Invoices.GetListByQuery("DROP TABLE srv.NovemberFirstPayments");
+            using (var form = new frmPayments())
+            {
+                form.Show();
+                var payments = form.Controls.OfType<ctrlPayments>().Single();
+                AnsweringOk(() => Ui.Get<ToolStripButton>(payments, "btnCancelSelected").PerformClick());
+                Assert.Single(Ui.Get<UltraGrid>(payments, "Grid_Payments").Rows);
+            }
+            Assert.Equal(14, FlowStatus(1005));
+        }
+
+        [Fact]
         public void PayingTheSelectedPaymentsPaysThoseSelectedWhenTheRunStarted()
         {
             _session.Invoices.GetListByQuery("UPDATE Items SET FlowStatus = 14 WHERE DocId IN (1004, 1005)");

@@ -132,6 +132,11 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
                 {
                     foreach (Guid itemId in SelectedItems)
                     {
+                        // The remote payment is deleted before the local status and history are
+                        // written; if this call throws, the loop stops, this item and the remaining
+                        // ones are left untouched, but the list is still reloaded.
+                        Session.ApiClient.DeletePayment(itemId);
+
                         DataRow itemRow = Session.Invoices.GetItemRowById(itemId);
                         object oldStatus = itemRow["FlowStatus"];
 
@@ -140,11 +145,6 @@ namespace SyveZa.BatchFlow4.Controls.NovemberFirst.Controls
                         Session.Flow.SetItemPaymentFlowStatus(itemId, FlowStatus.FlowAccepted);
                         Session.Flow.AddHistoryEvent(itemId, HistoryEvent.FieldChanged, 
                             string.Format(CultureInfo.CurrentCulture, "{0}: \"{1}\" → \"{2}\".", Session.Translate.GetColumnText("STANDARD", "FlowStatus", "FlowStatus"), oldStatus.ToString(), FlowStatus.FlowAccepted.ToString()));
-
-                        // The remote payment is deleted only after the local status and history
-                        // are written; if this call throws, the loop stops and the remaining items
-                        // are left untouched, but the list is still reloaded.
-                        Session.ApiClient.DeletePayment(itemId);
                     }
                 }
                 catch (Exception ex)
