@@ -195,8 +195,7 @@ Public Class Documents
 
         End Get
         Set(value As FTPEngineType)
-            Dim strPCName As String = My.Computer.Name
-            _session.UserSettings.SetValue("FTPCONNECTION_ENGINE_" & strPCName, CInt(value).ToString)
+            _session.Configuration.SetKeyValue("FTPCONNECTION_ENGINE", CInt(value).ToString)
         End Set
 
     End Property

@@ -143,4 +143,15 @@ Public Class DocumentsTests
         Assert.Equal("Invoice 4711", File.ReadAllText(oio.HTMLFileName).Trim())
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>An FTP engine chosen is the one read back, also after the settings are read again.</summary>
+    <Fact>
+    Public Sub TheFtpEngineChosenIsTheOneUsed()
+        S.Documents.FTPEngine = FTPEngineType.MyComputerNetwork
+        S.Configuration.ClearCache()
+        Assert.Equal(FTPEngineType.MyComputerNetwork, S.Documents.FTPEngine)
+        S.Documents.FTPEngine = FTPEngineType.EnterpriseDT
+        Assert.Equal(FTPEngineType.EnterpriseDT, S.Documents.FTPEngine)
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class
