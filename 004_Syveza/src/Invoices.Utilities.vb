@@ -141,7 +141,7 @@ Partial Public Class Invoices
             Next
         End If
 
-        _OIOColumnMappings = result
+        If Name = "OIO" Then _OIOColumnMappings = result
         Return result
     End Function
 

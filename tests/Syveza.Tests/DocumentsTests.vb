@@ -154,4 +154,12 @@ Public Class DocumentsTests
         Assert.Equal(FTPEngineType.EnterpriseDT, S.Documents.FTPEngine)
         Assert.Empty(Srv.Errors)
     End Sub
+
+    ''' <summary>Reading the creditor mappings (as the creditor fields do) leaves the OIO mappings as they are; the seed has none for OIO.</summary>
+    <Fact>
+    Public Sub ReadingTheCreditorMappingsLeavesTheOIOMappingsAsTheyAre()
+        Assert.Equal({"Name", "CreditorNumber", "CurrencyCode"}, S.Invoices.GetColumnMappings("CRED").Select(Function(m) m.SourceColumn))
+        Assert.Empty(S.Invoices.GetOIOColumnMappings())
+        Assert.Empty(Srv.Errors)
+    End Sub
 End Class
