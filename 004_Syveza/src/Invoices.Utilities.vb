@@ -16,7 +16,7 @@ Partial Public Class Invoices
     Public Function GetDatabases(ByVal Serialnumber As String) As List(Of ServerDatabase)
         Try
             ' A non-empty ApiUrl lists databases through the API client; otherwise the
-            ' remoting path is used. Any exception returns Nothing instead of a list.
+            ' remoting path is used. Any exception is reported and returns Nothing instead of a list.
             If _session.Databases.ApiUrl.Length > 0 Then
                 Dim dbInfo As List(Of ServerDatabaseInfo) = _session.ApiClient.GetDatabases(Serialnumber, _session.Databases.ApiUrl)
                 Dim result As New List(Of ServerDatabase)
@@ -34,6 +34,7 @@ Partial Public Class Invoices
                 Return GetDatabasesRemoting(Serialnumber)
             End If
         Catch ex As Exception
+            _session.Exceptions.Report("Invoices.GetDatabases(Serialnumber=" & Serialnumber & "):" & ex.Message, ex)
             Return Nothing
         End Try
     End Function
@@ -68,7 +69,9 @@ Partial Public Class Invoices
 
     Public Function GetDatabases(ByVal Serialnumber As String, ByVal dbType As Integer) As List(Of ServerDatabase)
         Dim databases As List(Of ServerDatabase) = New List(Of ServerDatabase)
-        For Each db As ServerDatabase In GetDatabases(Serialnumber)
+        Dim listed As List(Of ServerDatabase) = GetDatabases(Serialnumber)
+        If listed Is Nothing Then Return Nothing
+        For Each db As ServerDatabase In listed
             If db.Type = dbType Then databases.Add(db)
         Next
         Return databases
