@@ -664,10 +664,9 @@ Public Class Flow
 
     '''<summary>Set Flow status</summary>
     Public Sub SetFlowStatus(ByVal FlowId As Guid, Status As FlowStatus, ByVal noAutoExport As Boolean)
-        ' Passes Guid.Empty as the document, so when FlowAccepted triggers auto export,
-        ' MarkReadyForExport runs against Guid.Empty. Use the four-argument overload where the
-        ' document is known.
-        SetFlowStatus(Guid.Empty, FlowId, Status, noAutoExport)
+        ' The document is the flow's own, read from the flow record, so an auto export after
+        ' FlowAccepted marks that document ready.
+        SetFlowStatus(New Entities.FlowData(_session, FlowId).DocumentId, FlowId, Status, noAutoExport)
     End Sub
 
     ''' <summary>

@@ -134,4 +134,16 @@ Public Class SyvezaTests
             Assert.Empty(srv.Errors)
         End Using
     End Sub
+
+    ''' <summary>A flow accepted with auto export on marks the flow's invoice ready for export.</summary>
+    <Fact>
+    Public Sub AFlowAcceptedWithAutoExportOnMarksItsInvoiceReadyForExport()
+        Using srv As New Server
+            Dim s = srv.SignIn(Server.Anna, Server.AnnaPassword)
+            s.Configuration.SetKeyValue("AutoExportOnFlowAccepted", "1")
+            s.Flow.SetFlowStatus(New Guid("99999999-0000-0000-0000-000000001001"), FlowStatus.FlowAccepted, False)
+            Assert.Equal(FlowStatus.ExportReady, CType(s.Invoices.GetItemRow(New Guid("88888888-0000-0000-0000-000000001001"))("FlowStatus"), FlowStatus))
+            Assert.Empty(srv.Errors)
+        End Using
+    End Sub
 End Class
