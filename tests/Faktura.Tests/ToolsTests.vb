@@ -256,7 +256,6 @@ Public Class ToolsTests
         t.Rows.Add(New Guid("88888888-0000-0000-0000-000000001001"), 1001, "5001", "Hansen; ""Best"" Sons", "F-17", 12.5D, "DKK")
         Dim data As New DataSet
         data.Tables.Add(t)
-        S.Translate.SaveAppTranslation(S.Translate.Language, "EXPORT_CSV_FILTER", "CSV (*.csv)|*.csv")
         Dim csv = Path.GetTempFileName()
         Using c As New ctrlCSVExport
             c.Initialize("", data)

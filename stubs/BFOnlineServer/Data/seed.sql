@@ -227,7 +227,7 @@ INSERT INTO Translations (KeyName, LanguageKey, Text) VALUES
 ('EVERY', 'UK', 'Every'),
 ('EXCELREPORT_TITLE', 'UK', 'Excelreport title'),
 ('EXCEL_SAVE', 'UK', 'Excel save'),
-('EXPORT_CSV_FILTER', 'UK', 'Export csv filter'),
+('EXPORT_CSV_FILTER', 'UK', 'CSV (*.csv)|*.csv'),
 ('EXPORT_XLS', 'UK', 'Export xls'),
 ('EXPORT_XLS_SAVEAS', 'UK', 'Export xls saveas'),
 ('FAILED_TO_ADD_ATTACHMENT', 'UK', 'Failed to add attachment'),
