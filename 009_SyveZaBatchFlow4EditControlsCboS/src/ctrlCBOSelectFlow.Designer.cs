@@ -127,6 +127,7 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
                 {
                     _CboFlow.Leave -= obj0;
                     _CboFlow.Click -= obj1;
+                    _CboFlow.Enter -= obj1;
                     _CboFlow.SelectedIndexChanged -= obj2;
                 }
 
@@ -135,6 +136,7 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
                 {
                     _CboFlow.Leave += obj0;
                     _CboFlow.Click += obj1;
+                    _CboFlow.Enter += obj1;
                     _CboFlow.SelectedIndexChanged += obj2;
                 }
             }

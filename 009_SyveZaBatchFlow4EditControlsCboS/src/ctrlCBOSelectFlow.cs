@@ -18,7 +18,7 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
 
         /// <summary>
         /// When true, CboFlow_SelectedIndexChanged ignores changes; set by programmatic loads and
-        /// cleared only by a click on the combo.
+        /// cleared by a click on the combo or by entering it.
         /// </summary>
         private bool _DisableEvents;
         /// <summary>
@@ -217,7 +217,8 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow
 
         private void CboFlow_Click(object sender, EventArgs e)
         {
-            // A user click re-enables change events that were suppressed by a programmatic load.
+            // A user click, or entering the combo (also with the keyboard), re-enables change events
+            // that were suppressed by a programmatic load.
             _DisableEvents = false;
         }
 

@@ -8,9 +8,9 @@ Public Class ctrlCBOSelectFlow
     Public Event SelectedChanged(ByVal Item As Syveza.Entities.StepFlowProfile)
 
     ''' <summary>
-    ''' Set True by LoadProfiles and both Set*ById methods and cleared only by a user click on the
-    ''' list. While True, SelectedIndexChanged raises nothing and Leave does not match typed text,
-    ''' so programmatic selection changes stay silent.
+    ''' Set True by LoadProfiles and both Set*ById methods and cleared by a user click on the list
+    ''' or by entering it. While True, SelectedIndexChanged raises nothing and Leave does not match
+    ''' typed text, so programmatic selection changes stay silent.
     ''' </summary>
     Private _DisableEvents As Boolean = False
     Private _HandlersCreated As Boolean = False
@@ -162,7 +162,7 @@ Public Class ctrlCBOSelectFlow
         End Set
     End Property
 
-    Private Sub CboFlow_Click(sender As System.Object, e As System.EventArgs) Handles CboFlow.Click
+    Private Sub CboFlow_Click(sender As System.Object, e As System.EventArgs) Handles CboFlow.Click, CboFlow.Enter
         _DisableEvents = False
     End Sub
 

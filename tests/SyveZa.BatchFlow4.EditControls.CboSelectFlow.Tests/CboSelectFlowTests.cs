@@ -51,5 +51,22 @@ namespace SyveZa.BatchFlow4.EditControls.CboSelectFlow.Tests
                 Assert.Same(ctrl.CboFlow.SelectedItem, ctrl.SelectedItem);
             }
         }
+
+        [Fact]
+        public void AProfilePickedWithTheKeyboardAfterTabbingIntoTheListIsTaken()
+        {
+            using (var server = new ServerFixture())
+            {
+                server.SignIn();
+                var ctrl = new ctrlCBOSelectFlow();
+                ctrl.Initialize();
+                StepflowProfile taken = null;
+                ctrl.SelectedChanged += p => taken = p;
+                // The user tabs into the list and picks Standard with the arrow keys.
+                typeof(Control).GetMethod("OnEnter", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(ctrl.CboFlow, new object[] { EventArgs.Empty });
+                ctrl.CboFlow.SelectedIndex = ctrl.CboFlow.Items.Cast<StepflowProfile>().ToList().FindIndex(p => p.Name == "Standard");
+                Assert.Equal("Standard", taken?.Name);
+            }
+        }
     }
 }

@@ -147,6 +147,19 @@ Public Class AccountingTests
     End Sub
 
     <Fact>
+    Public Sub AProfilePickedWithTheKeyboardAfterTabbingIntoTheListIsTaken()
+        Dim combo As New ctrlCBOSelectFlow
+        Screen.Controls.Add(combo)
+        combo.Initialize()
+        Dim taken As Syveza.Entities.StepflowProfile = Nothing
+        AddHandler combo.SelectedChanged, Sub(p) taken = p
+        ' The user tabs into the list and picks Standard with the arrow keys.
+        GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo.CboFlow, {EventArgs.Empty})
+        combo.CboFlow.SelectedIndex = combo.CboFlow.Items.Cast(Of Syveza.Entities.StepflowProfile).ToList.FindIndex(Function(p) p.Name = "Standard")
+        Assert.Equal("Standard", taken?.Name)
+    End Sub
+
+    <Fact>
     Public Sub AnInvoiceIsApprovedOnlyOnceItsLinesAddUpAndAGroupKeepsTheAccountsChosenForIt()
         Dim session = SharedSession.Session
         Dim invoice As New Guid("88888888-0000-0000-0000-000000001002")
