@@ -159,7 +159,9 @@ Public Class frmSuperSearch
 
     Private Shared Function NumberLiteral(ByVal value As String) As String
         If value Is Nothing OrElse value = "" Then Return ""
-        If Not IsNumeric(value) Then
+        ' GetNum1/GetNum2 hand a number on with a dot as its decimal mark, so it is read in the
+        ' invariant culture, not in the user's, where a dot may be no decimal mark.
+        If Not Decimal.TryParse(value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
             Throw New ArgumentException("Invalid number: " & value)
         End If
         Return value

@@ -80,4 +80,27 @@ Partial Public Class ListJobTests
         End Using
         Assert.Empty(Server.Errors)
     End Sub
+
+    <Fact>
+    Public Sub SearchFindsTheInvoiceOfAnAmountTypedWithADecimalComma()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nb-NO")
+        ' A refused amount is said in a message box, which is closed so that the test fails instead of waiting.
+        Dim closer As New Timer With {.Interval = 50}
+        AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)?.Close()
+        Try
+            Using f As New frmSuperSearch()
+                f.Initialize("ALL")
+                f.Show()
+                f.ctFields.InvoicefieldControls.Single(Function(c) c.iField.ColumnName = "Belob").txtNum1.Text = "3480,50"
+                closer.Start()
+                f.btnSearch.PerformClick()
+                Assert.Equal({1002}, f.dg.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells("DocId").Value)).ToArray)
+            End Using
+        Finally
+            closer.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Empty(Server.Errors)
+    End Sub
 End Class
